@@ -1,0 +1,663 @@
+Imports Collector.Travaux
+Imports Collector.Developpement
+Imports Collector.Declarations
+Imports System.Environment
+Imports System.Drawing.Drawing2D
+Imports System.Drawing.Imaging
+Imports System.Data.OleDb
+Imports System.IO.Path
+Imports System.Text
+Imports System.Runtime.InteropServices
+Imports System.Security.Cryptography
+Imports Microsoft.Win32
+Imports ICSharpCode.SharpZipLib
+
+Partial Public Class Collector
+    Inherits Form
+
+    Private Elements_Chargés As Boolean
+    Private Recherche_Modifiée As Boolean
+    Private Evènement_Automatique As Boolean
+    Private Emplacement_FTP As Object
+
+    Private Changement_Ignoré As Object
+    Private Indicateur_Accès As Double
+    Private Type_Recherche_Retenu As Integer
+    Private Dernier_Pays_Album As Object
+
+    Private Sub ComboBoxPays_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        Dim TimbreTrouvé As Boolean
+        Dim IndexTrouvé As Integer
+
+        Cursor = Cursors.Default
+
+        ' Step through tab 1 before tab 2 so that two selection changes occur; assigning 2
+        ' directly would skip tab 1.
+        If ListePays.Items.Count = 0 And ListeSéries.Items.Count = 0 Then
+            VueDesPays.SelectedIndex = 1
+            VueDesPays.SelectedIndex = 2
+        End If
+
+        ' Any country or series shown on the stamps tab but absent from ListePaysAlbums routes
+        ' this event to the reload branch below.
+        For Each Item In ListePays.Items
+            If ListePaysAlbums.Items.IndexOf(Item) = -1 Then
+                Elements_Chargés = True
+                Exit For
+            End If
+        Next
+
+        For Each Item In ListeSéries.Items
+            If ListePaysAlbums.Items.IndexOf(Item) = -1 Then
+                Elements_Chargés = True
+                Exit For
+            End If
+        Next
+
+        If Indicateur_Accès < 0 Then
+            VueDesPays.SelectedIndex = 0
+            Exit Sub
+        End If
+
+        ' One set of Changement_Ignoré swallows exactly one change event, since it is reset before
+        ' leaving; a Nothing value converts to False and skips nothing.
+        If Changement_Ignoré Then
+            Changement_Ignoré = False
+            Exit Sub
+        End If
+
+        If Elements_Chargés = True Then
+            Evènement_Automatique = True
+        End If
+
+        'Retenir le type de recherche si on ne change pas de pages
+        If Type_Recherche_Retenu <> 9 And Type_Recherche_Retenu <> 10 Then
+            ' Values 9 and 10 are kept as they are; any other value is replaced by the current
+            ' PaysTypes index, which the reload assigns back to PaysTypes.
+            Type_Recherche_Retenu = PaysTypes.SelectedIndex
+        End If
+
+        'Retenir le pays actuellement sélectionné
+        Dim Pays_Retenu = ComboBoxPaysAlbums.SelectedItem
+
+        If Not Evènement_Automatique Then
+
+            ' The index read from ComboBoxPays is used in ComboBoxPaysAlbums, so both combos must
+            ' list the same items in the same order.
+            If ComboBoxPays.SelectedIndex <> -1 Then
+                Pays_Retenu = ComboBoxPaysAlbums.Items(ComboBoxPays.SelectedIndex)
+            End If
+
+            'Vérifier que le pays retenu est toujours disponible dans la liste
+            IndexTrouvé = -1
+
+            For IndexItem = 0 To ListeTimbresAlbums.Rows.Count - 1
+                If ListeTimbresAlbums(0, IndexItem).Value = Pays_Retenu Then
+                    TimbreTrouvé = True
+                    IndexTrouvé = IndexItem
+                    Exit For
+                End If
+            Next
+
+            If TimbreTrouvé Then
+                'Le timbre sélectionné précédemment est toujours affiché, le sélectionner en gras
+                ListeTimbresAlbums.Rows(0).Selected = False
+                ListeTimbresAlbums.Rows(0).DefaultCellStyle.Font = New Font(ListeTimbresAlbums.Font, FontStyle.Regular)
+                ListeTimbresAlbums.Rows(IndexTrouvé).DefaultCellStyle.Font = New Font(ListeTimbresAlbums.Font, FontStyle.Bold)
+
+                ' A match in a hidden row keeps the bold font but is not selected, and the handler
+                ' ends without reloading.
+                If ListeTimbresAlbums.Rows(IndexTrouvé).Visible Then
+                    ' Cell 5 is selected before the row, so the grid must have at least six
+                    ' columns.
+                    ListeTimbresAlbums.Rows(IndexTrouvé).Cells(5).Selected = True
+                    ListeTimbresAlbums.Rows(IndexTrouvé).Selected = True
+                    Exit Sub
+                End If
+
+            Else
+                'Le pays retenu n'est pas disponible dans les résultats, laisser sélectionnée la dernière sélection
+                If ListeTimbresAlbums.SelectedCells.Count > 0 Then
+                    IndexTrouvé = ListeTimbresAlbums.SelectedCells(0).RowIndex
+
+                    ListeTimbresAlbums.Rows(IndexTrouvé).DefaultCellStyle.Font = New Font(ListeTimbresAlbums.Font, FontStyle.Bold)
+                    ListeTimbresAlbums.Rows(IndexTrouvé).Selected = True
+                    ListeTimbresAlbums.Rows(IndexTrouvé).Selected = True
+                    Exit Sub
+                End If
+            End If
+
+        Else
+            'Redéfinir le pays retenu, soit avec le pays sélectionné, soit avec la série sélectionnée, soit avec la première série
+            'Redéfinir le pays à celui qui est sélectionné dans la liste des pays, sinon celui sélectionné dans la liste des séries
+            'Sinon, redéfinir avec le premier pays de la liste des pays ou de la liste des séries
+
+            If ComboBoxPays.SelectedIndex <> -1 Then
+                Pays_Retenu = ComboBoxPaysAlbums.Items(ComboBoxPays.SelectedIndex)
+
+            ElseIf ListeChoixSéries.SelectedIndex <> 0 Then
+                ' Equal country and series choices mean the chosen entry is a series; the first
+                ' album entry is then used, so ComboBoxPaysAlbums must not be empty here.
+                If ListeChoixPays.SelectedItem = ListeChoixSéries.SelectedItem And ListeChoixPays.SelectedItem <> Nothing Then
+                    'Pays sélectionné est une série, ne pas sélectionner de pays
+                    Pays_Retenu = ComboBoxPaysAlbums.Items(0)
+                Else
+                    If ListeTimbresAlbums.Rows.Count <> 0 Then
+                        Pays_Retenu = ListeTimbresAlbums(0, 0).Value
+                    Else
+                        ' -1 marks that no country is retained.
+                        Pays_Retenu = -1
+                    End If
+                End If
+            Else
+                Pays_Retenu = -1
+            End If
+
+            'Vérifier que le pays retenu est toujours disponible dans la liste
+            IndexTrouvé = -1
+
+            For IndexItem = 0 To ListeTimbresAlbums.Rows.Count - 1
+                If ListeTimbresAlbums(0, IndexItem).Value = Pays_Retenu Then
+                    TimbreTrouvé = True
+                    IndexTrouvé = IndexItem
+                    ' Setting the counter to its last value ends the loop after this pass, so the
+                    ' first matching row wins, as with Exit For in the other branch.
+                    IndexItem = ListeTimbresAlbums.Rows.Count - 1
+                End If
+            Next
+
+            If Not TimbreTrouvé And ListeTimbresAlbums.Rows.Count <> 0 And Not Evènement_Automatique Then
+                'Sauvegarder les valeurs
+                Evènement_Automatique = False
+                Recherche_Modifiée = True
+                Exit Sub
+            End If
+
+            ' Clear the grid and disable the option groups before reloading; this method never
+            ' enables them again.
+            ListeTimbresAlbums.Rows.Clear()
+            GroupBoxFormat.Enabled = False
+            GroupBoxTypeAlbum.Enabled = False
+            GroupBoxContenu.Enabled = False
+            GroupBoxLettre.Enabled = False
+            GroupBoxAnnée.Enabled = False
+
+            ' Series choices are cleared only when nothing is selected in ListePaysAlbums.
+            If ListePaysAlbums.SelectedItems.Count = 0 Then
+                ListeChoixSéries.Items.Clear()
+            End If
+
+            Dim Commande_SQL = BddTimbres.CreateCommand()
+            Commande_SQL.CommandText = ConstruireSQL()
+            Dim Rs_BddTimbres = Commande_SQL.ExecuteReader
+
+            ' Capture the selection before Items.Clear below, which drops it; after the reload it
+            ' is restored only if the same text is listed again.
+            Dim PaysSélectionné As String = ListePaysAlbums.SelectedItem
+            Dim NouvelleSéries As Object
+
+            ListePaysAlbums.Items.Clear()
+
+            Do While Rs_BddTimbres.Read
+
+                If Not IsDBNull(Rs_BddTimbres.GetValue(0)) Then
+                    ' NULL names are skipped; duplicate rows are kept in this list, unlike the
+                    ' albums tab reload.
+                    ListePaysAlbums.Items.Add(Rs_BddTimbres.GetString(0))
+                End If
+            Loop
+
+            Rs_BddTimbres.Close()
+
+            'Ajouter les séries
+            NouvelleSéries = ListeSéries.Items.Count
+            If NouvelleSéries <> 0 Then
+                For Index_Item As Integer = 0 To NouvelleSéries - 1
+                    ListePaysAlbums.Items.Add(ListeSéries.Items(Index_Item))
+                Next
+            End If
+
+            ' Three countries plus two series give 5 items and the plural suffix; one item takes
+            ' the singular suffix, none the not-found text.
+            If ListePaysAlbums.Items.Count = 1 Then
+                LabelPays_Trouvés.Text = ListePaysAlbums.Items.Count.ToString & DicoRM.GetString("_pays_trouvé")
+            ElseIf ListePaysAlbums.Items.Count > 1 Then
+                LabelPays_Trouvés.Text = ListePaysAlbums.Items.Count.ToString & DicoRM.GetString("_pays_trouvé_p")
+            Else
+                LabelPays_Trouvés.Text = DicoRM.GetString("Aucun_Pays_Trouvé")
+            End If
+
+            ' Prefer the earlier selection when the reloaded list still holds it, otherwise fall
+            ' back to the stored country and lot choices.
+            If Not IsNothing(PaysSélectionné) Then
+                If ListePaysAlbums.Items.IndexOf(PaysSélectionné) <> -1 Then
+                    ListePaysAlbums.SelectedItem = PaysSélectionné
+                Else
+                    If Not Choix_Pays = DicoRM.GetString("Choix") Then ListePaysAlbums.SelectedIndex = ListePaysAlbums.Items.IndexOf(Choix_Pays)
+                    If Not Choix_Lot = DicoRM.GetString("Choix") Then ListePaysAlbums.SelectedIndex = ListePaysAlbums.Items.IndexOf(Choix_Lot)
+                End If
+            Else
+                ' Choix_Lot is applied after Choix_Pays, so it wins when both are set; a value not
+                ' in the list gives IndexOf -1, which clears the selection.
+                If Not Choix_Pays = DicoRM.GetString("Choix") Then ListePaysAlbums.SelectedIndex = ListePaysAlbums.Items.IndexOf(Choix_Pays)
+                If Not Choix_Lot = DicoRM.GetString("Choix") Then ListePaysAlbums.SelectedIndex = ListePaysAlbums.Items.IndexOf(Choix_Lot)
+            End If
+
+            If ListePaysAlbums.Items.Count = 0 Then
+                ListeChoixSéries.Items.Clear()
+
+                GroupBoxTypeAlbum.Enabled = False
+                GroupBoxContenu.Enabled = False
+                GroupBoxLettre.Enabled = False
+                GroupBoxAnnée.Enabled = False
+                PaysTypes.ClearSelected()
+            End If
+
+            'Restaurer le type de recherche
+            PaysTypes.SelectedIndex = Type_Recherche_Retenu
+            ' PaysTypes.SelectedIndex has just been set from Type_Recherche_Retenu, which must be
+            ' a valid index for that list. Any exception from re-selecting the found row is
+            ' discarded so the flag reset below always runs.
+            Try
+                If TimbreTrouvé Then
+                    ListeTimbresAlbums.Rows(0).Selected = False
+                    ListeTimbresAlbums.Rows(0).DefaultCellStyle.Font = New Font(ListeTimbresAlbums.Font, FontStyle.Regular)
+                    ListeTimbresAlbums.Rows(IndexTrouvé).DefaultCellStyle.Font = New Font(ListeTimbresAlbums.Font, FontStyle.Bold)
+
+                    ListeTimbresAlbums.Rows(IndexTrouvé).Cells(5).Selected = True
+                    ListeTimbresAlbums.Rows(IndexTrouvé).Selected = True
+                End If
+            Catch ex As Exception
+            End Try
+
+            'Chargement terminé
+            TimbreTrouvé = False
+            ' Clearing the flags ends the reload; the next change takes the manual path unless new
+            ' entries appear on the stamps tab.
+            Evènement_Automatique = False
+            ListeChoixSéries.Focus()
+            Elements_Chargés = False
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Empties the album country, year and binder combos and points all four previews at the
+    ''' resource address; ComboBoxAlbum_Série is left as is.
+    ''' </summary>
+    Private Sub Actualiser_Locale_Albums()
+        ComboBoxAlbum_Pays.Items.Clear()
+        ComboBoxAlbum_Année.Items.Clear()
+        ComboBoxAlbum_Classeur.Items.Clear()
+        NavigateurAlbum1.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
+        NavigateurAlbum2.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
+        NavigateurAlbum3.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
+        NavigateurAlbum4.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
+        ComboBoxAlbum_Type.Text = DicoRM.GetString("Choix")
+    End Sub
+
+    Sub TabPageAlbums_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        Dim Timbres_Album_Disponibles As Boolean
+        Dim Timbre As Object
+
+        ' A negative Indicateur_Accès sends the view back to tab 0, a disabled grid to tab 2.
+        If Indicateur_Accès < 0 Then
+            VueDesPays.SelectedIndex = 0
+            Exit Sub
+        End If
+
+        If ListeTimbresAlbums.Enabled = False Then
+            VueDesPays.SelectedIndex = 2
+            Exit Sub
+        End If
+
+        'Sauvegarder
+        Dim Album_Pays = ComboBoxAlbum_Pays.SelectedItem
+        Dim Album_Annee = ComboBoxAlbum_Année.SelectedItem
+        Dim Album_Classeur = ComboBoxAlbum_Classeur.SelectedItem
+
+        ' Replace missing selections by the placeholder text so the comparisons below test a
+        ' string rather than Nothing.
+        If IsNothing(Album_Pays) Then
+            Album_Pays = DicoRM.GetString("Choix")
+        End If
+        If IsNothing(Album_Annee) Then
+            Album_Annee = DicoRM.GetString("Choix")
+        End If
+        If IsNothing(Album_Classeur) Then
+            Album_Classeur = DicoRM.GetString("Choix")
+        End If
+
+        'Vérifier qu'au moins 1 timbre est disponible
+        Timbres_Album_Disponibles = False
+
+        ' With no countries and no series there is nothing to show: reset the album controls and
+        ' disable cell deletion.
+        If ListePays.Items.Count = 0 And ListeSéries.Items.Count = 0 Then
+            Actualiser_Locale_Albums()
+            BoutonSupprimerCelluleAlbum.Enabled = False
+            Exit Sub
+        End If
+
+        ' Differences in either direction between the stamps-tab lists and ComboBoxAlbum_Pays
+        ' reset the album controls.
+        For Each Timbre In ListePays.Items
+            If ComboBoxAlbum_Pays.Items.IndexOf(Timbre) = -1 Then
+                Timbres_Album_Disponibles = True
+                Actualiser_Locale_Albums()
+                Exit For
+            End If
+        Next
+
+        ' After a reset the combo is empty, so this loop resets again whenever ListeSéries has
+        ' items.
+        For Each Timbre In ListeSéries.Items
+            If ComboBoxAlbum_Pays.Items.IndexOf(Timbre) = -1 Then
+                Timbres_Album_Disponibles = True
+                Actualiser_Locale_Albums()
+                Exit For
+            End If
+        Next
+
+        For Each Timbre In ComboBoxAlbum_Pays.Items
+            If ListePays.Items.IndexOf(Timbre) = -1 AndAlso ListeSéries.Items.IndexOf(Timbre) = -1 Then
+                Timbres_Album_Disponibles = True
+                Actualiser_Locale_Albums()
+                Exit For
+            End If
+        Next
+
+        ' Only when no reset happened and the combo still shows the placeholder, pick the first
+        ' country and year; ComboBoxAlbum_Année must then hold at least one item.
+        If Timbres_Album_Disponibles = False And ComboBoxAlbum_Pays.Items.Count > 0 And ComboBoxAlbum_Pays.SelectedItem = DicoRM.GetString("Choix") Then
+            ComboBoxAlbum_Pays.SelectedIndex = 0
+            ComboBoxAlbum_Année.SelectedIndex = 0
+        End If
+
+        'Si des changements dans les pays sélectionnés sont enregistrés, exécuter l'action demandée
+        If Recherche_Modifiée = True Then
+
+            ' When ComboBoxClasseurAlbums is at index 1, Ancien_Index_Classeur_Album takes the
+            ' year index; at index 2 the year index takes the binder index.
+            If ComboBoxClasseurAlbums.SelectedIndex = 1 Then
+                Ancien_Index_Classeur_Album = Ancien_Index_Année_Album
+            End If
+
+            If ComboBoxClasseurAlbums.SelectedIndex = 2 Then
+                Ancien_Index_Année_Album = Ancien_Index_Classeur_Album
+            End If
+
+            ' Cleared before the query runs, so a failing query is not retried on the next tab
+            ' entry.
+            Recherche_Modifiée = False
+
+            'Recharger les pays et séries disponibles pour les albums
+            Dim Commande_SQL As OleDb.OleDbCommand = BddTimbres.CreateCommand()
+            Commande_SQL.CommandText = ConstruireSQL()
+            Dim Rs_BddTimbres As OleDb.OleDbDataReader = Commande_SQL.ExecuteReader
+
+            ComboBoxAlbum_Pays.Items.Clear()
+
+            Do While Rs_BddTimbres.Read
+                If Not IsDBNull(Rs_BddTimbres.GetValue(0)) Then
+                    ' Skip NULL names and names already listed.
+                    If ComboBoxAlbum_Pays.Items.IndexOf(Rs_BddTimbres.GetString(0)) = -1 Then
+                        ComboBoxAlbum_Pays.Items.Add(Rs_BddTimbres.GetString(0))
+                    End If
+                End If
+            Loop
+
+            Rs_BddTimbres.Close()
+
+            ComboBoxAlbum_Série.Items.Clear()
+            ' Series go into both the country combo and the series combo; the series combo is
+            ' rebuilt from scratch each time.
+            Dim Ajouter_Série_Album As Object = ListeSéries.Items.Count
+
+            If Ajouter_Série_Album <> 0 Then
+                For Index_Item As Integer = 0 To Ajouter_Série_Album - 1
+                    'Ajouter les séries
+                    ComboBoxAlbum_Pays.Items.Add(ListeSéries.Items(Index_Item))
+                    ComboBoxAlbum_Série.Items.Add(ListeSéries.Items(Index_Item))
+                Next
+
+            End If
+
+            If ComboBoxAlbum_Pays.Items.Count = 1 Then
+                LabelAlbum_Pays_Trouvé.Text = ComboBoxAlbum_Pays.Items.Count.ToString & DicoRM.GetString("_pays_trouvé")
+            ElseIf ComboBoxAlbum_Pays.Items.Count > 1 Then
+                LabelAlbum_Pays_Trouvé.Text = ComboBoxAlbum_Pays.Items.Count.ToString & DicoRM.GetString("_pays_trouvé_p")
+            Else
+                LabelAlbum_Pays_Trouvé.Text = DicoRM.GetString("Aucun_Pays_Trouvé")
+            End If
+
+            'Choisir le pays sélectionné dans l'onglet des albums
+            'voir si le choix est toujours disponible
+            'si le choix n'est plus disponible, mettre sur le choix automatique
+
+            If ListeSéries.SelectedItem <> DicoRM.GetString("Choix") And Album_Pays = DicoRM.GetString("Choix") And CStr(Album_Annee) = DicoRM.GetString("Choix") Then
+
+                'Sélectionner la série choisie dans l'onglet des timbres
+                ComboBoxAlbum_Pays.SelectedItem = ListeSéries.SelectedItem
+
+                ' A series choice on the stamps tab outranks a country choice; either applies only
+                ' while album country and year are still the placeholder. Here the binder is reset
+                ' only in mode 0, in the country branch in every mode.
+                If ComboBoxAlbum_Classeur.Items.Count <> 0 And ComboBoxClasseurAlbums.SelectedIndex = 0 Then
+                    ComboBoxAlbum_Classeur.SelectedIndex = 0
+                End If
+
+                ' ComboBoxAlbum_Année must hold at least one item here; Exit Sub then skips the
+                ' binder and year restore below.
+                ComboBoxAlbum_Année.SelectedIndex = 0
+                Exit Sub
+
+            ElseIf ListePays.SelectedItem <> DicoRM.GetString("Choix") And Album_Pays = DicoRM.GetString("Choix") And CStr(Album_Annee) = DicoRM.GetString("Choix") Then
+
+                'Sélectionner le pays choisi dans l'onglet des timbres
+                ComboBoxAlbum_Pays.SelectedItem = ListePays.SelectedItem
+
+                If ComboBoxAlbum_Classeur.Items.Count <> 0 Then
+                    ComboBoxAlbum_Classeur.SelectedIndex = 0
+                End If
+
+                ComboBoxAlbum_Année.SelectedIndex = 0
+                Exit Sub
+
+            ElseIf Album_Pays <> DicoRM.GetString("Choix") Then
+
+                ' Keep the previous album country if it survived the reload, else take the first.
+                If ComboBoxAlbum_Pays.Items.IndexOf(Album_Pays) <> -1 Then
+                    ComboBoxAlbum_Pays.SelectedItem = Album_Pays
+                Else
+                    If ComboBoxAlbum_Pays.Items.Count > 0 Then ComboBoxAlbum_Pays.SelectedIndex = 0
+                End If
+
+            ElseIf Dernier_Pays_Album <> DicoRM.GetString("Choix") Then
+
+                ' If Dernier_Pays_Album is no longer listed, the country combo is left without a
+                ' selection.
+                If ComboBoxAlbum_Pays.Items.IndexOf(Dernier_Pays_Album) <> -1 Then
+                    'Le choix dans l'onglet des timbres n'a pas été modifié. Restaurer le dernier choix de l'onglet des albums
+                    ComboBoxAlbum_Pays.SelectedItem = Dernier_Pays_Album
+                End If
+            Else
+                If ComboBoxAlbum_Pays.Items.Count > 0 Then ComboBoxAlbum_Pays.SelectedIndex = 0
+            End If
+
+            ' Mode 0 restores the binder, any other mode the year; each falls back to the first
+            ' item when the saved value is gone.
+            If ComboBoxClasseurAlbums.SelectedIndex = 0 Then
+                If Not Album_Classeur.ToString = DicoRM.GetString("Choix") Then
+                    If Not ComboBoxAlbum_Classeur.Items.IndexOf(Album_Classeur) = -1 Then
+                        ComboBoxAlbum_Classeur.SelectedItem = Album_Classeur
+                    ElseIf ComboBoxAlbum_Classeur.Items.Count > 0 Then
+                        ComboBoxAlbum_Classeur.SelectedIndex = 0
+                    End If
+                ElseIf ComboBoxAlbum_Classeur.Items.Count > 0 Then
+                    ComboBoxAlbum_Classeur.SelectedIndex = 0
+                End If
+
+            Else
+
+                If Not Album_Annee.ToString = DicoRM.GetString("Choix") Then
+                    If Not ComboBoxAlbum_Année.Items.IndexOf(Album_Annee) = -1 Then
+                        ComboBoxAlbum_Année.SelectedItem = Album_Annee
+                    ElseIf ComboBoxAlbum_Année.Items.Count > 0 Then
+                        ComboBoxAlbum_Année.SelectedIndex = 0
+                    End If
+                ElseIf ComboBoxAlbum_Année.Items.Count > 0 Then
+                    ComboBoxAlbum_Année.SelectedIndex = 0
+                End If
+
+            End If
+
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' True as soon as a row's first column text equals the Albums_Dim or Albums_Pager resource;
+    ''' False when no row matches or the query returns none. The reader is closed on every return.
+    ''' </summary>
+    Private Function LotsTypes_Vérifier_Note() As Boolean
+
+        Dim Commande_SQL = BddTimbres.CreateCommand()
+        Commande_SQL.CommandText = DicoRM.GetString("SQL_Types_Albums")
+
+        Dim Rs_BddTimbres = Commande_SQL.ExecuteReader
+
+        Do While Rs_BddTimbres.Read
+            If Rs_BddTimbres.GetValue(0).ToString = DicoRM.GetString("Albums_Dim") Then
+                Rs_BddTimbres.Close()
+                Return True
+            ElseIf Rs_BddTimbres.GetValue(0).ToString = DicoRM.GetString("Albums_Pager") Then
+                Rs_BddTimbres.Close()
+                Return True
+            End If
+        Loop
+
+        Rs_BddTimbres.Close()
+
+        Return False
+
+    End Function
+
+
+#Region "TimbresSérieCliCli_Change"
+
+    ''' <summary>
+    ''' Without Exit Sub both checks can apply, and tab 2 is then the one left selected.
+    ''' </summary>
+    Private Sub ComboBoxSérieTypes_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Indicateur_Accès < 0 Then
+            VueDesPays.SelectedIndex = 0
+        End If
+
+        If ListeTimbresAlbums.Enabled = False Then
+            VueDesPays.SelectedIndex = 2
+        End If
+    End Sub
+
+#End Region
+
+#Region "SerieTypes_Click"
+    Private Sub ComboBoxSérieTypes_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        If Indicateur_Accès < 0 Then
+            VueDesPays.SelectedIndex = 0
+            Exit Sub
+        End If
+
+        If ListeTimbresAlbums.Enabled = False Then
+            VueDesPays.SelectedIndex = 2
+            Exit Sub
+        End If
+
+        ' Reset the progress bar to 0 of 100, enable import and disable download.
+        ProgressBar1.Minimum = 0
+        ProgressBar1.Maximum = 100
+        ProgressBar1.Value = 0
+
+        ButtonImportDataFTP.Enabled = True
+        BoutonLancerTéléchargement.Enabled = False
+
+        ButtonImportDataFTP.Focus()
+
+        If PingFTP = False Then
+            MenuItem207.Checked = True
+
+        Else
+            If Emplacement_FTP = DicoRM.GetString("FTP_Loc") Then
+
+            End If
+        End If
+    End Sub
+
+#End Region
+
+#Region "Choix_Lot_Click"
+
+    Private Sub Choix_Lot_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim Commande_SQL As OleDb.OleDbCommand
+        Dim Rs_BddTimbres As OleDb.OleDbDataReader
+
+        If Indicateur_Accès < 0 Then
+            VueDesPays.SelectedIndex = 0
+            Exit Sub
+        End If
+
+        If ListeTimbresAlbums.Enabled = False Then
+            VueDesPays.SelectedIndex = 2
+            Exit Sub
+        End If
+
+        'Liste catégorie d'âge
+        Commande_SQL = BddTimbres.CreateCommand()
+        Commande_SQL.CommandText = DicoRM.GetString("SQL_Catégories_Âge")
+
+        Rs_BddTimbres = Commande_SQL.ExecuteReader
+
+        ' The lists are never cleared, so repeated clicks only add new values; a typed value not
+        ' yet listed, other than the placeholder, is kept as an item ahead of the query rows.
+        If ListeAge.Items.IndexOf(ListeAge.Text) = -1 And ListeAge.Text <> DicoRM.GetString("Choix") Then ListeAge.Items.Add(ListeAge.Text)
+
+        Do While Rs_BddTimbres.Read
+            If Not IsDBNull(Rs_BddTimbres.GetValue(0)) And ListeAge.Items.IndexOf(Rs_BddTimbres.GetValue(0)) = -1 Then
+                ListeAge.Items.Add(Rs_BddTimbres.GetValue(0))
+            End If
+        Loop
+
+        Rs_BddTimbres.Close()
+
+        'Liste catégorie de lot
+        Commande_SQL = BddTimbres.CreateCommand()
+        Commande_SQL.CommandText = DicoRM.GetString("SQL_Catégories_Lots")
+
+        Rs_BddTimbres = Commande_SQL.ExecuteReader
+
+        If ListeDétailsLots.Items.IndexOf(ListeDétailsLots.Text) = -1 And ListeDétailsLots.Text <> DicoRM.GetString("Choix") Then ListeDétailsLots.Items.Add(ListeDétailsLots.Text)
+
+        Do While Rs_BddTimbres.Read
+            If Not IsDBNull(Rs_BddTimbres.GetValue(0)) And ListeDétailsLots.Items.IndexOf(Rs_BddTimbres.GetValue(0)) = -1 Then
+                ListeDétailsLots.Items.Add(Rs_BddTimbres.GetValue(0))
+            End If
+        Loop
+
+        Rs_BddTimbres.Close()
+
+        'Actualiser
+        Actualiser_Locale_Lots()
+        ' Refresh the dependent lists only after both readers are closed.
+        Actualiser_Locale_Séries()
+        Actualiser_Locale_Poinçons()
+        ListeÉtatTimbres.Focus()
+        ListeÉtatTimbres.SelectAll()
+
+    End Sub
+
+#End Region
+
+End Class

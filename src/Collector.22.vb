@@ -1,0 +1,565 @@
+Option Explicit On
+Partial Public Class Collector
+
+    Inherits System.Windows.Forms.Form
+
+    Dim Init_Globale_OK As Integer
+
+    Dim Chemin_Destination As String
+    Dim Chemin_Vers_Dupliquer As String
+    Dim Chemin_Cible As String
+    Dim Chemin_Recopie As String
+
+    Dim Numéro_Saisi As String
+
+    Dim PaysExisteDeja As Boolean
+    Dim affichage1fois As Boolean
+    Dim VueImage As Boolean
+
+    Dim SampleData As Object
+
+    Dim Page_Recopiable As Integer
+    Dim Image_Ajoutée As Object
+
+    Private ReadOnly couleur_enregistrement_possible As Color
+    Dim Chaine_Labels As String
+    Dim Label_Activé As Boolean
+    Dim Lbl_Gd_Clic_Utiliser As String
+
+    Public Sub ListBox_PagesAlbum_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        Dim WQuerypushcmd As OleDb.OleDbCommand
+        Dim WQuerypushreader As OleDb.OleDbDataReader
+        Dim cptlignes As Integer
+
+        ' Selection changes are ignored until Init_Globale_OK is non-zero, and when no page is
+        ' selected.
+        If Init_Globale_OK = 0 Then Exit Sub
+        If Me.ListBox_PagesAlbum.SelectedIndex = -1 Then Exit Sub
+
+        If Me.ListBox_PagesAlbum.Items.Count = 0 Then
+            Me.Button_Supprimer_Image.Enabled = False
+            Me.Lbl_Nom_Image.Text = ""
+            Exit Sub
+        End If
+
+        If Me.ComboBox_TypeAlbum.SelectedIndex = 0 Or PaysExisteDeja = True Then
+            ' The page is redrawn only when the selected index differs from the last one shown.
+            If Ancien_Index_Page_Album <> Me.ListBox_PagesAlbum.SelectedIndex Then Call AfficheHTML()
+            Ancien_Index_Page_Album = Me.ListBox_PagesAlbum.SelectedIndex
+        End If
+
+        If SampleData = False Then
+
+            Me.Button_Création_Nouvelle_Page.Enabled = True
+            Me.Button_Supprimer_Image.Enabled = True
+
+        End If
+
+        Me.ButtonEnregistrer__TextDescriMini.Enabled = True
+        Page_Recopiable = Me.ListBox_PagesAlbum.SelectedIndex
+
+        'STOCKAGE DES DESCRIPTIFS DES IMAGES AFFICHEES
+
+        WQuerypushcmd = BddTimbres.CreateCommand()
+
+        ' These tests run in order and a later match overrides an earlier one. Lot wins over
+        ' Classeur, and "Liktor" or "Scott" always filter on Lot. When none match, CommandText is
+        ' left unset.
+        If Me.ComboBox_Pays.Items.IndexOf(Me.TitresClasseur.SelectedItem) <> -1 Then _
+            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Classeur = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+
+        If Me.ComboBox_Lot.Items.IndexOf(Me.TitresClasseur.SelectedItem) <> -1 Then _
+            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Lot = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+
+        If Me.TitresClasseur.SelectedItem = "Liktor" Or Me.TitresClasseur.SelectedItem = "Scott" Then _
+            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Lot = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+
+        WQuerypushreader = WQuerypushcmd.ExecuteReader()
+
+        Collector.List_Timbres.Items.Clear()
+        Collector.TextBox_TexteDescrMini_2.Enabled = False
+
+        ' Textes rows start at 1, and row 0 is not filled. No cap is applied here, so Textes must
+        ' have a row for every image on the page.
+        Do While WQuerypushreader.Read()
+            cptlignes += 1
+
+            Collector.List_Timbres.Items.Add(WQuerypushreader.GetString(1))
+            Textes(cptlignes, 0) = CStr(WQuerypushreader.GetValue(0))
+            Textes(cptlignes, 1) = WQuerypushreader.GetString(1)
+            ' NULL columns are stored as "", so these cells never hold Nothing.
+            If Not (IsDBNull(WQuerypushreader.GetValue(2))) Then
+                Textes(cptlignes, 2) = CStr(WQuerypushreader.GetValue(2))
+            Else
+                Textes(cptlignes, 2) = ""
+            End If
+            If Not (IsDBNull(WQuerypushreader.GetValue(3))) Then
+                Textes(cptlignes, 3) = CStr(WQuerypushreader.GetValue(3))
+            Else
+                Textes(cptlignes, 3) = ""
+            End If
+            If Not (IsDBNull(WQuerypushreader.GetValue(4))) Then
+                Textes(cptlignes, 4) = WQuerypushreader.GetValue(4).ToString.Replace(Chr_EnCoursSQL, Guillemet)
+            Else
+                Textes(cptlignes, 4) = ""
+            End If
+        Loop
+
+        ' The reader must be closed before the next command runs on the same connection.
+        WQuerypushreader.Close()
+
+        'FIN DE STOCKAGE DES DESCRIPTIFS DES IMAGES
+
+        Dim WReqPurge As OleDb.OleDbCommand = BddTimbres.CreateCommand()
+        If Me.ComboBox_Pays.Items.IndexOf(Me.TitresClasseur.SelectedItem) <> -1 Then _
+            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Classeur = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+
+        If Me.ComboBox_Lot.Items.IndexOf(Me.TitresClasseur.SelectedItem) <> -1 Then _
+            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Lot = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+
+        If Me.TitresClasseur.SelectedItem = "Liktor" Or Me.TitresClasseur.SelectedItem = "Scott" Then _
+            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Lot = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+
+        Dim WRdxPurge As OleDb.OleDbDataReader = WReqPurge.ExecuteReader()
+        Collector.ComboBoxListArticles.Items.Clear()
+        Dim Counter As Object = 1
+        Dim Nom_Num As Object = ""
+
+        Do While WRdxPurge.Read()
+            If Counter = 1 Then
+                ' Nom_Num comes from the first row only.
+                Nom_Num = WRdxPurge.GetValue(2)
+            End If
+
+            Collector.ComboBoxListArticles.Items.Add(WRdxPurge.GetString(0))
+
+            Clef_Timbre(CInt(Counter), 0) = WRdxPurge.GetValue(1)
+            Clef_Timbre(CInt(Counter), 1) = WRdxPurge.GetValue(3)
+            Clef_Timbre(CInt(Counter), 2) = WRdxPurge.GetValue(4)
+
+            Counter += 1
+
+            ' Counter stops at 100, so from the 100th row on every row overwrites row 100 of
+            ' Clef_Timbre. With 150 rows, Counter ends at 100 and the label below reports 99.
+            If Counter > 100 Then
+                Counter = 100
+            End If
+
+        Loop
+
+        WRdxPurge.Close()
+
+        If Collector.List_Timbres.Items.Count <> 0 Then
+            ' The counter is the last two characters of the last stamp in Nom_Image order, plus
+            ' one, padded to three digits: a last entry ending in "07" gives "N° 008". Those two
+            ' characters must be digits or CInt throws. An empty page shows "N° 00 ".
+            Collector.LabelCompt.Text = "N° " & Format(CInt(Microsoft.VisualBasic.Right(CStr(Collector.List_Timbres.Items(Collector.List_Timbres.Items.Count - 1)), 2)) + 1, "000")
+        Else
+            Collector.LabelCompt.Text = "N° 00 "
+        End If
+
+        Collector.Txt_Nom_Lagom.Text = ""
+        Collector.TextBoxNom_Img_Precedente.Text = ""
+
+        ' Setting SelectedIndex may raise that list's own selection handler.
+        If Collector.List_Timbres.Items.Count > 0 Then
+            Collector.List_Timbres.SelectedIndex = 0
+        ElseIf Collector.ComboBoxListArticles.Items.Count > 0 Then
+            Collector.ComboBoxListArticles.SelectedIndex = 0
+        End If
+
+        DeplacerWeb = False
+
+        If SampleData = False Then
+            ' Nothing is redrawn while SampleData is true.
+            AfficheHTML()
+        End If
+
+        If IsDBNull(Nom_Num) Then
+            Nom_Num = ""
+        ElseIf Nom_Num <> "" Then
+            Nom_Num = Nom_Num + EstUtiliseComme
+        End If
+
+        ' Counter - 1 is the number of rows read, capped at 99. Zero rows take WMaxCel_upper, one
+        ' row takes WMaxCel, and more take WMaxCels. Three rows leave Counter at 4 and show "3".
+        If Me.ListBox_PagesAlbum.Items.Count <> 0 Then
+            If Counter - 1 = 0 Then
+                Me.Lbl_Nom_Image.Text = CStr(Nom_Num + ImgDuN + Trim(CStr(Me.ListBox_PagesAlbum.SelectedItem)) + (EstUtiliseComme & WMaxCel_upper))
+            ElseIf Counter = 2 Then
+                Me.Lbl_Nom_Image.Text = CStr(Nom_Num + ImgDuN + Trim(CStr(Me.ListBox_PagesAlbum.SelectedItem)) + EstUtiliseComme + Trim(CStr(Counter - 1)) + WMaxCel)
+            Else
+                Me.Lbl_Nom_Image.Text = CStr(Nom_Num + ImgDuN + Trim(CStr(Me.ListBox_PagesAlbum.SelectedItem)) + EstUtiliseComme + Trim(CStr(Counter - 1)) + WMaxCels)
+            End If
+        Else
+            Me.Lbl_Nom_Image.Text = ""
+        End If
+
+        ' Returning to index 0 lets the next page selection pass the test at the start of this
+        ' handler.
+        Me.ComboBox_TypeAlbum.SelectedIndex = 0
+        Me.ListBox_PagesAlbum.Focus()
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Refills the year or binder list for the chosen album type. Type 0 is treated as 1, and
+    ''' anything from 2 up is set to 2.
+    ''' </summary>
+    Private Sub Choix_NumPageAlbum(ByVal e As System.Object, ByVal o As System.EventArgs)
+
+        If Init_Globale_OK = 0 Then Exit Sub
+        If affichage1fois Then Exit Sub
+
+        If Me.ComboBoxTitreAnnéeClasseur.Items.Count = 0 Then Exit Sub
+        If Me.ComboBoxTitreAnnéeClasseur.SelectedIndex = -1 Then Exit Sub
+
+        Collector.List_Timbres.Items.Clear()
+        Collector.ComboBoxListArticles.Items.Clear()
+        Me.Cursor = Cursors.WaitCursor
+        Me.Button_Création_Nouvelle_Page.Enabled = True
+        Me.Button_Supprimer_Image.Enabled = False
+        Me.ButtonEnregistrer__TextDescriMini.Enabled = False
+
+        If Me.ComboBox_TypeAlbum.SelectedIndex <= 1 Then
+            ' The combo is disabled while it is being refilled and re-enabled after.
+            Me.ComboBoxTitreAnnéeClasseur.Enabled = False
+            Call Get_Années()
+            ' The index is taken right after the refill, so it matches the new content.
+            Me.Ancien_Index_Année_Album = Me.ComboBoxTitreAnnéeClasseur.SelectedIndex
+            Me.ComboBox_TypeAlbum.SelectedIndex = 1
+            Me.Cursor = Cursors.Default
+            Me.ComboBoxTitreAnnéeClasseur.Enabled = True
+            Me.ComboBoxTitreAnnéeClasseur.Focus()
+            Exit Sub
+        ElseIf Me.ComboBox_TypeAlbum.SelectedIndex >= 2 Then
+            Me.ComboBoxTitreAnnéeClasseur.Enabled = False
+            Call Get_Classeurs()
+            Me.Ancien_Index_Classeur_Album = Me.ComboBoxTitreAnnéeClasseur.SelectedIndex
+            Me.ComboBox_TypeAlbum.SelectedIndex = 2
+            Me.Cursor = Cursors.Default
+            Me.ComboBoxTitreAnnéeClasseur.Enabled = True
+            Me.ComboBoxTitreAnnéeClasseur.Focus()
+        End If
+
+    End Sub
+
+    Private Sub GestionCurseurSouris(ByVal e As System.Object, ByVal o As System.EventArgs)
+
+        Label_Activé = True
+
+        ' In this branch the message depends on Chaine_Labels. A value matching none of the three
+        ' cases leaves LabelSuppr unchanged.
+        If Me.ListNom_Timbre.BackColor <> couleur_enregistrement_possible And (Me.RichTextBox_DescrImage.SelectedItems.Count <> 0 Or Me.RichTextBox_RechImagesMéthP.SelectedItems.Count <> 0 Or Me.RichTextBox_Utilisation_Clé.SelectedItems.Count <> 0) Then
+            Select Case Chaine_Labels
+
+                Case Intitule_Pays : Me.LabelSuppr.Text = SupprDescr_Pays
+                Case Intitule_Lot : Me.LabelSuppr.Text = SupprDescr_Lot
+                Case Intitule_Réf : Me.LabelSuppr.Text = SupprDescr_Ref
+
+            End Select
+            Exit Sub
+        ElseIf Me.ListBox_Numeros.SelectedItems.Count > 0 And Me.ListNom_Timbre.SelectedItems.Count = 0 Then
+            Me.LabelSuppr.Text = SupprDescrLoc
+        Else
+
+            If Me.ComboBox_Pays.SelectedItems.Count > 0 Then
+                Me.LabelSuppr.Text = SupprDescrPays + Me.ComboBox_Pays.SelectedItem + Guillemet
+            End If
+            ' When both a country and a lot are selected, the lot message is the one kept.
+            If Me.ComboBox_Lot.SelectedItems.Count > 0 Then
+                Me.LabelSuppr.Text = SupprDescrLot + Me.ComboBox_Lot.SelectedItem + Guillemet
+            End If
+        End If
+
+    End Sub
+
+    Private Sub Ajout_Photo_Dossier(ByVal e As System.Object, ByVal o As System.EventArgs)
+
+        If Me.Dossier_JPG = "" Then
+            Me.OpenFileImages.InitialDirectory = Me.Dossier_Appli & "\" & LesJeuxGD
+        Else
+            Me.OpenFileImages.InitialDirectory = Me.Dossier_JPG
+        End If
+
+        Me.OpenFileImages.FileName = ""
+        Me.OpenFileImages.Filter = "Tous Fichiers *.*|*.*|BMP, GIF|*.bmp;*.gif|JPEG|*.jpg|Tout_Image|*.bmp;*.gif;*.jpg"
+
+        Me.OpenFileImages.Title = Titre_Dlg_Photo
+        Me.OpenFileImages.ShowDialog()
+
+        Dim Chemin_Fichier_Image As Object
+
+        Chemin_Fichier_Image = Me.OpenFileImages.FileName
+
+        ' A cancelled dialog returns an empty name, and nothing is changed.
+        If Chemin_Fichier_Image <> "" Then
+            ' Remembers the folder up to and including the last RepDossier, so the next dialog
+            ' opens there.
+            Dossier_JPG = Mid(CStr(Chemin_Fichier_Image), 1, InStrRev(CStr(Chemin_Fichier_Image), RepDossier))
+            Me.OpenFileImages.Dispose()
+
+            ' This is set before the duplicate prompt, so it stays True even when the user answers
+            ' No.
+            Image_Ajoutée = True
+
+            If Me.CptDos = 0 Then
+                Chemin_Cible = Chemin_Destination
+            Else
+                Chemin_Cible = Chemin_Vers_Dupliquer
+            End If
+
+            If System.IO.File.Exists(Chemin_Cible) Then
+                Dim Erreur_Doublon As Object = MsgBox(Dbl_Fich_Déjà_Présent, MsgBoxStyle.Question Or MsgBoxStyle.YesNo Or MsgBoxStyle.Critical, Dbl_Fich_Déjà_Présent_Tit)
+
+                ' Answering No leaves every file untouched.
+                If Erreur_Doublon = MsgBoxResult.No Then Exit Sub
+
+            End If
+
+            ' The companion file is the target path in lower case with Ext_1 replaced by Ext_2.
+            ' Ext_1 must be lower case to match. It is deleted before the copy and outside the
+            ' Try, so it is gone even if the copy fails.
+            Dim fichier As String = ""
+            fichier = Chemin_Cible.ToLower
+            fichier = fichier.Replace(Ext_1, Ext_2)
+
+            If System.IO.File.Exists(fichier) = True Then
+                System.IO.File.Delete(fichier)
+            End If
+
+            Try
+
+                If Me.CptDos = 0 Then
+
+                    ' Picking one of the two application placeholder images removes the target
+                    ' file and shows it as unavailable, instead of copying.
+                    If Chemin_Fichier_Image <> Dossier_Appli & F_Appl_Cata_Pic And Chemin_Fichier_Image <> Dossier_Appli & F_Appl_Cata_PicM Then
+                        Dim Inds_InstrRev As Object
+                        Dim Ind_Right As Object
+
+                        Inds_InstrRev = InStrRev(Chemin_Destination, RepDossier)
+                        Ind_Right = Microsoft.VisualBasic.Left(Chemin_Destination, CInt(Inds_InstrRev - 1))
+
+                        If Not System.IO.Directory.Exists(CStr(Ind_Right)) Then
+                            System.IO.Directory.CreateDirectory(CStr(Ind_Right))
+                        End If
+
+                        ' Copying a file onto itself fails, so the copy is skipped when the source
+                        ' already is the target. The comparison is case-insensitive.
+                        If Chemin_Fichier_Image.ToString.ToLower <> Chemin_Destination.ToString.ToLower Then
+                            System.IO.File.Copy(CStr(Chemin_Fichier_Image), Chemin_Destination, True)
+                        End If
+
+                        ' Clearing read-only and other attributes lets later copies overwrite this
+                        ' file and lets it be deleted.
+                        System.IO.File.SetAttributes(Chemin_Destination, IO.FileAttributes.Normal)
+
+                    Else
+
+                        If System.IO.File.Exists(Chemin_Destination) Then
+                            System.IO.File.Delete(Chemin_Destination)
+                        End If
+
+                        Me.LabelSuppr.Text = Chemin_Destination & Pas_Disponible
+                        Me.Half_Image.BackgroundImage = My.Resources.Pas_Dispo
+                    End If
+
+                ElseIf InStr(Chemin_Recopie.ToLower, "_recopie") <> 0 Then
+
+                    Dim Dossier_Single_Blocs As String = ""
+                    Dim Ind_Right As Object
+
+                    If InStr(Chemin_Recopie.ToLower, "_recopie") <> 0 Then
+                        Dossier_Single_Blocs = Chemin_Recopie.Replace("_recopie", "_Duplicata")
+                    End If
+
+                    If Chemin_Fichier_Image <> Dossier_Appli & F_Appl_Cata_Pic And Chemin_Fichier_Image <> Dossier_Appli & F_Appl_Cata_PicM Then
+                        Dim Inds_InstrRev As Object
+
+                        Inds_InstrRev = InStrRev(Dossier_Single_Blocs, RepDossier)
+                        Ind_Right = Microsoft.VisualBasic.Left(Dossier_Single_Blocs, CInt(Inds_InstrRev - 1))
+
+                        If Not System.IO.Directory.Exists(CStr(Ind_Right)) Then
+                            System.IO.Directory.CreateDirectory(CStr(Ind_Right))
+                        End If
+
+                        If Chemin_Fichier_Image.ToString.ToLower <> Dossier_Single_Blocs.ToString.ToLower Then
+                            System.IO.File.Copy(CStr(Chemin_Fichier_Image), Dossier_Single_Blocs, True)
+                        End If
+
+                        System.IO.File.SetAttributes(Dossier_Single_Blocs, IO.FileAttributes.Normal)
+
+                    Else
+
+                        If System.IO.File.Exists(Dossier_Single_Blocs) Then
+                            System.IO.File.Delete(Dossier_Single_Blocs)
+                        End If
+
+                        Me.LabelSuppr.Text = Dossier_Single_Blocs & Pas_Disponible
+                        Me.Txt_Nom_Image.ForeColor = Color.OrangeRed
+                    End If
+
+                End If
+
+                ' This runs even when CptDos is non-zero and Chemin_Recopie has no "_recopie", in
+                ' which case nothing was copied.
+                Call Verif_Existance_Fichier_Photo_Grande(CliqueGD)
+                Call Afficher_Photo_Grande(CliqueGD)
+                Lbl_Gd_Clic_Utiliser = CliqueGD
+
+            Catch ERR_Copie_Fichier As Exception
+                MsgBox(ERR_Message_Image, MsgBoxStyle.Information, ERR_Message_Image_Title)
+            End Try
+
+            PaysExisteDeja = True
+        End If
+
+    End Sub
+
+    Private Sub Enregistrer_Descriptifs_Mini(ByVal e As System.Object, ByVal o As System.EventArgs)
+
+        Dim WTxt1, WTxt2, WTxt3, WTxt4 As Object
+        WTxt1 = Trim(Me.TextBox_TexteDescrMini_1.Text)
+
+        WTxt2 = Trim(Me.TextBox_TexteDescrMini_2.Text)
+
+        ' A lot text equal to an existing country name is refused, and nothing is saved.
+        If Me.ComboBox_Pays.Items.IndexOf(WTxt2) <> -1 Then
+            Label_Activé = True
+            Me.LabelSuppr.ForeColor = Color.DarkRed
+            Me.LabelSuppr.Font = New Font(Me.LabelSuppr.Font, FontStyle.Bold)
+            Me.LabelSuppr.Text = ""
+            Exit Sub
+        End If
+
+        WTxt3 = Trim(Me.TextBox_TexteDescrMini_3.Text)
+
+        WTxt4 = Trim(Me.TextBoxNom_Img_Precedente.Text)
+
+        Dim Image_Sélectionnée As String = CStr(Me.ListNom_Timbre.SelectedItem)
+
+        Dim cptlignes As Integer
+        Dim cptimages As Integer
+        Dim Nom_Image_Affichee As String
+
+        Erreur = 0
+        VueImage = False
+        PaysExisteDeja = True
+
+        ' With no selected image the upper bound is -1, which gives an empty array.
+        Dim Tab_Img_Sel(CInt(Me.ListNom_Timbre.SelectedItems.Count - 1)) As Object
+
+        Dim cpt_img As Integer
+        Dim Select_Index As Object
+
+        For cpt_img = 0 To CInt(Me.ListNom_Timbre.SelectedItems.Count - 1)
+            Tab_Img_Sel(cpt_img) = Me.ListNom_Timbre.SelectedItems(cpt_img)
+        Next
+
+        Select_Index = Me.ListNom_Timbre.SelectedIndex
+
+        If Me.ListNom_Timbre.SelectedItems.Count = 1 Then
+
+            Call Enregistrer_Seule_Image()
+
+        ElseIf Me.ListNom_Timbre.SelectedItems.Count > 1 Then
+
+            Call Enreg_Multi_Image(CStr(WTxt1), CStr(WTxt2), CStr(WTxt3))
+
+        Else
+            ' With nothing selected, a loose number is saved only when a number, a country and a
+            ' lot text are all present. Otherwise this is saved as a blank page.
+            If (Me.ListBox_Numeros.SelectedIndex <> -1 And Me.ComboBox_Pays.SelectedIndex <> -1) And WTxt2 <> "" Then
+                Call Enreg_Num_Avulse(CStr(WTxt1), CStr(WTxt2), CStr(WTxt3))
+            Else
+                'We envisage ici l'enregistrement d'une page vierge
+                Call Enregistrer_Seule_Image()
+            End If
+
+        End If
+        ' Erreur is reset to 0 before the save calls. When one of them sets it to 1, the folder
+        ' copy, Maj_Champ and the reselection are all skipped.
+        If Erreur = 1 Then Call Erreur_Enregistrement() : Exit Sub
+
+        Try
+
+            ' Every occurrence of the old country in the path is replaced: "...\France\x.jpg" with
+            ' "Italie" gives "...\Italie\x.jpg". An empty Choix_Pays makes Replace throw. Any
+            ' error in this block is swallowed, so no copy is made and Maj_Champ still runs.
+            Dim Chemin_Dossier_Pays As Object = Me.Chemin_Destination.Replace(Me.Choix_Pays, CStr(WTxt1))
+
+            If Me.Choix_Pays <> WTxt1 Then
+
+                If System.IO.Directory.Exists(Me.Dossier_Appli & RepDossier & CStr(WTxt1)) = False Then
+                    System.IO.Directory.CreateDirectory(Me.Dossier_Appli & RepDossier & CStr(WTxt1))
+                End If
+
+                If Not System.IO.File.Exists(CStr(Chemin_Dossier_Pays)) Then
+                    ' There is no overwrite, so an existing file in the new country folder is
+                    ' kept.
+                    System.IO.File.Copy(Me.Chemin_Destination, CStr(Chemin_Dossier_Pays))
+                End If
+
+            End If
+
+        Catch ex As Exception
+        End Try
+
+        ' Choix_Pays, Choix_Lot and Choix_Référence still hold the previous values while Maj_Champ
+        ' runs. They are updated only after it.
+        Call Maj_Champ()
+
+        Choix_Pays = CStr(WTxt1)
+        Choix_Lot = CStr(WTxt2)
+        Choix_Référence = CStr(WTxt4)
+
+        If Choix_Pays <> "" And Choix_Lot = "" Then
+            Me.ComboBox_Pays.SelectedItem = Choix_Pays
+        Else
+            Me.ComboBox_Lot.SelectedItem = Choix_Lot
+        End If
+
+        Numéro_Saisi = CStr(WTxt3)
+        ' The number field must be numeric, or CDbl throws here. IndexOf compares a Double, so it
+        ' only matches list items stored as Double.
+        Me.ListBox_Numeros.SelectedIndex = Me.ListBox_Numeros.Items.IndexOf(CDbl(Numéro_Saisi))
+
+        cptimages = 0
+        Nom_Image_Affichee = ""
+
+        For cptlignes = 0 To Me.ListNom_Timbre.Items.Count - 1
+
+            If Me.ListNom_Timbre.Items(cptlignes) = WTxt4 Then
+
+                If Nom_Image_Affichee = "" Then Nom_Image_Affichee = CStr(cptlignes)
+
+                cptimages += 1
+
+            End If
+
+        Next
+
+        If Me.ListNom_Timbre.Items.Count = 1 Then
+            Me.ListNom_Timbre.SelectedIndex = 0
+        Else
+            ' Selects the last entry equal to WTxt4, which assumes matching entries are adjacent.
+            ' Matches at 4, 5 and 6 give 4 + 3 - 1 = 6. With more than one entry and no match,
+            ' Nom_Image_Affichee stays "" and CDbl throws.
+            Me.ListNom_Timbre.SelectedIndex = CInt(CDbl(Nom_Image_Affichee) + cptimages - 1)
+        End If
+
+        If System.IO.File.Exists(Me.Chemin_Destination) Then
+            Call Verif_Existance_Fichier_Photo_Grande(CliqueGD)
+            Call Afficher_Photo_Grande(CliqueGD)
+            Lbl_Gd_Clic_Utiliser = CliqueGD
+        End If
+
+        Call Erreur_Enregistrement()
+
+    End Sub
+
+
+End Class

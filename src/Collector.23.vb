@@ -1,0 +1,166 @@
+Imports System.Data.OleDb
+Imports Microsoft.Office.Interop
+
+Partial Public Class Collector
+    Inherits System.Windows.Forms.Form
+
+#Region "Bouton Modifier et fonctions privées associées"
+
+    Private Sub OpenDBAndUpdateSelectedItems(ByVal Reference As String, ByVal Critere As String, ByVal Value As String)
+
+        Dim i As Integer
+
+        Me.Cursor = Cursors.WaitCursor
+
+        Dim OldValue(liste.Items.Count - 1) As Object
+        Dim item(liste.Items.Count - 1) As Object
+
+        liste.Items.CopyTo(OldValue, 0)
+        liste_modif.Items.CopyTo(item, 0)
+
+        Using BddTimbres
+
+            Try
+                'Mettre les valeurs d'origine de la liste de modification dans la base de données
+                ConnectBddTimbres = BddTimbres.BeginTransaction
+                RequeteBddTimbres.Connection = BddTimbres
+                RequeteBddTimbres.Transaction = ConnectBddTimbres
+                For i = 0 To liste.Items.Count - 1
+
+                    'Rercherche dans la base de donnée si l'UEN existe
+                    RequeteBddTimbres.CommandText = Requete_Simple1 & Reference & Requete_Simple2 & Critere & Requete_Simple3 & Value & Requete_Simple4 & CStr(OldValue(i)) & Requete_Simple5
+                    Dim reader As OleDbDataReader = RequeteBddTimbres.ExecuteReader()
+                    reader.Read()
+                    'Si l'UEN n'existe pas dans la base de donnée ajouter une ligne
+                    If reader.HasRows = False Then
+                        reader.Close()
+                        RequeteBddTimbres.CommandText = "INSERT INTO tblChoixBDD(" + GetStringSQL(Critere) + Requete_Insert2 + CStr(item(i))
+                        RequeteBddTimbres.ExecuteNonQuery()
+                    End If
+                    reader.Close()
+
+                Next
+
+                'Valider la transaction
+                ConnectBddTimbres.Commit()
+                BddTimbres.Close()
+
+            Catch ex As Exception
+                BddTimbres.Close()
+            End Try
+
+        End Using
+
+        'Recherche de la base de données dans les lignes de code MSAccess
+        BddTimbres = New OleDbConnection(Connexion_BDD1)
+        BddTimbres.Open()
+
+        Me.Cursor = Cursors.Default
+
+    End Sub
+
+    Private Sub UpdateDBWithSelectedItems(ByVal Reference As String, ByVal Critere As String, ByVal Ancien_Item As String)
+
+        Dim i As Integer
+
+        Me.Cursor = Cursors.WaitCursor
+
+        Dim OldValue(liste.SelectedItems.Count - 1) As Object
+        Dim item(liste.SelectedItems.Count - 1) As Object
+        Dim selectedIndexes(liste.SelectedItems.Count - 1) As Integer
+
+        liste.SelectedItems.CopyTo(item, 0)
+        liste.SelectedIndices.CopyTo(selectedIndexes, 0)
+
+        For i = 0 To liste.SelectedItems.Count - 1
+            OldValue(i) = liste_modif.Items.Item(selectedIndexes(i))
+        Next i
+
+        Using BddTimbres
+
+            Try
+                'Mettre les valeurs d'origine de la liste de modification dans la base de données
+                ConnectBddTimbres = BddTimbres.BeginTransaction
+                RequeteBddTimbres.Connection = BddTimbres
+                RequeteBddTimbres.Transaction = ConnectBddTimbres
+                For i = 0 To liste.SelectedItems.Count - 1
+
+                    If choix_items.SelectedItems.Count = 1 Then
+                        RequeteBddTimbres.CommandText = Requete_Simple1 & Reference & Requete_Simple2 & Critere & Requete_Simple3 & Ancien_Item & Requete_Simple4 & CStr(item(i)) & Requete_Simple5
+                        Dim reader As OleDbDataReader = RequeteBddTimbres.ExecuteReader()
+                        reader.Read()
+                        If reader.HasRows = False Then
+                            reader.Close()
+                            'Mettre les valeurs d'origine de la liste de modification dans la base de données
+                            RequeteBddTimbres.CommandText = "INSERT INTO tblChoixBDD(" + GetStringSQL(Critere) + Requete_Insert2 + CStr(OldValue(i))
+                            RequeteBddTimbres.ExecuteNonQuery()
+                        End If
+                        reader.Close()
+
+                    Else
+                        'Mettre les valeurs d'origine de la liste de modification dans la base de données
+                        RequeteBddTimbres.CommandText = "INSERT INTO tblChoixBDD(" + GetStringSQL(Critere) + Requete_Insert2 + CStr(OldValue(i))
+                        RequeteBddTimbres.ExecuteNonQuery()
+
+                    End If
+                Next
+
+                'Valider la transaction
+                ConnectBddTimbres.Commit()
+                BddTimbres.Close()
+
+            Catch ex As Exception
+                BddTimbres.Close()
+            End Try
+
+        End Using
+
+        'Recherche de la base de données dans les lignes de code MSAccess
+        BddTimbres = New OleDbConnection(Connexion_BDD1)
+        BddTimbres.Open()
+
+        Me.Cursor = Cursors.Default
+
+    End Sub
+
+    Private Sub togglePopup_Modif(ByVal sender As Object, ByVal e As System.EventArgs)
+        'Tooltip du bouton modif
+        'Tooltip dynamique suivant si le texte inclus dans la textbox est null la fonction modif est inactive
+        Composant_Actif = Me.ActiveControl.Name
+        POPUP_MODIF.Text = ToolTipModif.GetToolTip(BtnModifBDD).Replace("#", " " & "#")
+        If Recherche_type.Text.ToUpper = "UEN" Then
+            BtnModifBDD.Enabled = False
+            POPUP_MODIF.Text = "La modification de l'UEN n'est pas possible"
+        Else
+            POPUP_MODIF.Text = "La modification affectera : "
+            If Critere1.Text <> "#" Then
+                POPUP_MODIF.Text += Critere1.Text
+            End If
+            If Critere2.Text <> "#" Then
+                POPUP_MODIF.Text += " - " & Critere2.Text
+            End If
+            If Critere3.Text <> "#" Then
+                POPUP_MODIF.Text += " - " & Critere3.Text
+            End If
+            If Critere1.Text <> "#" And Recherche_type.Text = "#" Then
+                POPUP_MODIF.Text += " de " & Critere1.Text & " " & vbCrLf
+            End If
+            If Critere1.Text <> "#" And Recherche_type.Text <> "#" Then
+                POPUP_MODIF.Text += " de " & Recherche_type.Text & vbCrLf
+            End If
+
+            If combo_item.SelectedIndex <> -1 And Recherche_type.Text <> "#" And zx <> "#" And liste.SelectedItems.Count > 1 Then
+                POPUP_MODIF.Text = "La modification concernera tous les items de la fenêtre item sélectionnés et associés à " + Recherche_type.Text + " " + vbCrLf
+            ElseIf choix_items.SelectedIndex <> -1 And Recherche_type.Text = "#" And zx <> "#" And liste.SelectedItems.Count > 1 Then
+                POPUP_MODIF.Text = "La modification concernera toutes les références de la fenêtre référence sélectionnées" & Critere1.Text & vbCrLf
+            ElseIf choix_items.SelectedIndex <> -1 And Recherche_type.Text <> "#" And zx <> "#" And Choix_Référence <> "#" Then
+                POPUP_MODIF.Text = "La modification concernera tous les items de la fenêtre item sélectionnés et associés à " + Recherche_type.Text + " "
+            ElseIf choix_items.SelectedIndex <> -1 And Recherche_type.Text <> "#" And zx <> "#" And Choix_Référence = "#" Then
+                POPUP_MODIF.Text = "La modification concernera toutes les valeurs de la liste item sélectionné " & zx & " de " & Recherche_type.Text & " "
+            End If
+        End If
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,390 @@
+Imports System.Data.Odbc
+Imports System.Data
+Imports DAO
+Imports Excel = Microsoft.Office.Interop.Excel
+Imports ICSharpCode.SharpZipLib.Zip
+Imports System.IO
+Imports System.Net.Mail
+Imports System.Data.OleDb
+
+Partial Public Class Collector
+    Inherits Form
+
+    Dim Chemin_Miniature As String
+    Dim Chemin_Vignette As String
+    Dim Choix_Valeur As String
+    Dim Mise_A_Jour As Boolean
+    Dim Saisie_Modifiee As Boolean
+    Dim Image_Courante As Object
+    Dim Dimension_Photos As Double
+    Dim Image_Source As Object
+    Dim Dimension_Panneau_Photos As RectangleF
+    Private ReadOnly Verrou As Object
+    Dim Photo_Numero As Integer
+    Dim Photo_Precedente As Object
+    Dim Photo_Suivante As Object
+    Dim Photo_Active As Object
+    Dim Jeu_Photos() As Object
+    Private ReadOnly Verrou_Photos As Object
+    Dim Echelle_Photo As Double
+    Private ReadOnly Couleur_Selection As Color
+    Dim Nom_Grille_Active As String
+    Dim Grille_Active As Object
+    Dim Liste_A_Jour As Boolean
+    Dim _IndexSelect As Integer
+    Dim Message_Affiche As Boolean
+
+    Private Sub Valider_Modification(sender As Object, e As EventArgs)
+        Dim Modifie As Boolean = False
+        If Not (ListBox_Pays.Items.Count = 0 And ListBox_Lots.Items.Count = 0) AndAlso Not (ListBox_Pays.SelectedItems.Count = 0 And ListBox_Lots.SelectedItems.Count = 0) Then
+            Dim Nouveau_Pays As Object = Trim(TextBox_Pays.Text)
+            Dim Nouveau_Lot As Object = Trim(TextBox_Lot.Text)
+            If Nouveau_Pays = Nouveau_Lot Then
+                Message_Affiche = True
+                Label_Message.ForeColor = Color.DarkRed
+                Label_Message.Font = New Font(Label_Message.Font, FontStyle.Bold)
+                Label_Message.Text = ""
+                Exit Sub
+            End If
+            Dim Ancien_Pays As Object = Choix_Pays
+            Dim Nouvelle_Valeur As Object = TextBox_Valeur.Text
+            Dim Nouvelle_Reference As Object = TextBox_Reference.Text
+            Dim Identifiant As Object = 0
+            Dim Couleur_Grille As Color = ListBox_Timbres.BackColor
+            ListBox_Details.BackColor = Color.White
+            Saisie_Modifiee = False
+            Mise_A_Jour = True
+            Dim Texte_Commentaire, Texte_Description As Object
+            Select Case Nom_Grille_Active
+                Case ""
+                    If ListBox_Grille_1.SelectedIndex <> -1 Then
+                        Identifiant = ListBox_Grille_1_Id.Items(ListBox_Grille_1.SelectedIndex)
+                    End If
+                Case ""
+                    If ListBox_Grille_2.SelectedIndex <> -1 Then
+                        Identifiant = ListBox_Grille_2_Id.Items(ListBox_Grille_2.SelectedIndex)
+                    End If
+                Case ""
+                    If ListBox_Grille_3.SelectedIndex <> -1 Then
+                        Identifiant = ListBox_Grille_3_Id.Items(ListBox_Grille_3.SelectedIndex)
+                    End If
+            End Select
+            If Not (ListBox_Timbres.SelectedIndex = -1) And ListBox_Timbres.BackColor = Couleur_Selection Then
+                Identifiant = ListBox_Timbres_Id.Items(ListBox_Timbres.SelectedIndex)
+            End If
+            Erreur = 0
+            If Identifiant = 0 Then
+                If ListBox_Pays.Items.IndexOf(Nouveau_Pays) <> -1 Then
+                    Message_Affiche = True
+                    Label_Message.ForeColor = Color.DarkRed
+                    Label_Message.Font = New Font(Label_Message.Font, FontStyle.Bold)
+                    Label_Message.Text = "" + ListBox_Pays.SelectedItem.ToString() + "" + Nouveau_Pays + ""
+                    Exit Sub
+                End If
+                If MsgBox("" + ListBox_Pays.SelectedItem.ToString() + "" + Nouveau_Pays + "" + "" + "", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "") = MsgBoxResult.Cancel Then
+                    Exit Sub
+                End If
+                Using BddTimbres
+                    Try
+                        ConnectBddTimbres = BddTimbres.BeginTransaction()
+                        RequeteBddTimbres.Connection = BddTimbres
+                        RequeteBddTimbres.Transaction = ConnectBddTimbres
+                        RequeteBddTimbres.CommandText = "" + GetStringPays(Nouveau_Pays) + "" + GetStringPays(Ancien_Pays) + "" + GetStringPays(Ancien_Pays) + ""
+                        RequeteBddTimbres.ExecuteNonQuery()
+                        ConnectBddTimbres.Commit()
+                        BddTimbres.Close()
+                    Catch ex As Exception
+                        BddTimbres.Close()
+                    End Try
+                End Using
+                BddTimbres = New OleDbConnection("")
+                BddTimbres.Open()
+                Liste_A_Jour = False
+                Try
+                    If Directory.Exists(Dossier_Appli & "" & CStr(Ancien_Pays)) Then
+                        Directory.Move(Dossier_Appli & "" & CStr(Ancien_Pays), Dossier_Appli & "" & CStr(Nouveau_Pays))
+                    End If
+                Catch ex As Exception
+                    MsgBox("" + ListBox_Pays.SelectedItem.ToString() + "" + Nouveau_Pays + "" + "" + "", MsgBoxStyle.Critical, "")
+                End Try
+                Choix_Pays = CStr(Nouveau_Pays)
+                Actualiser_Listes()
+                ListBox_Pays.SelectedItem = Nouveau_Pays
+            End If
+            If Ancien_Pays = "" And Choix_Lot <> "" Then
+                Dim Commande As OleDbCommand = BddTimbres.CreateCommand()
+                Commande.CommandText = "" & CStr(Identifiant)
+                Dim Lecteur As OleDbDataReader = Commande.ExecuteReader()
+                Lecteur.Read()
+                If Lecteur.HasRows Then
+                    Ancien_Pays = Lecteur.GetValue(0)
+                End If
+                Lecteur.Close()
+            End If
+            Texte_Commentaire = TextBox_Commentaire.Text
+            Texte_Description = TextBox_Description.Text
+            Enregistrer_Timbre(Identifiant)
+            If Erreur <> 1 Then
+                Choix_Lot = CStr(ListBox_Lots.SelectedItem)
+                If Choix_Lot <> "" Then
+                    Choix_Pays = CStr(Nouveau_Pays)
+                End If
+                Try
+                    If Ancien_Pays <> Nouveau_Pays Then
+                        Dim Nouveau_Chemin_Miniature, Nouveau_Chemin_Vignette As Object
+                        Nouveau_Chemin_Miniature = Chemin_Miniature.Replace(Ancien_Pays, Nouveau_Pays)
+                        If Not Directory.Exists(Dossier_Appli & "" & CStr(Nouveau_Pays)) Then
+                            Directory.CreateDirectory(Dossier_Appli & "" & CStr(Nouveau_Pays))
+                        End If
+                        If File.Exists(CStr(Nouveau_Chemin_Miniature)) And File.Exists(Chemin_Miniature) Then
+                            File.Delete(CStr(Nouveau_Chemin_Miniature))
+                        End If
+                        If Not File.Exists(CStr(Nouveau_Chemin_Miniature)) And File.Exists(Chemin_Miniature) Then
+                            File.Copy(Chemin_Miniature, CStr(Nouveau_Chemin_Miniature))
+                        End If
+                        Nouveau_Chemin_Vignette = Chemin_Vignette.Replace(Ancien_Pays, Nouveau_Pays)
+                        If File.Exists(CStr(Nouveau_Chemin_Vignette)) And File.Exists(Chemin_Vignette) Then
+                            File.Delete(CStr(Nouveau_Chemin_Vignette))
+                        End If
+                        If Not File.Exists(CStr(Nouveau_Chemin_Vignette)) And File.Exists(Chemin_Vignette) Then
+                            File.Copy(Chemin_Vignette, CStr(Nouveau_Chemin_Vignette))
+                        End If
+                    End If
+                    If Choix_Référence <> Nouvelle_Reference And Choix_Référence <> "" Then
+                        Dim Chemin_Miniature_Ref As Object = Chemin_Miniature.Replace(Choix_Référence, CStr(Nouvelle_Reference))
+                        Dim Chemin_Vignette_Ref As Object
+                        If File.Exists(Chemin_Miniature) Then
+                            If Chemin_Miniature_Ref.ToString().ToLower() = Chemin_Miniature.ToString().ToLower() Then
+                                Dim Nom_Miniature As String = Mid(CStr(Chemin_Miniature_Ref), InStrRev(CStr(Chemin_Miniature_Ref), "") + 1)
+                                Dim Miniature_Temporaire As String = Chemin_Miniature_Ref.ToString().Substring(0, InStrRev(CStr(Chemin_Miniature_Ref), "")).Replace("", "") + ""
+                                My.Computer.FileSystem.RenameFile(Chemin_Miniature, "")
+                                My.Computer.FileSystem.RenameFile(Miniature_Temporaire, Nom_Miniature)
+                            Else
+                                If File.Exists(CStr(Chemin_Miniature_Ref)) Then
+                                    File.Delete(CStr(Chemin_Miniature_Ref))
+                                End If
+                                File.Move(Chemin_Miniature, CStr(Chemin_Miniature_Ref))
+                            End If
+                        End If
+                        Chemin_Vignette_Ref = Chemin_Vignette.Replace(Choix_Référence, CStr(Nouvelle_Reference))
+                        If File.Exists(Chemin_Vignette) Then
+                            If Chemin_Vignette_Ref.ToString().ToLower() = Chemin_Vignette.ToString().ToLower() Then
+                                Dim Nom_Vignette As String = Mid(CStr(Chemin_Vignette_Ref), InStrRev(CStr(Chemin_Vignette_Ref), "") + 1)
+                                Dim Vignette_Temporaire As String = Chemin_Vignette_Ref.ToString().Substring(0, InStrRev(CStr(Chemin_Vignette_Ref), "")).Replace("", "").Replace("", "") + ""
+                                My.Computer.FileSystem.RenameFile(Chemin_Vignette, "")
+                                My.Computer.FileSystem.RenameFile(Vignette_Temporaire, Nom_Vignette)
+                            Else
+                                If File.Exists(CStr(Chemin_Vignette_Ref)) Then
+                                    File.Delete(CStr(Chemin_Vignette_Ref))
+                                End If
+                                File.Move(Chemin_Vignette, CStr(Chemin_Vignette_Ref))
+                            End If
+                        End If
+                    End If
+                Catch ex As Exception
+                    MsgBox(ex.Message)
+                    MsgBox("", MsgBoxStyle.Exclamation, "")
+                End Try
+                If Choix_Pays <> Nouveau_Pays Then
+                    Modifie = True
+                End If
+                If Choix_Lot <> Nouveau_Lot Then
+                    Modifie = True
+                End If
+                If Choix_Valeur <> Nouvelle_Valeur Then
+                    Modifie = True
+                End If
+                If Choix_Référence <> Nouvelle_Reference Then
+                    Modifie = True
+                End If
+                If Modifie Then
+                    Choix_Pays = CStr(Nouveau_Pays)
+                    Choix_Lot = CStr(Nouveau_Lot)
+                    Choix_Valeur = CStr(Nouvelle_Valeur)
+                    Choix_Référence = CStr(Nouvelle_Reference)
+                    Actualiser_Listes()
+                    If Nouveau_Pays <> "" And Nouveau_Lot = "" Then
+                        ListBox_Pays.SelectedItem = Nouveau_Pays
+                        ComboBox_Valeur.SelectedIndex = ComboBox_Valeur.Items.IndexOf(CDbl(Nouvelle_Valeur))
+                        ListBox_Timbres.SelectedIndex = ListBox_Timbres_Id.Items.IndexOf(Identifiant)
+                        If Couleur_Grille = Couleur_Selection Then
+                            Activer_Grille("")
+                        End If
+                    ElseIf Nouveau_Lot <> "" And Nouveau_Lot <> "" Then
+                        ListBox_Lots.SelectedItem = Nouveau_Lot
+                        ComboBox_Valeur.SelectedIndex = ComboBox_Valeur.Items.IndexOf(CDbl(Nouvelle_Valeur))
+                        ListBox_Timbres.SelectedIndex = ListBox_Timbres_Id.Items.IndexOf(Identifiant)
+                        If Couleur_Grille = Couleur_Selection Then
+                            Activer_Grille("")
+                        End If
+                    Else
+                        ListBox_Lots.SelectedItem = Nouveau_Lot
+                        ComboBox_Valeur.SelectedIndex = ComboBox_Valeur.Items.IndexOf(CDbl(Nouvelle_Valeur))
+                        If Nouveau_Lot = "" Then
+                            ListBox_Grille_2.SelectedItem = Nouvelle_Reference
+                        End If
+                        If Nouveau_Lot = "" Then
+                            ListBox_Grille_3.SelectedItem = Nouvelle_Reference
+                        End If
+                    End If
+                Else
+                    If Nouveau_Pays <> "" And Nouveau_Lot = "" Then
+                        ListBox_Timbres.SelectedIndex = ListBox_Timbres_Id.Items.IndexOf(Identifiant)
+                    End If
+                    If Nouveau_Lot <> "" And Nouveau_Lot <> "" Then
+                        ListBox_Timbres.SelectedIndex = ListBox_Timbres_Id.Items.IndexOf(Identifiant)
+                    Else
+                        If Nouveau_Lot = "" Then
+                            ListBox_Grille_2.SelectedItem = Nouvelle_Reference
+                        End If
+                        If Nouveau_Lot = "" Then
+                            ListBox_Grille_3.SelectedItem = Nouvelle_Reference
+                        End If
+                    End If
+                End If
+                TextBox_Description.Text = CStr(Texte_Description)
+                TextBox_Commentaire.Text = CStr(Texte_Commentaire)
+                Restaurer_Focus()
+            End If
+        End If
+    End Sub
+
+    Private Sub Restaurer_Focus()
+        If TabControl_Fiche.SelectedIndex = 0 Then
+            If Composant_Actif = "" Then
+                TextBox_Onglet1_01.Focus()
+                TextBox_Onglet1_01.SelectAll()
+                TextBox_Onglet1_01.Height = 43
+                Panel_Onglet1_01.Height = 45
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet1_02.Focus()
+                TextBox_Onglet1_02.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet1_03.Focus()
+                TextBox_Onglet1_03.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet1_04.Focus()
+                TextBox_Onglet1_04.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet1_05.Focus()
+                TextBox_Onglet1_05.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Commentaire.Focus()
+                TextBox_Commentaire.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Description.Focus()
+                TextBox_Description.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet1_06.Focus()
+                TextBox_Onglet1_06.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet1_07.Focus()
+                TextBox_Onglet1_07.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet1_08.Focus()
+                TextBox_Onglet1_08.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet1_09.Focus()
+                TextBox_Onglet1_09.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet1_10.Focus()
+                TextBox_Onglet1_10.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Valeur.Focus()
+                TextBox_Valeur.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Reference.Focus()
+                TextBox_Reference.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Lot.Focus()
+                TextBox_Lot.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Pays.Focus()
+                TextBox_Pays.SelectAll()
+            End If
+        End If
+        If TabControl_Fiche.SelectedIndex = 1 Then
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_01.Focus()
+                TextBox_Onglet2_01.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_02.Focus()
+                TextBox_Onglet2_02.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_03.Focus()
+                TextBox_Onglet2_03.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_04.Focus()
+                TextBox_Onglet2_04.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_05.Focus()
+                TextBox_Onglet2_05.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_06.Focus()
+                TextBox_Onglet2_06.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_07.Focus()
+                TextBox_Onglet2_07.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_08.Focus()
+                TextBox_Onglet2_08.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_09.Focus()
+                TextBox_Onglet2_09.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_10.Focus()
+                TextBox_Onglet2_10.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_11.Focus()
+                TextBox_Onglet2_11.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet2_12.Focus()
+                TextBox_Onglet2_12.SelectAll()
+            End If
+        End If
+        If TabControl_Fiche.SelectedIndex = 2 Then
+            If Composant_Actif = "" Then
+                TextBox_Onglet3_01.Focus()
+                TextBox_Onglet3_01.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet3_02.Focus()
+                TextBox_Onglet3_02.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet3_03.Focus()
+                TextBox_Onglet3_03.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Onglet3_04.Focus()
+                TextBox_Onglet3_04.SelectAll()
+            End If
+        End If
+    End Sub
+End Class

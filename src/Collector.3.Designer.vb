@@ -1,0 +1,51 @@
+Partial Class Collector
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PictureBox21 As System.Windows.Forms.PictureBox
+    Friend WithEvents Panel_Zoom2 As System.Windows.Forms.Panel
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem19 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem23 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem24 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem25 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem27 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DANSLADISPOLISTEToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DANSLADISPOLISTEToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DANSLESCATALOGUESToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AjouterUnNeufNEnDispolisteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem28 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_QualitéManco As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox_NbOblitere1 As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox_NbTotal1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label80 As System.Windows.Forms.Label
+    Friend WithEvents Label81 As System.Windows.Forms.Label
+    Friend WithEvents Label88 As System.Windows.Forms.Label
+    Friend WithEvents Label87 As System.Windows.Forms.Label
+    Friend WithEvents Bouton_Valider_Mancoliste As System.Windows.Forms.Button
+    Friend WithEvents Label85 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_NbNeuf As System.Windows.Forms.ComboBox
+    Friend WithEvents Label83 As System.Windows.Forms.Label
+    Friend WithEvents Label_Qté_Collection As System.Windows.Forms.Label
+    Friend WithEvents Label82 As System.Windows.Forms.Label
+    Friend WithEvents Panel_Collection As System.Windows.Forms.Panel
+    Friend WithEvents Panel_Dispoliste As System.Windows.Forms.Panel
+    Friend WithEvents Panel_Mancoliste As System.Windows.Forms.Panel
+    Friend WithEvents Label90 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_NbNeuf2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label86 As System.Windows.Forms.Label
+    Friend WithEvents ComboBox_NbNeuf1 As System.Windows.Forms.ComboBox
+    Friend WithEvents TextBox_Valeur2 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox_Valeur1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label_Qté_Dispoliste As System.Windows.Forms.Label
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label_Qté_Mancoliste As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents Label25 As System.Windows.Forms.Label
+    Friend WithEvents CheckBox_TauxManco As System.Windows.Forms.CheckBox
+    Friend WithEvents ComboBox_TauxNeufManco As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox_TauxOblitManco As System.Windows.Forms.ComboBox
+End Class

@@ -1,0 +1,524 @@
+Imports System.IO
+
+Partial Public Class Collector
+    Inherits System.Windows.Forms.Form
+
+    Private TextReader1 As StreamReader
+    Private Derniere_url As String
+    Private URL_A_Afficher As String
+    Private Finished As Boolean
+    Private Nb_ImagesTotal_Corrigees As Integer
+    Private URLs_Corrigees As Integer
+    Private deja_traite As Object
+    Private Document_texte As Object
+
+    Private Sub Choix_Pays_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        Texte_Temp2 = Label_Infos_Lot.Text
+        If Choix_Pays_Lots_Item1.SelectedIndex = -1 Then
+            Bouton_Suivant.Enabled = False
+            Exit Sub
+        End If
+        If Liste_Ajouts.Rows.Count = 0 Then
+            Bouton_Suivant.Enabled = False
+        End If
+
+        If Not Choix_Pays_Lots2 = Chaines.Textes.Texte_01() Then
+
+            Dim Choix_Version As Object = CStr(Choix_Version_Lot.SelectedItem)
+
+            Dim Version_Sup As String
+
+            If Not (Choix_Version_Lot.SelectedItems.Count = 1 Or Choix_Version_Lot.SelectedIndex = 0) Then
+                Dim Version As String
+                Version = Chaines.Textes.Texte_02()
+                Dim Version_Suivante As String
+                For Each Version_Suivante In Choix_Version_Lot.SelectedItems
+                    If Version_Suivante > Version Then
+                        Version = Version_Suivante
+                    End If
+                Next
+                Choix_Version = CStr(Choix_Version_Lot.SelectedItem) & Chaines.Textes.Texte_03() & Version
+            End If
+
+            Version_Sup = Choix_Lot_Avancement.Text
+
+            If Choix_Pays_Lots_Item1.SelectedIndex = 15 Then
+
+                Label_Infos_Lot.Text = CStr(Chaines.Textes.Texte_04() + Version_Sup + Chaines.Textes.Texte_05() + Choix_Version + Chaines.Textes.Texte_05() + Strings.Right(CStr(Choix_Pays_Lots_Item1.SelectedItem), Choix_Pays_Lots_Item1.SelectedItem.ToString.Length - 5) + Chaines.Textes.Texte_06() + Chaines.Textes.Texte_07() + Chaines.Textes.Texte_08() + Dossier_Appli & Chaines.Textes.Texte_09())
+                Exit Sub
+            End If
+
+            If Choix_Pays_Lots_Item2.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
+                Label_Infos_Lot.Text = CStr(Chaines.Textes.Texte_04() + CStr(Choix_Pays_Lots_Item3.SelectedItem) + Chaines.Textes.Texte_05() + Choix_Version + Chaines.Textes.Texte_05() + Strings.Right(CStr(Choix_Pays_Lots_Item1.SelectedItem), Choix_Pays_Lots_Item1.SelectedItem.ToString.Length - 5) + Chaines.Textes.Texte_06() + Chaines.Textes.Texte_07() + Chaines.Textes.Texte_08() + Dossier_Appli & Chaines.Textes.Texte_09())
+            End If
+
+            If Choix_Pays_Lots_Item4.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
+                Label_Infos_Lot.Text = CStr(Chaines.Textes.Texte_04() + CStr(Choix_Pays_Lots_Item3.SelectedItem) + Chaines.Textes.Texte_05() + Choix_Version + Chaines.Textes.Texte_05() + Strings.Right(CStr(Choix_Pays_Lots_Item1.SelectedItem), Choix_Pays_Lots_Item1.SelectedItem.ToString.Length - 5) + Chaines.Textes.Texte_06() + Chaines.Textes.Texte_07() + Chaines.Textes.Texte_08() + Dossier_Appli & Chaines.Textes.Texte_09())
+            End If
+
+        End If
+    End Sub
+
+    Private Sub Choix_Pays_MouseClick(ByVal sender As Object, ByVal e As System.EventArgs)
+        Label_Infos_Lot.Text = Texte_Temp2
+
+    End Sub
+
+    Private Sub Bouton_Install_Pays_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        Try
+
+            If CoupeVR_Item1.Checked = True Then
+
+                Grille_Lots.Rows.Clear()
+                Grille_Lots.Refresh()
+                MsgBox(Chaines.Textes.Texte_10(), vbExclamation, Chaines.Textes.Texte_11())
+                Exit Sub
+            End If
+
+            Erreur = 0
+
+            Label_Statut_Transfert.Text = Chaines.Textes.Texte_12()
+
+            If Grille_Lots.Rows.Count = 0 Then
+                Exit Sub
+            End If
+            Grille_Lots.Visible = False
+            Onglets.Enabled = False
+            deja_traite = Grille_Lots.Item(9, Grille_Lots.CurrentCell.RowIndex).Value.ToString.ToUpper
+
+            Dim lot As Object = Grille_Lots.Item(9, Grille_Lots.CurrentCell.RowIndex).Value
+
+            Dim version As Object = Grille_Lots.Item(2, Grille_Lots.CurrentCell.RowIndex).Value
+
+            Dim Num_ligne_Lot As Object = Grille_Lots.CurrentCell.RowIndex
+
+            Dim i1 As Object = 0
+            Dim String_Dossiers_MM() As String = {Chaines.Textes.Texte_01()}
+
+            Equipe_Avancement.Text = Chaines.Textes.Texte_13()
+
+            Grille_Lots.Visible = False
+
+            Dim size_Mo As Double = CDbl(Split(CStr(Grille_Lots.Item(11, Grille_Lots.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_14(), -1, CompareMethod.Binary)(0)) / (1024 * 1024)
+
+            barre_ProgressBar1.Maximum = Int((size_Mo * 10)) + 1
+
+            Install_corrigerUrls()
+
+            Equipe_Avancement.Text = Chaines.Textes.Texte_15()
+
+            If Erreur = 1 Then
+                Onglets.Enabled = True
+                Grille_Lots.Visible = True
+                Exit Sub
+            End If
+
+            If InStr(URL_A_Afficher, Chaines.Textes.Texte_16()) And InStr(URL_A_Afficher, Chaines.Textes.Texte_17()) = 0 Then
+
+                Me.Refresh()
+                Grille_Lots.Refresh()
+                Liste_Avancement.Refresh()
+
+                Panel_Informations.Refresh()
+                My.Application.DoEvents()
+                Me.Cursor = Cursors.WaitCursor
+
+                CreerDossiers_Items(Nothing, Nothing)
+                Texte_Temp3 = Chaines.Textes.Texte_01()
+                If Not Label_Statut_Transfert.Text = Chaines.Textes.Texte_18() Then
+
+                    Label_Etats.Text = Chaines.Textes.Texte_19()
+
+                    Label_Statut_Transfert.Text = Chaines.Textes.Texte_01()
+
+                    Dim CheminMDP As Object = Dossier_Appli & Chaines.Textes.Texte_20() & Choix_Version_Lot2.SelectedIndex & Chaines.Textes.Texte_21()
+
+                    Dim xx(,) As Object = New Object(1, 0) {}
+
+                    Dim NbLots_Version As Object = 0
+
+                    If Not File.Exists(CType(CheminMDP, String)) Then
+
+                        Dim Fichier_Lots As StreamWriter = New StreamWriter(CStr(CheminMDP), True, System.Text.Encoding.UTF8)
+
+                        Dim Nb_lots1 As Object = CInt(Nb_Ajouts_Lot1.Text)
+
+                        Dim xtext As Object
+
+                        If Nb_lots1 > 0 Then
+
+                            For l As Integer = 0 To Nb_lots1 - 1
+
+                                xtext = Choix_Pays_Lots_Item2.Items(l).ToString.ToUpper & Chaines.Textes.Texte_22()
+
+                                Fichier_Lots.WriteLine(xtext)
+
+                            Next
+
+                        End If
+
+                        Dim Nb_lots2 As Object = CInt(Nb_Ajouts_Lot2.Text)
+
+                        If Nb_lots2 > 0 Then
+
+                            For i As Integer = 0 To Nb_lots2 - 1
+
+                                Dim xtext2 As String = Choix_Pays_Lots_Item4.Items(i).ToString.ToUpper & Chaines.Textes.Texte_22()
+
+                                Fichier_Lots.WriteLine(xtext2)
+
+                                Dim TabValeurs() As Object = Strings.Split(xtext2, Chaines.Textes.Texte_14(), -1, CompareMethod.Binary)
+
+                                xx(0, i) = TabValeurs(0)
+
+                                xx(1, i) = TabValeurs(1)
+
+                                ReDim Preserve xx(1, i + 1)
+
+                            Next
+
+                        End If
+                        Fichier_Lots.Close()
+
+                        NbLots_Version = Nb_lots1 + Nb_lots2
+
+                    Else
+
+                        TextReader1 = File.OpenText(CStr(CheminMDP))
+
+                        Dim j As Integer = 0
+
+                        Dim s_ As Object = TextReader1.ReadLine
+
+                        While s_ <> Chaines.Textes.Texte_01()
+
+                            Dim TabValeurs() As Object = Split(CStr(s_), Chaines.Textes.Texte_14(), -1, CompareMethod.Binary)
+
+                            xx(0, j) = TabValeurs(0)
+
+                            xx(1, j) = TabValeurs(1)
+
+                            j += 1
+
+                            ReDim Preserve xx(1, j)
+
+                            s_ = TextReader1.ReadLine
+
+                        End While
+
+                        NbLots_Version = j
+
+                        TextReader1.Close()
+
+                    End If
+
+                    String_Dossiers_MM = Split(lot.ToString.Replace(Chaines.Textes.Texte_23(), Chaines.Textes.Texte_24()), Chaines.Textes.Texte_25(), -1, CompareMethod.Binary)
+
+                    Dim n As Integer = 0
+                    For n = 0 To String_Dossiers_MM.Length - 1
+                        For m As Integer = 0 To NbLots_Version - 1
+                            If String_Dossiers_MM(n).ToUpper = xx(0, m) Then
+                                xx(0, m) = String_Dossiers_MM(n).ToUpper
+
+                                If CInt(version) > 99 Then
+                                    version = CStr(CInt(version) - 100)
+                                End If
+
+                                xx(1, m) = version
+
+                                String_Dossiers_MM(n) = Chaines.Textes.Texte_01()
+
+                            End If
+                        Next
+                    Next
+
+                    For n = 0 To String_Dossiers_MM.Length - 1
+                        If Not String_Dossiers_MM(n) = Chaines.Textes.Texte_01() Then
+                            ReDim Preserve xx(1, CInt(NbLots_Version + i1))
+                            xx(0, NbLots_Version + i1) = String_Dossiers_MM(n).ToUpper
+                            If CInt(version) > 99 Then
+                                version = CStr(CInt(version) - 100)
+                            End If
+                            xx(1, NbLots_Version + i1) = version
+
+                            i1 += 1
+                        End If
+                    Next
+
+                    System.IO.File.Delete(CStr(CheminMDP))
+
+                    Dim TextWriter As StreamWriter = New StreamWriter(CStr(CheminMDP), True, System.Text.Encoding.UTF8)
+
+                    For l As Integer = 0 To NbLots_Version + i1 - 1
+                        If xx(0, l) <> Chaines.Textes.Texte_01() Then
+                            TextWriter.WriteLine(xx(0, l) & Chaines.Textes.Texte_14() & xx(1, l))
+                        End If
+                    Next
+                    TextWriter.Close()
+
+                Else
+                    Label_Etats.Text = Chaines.Textes.Texte_26()
+                    GoTo 4
+
+                End If
+
+                Texte_Temp3 = Label_Etats.Text
+                Grille_Lots.Item(10, CInt(Num_ligne_Lot)).Value = Chaines.Textes.Texte_27()
+                Nb_ImagesTotal_Corrigees = Nb_ImagesTotal_Corrigees - String_Dossiers_MM.Length + i1
+                If Not (Nb_ImagesTotal_Corrigees = 0) Then
+                    Optimiser_Images_RW_Item2.ForeColor = System.Drawing.Color.OrangeRed
+
+                    If Nb_ImagesTotal_Corrigees = 1 Then
+                        Optimiser_Images_RW_Item2.Text = Chaines.Textes.Texte_28()
+                    End If
+                    If Nb_ImagesTotal_Corrigees > 1 Then
+                        Optimiser_Images_RW_Item2.Text = Nb_ImagesTotal_Corrigees & Chaines.Textes.Texte_29()
+                    End If
+
+                Else
+                    Optimiser_Images_RW_Item2.ForeColor = Drawing.Color.FromArgb(80, 80, 80)
+                    Optimiser_Images_RW_Item2.Text = Chaines.Textes.Texte_30()
+                End If
+
+                Liste_Avancement.Items(5) = Liste_Avancement.Items(5).ToString.Replace(CStr(URLs_Corrigees), CStr(URLs_Corrigees - 1))
+                URLs_Corrigees -= 1
+
+                EnregistrerModif()
+                Choix_Pays = CStr(deja_traite)
+
+                Choix_Lot = CStr(Document_texte)
+
+                Grille_Lots.Visible = True
+                Grille_Lots.Refresh()
+                Me.Cursor = Cursors.Default
+                URL_A_Afficher = Chaines.Textes.Texte_01()
+                Finished = True
+            End If
+
+            If InStr(URL_A_Afficher, Chaines.Textes.Texte_17()) <> 0 Then
+                CreerDossiers_Items(Nothing, Nothing)
+                Texte_Temp3 = Chaines.Textes.Texte_01()
+
+                If Not Label_Statut_Transfert.Text = Chaines.Textes.Texte_18() Then
+
+                    Label_Etats.Text = Chaines.Textes.Texte_31()
+
+                    Label_Statut_Transfert.Text = Chaines.Textes.Texte_01()
+                Else
+                    Label_Etats.Text = Chaines.Textes.Texte_26()
+
+                    GoTo 4
+                End If
+                Texte_Temp3 = Label_Etats.Text
+
+                EnregistrerModif()
+                TestReseau()
+
+                Grille_Lots.Visible = True
+                Grille_Lots.Refresh()
+                Me.Cursor = Cursors.Default
+                URL_A_Afficher = Chaines.Textes.Texte_01()
+
+                Exit Sub
+            End If
+
+            If InStr(URL_A_Afficher, Chaines.Textes.Texte_32()) <> 0 Then
+                Nb_Images = 0
+                Nb_ImagesTotal = 0
+                Pays_Images = CStr(Grille_Lots.Item(9, Grille_Lots.CurrentCell.RowIndex).Value)
+
+                DezipImages(CStr((Dossier_Appli & Chaines.Textes.Texte_09()) + Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value), Dossier_Appli & Chaines.Textes.Texte_33() & Pays_Images & Chaines.Textes.Texte_34())
+                Texte_Temp3 = Chaines.Textes.Texte_01()
+                If Nb_Images > 0 Then
+
+                    Label_Etats.Text = Trim(Str(Nb_Images)) & Chaines.Textes.Texte_35() & Trim(Str(Nb_ImagesTotal)) & Chaines.Textes.Texte_36() & Dossier_Appli & Chaines.Textes.Texte_37()
+
+                Else
+                    Label_Etats.Text = Chaines.Textes.Texte_38() & Dossier_Appli & Chaines.Textes.Texte_39()
+                End If
+
+                deja_traite = Pays_Images
+                Choix_Pays = Pays_Images
+                Choix_Lot = Chaines.Textes.Texte_01()
+                Grille_Lots.Refresh()
+
+                Texte_Temp3 = Label_Etats.Text
+
+                Onglets.Enabled = True
+                Finished = True
+                URL_A_Afficher = Chaines.Textes.Texte_01()
+                Me.Cursor = Cursors.Default
+
+            End If
+
+            If InStr(URL_A_Afficher, Chaines.Textes.Texte_40()) <> 0 Then
+
+                Ne_Pas_Archiver = True
+
+                Texte_Temp3 = Chaines.Textes.Texte_01()
+                If Label_Statut_Transfert.Text = Chaines.Textes.Texte_18() Then
+                    Label_Etats.Text = Chaines.Textes.Texte_26()
+                    MsgBox(Chaines.Textes.Texte_26(), MsgBoxStyle.Information, Chaines.Textes.Texte_41())
+                    Label_Statut_Transfert.Text = Chaines.Textes.Texte_01()
+                    Me.Cursor = Cursors.Default
+                    GoTo 4
+                End If
+
+                Texte_Temp3 = Label_Etats.Text
+                Me.Cursor = Cursors.Default
+
+                If Not InStr(CStr(Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_42()) = 0 Then
+
+                    Dim Nom_Fichier As Object
+
+                    Nom_Fichier = (Dossier_Appli & Chaines.Textes.Texte_09()) + Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value
+
+                    If Not System.IO.File.Exists(CStr(Nom_Fichier)) Then Exit Sub
+                    Onglets.Enabled = True
+                    System.Windows.Forms.Application.DoEvents()
+
+                    Process.Start(Nom_Fichier)
+
+                    Me.Close()
+
+                End If
+                URL_A_Afficher = Chaines.Textes.Texte_01()
+            End If
+
+            If InStr(URL_A_Afficher, Chaines.Textes.Texte_43()) <> 0 Then
+                WebBrowser_Rapport_Suivi.BringToFront()
+                WebBrowser_Rapport_Suivi.Navigate(New System.Uri(Chaines.Textes.Texte_44()))
+                Texte_Temp3 = Chaines.Textes.Texte_01()
+                If Label_Statut_Transfert.Text = Chaines.Textes.Texte_18() Then
+                    Label_Etats.Text = Chaines.Textes.Texte_26()
+                    MsgBox(Chaines.Textes.Texte_26(), MsgBoxStyle.Information, Chaines.Textes.Texte_41())
+                    Label_Statut_Transfert.Text = Chaines.Textes.Texte_01()
+
+                    Me.Cursor = Cursors.Default
+                Else
+
+                    If Not InStr(CStr(Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_45()) = 0 Then
+                        Label_Etats.Text = Chaines.Textes.Texte_46() & Dossier_Appli & Chaines.Textes.Texte_47()
+                        Texte_Temp3 = Label_Etats.Text
+                    End If
+
+                    If MsgBox(Chaines.Textes.Texte_48(), vbYesNo, Chaines.Textes.Texte_49()) = MsgBoxResult.Yes Then
+
+                        Dim Nom_Fichier As Object
+
+                        Nom_Fichier = (Dossier_Appli & Chaines.Textes.Texte_09()) + Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value
+
+                        If Not System.IO.File.Exists(CStr(Nom_Fichier)) Then
+
+                            GoTo 4
+                        End If
+
+                        Onglets.SelectedIndex = 5
+                        WebBrowser_Rapport_Suivi.BringToFront()
+                        WebBrowser_Rapport_Suivi.Navigate(New System.Uri(CStr(Chaines.Textes.Texte_50() + Nom_Fichier)))
+                        Me.Cursor = Cursors.Default
+
+                    Else
+                        WebBrowser_Rapport_Suivi.BringToFront()
+
+                        WebBrowser_Rapport_Suivi.Navigate(New System.Uri(Derniere_url))
+
+                    End If
+                    URL_A_Afficher = Chaines.Textes.Texte_01()
+                End If
+            End If
+4:
+            Onglets.Enabled = True
+            Grille_Lots.Visible = True
+            Label_ExportMC.Visible = False
+            Texte_Temp3 = Label_Etats.Text
+
+            Me.Cursor = Cursors.Default
+            URL_A_Afficher = Chaines.Textes.Texte_01()
+
+        Catch ex As Exception
+            Onglets.Enabled = True
+            Grille_Lots.Visible = True
+            Label_ExportMC.Visible = False
+            URL_A_Afficher = Chaines.Textes.Texte_01()
+        End Try
+    End Sub
+
+    Private Sub Install_corrigerUrls()
+
+        Try
+
+            Dim COMLocation As Object
+
+            Dim MMLocation As Object
+            Dim NomDoc As Object
+
+            COMLocation = Dossier_Appli & Chaines.Textes.Texte_09()
+            MMLocation = Chaines.Textes.Texte_01()
+            NomDoc = Chaines.Textes.Texte_01()
+            urls_livrees.Text = Chaines.Textes.Texte_01()
+
+            Dim ftp As Object = New PPWebFunction(Site_ftp, CStr(Dossier_ftp), stringUserMdp(0), stringUserMdp(1))
+
+            Dim size_rows As Object = 0
+            If Grille_Lots.Rows.Count > size_rows Then
+                If Not Grille_Lots.SelectedCells.Count = 0 Then
+                    MMLocation = Grille_Lots.Item(0, Grille_Lots.CurrentCell.RowIndex).Value
+                End If
+                If Not Grille_Lots.SelectedCells.Count = 0 Then
+
+                    NomDoc = Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value
+                End If
+                ftp.getFile(MMLocation, COMLocation + NomDoc, True, FtpClient)
+
+                If Not Label_Statut_Transfert.Text = Chaines.Textes.Texte_18() Then
+
+                    Do Until urls_livrees.Text = Chaines.Textes.Texte_15()
+
+                        System.Windows.Forms.Application.DoEvents()
+                        Me.Cursor = Cursors.WaitCursor
+
+                        If Onglets.SelectedIndex <> 7 Then
+                            Onglets.SelectedIndex = 7
+                        End If
+                    Loop
+                    URL_A_Afficher = CStr(COMLocation + NomDoc)
+                    Choix_Lot = CStr(CallByName(NomDoc, Chaines.Textes.Texte_51(), CallType.Method, Chaines.Textes.Texte_16(), Chaines.Textes.Texte_01()))
+                End If
+
+            Else
+                Erreur = 1
+            End If
+
+            ftp = Nothing
+
+            Me.Cursor = Cursors.Default
+
+        Catch ex As Exception
+            Label_Etats.Text = Chaines.Textes.Texte_52()
+            Erreur = 1
+        End Try
+
+    End Sub
+
+    Private Sub ToolTip_Show(ByVal sender As Object, ByVal e As System.EventArgs)
+
+        If Not InStr(Menu_lot_entree_unique.Text, Chaines.Textes.Texte_53()) <> 0 Then
+
+            Label_Etats.Text = Chaines.Textes.Texte_54()
+
+            Bouton_Disque_Pays_L.Enabled = False
+            Exit Sub
+
+        End If
+
+        Texte_Temp3 = Label_Etats.Text
+        Label_Etats.Font = New System.Drawing.Font(Texte_Temp4.Font, System.Drawing.FontStyle.Regular)
+
+        Label_Etats.ForeColor = Color.Black
+        Label_Etats.Text = FullCommandButtonToolTip_1.GetToolTip(CType(sender, Control)).Replace(Chaines.Textes.Texte_55(), Chaines.Textes.Texte_01())
+    End Sub
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class Collector
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,400 @@
+Imports System.IO
+Imports Microsoft.Office.Interop
+Imports System.Data.OleDb
+Imports System.IO.Compression
+
+Partial Public Class Collector
+    Inherits System.Windows.Forms.Form
+
+    '-Gestion_de_fichiers--------------------------------------------------
+    Private LogoMoyen As String
+    Private LogoReduit As String
+    Private SelectOk As Boolean
+    Private BmpP As Bitmap
+    Private DpiPix As Double
+    Private EchelleLogo As Double
+    Private PorteTypeImage As String
+    Private ValeurPorte As Object
+    Private AjoutOK As Boolean
+    Private IndexPorte As Integer
+    Private ComboEntrerMemeCliquee As Boolean
+    Private Logo_Path As String
+
+    ''' <summary>
+    ''' Shared Enter handler for the form's fields. Each branch shows the field's tooltip in
+    ''' InfoBulle with the MenuDeroulant marker removed, then sets focus and selection for that kind
+    ''' of field.
+    ''' </summary>
+    Private Sub Composant_Entrer(ByVal sender As Object, ByVal e As System.EventArgs)
+        Composant_Actif = Me.ActiveControl.Name
+        If sender.Name = Select_Porte.Name Or sender.Name = operateur.Name Or sender.Name = PorteFortuneCB.Name Then
+            ' Focus moves to the Ajouter button before the list is re-entered and its text
+            ' selected.
+            InfoBulle.Text = (InfoBulles.GetToolTip(sender).Replace(MenuDeroulant, "")) : Ajouter.Focus()
+            sender.Enter() : sender.SelectAll()
+        ElseIf sender.Name = PorteTypeCaisson.Name Or sender.Name = PorteTypeAvionEssaiCB.Name Or sender.Name = "PorteTypeListe" Then
+            InfoBulle.Text = (InfoBulles.GetToolTip(sender).Replace(MenuDeroulant, "")) : Ajouter.Focus()
+            sender.Enter() : sender.SelectAll()
+        ElseIf sender.Name = "CarteEssaiCB" Or sender.Name = "CarteEssaiType" Or sender.Name = "CarteEssaiListe" Then
+            InfoBulle.Text = (InfoBulles.GetToolTip(sender).Replace(MenuDeroulant, "")) : Ajouter.Focus()
+            sender.SelectAll()
+        Else
+            ComboEntrerMemeCliquee = False : InfoBulle.Text = (InfoBulles.GetToolTip(sender).Replace(MenuDeroulant, ""))
+            If sender.Name = NumerodeSerie.Name Then
+                Me.NumerodeSerie.Focus() : Me.NumerodeSerie.SelectAll()
+            ElseIf sender.Name = Réference.Name Then
+                Me.Réference.Focus() : Me.Réference.SelectAll()
+            ElseIf sender.Name = Commentaire.Name Then
+                Me.Commentaire.Focus() : Me.Commentaire.SelectAll()
+            Else
+                ' The current preview location is saved in Logo_Path before PortePhoto is switched
+                ' to another image.
+                Logo_Path = PortePhoto.ImageLocation
+                If sender.Name = PortePhoto.Name Then
+                    If File.Exists(LogoReduit) Then
+                        PortePhoto.ImageLocation = LogoReduit
+                    Else
+                        PortePhoto.ImageLocation = Dossier_Appli & "\BouchonImage.jpg"
+                    End If
+                ElseIf sender.Name = CarteEssai.Name Then
+                    If File.Exists(LogoMoyen) Then
+                        PortePhoto.ImageLocation = LogoMoyen
+                    Else
+                        PortePhoto.ImageLocation = Dossier_Appli & "\Image_Porte_essai.jpg"
+                    End If
+                ElseIf sender.Name = Commentaire2TB.Name Then
+                    ' The text grows the box if it has at least one line break or more than 150
+                    ' characters.
+                    If (InStr(Commentaire2TB.Text, vbCrLf) Or (Commentaire2TB.Text.Length > 150)) Then
+                        ' Each vbCrLf is two characters, so the length difference is twice the
+                        ' number of breaks. "a" & vbCrLf & "b" & vbCrLf & "c" gives 7 - 3 = 4,
+                        ' which is over 2. A single break gives 2, which is not enough.
+                        If ((Commentaire2TB.Text.Length - Len(Replace(Commentaire2TB.Text, vbCrLf, ""))) > 2 Or (Commentaire2TB.Text.Length > 150)) Then
+                            ' The height check makes the growth happen only once: after one +75
+                            ' the box is no longer under 75. CommentateurTB grows with it to stay
+                            ' aligned.
+                            If Commentaire2TB.Height < 75 Then
+                                Commentaire2TB.Height += 75 : CommentateurTB.Height += 75
+                            End If
+                        End If
+                    End If
+                ElseIf sender.Name = Commentaire3TB.Name Then
+                    Commentaire3TB.SelectAll()
+                    If (InStr(Commentaire3TB.Text, vbCrLf) Or (Commentaire3TB.Text.Length > 180)) Then
+                        If ((Commentaire3TB.Text.Length - Len(Replace(Commentaire3TB.Text, vbCrLf, ""))) > 2 Or (Commentaire3TB.Text.Length > 180)) Then
+                            ' Setting a fixed 86 rather than adding means entering the box again
+                            ' leaves the layout unchanged.
+                            If Commentaire3TB.Height < 86 Then
+                                Commentaire3TB.Height = 86 : GroupBox_Appréciateur.Height = 88
+                            End If
+                        End If
+                    End If
+                End If
+            End If
+        End If
+    End Sub
+
+    'LES FONCTIONS DE TRAITEMENT D'IMAGE------------------------------------------------
+    Private Sub RemoveBck(ByVal ColorR As System.Drawing.Color, ByVal ColorSup As Brush)
+        ' Scans inward from each of the four edges, painting dark pixels with ColorR. The first
+        ' pixel that is not dark marks that side's bound. The bounded area is then cropped onto a
+        ' canvas filled with ColorSup.
+        If Not IsNothing(LogoPhoto.Image) Then
+            Try
+
+                Dim Bmp As New System.Drawing.Bitmap(LogoPhoto.Image)
+                Dim CurPix As Color
+                Dim xMin As Object
+                Dim xMax As Object
+                Dim yMin As Object
+                Dim yMax As Object
+
+                Dim R As Integer
+                Dim G As Integer
+                Dim B As Integer
+                Dim TmpR As Object
+                Dim TmpG As Object
+
+                Dim x As Object
+                Dim y As Object
+
+                Me.Cursor = Cursors.WaitCursor
+
+                ' BmpP is an unpainted copy that is only read. The four scans therefore test the
+                ' original colours while their changes go into Bmp.
+                BmpP = CType(Bmp.Clone(), Bitmap)
+
+                ' 1000 is a sentinel meaning no bound was found. It is reset to 0 after the scans.
+                xMin = 1000
+                ' A pixel is dark when R²+G²+B² is below the tolerance cubed. With a tolerance of
+                ' 30 the limit is 27000, so grey (90,90,90) gives 24300 and is painted.
+                TmpR = Int(Tolerence.Text) * Int(Tolerence.Text) * Int(Tolerence.Text)
+                TmpG = Bmp.Height - 1
+
+                ' x walks rows and y walks columns, hence GetPixel(y, x).
+                For x = 1 To Bmp.Height - 1
+                    For y = 1 To (Bmp.Width - 1)
+                        CurPix = BmpP.GetPixel(y, x)
+
+                        R = Int(CurPix.R)
+                        G = Int(CurPix.G)
+                        B = Int(CurPix.B)
+                        Dim Acc As Double
+
+                        Acc = (R * R + G * G + B * B)
+
+                        If Acc < TmpR Then
+                            Bmp.SetPixel(y, x, ColorR)
+                        Else
+                            If (y < xMin) Then
+                                xMin = y
+                            End If
+                            ' Only the run of dark pixels touching the edge is painted. Dark areas
+                            ' inside the subject are kept.
+                            Exit For
+                        End If
+
+                    Next
+                Next
+
+                xMax = 0
+                For x = 1 To (Bmp.Height - 1)
+                    For y = (Bmp.Width - 1) To 1 Step -1
+                        CurPix = BmpP.GetPixel(y, x)
+
+                        R = Int(CurPix.R)
+                        G = Int(CurPix.G)
+                        B = Int(CurPix.B)
+                        Dim Acc As Double
+
+                        Acc = (R * R + G * G + B * B)
+
+                        If Acc < TmpR Then
+                            Bmp.SetPixel(y, x, ColorR)
+                        Else
+                            If (y > xMax) Then
+                                xMax = y
+                            End If
+                            Exit For
+                        End If
+
+                    Next
+                Next
+
+                yMin = 1000
+                For y = 1 To (Bmp.Width - 1)
+                    For x = 1 To (Bmp.Height - 1)
+                        CurPix = BmpP.GetPixel(y, x)
+
+                        R = Int(CurPix.R)
+                        G = Int(CurPix.G)
+                        B = Int(CurPix.B)
+                        Dim Acc As Double
+
+                        Acc = (R * R + G * G + B * B)
+
+                        If Acc < TmpR Then
+                            Bmp.SetPixel(y, x, ColorR)
+                        Else
+                            If x < yMin Then
+                                yMin = x
+                            End If
+                            Exit For
+                        End If
+
+                    Next
+                Next
+
+                yMax = 0
+                For y = 1 To (Bmp.Width - 1)
+                    For x = (Bmp.Height - 1) To 1 Step -1
+                        CurPix = BmpP.GetPixel(y, x)
+                        R = Int(CurPix.R)
+                        G = Int(CurPix.G)
+                        B = Int(CurPix.B)
+                        Dim Acc As Double
+
+                        Acc = (R * R + G * G + B * B)
+
+                        If Acc < TmpR Then
+                            Bmp.SetPixel(y, x, ColorR)
+                        Else
+                            If x > yMax Then
+                                yMax = x
+                            End If
+                            Exit For
+                        End If
+
+                    Next
+                Next
+
+                LogoPhoto.Image = Bmp
+                ' The crop is taken from the painted image, so removed background inside the
+                ' bounds shows as ColorR.
+                BmpP = CType(Bmp.Clone(), Bitmap)
+
+                ' If a scan found no bound, the matching side falls back to the full image edge.
+                If xMin = 1000 Then xMin = 0
+                If yMin = 1000 Then yMin = 0
+                If xMax = 0 Then xMax = BmpP.Width
+                If yMax = 0 Then yMax = BmpP.Height
+                ' Example: xMin 40 and xMax 560 give a crop width of 520.
+                Dim destRect = New RectangleF(xMin, yMin, xMax - xMin, yMax - yMin)
+                Dim destImage As Bitmap = BmpP.Clone(destRect, Imaging.PixelFormat.Format32bppRgb)
+
+                Dim FW, FH As Integer
+                FW = xMax - xMin
+                FH = yMax - yMin
+
+                ' The canvas is filled with ColorSup first, so it shows wherever the drawn crop
+                ' does not cover.
+                Dim bartmp As New Bitmap(FW, FH)
+
+                With Graphics.FromImage(bartmp)
+                    .FillRectangle(ColorSup, 0, 0, FW, FH)
+                    .DrawImage(destImage, 0, 0)
+                End With
+
+                LogoPhoto.Image = bartmp 'resultat
+                LogoPhoto.Refresh()
+
+                BmpP = CType(bartmp.Clone(), Bitmap)
+
+                ' The DPI number is read from Tolerence0 after the two label fragments are
+                ' stripped. Text that is not a number throws, and the empty Catch leaves the image
+                ' and the label as they were at that point.
+                DpiPix = CInt(Trim(Tolerence0.Text.Replace(Globales_Messages(130), "").Replace(Globales_Messages(131), ""))) 'DPI
+                ' Printed size in mm is 25.4 × pixels / DPI. For example, 600 px at 300 DPI is
+                ' 50.8 mm.
+                logox.Text = Globales_Messages(132) & BmpP.Width & Globales_Messages(133) & BmpP.Height & Globales_Messages(134) & DpiPix & Globales_Messages(135) & (25.4 * LogoPhoto.Image.Width / DpiPix).ToString(Globales_Messages(136)) & Globales_Messages(133) & (25.4 * LogoPhoto.Image.Height / DpiPix).ToString(Globales_Messages(136)) & Globales_Messages(137)
+            Catch
+            End Try
+            ' The cursor is reset after the Try block, so it also happens when processing fails.
+            Me.Cursor = Cursors.Default
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' When a door is selected, the tooltip is replaced by where its image file is. That is the
+    ''' medium logo when CptDos is 0 and the reduced logo otherwise, with or without the not-found
+    ''' wording. Paths are shown with forward slashes.
+    ''' </summary>
+    Private Sub EntrerTypeImage(ByVal sender As Object, ByVal e As System.EventArgs)
+        InfoBulle.Text = (InfoBulles.GetToolTip(Select_TypeImage).Replace(MenuDeroulant, ""))
+        If Select_Porte.SelectedIndex <> -1 Then
+            If CptDos = 0 Then
+                If Not File.Exists(LogoMoyen) Then
+                    InfoBulle.Text = Globales_Messages(138) & LogoMoyen.Replace("\", "/") & Globales_Messages(139)
+                Else
+                    InfoBulle.Text = Globales_Messages(140) & LogoMoyen.Replace("\", "/")
+                End If
+            Else
+                If Not File.Exists(LogoReduit) Then
+                    InfoBulle.Text = Globales_Messages(141) & LogoReduit.Replace("\", "/") & Globales_Messages(139)
+                Else
+                    InfoBulle.Text = Globales_Messages(142) & LogoReduit.Replace("\", "/")
+                End If
+            End If
+        End If
+    End Sub
+    Private Sub Sortie_typephoto(ByVal sender As Object, ByVal e As System.EventArgs)
+        InfoBulleAide.Hide()
+    End Sub
+
+    Private Sub BtnAccepter_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        AjouterCadre(Brushes.Black)
+    End Sub
+
+    ''' <summary>
+    ''' SelectOk is raised while Select_Porte's selection is rebuilt and lowered afterwards. The
+    ''' whole block is skipped while it is set.
+    ''' </summary>
+    Private Sub BtnRefuser_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Not SelectOk Then
+            Dim ValI As Object
+            ' With nothing selected this is -1, so the loop does not run and Select_Porte is left
+            ' cleared.
+            ValI = Select_Porte_Choix.SelectedItems.Count - 1
+            SelectOk = True
+            Select_Porte.ClearSelected()
+            For SelectionPorte As Integer = 0 To ValI
+                Select_Porte.SelectedItem = Select_Porte_Choix.SelectedItems(SelectionPorte)
+            Next
+            SelectOk = False
+            PorteTypeImage = Parametres_Messages(82)
+            EtatPorteLV(PorteTypeImage)
+            AjoutOK = False
+        End If
+    End Sub
+
+    Private Sub BtnAccepterAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Not SelectOk Then
+            Dim ValI As Object
+            ValI = Select_Porte_All.SelectedItems.Count - 1
+            SelectOk = True
+            Select_Porte.ClearSelected()
+            For SelectionPorte As Integer = 0 To ValI
+                Select_Porte.SelectedItem = Select_Porte_All.SelectedItems(SelectionPorte)
+            Next
+            SelectOk = False
+            PorteTypeImage = Parametres_Messages(81)
+            EtatPorteLV(PorteTypeImage)
+            AjoutOK = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The bounds are never scanned here, so the fallbacks below always take the whole bitmap. The
+    ''' image is centred on a canvas that is 2 × Marge larger in each direction.
+    ''' </summary>
+    Private Sub AjouterCadre(ByVal ColorSup As Brush)
+        If Not IsNothing(LogoPhoto.Image) Then
+            Try
+                Dim xMin As Object
+                Dim xMax As Object
+                Dim yMin As Object
+                Dim yMax As Object
+                Dim Bmp As New System.Drawing.Bitmap(LogoPhoto.Image)
+
+                xMin = 1000
+                xMax = 0
+                yMin = 1000
+                yMax = 0
+
+                LogoPhoto.Image = Bmp
+                BmpP = CType(Bmp.Clone(), Bitmap)
+
+                ' These always apply, because the bounds still hold their sentinels.
+                If xMin = 1000 Then xMin = 0
+                If yMin = 1000 Then yMin = 0
+                If xMax = 0 Then xMax = BmpP.Width
+                If yMax = 0 Then yMax = BmpP.Height
+                Dim destRect = New RectangleF(xMin, yMin, xMax - xMin, yMax - yMin)
+                Dim destImage As Bitmap = BmpP.Clone(destRect, Imaging.PixelFormat.Format32bppRgb)
+
+                ' Only the first two characters of Bordure are read. For example, "10 px" gives
+                ' 10, and a 400×300 image becomes 420×320 with a 10-pixel border.
+                Dim Marge As Integer = Int(Strings.Left(Bordure.Text, 2))
+                Dim FW As Integer = xMax - xMin + 2 * Marge
+                Dim FH As Integer = yMax - yMin + 2 * Marge
+
+                Dim bartmp As New Bitmap(FW, FH)
+
+                With Graphics.FromImage(bartmp)
+                    .FillRectangle(ColorSup, 0, 0, FW, FH)
+                    .DrawImage(destImage, Marge, Marge)
+                End With
+
+                LogoPhoto.Image = bartmp 'resultat
+                LogoPhoto.Refresh()
+
+                BmpP = CType(bartmp.Clone(), Bitmap)
+
+                DpiPix = CInt(Trim(Tolerence0.Text.Replace(Globales_Messages(130), "").Replace(Globales_Messages(131), ""))) 'DPI
+                logox.Text = Globales_Messages(132) & BmpP.Width & Globales_Messages(133) & BmpP.Height & Globales_Messages(134) & DpiPix & Globales_Messages(135) & (25.4 * LogoPhoto.Image.Width / DpiPix).ToString(Globales_Messages(136)) & Globales_Messages(133) & (25.4 * LogoPhoto.Image.Height / DpiPix).ToString(Globales_Messages(136)) & Globales_Messages(137)
+            Catch
+            End Try
+        End If
+    End Sub
+    'Fin_Gestion_de_fichier---------------------------------------------------------------
+End Class

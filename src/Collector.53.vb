@@ -1,0 +1,526 @@
+Imports System.IO
+Imports System.Math
+Imports Microsoft.Office.Interop
+
+Partial Public Class Collector
+    Inherits System.Windows.Forms.Form
+
+    Private 꿍뀇 As Boolean
+    Private 꿍뀞 As Boolean
+    Private 꿍꿼 As Double
+    Private 꿍뀏 As RectangleF
+
+#Region "Définition des routines concernées par l'impression"
+
+#Region "Sélection d'une image"
+    Private Sub 뀀꿡(ByVal e As Object, ByVal o As System.EventArgs)
+        Dim Nom_temp As String = InputBox(a.f.꿛꿮(), a.f.꿛꿜(), 꿒끂.Text)
+        '   On vérifie si le nom existe déjà
+        If Nom_temp = a.f.뀫() Or Nom_temp = a.f.꿯뀱() Then
+            Exit Sub
+        End If
+        '   On supprime les espaces superflus
+        Nom_temp = Trim(Nom_temp)
+        '   On limite à 20 caractères
+        If Nom_temp.Length > 20 Then
+            Nom_temp = Mid(Nom_temp, 1, 20)
+        End If
+        꿒끂.Text = Nom_temp
+        뀀꿗.Text = Nom_temp
+        뀶(Nothing, Nothing)
+    End Sub
+#End Region
+#Region "Information Image"
+    Private Sub 뀀뀗(ByVal e As Object, ByVal o As System.EventArgs)
+        Dim X As String
+        Dim Y As String
+        Dim Z As String
+        X = Dossier_Appli & a.f.꿢뀢()
+        Y = Dossier_Appli & a.f.꿛꿭()
+        Z = Dossier_Appli & a.f.꿢끂()
+        If File.Exists(Y) Then File.Delete(Y)
+        뀪.InitialDirectory = Dossier_Appli & a.f.꿢꿫()
+        뀪.FileName = a.f.뀫()
+        뀪.Filter = a.f.꿛뀰()
+        뀪.Title = a.f.꿛뀻()
+        뀪.FilterIndex = 1
+        뀪.ShowDialog()
+        Y = 뀪.FileName
+        If Y = a.f.뀫() Or Y = X Or Y = Z Then Exit Sub
+        If File.Exists(Z) Then File.Delete(Z)
+        If File.Exists(X) Then
+            File.Copy(X, Z)
+            File.Delete(X)
+        End If
+        File.Copy(Y, X)
+        If File.Exists(X) = True Then
+            꿒꿖.Image = My.Resources.뀓
+            꿒꿖.BackgroundImageLayout = ImageLayout.Stretch
+
+            Dim Longueur, LongueurCadre As Integer
+            Dim HauteurCadre As Integer = 160
+            Dim myImageSize As New Size(HauteurCadre, HauteurCadre)
+            Dim fs As New FileStream(X, FileMode.Open)
+            Dim myImage As Image = Image.FromStream(fs)
+            fs.Close()
+            Dim w As Integer = CallByName(myImage, a.f.꿹뀰(), CallType.Get)
+            Dim h As Integer = CallByName(myImage, a.f.꿛뀘(), CallType.Get)
+            Dim L, Ht, CL, CH, MR As Integer
+
+            If w >= h Then
+                L = CInt((w - h) / 2)
+                w = h
+            End If
+
+            If w < h Then
+                Ht = CInt((h - w) / 2)
+                h = w
+            End If
+
+            Dim Source As Bitmap = myImage
+            Dim ImageResizee As Bitmap = RedimImage(RognerImage(Source, L, Ht, w, h), HauteurCadre, HauteurCadre)
+            Dim Result As Bitmap = Merging_Images(ImageResizee, My.Resources.뀁)
+            SaveJPGWithCompressionSetting(Result, X, 90)
+
+            Dim fint As New FileStream(X, FileMode.Open)
+            Try
+                꿒꿖.BackgroundImage = Image.FromStream(fint)
+                fint.Close()
+            Catch Ex As Exception
+                fint.Close()
+                MsgBox(a.f.꿢뀖(), MsgBoxStyle.Exclamation, a.f.꿢꿖())
+            End Try
+            If MsgBox(a.f.꿛뀤(), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical Or MsgBoxStyle.Question, a.f.꿛뀍()) = MsgBoxResult.No Then
+                If File.Exists(Z) Then
+                    Dim ffe As New FileStream(Z, FileMode.Open)
+                    Try
+                        꿒꿖.BackgroundImage = Image.FromStream(ffe)
+                        ffe.Close()
+                    Catch ex As Exception
+                        ffe.Close()
+                        MsgBox(a.f.꿢뀖(), MsgBoxStyle.Exclamation, a.f.꿢꿖())
+                    End Try
+                    If File.Exists(X) Then
+                        File.Delete(X)
+                        File.Move(Z, X)
+                    End If
+                    Exit Sub
+                End If
+
+            Else
+                Dim fi As New FileStream(X, FileMode.Open)
+                Try
+                    뀩뀭.BackgroundImageLayout = ImageLayout.Zoom
+                    뀩뀭.BackgroundImage = Image.FromStream(fi)
+                    뀩뀭.Image = My.Resources.뀁
+                    fi.Close()
+                Catch Ex As Exception
+                    fi.Close()
+                    MsgBox(a.f.꿢뀖(), MsgBoxStyle.Exclamation, a.f.꿢꿖())
+                End Try
+            End If
+        End If
+    End Sub
+
+#End Region
+#Region "Presence Internet"
+    Public Function IsInternetActif()
+        Try
+            'Test si connexion Internet
+            If My.Computer.Network.IsAvailable = False Then
+                MsgBox(a.f.꿛뀂(), MsgBoxStyle.Exclamation, a.f.꿛뀧())
+                Me.Cursor = Cursors.Default
+                Return False
+            End If
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+#End Region
+
+#Region "Affichage Editeur sur clic checklist"
+    Private Sub 뀀꿞(ByVal e As Object, ByVal o As System.EventArgs)
+        If 꿒꿽.SelectedIndex = -1 Then Exit Sub
+        If 꿒꿧.Items.Count = 0 Then Exit Sub
+        꿒꿧.SelectedIndex = 꿒꿽.SelectedIndex
+    End Sub
+    '   Mise à jour de la liste des éditeurs
+    Private Sub 뀀(ByVal BddOuverte As Boolean)
+        '   Si pas de lecteur cd, on ne fait rien
+        If BddOuverte = True Then Exit Sub
+        If zd = 0 Then Exit Sub
+        Dim Ligne As Integer = 뀀꿢.Rows.Count
+        If Ligne = 0 Then Exit Sub
+        '   On affiche la liste des éditeurs
+        Dim Boucle As Integer
+        꿒꿽.Items.Clear()
+        꿒꿧.Items.Clear()
+        꿒꿽.Items.Add(a.f.뀁뀮())
+        꿒꿧.Items.Add(a.f.꿌뀍())
+        For Boucle = Ligne - 1 To 0 Step -1
+            If IsNothing(뀀꿢.Item(11, Boucle).Value) = False Then
+                If InStr(뀀꿢.Item(11, Boucle).Value, a.f.꿢끃()) <> 0 Then
+                    Dim d() As String = Split(뀀꿢.Item(11, Boucle).Value, a.f.꿢끃())
+                    If d(1) <> a.f.뀫() Then
+                        꿒꿽.Items.Add(d(2))
+                        꿒꿧.Items.Add(d(1))
+                    End If
+                End If
+            End If
+        Next
+    End Sub
+#End Region
+
+#End Region
+
+#Region " Menu Fichier - Reconnaitre " '----- Reconnaitre
+
+    Private Sub 뀀꿠(ByVal e As Object, ByVal o As System.EventArgs)
+        뀩꿋.Text = a.f.꿎꿔()
+        Cursor = Cursors.WaitCursor
+
+        꿍뀕 = True
+        꿍뀷 = True
+        Dim Max = 꿇.SelectedItems.Count - 1
+        Dim SelectedItems(Max) As Integer
+        꿇.SelectedIndices.CopyTo(SelectedItems, 0)
+        For IA As Integer = 0 To Max
+            꿍끀 = True
+            꿇.ClearSelected()
+            꿍끀 = False
+            꿇.SelectedIndex = SelectedItems(IA)
+
+            Dim BoucleMax = 뀩.Items.Count - 1
+            Dim TabMiseAJourPHILA(BoucleMax) As Object
+            Dim TabMarcheOriginal(BoucleMax) As Object
+            Dim TabPointeur(BoucleMax) As Integer
+
+
+            '   Sauvegarde de la marche actuelle
+            Dim Max_Id_Temp = 뀩꿠.Items.Count - 1
+            Dim Ad As Integer = 1
+            Dim Bd As Integer = 0
+            뀩.Items.CopyTo(TabMarcheOriginal, 0)
+            Dim Boucle As Integer
+
+            For Boucle = 0 To BoucleMax
+                TabPointeur(Boucle) = Boucle
+            Next
+            For Boucle = 0 To BoucleMax
+                TabMiseAJourPHILA(Boucle) = 뀩꿊.Items(TabPointeur(Boucle))
+            Next
+
+            Using BddTimbres
+                Try
+                    ConnectBddTimbres = BddTimbres.BeginTransaction()
+                    RequeteBddTimbres.Connection = BddTimbres
+                    RequeteBddTimbres.Transaction = ConnectBddTimbres
+
+                    Dim Compteur = 0
+                    Dim Place_Image1, Place_Image2, Commentaire As String
+
+                    For Boucle = 0 To BoucleMax
+                        '   On vérifie que le timbre n'existe pas en base
+                        Dim Id_Collection As Integer = 뀩꿠.Items.IndexOf(TabMarcheOriginal(Boucle))
+                        If Id_Collection = -1 Then
+                            RequeteBddTimbres.CommandText = a.f.뀸꿙() & TabMiseAJourPHILA(Boucle)
+                            Dim reader As OleDb.OleDbDataReader
+                            reader = RequeteBddTimbres.ExecuteReader           '    Réalisation de la requete
+                            reader.Read()
+                            Commentaire = reader.GetValue(0).ToString
+                            reader.Close()
+                            If Commentaire.Length <= 5 Then Commentaire = a.f.꿐뀗()
+                            Mid(Commentaire, 6, 1) = a.f.꿏꿻()
+                            RequeteBddTimbres.CommandText = a.f.꿛뀌() & Ad & a.f.꿐뀖() & Bd & a.f.꿛뀴() & Commentaire & a.f.뀌뀆() & TabMiseAJourPHILA(Boucle)
+                            RequeteBddTimbres.ExecuteNonQuery()           '    Réalisation de la requete
+                            Compteur += 1
+                        Else
+                            '   On vérifie si le colonne du timbre à déjà été mis à jour
+                            Dim IdReconnu = 뀩꿠.Items.IndexOf(TabMarcheOriginal(Boucle))
+                            If IdReconnu <> -1 Then
+                                Dim Id_Enr = 뀩뀗.Items.Item(IdReconnu)
+                                RequeteBddTimbres.CommandText = a.f.꿶꿏() & Id_Enr
+                                Dim reader As OleDb.OleDbDataReader
+                                reader = RequeteBddTimbres.ExecuteReader           '    Réalisation de la requete
+                                reader.Read()
+                                Dim Nb_Dispo = reader.GetValue(0) + Ad + Bd
+                                Dim Nb_Recons = reader.GetValue(1) + Bd
+                                Commentaire = reader.GetValue(2).ToString
+                                reader.Close()
+                                If Commentaire.Length <= 5 Then Commentaire = a.f.꿐뀗()
+                                If Nb_Recons = 0 Then Mid(Commentaire, 6, 1) = a.f.꿏꿻()
+                                If Nb_Recons > 0 Then Mid(Commentaire, 6, 1) = a.f.꿏꿝()
+                                RequeteBddTimbres.CommandText = a.f.꿶꿒() & Nb_Dispo & a.f.꿶뀩() & Nb_Recons & a.f.꿶꿍() & Commentaire & a.f.꿶꿌() & Id_Enr
+                                RequeteBddTimbres.ExecuteNonQuery()           '    Réalisation de la requete
+
+                            End If
+                        End If
+                    Next
+                    ConnectBddTimbres.Commit()
+                    BddTimbres.Close()
+
+                Catch ex As Exception
+                    BddTimbres.Close()
+                End Try
+            End Using
+            BddTimbres = New OleDb.OleDbConnection(a.f.꿢뀑())
+            BddTimbres.Open()
+        Next
+        꿇.ClearSelected()
+        꿍뀞 = True
+        For Valeur As Integer = Max To 0 Step -1
+            꿇.SelectedIndex = SelectedItems(Valeur)
+        Next
+        꿍뀞 = False
+        뀀뀯(Nothing, Nothing)
+        Cursor = Cursors.Default
+    End Sub
+#End Region
+
+#Region " Menu Fichier - rejeter " '----- Rejeter
+
+    Private Sub 뀀꿫(ByVal e As Object, ByVal o As System.EventArgs)
+
+        뀩꿋.Text = a.f.꿎꿔()
+        Cursor = Cursors.WaitCursor
+        Dim BoucleMax As Object, Compteur As Integer
+        Dim TabMiseAJourPHILA() As Object
+
+        '   On traite l'ensemble des items sélectionnés
+        꿍뀕 = True
+        꿍뀷 = True
+        Dim Max = 꿇.SelectedItems.Count - 1
+        Dim SelectedItems(Max) As Integer
+        '   On fait une sauvegarde des éléments sélectionnés
+        꿇.SelectedIndices.CopyTo(SelectedItems, 0)
+        For ic As Integer = 0 To Max
+            꿍끀 = True
+            꿇.ClearSelected()
+            꿍끀 = False
+            꿇.SelectedIndex = SelectedItems(ic)
+            BoucleMax = 뀩.Items.Count - 1
+            Dim TabMarcheOriginal(BoucleMax) As Object
+            Dim TabPointeur(BoucleMax) As Integer
+            ReDim TabMiseAJourPHILA(BoucleMax)
+            '   Sauvegarde de la marche actuelle
+            Dim Max_Id_Temp = 뀩꿠.Items.Count - 1
+            Dim Ad As Integer = 0
+            Dim Bd As Integer = 1
+            뀩.Items.CopyTo(TabMarcheOriginal, 0)
+            Dim Boucle As Integer
+            For Boucle = 0 To BoucleMax
+                TabPointeur(Boucle) = Boucle
+            Next
+            For Boucle = 0 To BoucleMax
+                TabMiseAJourPHILA(Boucle) = 뀩꿊.Items(TabPointeur(Boucle))
+            Next
+
+            Using BddTimbres
+                Try
+                    '   On lance la requete d'insertion des valeurs de PHILA
+                    ConnectBddTimbres = BddTimbres.BeginTransaction()
+                    RequeteBddTimbres.Connection = BddTimbres
+                    RequeteBddTimbres.Transaction = ConnectBddTimbres
+                    Dim Commentaire As String
+                    '   On vérifie que le timbre n'existe pas en base
+                    For Boucle = 0 To BoucleMax
+                        Dim Id_Collection As Integer = 뀩꿠.Items.IndexOf(TabMarcheOriginal(Boucle))
+                        If Id_Collection = -1 Then
+                            RequeteBddTimbres.CommandText = a.f.뀟꿞() & TabMiseAJourPHILA(Boucle)
+                            RequeteBddTimbres.ExecuteNonQuery()           '    Réalisation de la requete
+                            '   Lecture
+                            Dim reader As OleDb.OleDbDataReader
+                            reader = RequeteBddTimbres.ExecuteReader           '    Réalisation de la requete
+                            reader.Read()
+                            Commentaire = reader.GetValue(0).ToString
+                            If Commentaire.Length <= 5 Then Commentaire = a.f.꿐뀗()
+                            If Ad = 1 Then Mid(Commentaire, 6, 1) = a.f.꿏꿻()
+                            If Bd = 1 Then Mid(Commentaire, 6, 1) = a.f.꿏꿝()
+                            reader.Close()
+                            RequeteBddTimbres.CommandText = a.f.뀌끄() & Ad & a.f.꿐뀖() & Bd & a.f.꿛뀴() & Commentaire & a.f.뀌뀆() & TabMiseAJourPHILA(Boucle)
+                            RequeteBddTimbres.ExecuteNonQuery()           '    Réalisation de la requete
+                        Else
+                            Dim IdReconnu = 뀩꿠.Items.IndexOf(TabMarcheOriginal(Boucle))
+                            If IdReconnu <> -1 Then
+                                Dim Id_Enr = 뀩뀗.Items.Item(IdReconnu)
+                                RequeteBddTimbres.CommandText = a.f.꿶꿏() & Id_Enr
+                                Dim reader As OleDb.OleDbDataReader
+                                reader = RequeteBddTimbres.ExecuteReader           '    Réalisation de la requete
+                                reader.Read()
+                                Dim Nb_Dispo = reader.GetValue(0) + Ad + Bd
+                                Dim Nb_Recons = reader.GetValue(1) + Bd
+                                Commentaire = reader.GetValue(2).ToString
+                                If Commentaire.Length <= 5 Then Commentaire = a.f.꿐뀗()
+                                If Nb_Recons = 0 Then Mid(Commentaire, 6, 1) = a.f.꿏꿻()
+                                If Nb_Recons > 0 Then Mid(Commentaire, 6, 1) = a.f.꿏꿝()
+                                reader.Close()
+                                RequeteBddTimbres.CommandText = a.f.꿶꿒() & Nb_Dispo & a.f.꿶뀩() & Nb_Recons & a.f.꿶꿍() & Commentaire & a.f.꿶꿌() & Id_Enr
+                                RequeteBddTimbres.ExecuteNonQuery()           '    Réalisation de la requete
+                            End If
+                        End If
+                    Next
+                    ConnectBddTimbres.Commit()
+                    BddTimbres.Close()
+                Catch Ex As Exception
+                    BddTimbres.Close()
+                End Try
+            End Using
+            BddTimbres = New OleDb.OleDbConnection(a.f.꿢뀑())
+            BddTimbres.Open()
+        Next
+        꿇.ClearSelected()
+        Dim Valeur As Integer
+        꿍뀞 = True
+        For Valeur = Max To 0 Step -1
+            꿇.SelectedIndex = SelectedItems(Valeur)
+        Next
+        꿍뀞 = False
+        뀀뀯(Nothing, Nothing)
+        Cursor = Cursors.Default
+    End Sub
+
+#End Region
+
+#Region " Menu Fichier - Interdire " '----- Interdire
+
+    Private Sub 뀀뀾(ByVal e As Object, ByVal o As System.EventArgs)
+        Dim MonObjet As String = CStr(CallByName(e, a.f.꿐뀼(), CallType.Get))
+        Dim Validation_Format As Double
+        Dim Nbrechiffre As Integer
+        If MonObjet = a.f.꿍꿼() Then
+            Validation_Format = 꿬(꿐.Text)
+            If Validation_Format >= 100 Then Nbrechiffre = 0 Else Nbrechiffre = 2
+            꿐.Text = FormatCurrency(Validation_Format, Nbrechiffre, TriState.UseDefault, TriState.True, TriState.True)
+        End If
+        If MonObjet = a.f.꿍뀏() Then
+            Validation_Format = 꿬(꿢.Text)
+            If Validation_Format >= 100 Then Nbrechiffre = 0 Else Nbrechiffre = 2
+            꿢.Text = FormatCurrency(Validation_Format, Nbrechiffre, TriState.UseDefault, TriState.True, TriState.True)
+        End If
+    End Sub
+
+    Private Sub 뀀꿔(ByVal e As Object, ByVal o As System.EventArgs)
+        If InStr(꿤.SelectedItem, a.f.꿐뀇()) <> 0 Then Exit Sub
+        뀭꿿 = a.f.꿒꿋()
+        뀭(뀭꿿)
+        꿐(Nothing, Nothing)
+    End Sub
+#End Region
+
+#Region " Menu Fichier - A vendre " '----- A vendre
+
+    Private Sub 뀀뀯(ByVal e As Object, ByVal o As System.EventArgs)
+        If 꿤.SelectedItem = a.f.꿐꿮() Then Exit Sub
+        If 꿤.SelectedItem <> a.f.뀫() And InStr(꿤.SelectedItem, a.f.꿐뀇()) = 0 Then Exit Sub
+        뀭꿿 = a.f.꿒뀒()
+        뀭(a.f.꿒뀒())
+        뀀꿢(Nothing, Nothing)
+    End Sub
+#End Region
+
+#Region " Menu Fichier - A donner " '----- A donner
+
+    Private Sub 뀀꿱(ByVal e As Object, ByVal o As System.EventArgs)
+        If 꿤.SelectedItem = a.f.꿐꿝() Then Exit Sub
+        If 꿤.SelectedItem <> a.f.뀫() And InStr(꿤.SelectedItem, a.f.꿐뀇()) = 0 Then Exit Sub
+        뀭꿿 = a.f.뀓()
+        뀭(a.f.뀓())
+        뀀꿐(Nothing, Nothing)
+    End Sub
+#End Region
+
+#Region "Contrôle Editeur par défaut"
+    Private Sub 뀀꿓(ByVal e As Object, ByVal o As System.EventArgs)
+        If Trim(뀀꿗.Text) = a.f.뀫() Then 뀀꿗.Text = a.f.꿯뀱() Else Exit Sub
+    End Sub
+#End Region
+
+#Region "Commentaire par Défaut"
+    Private Sub 뀓(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs)
+        If o.KeyChar = ControlChars.Cr Then
+            If 꿖.Items.IndexOf(꿖.Text) = -1 Then 꿖.Text = a.f.꿐꿩()
+            꿹(Nothing, Nothing)
+        Else
+            If o.KeyChar <> a.f.뀫() Then o.KeyChar = ""
+        End If
+    End Sub
+#End Region
+
+#Region "Routines de nombre de timbres (front et back)"
+
+#Region "Back"
+    Private Sub 뀀뀑(ByVal e As Object, ByVal o As System.EventArgs)
+        If 뀩.SelectedIndex <= 0 Then Exit Sub
+        Dim Id_Edit As Integer = 뀩.SelectedIndex
+        꿍뀇 = True
+        뀩.ClearSelected()
+        뀩.SelectedIndex = Id_Edit - 1
+        뀁(Nothing, DirectCast(Nothing, EventArgs))
+    End Sub
+
+    Private Sub 뀁(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs)
+        If o.KeyChar <> a.f.뀫() Then o.KeyChar = ""
+    End Sub
+
+    Private Sub 뀀끄(ByVal e As Object, ByVal o As System.EventArgs)
+        뀟.Text = 꿬(뀟.Text, 128)
+    End Sub
+#End Region
+
+#End Region
+
+#Region "Taille taquets déroulants"
+
+#Region "FrontNC suivant"
+    Private Sub 뀀뀼(ByVal e As Object, ByVal o As System.EventArgs)
+        꿎.Height = 43
+        꿒꿪.Height = 45
+    End Sub
+#End Region
+
+#Region "BackNC suivant"
+    Private Sub 뀀뀆(ByVal e As Object, ByVal o As System.EventArgs)
+        꿇뀺.Height = 43
+        꿒뀄.Height = 45
+    End Sub
+
+#End Region
+
+#Region "FrontNC suivant"
+    Private Sub 뀀꿆(ByVal e As Object, ByVal o As System.EventArgs)
+        꿎.Height = 43
+        꿒꿪.Height = 45
+    End Sub
+#End Region
+
+#Region "BackNC suivant"
+    Private Sub 뀀뀛(ByVal e As Object, ByVal o As System.EventArgs)
+        꿇뀺.Height = 43
+        꿒뀄.Height = 45
+    End Sub
+#End Region
+
+#End Region
+
+#Region "Limitation à 120 caractères"
+
+#Region "Recto"
+    Private Sub 꿯(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs)
+        If InStr(꿎.Text, a.f.꿹뀶()) <> 0 Or 꿎.Text.Length > 150 Then
+            Dim Nblignecommentaire As Object
+            Nblignecommentaire = 꿎.Text.Length - Len(Replace(꿎.Text, a.f.꿹뀶(), a.f.뀫()))
+            If o.KeyChar = a.f.꿛뀱() Then Nblignecommentaire += -1
+            If o.KeyChar = a.f.꿹뀶() Then Nblignecommentaire += 1
+            If Nblignecommentaire > 2 Or 꿎.Text.Length > 150 Then
+                If 꿎.Height < 75 Then 꿎.Height = 118 : 꿒꿪.Height = 120
+            Else
+                꿎.Height = 43 : 꿒꿪.Height = 45
+            End If
+        End If
+    End Sub
+#End Region
+
+#End Region
+
+End Class
