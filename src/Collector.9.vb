@@ -24,9 +24,10 @@ Partial Public Class Collector
         'Lecture Touche générant un keycode
         CancelPressed = (keyData = System.Windows.Forms.Keys.Escape)
         ' Every command key overwrites CancelPressed, so a later non-Escape key clears a pending
-        ' cancel before a slow loop polls it. No value is returned, so the key is never marked
-        ' handled and still reaches the focused control.
+        ' cancel before a slow loop polls it. The key then goes on to the base processing (menu
+        ' shortcuts) and, when nothing handles it, to the focused control.
         Me.Composant_Actif = Me.ActiveControl.Name
+        Return MyBase.ProcessCmdKey(msg, keyData)
 
     End Function
 

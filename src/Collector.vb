@@ -6,6 +6,131 @@ Partial Public Class Collector
     ''' Disposing this container disposes every component added to it.
     ''' </summary>
     Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.Onglets = New System.Windows.Forms.TabControl()
+        Me.TabPageAccueil = New System.Windows.Forms.TabPage()
+        Me.TabPageCatalogue = New System.Windows.Forms.TabPage()
+        Me.TabPage_Timbre = New System.Windows.Forms.TabPage()
+        Me.TabPageAlbums = New System.Windows.Forms.TabPage()
+        Me.TabPageRecherches = New System.Windows.Forms.TabPage()
+        Me.TabPageAide = New System.Windows.Forms.TabPage()
+        Me.TabPageBudget = New System.Windows.Forms.TabPage()
+        Me.TabPagePartager = New System.Windows.Forms.TabPage()
+        Me.TabPageRetoucher = New System.Windows.Forms.TabPage()
+        Me.TabPageImport = New System.Windows.Forms.TabPage()
+        Me.Label_ExportMC = New System.Windows.Forms.Label()
+        Me.Onglets.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Onglets
+        '
+        Me.Onglets.Controls.Add(Me.TabPageAccueil)
+        Me.Onglets.Controls.Add(Me.TabPageCatalogue)
+        Me.Onglets.Controls.Add(Me.TabPage_Timbre)
+        Me.Onglets.Controls.Add(Me.TabPageAlbums)
+        Me.Onglets.Controls.Add(Me.TabPageRecherches)
+        Me.Onglets.Controls.Add(Me.TabPageAide)
+        Me.Onglets.Controls.Add(Me.TabPageBudget)
+        Me.Onglets.Controls.Add(Me.TabPagePartager)
+        Me.Onglets.Controls.Add(Me.TabPageRetoucher)
+        Me.Onglets.Controls.Add(Me.TabPageImport)
+        Me.Onglets.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Onglets.Name = "Onglets"
+        Me.Onglets.SelectedIndex = 0
+        Me.Onglets.TabIndex = 0
+        '
+        'TabPageAccueil
+        '
+        Me.TabPageAccueil.Controls.Add(Me.Label_ExportMC)
+        Me.TabPageAccueil.Name = "TabPageAccueil"
+        Me.TabPageAccueil.TabIndex = 0
+        Me.TabPageAccueil.Text = "Accueil"
+        Me.TabPageAccueil.UseVisualStyleBackColor = True
+        '
+        'TabPageCatalogue
+        '
+        Me.TabPageCatalogue.Name = "TabPageCatalogue"
+        Me.TabPageCatalogue.TabIndex = 1
+        Me.TabPageCatalogue.Text = "Catalogue"
+        Me.TabPageCatalogue.UseVisualStyleBackColor = True
+        '
+        'TabPage_Timbre
+        '
+        Me.TabPage_Timbre.Name = "TabPage_Timbre"
+        Me.TabPage_Timbre.TabIndex = 2
+        Me.TabPage_Timbre.Text = "Collections"
+        Me.TabPage_Timbre.UseVisualStyleBackColor = True
+        '
+        'TabPageAlbums
+        '
+        Me.TabPageAlbums.Name = "TabPageAlbums"
+        Me.TabPageAlbums.TabIndex = 3
+        Me.TabPageAlbums.Text = "Albums"
+        Me.TabPageAlbums.UseVisualStyleBackColor = True
+        '
+        'TabPageRecherches
+        '
+        Me.TabPageRecherches.Name = "TabPageRecherches"
+        Me.TabPageRecherches.TabIndex = 4
+        Me.TabPageRecherches.Text = "Recherches"
+        Me.TabPageRecherches.UseVisualStyleBackColor = True
+        '
+        'TabPageAide
+        '
+        Me.TabPageAide.Name = "TabPageAide"
+        Me.TabPageAide.TabIndex = 5
+        Me.TabPageAide.Text = "Aide"
+        Me.TabPageAide.UseVisualStyleBackColor = True
+        '
+        'TabPageBudget
+        '
+        Me.TabPageBudget.Name = "TabPageBudget"
+        Me.TabPageBudget.TabIndex = 6
+        Me.TabPageBudget.Text = "Budget"
+        Me.TabPageBudget.UseVisualStyleBackColor = True
+        '
+        'TabPagePartager
+        '
+        Me.TabPagePartager.Name = "TabPagePartager"
+        Me.TabPagePartager.TabIndex = 7
+        Me.TabPagePartager.Text = "Partager"
+        Me.TabPagePartager.UseVisualStyleBackColor = True
+        '
+        'TabPageRetoucher
+        '
+        Me.TabPageRetoucher.Name = "TabPageRetoucher"
+        Me.TabPageRetoucher.TabIndex = 8
+        Me.TabPageRetoucher.Text = "Retouche d'images"
+        Me.TabPageRetoucher.UseVisualStyleBackColor = True
+        '
+        'TabPageImport
+        '
+        Me.TabPageImport.Name = "TabPageImport"
+        Me.TabPageImport.TabIndex = 9
+        Me.TabPageImport.Text = "Bases de données"
+        Me.TabPageImport.UseVisualStyleBackColor = True
+        '
+        'Label_ExportMC
+        '
+        Me.Label_ExportMC.AutoSize = True
+        Me.Label_ExportMC.Location = New System.Drawing.Point(8, 8)
+        Me.Label_ExportMC.Name = "Label_ExportMC"
+        Me.Label_ExportMC.TabIndex = 0
+        '
+        'Collector
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1024, 700)
+        Me.Controls.Add(Me.Onglets)
+        Me.Name = "Collector"
+        Me.Text = "Collector"
+        Me.Onglets.ResumeLayout(False)
+        Me.ResumeLayout(False)
+    End Sub
+
     Friend WithEvents Label36 As System.Windows.Forms.Label
     Friend WithEvents TextBox_Tirage As System.Windows.Forms.TextBox
     Friend WithEvents Label40 As System.Windows.Forms.Label

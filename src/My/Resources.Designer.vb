@@ -502,5 +502,25 @@ Namespace My
                 Return CType(obj, System.Drawing.Bitmap)
             End Get
         End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Splash_fx() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Splash_fx", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Background() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Background", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
     End Module
 End Namespace

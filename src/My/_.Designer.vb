@@ -37,6 +37,44 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+        Public Property TexteAlbum_Temp() As String
+            Get
+                Return CType(Me("TexteAlbum_Temp"),String)
+            End Get
+            Set
+                Me("TexteAlbum_Temp") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Collector")>  _
+        Public ReadOnly Property DossierFtp() As String
+            Get
+                Return CType(Me("DossierFtp"),String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("\Timbres.mdb")>  _
+        Public ReadOnly Property NomBdd() As String
+            Get
+                Return CType(Me("NomBdd"),String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("\Lots.xml")>  _
+        Public ReadOnly Property NomFichier() As String
+            Get
+                Return CType(Me("NomFichier"),String)
+            End Get
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), _

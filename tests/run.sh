@@ -1,0 +1,23 @@
+#!/usr/bin/env bash
+# Builds the program and its tests, then runs the tests under Mono and Xvfb.
+# Prints the closing line "N passed, N failed" and exits non-zero when a test fails.
+set -u
+cd "$(dirname "$0")"
+dotnet build Collector.Tests.vbproj -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
+out=bin/Debug/net48
+runner=$(dirname "$(find "$(dotnet nuget locals global-packages -l | sed 's/^[^:]*: *//')" -path '*xunit.runner.console/2.9.3/tools/net48/xunit.console.exe' | head -1)")
+cp "$runner"/* "$out"/
+cd "$out"
+export MONO_IOMAP=all
+xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
+rc=$?
+python3 - <<'PY'
+import xml.etree.ElementTree as ET
+try:
+    a = ET.parse("resultats.xml").getroot().find("assembly")
+    total, failed, skipped, errors = (int(a.get(k, 0)) for k in ("total", "failed", "skipped", "errors"))
+    print(f"{total - failed - skipped} passed, {failed + errors} failed" + (f", {skipped} skipped" if skipped else ""))
+except Exception:
+    print("0 passed, 1 failed")
+PY
+exit $rc
