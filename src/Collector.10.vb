@@ -7,6 +7,19 @@ Imports DAO
 Partial Public Class Collector
     Inherits Form
 
+    Dim Version_DLL As String
+    Dim Val_Imprimeur As String
+    Dim Num_Licence, NumLicence As String
+    Dim Test, MyString, Base_Catalogue As String
+    Dim DernierChoix, Verif_Compte As Boolean
+    Dim find_option As Integer
+    Dim Date_Connect, Date_FTP, Largeur_Site, Hauteur_Site As Object
+    Dim Années_Timbres, Format_Moyen, Années_Feuilles, Séries, Valeurs_Séries, Langue_Timbres As Object
+    Dim Affiche_SérieNe, Blocage, Valeur_Faciale, Afficher_Loupe, Période, Afficher_Couleurs As Object
+    Dim Cases_Années_Moyen, Valeurs_Moyen, Afficher_Colonne, Afficher_Date, Valeurs_Autres As Object
+    Dim Taille_Moyen, Afficher_Série, Affiche_Loupe, Val_Onglet, Value_Onglet As Object
+    Dim Taille_POPy, Taille_POP, Taille_Coin, Taille_Coin_Lig As Double
+
     ''' <summary>
     ''' Several branches call End after Close. End stops the process at once, so nothing after it in
     ''' this method runs.
@@ -40,7 +53,7 @@ Partial Public Class Collector
         Dim i As Integer
         Dim Tabl_Licence(24) As String
         DernierChoix = True
-        Recup_Choix = True
+        Récup = True
 
         'Lecture du fichier de licence      
         Try
@@ -49,18 +62,18 @@ Partial Public Class Collector
             Date_Connect = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(462), Nothing)
 
             'Récupération de la date limite de la licence
-            Date_Limite_Registre = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(463), Nothing)
+            Date_Limite_Licence_Renouvellement = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(463), Nothing)
 
             'Ecriture du dernier répertoire de données dans la base de registre
-            My.Computer.Registry.SetValue(Cle_Parametres, "Last_Folder", Dossier_Appli)
+            My.Computer.Registry.SetValue(Cle_Application, "Last_Folder", Dossier_Appli)
 
             'Lecture des paramètres
-            ReadMyIni(False)
+            Récupération_Date_Limite_Configuration(False)
 
             'récupération de la date de la dernière connexion internet (II)
             Date_Connect = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(462), Nothing)
 
-            Licence_Client.Text = Trad.StockCar(43)
+            TextBox_Evaluation.Text = Trad.StockCar(43)
 
             Dim IntervalJours As Integer
 
@@ -77,25 +90,25 @@ Partial Public Class Collector
                     IntervalJours = DateDiff(DateInterval.Day, Today, CDate(Date_Limite_Licence))
                 End If
                 ' This test also catches expired dates, so for them the expired block below
-                ' overwrites Licence_Client.Text. For example, a limit 5 days ahead gives 5 and
+                ' overwrites TextBox_Evaluation.Text. For example, a limit 5 days ahead gives 5 and
                 ' only the warning; yesterday gives -1 and both blocks.
                 If IntervalJours <= 10 Then
-                    Rouage_Label_Licence.ForeColor = Color.Orange
-                    Arr_Plan_Compta.Visible = True
-                    Arr_Plan_Compta.SelectedIndex = 0
-                    Licence_Client.Font = New Font(Trad.StockCar(451), 9, FontStyle.Regular)
-                    Licence_Client.Text = Trad.StockCar(41) & Date_Limite_Licence
+                    Label_Mode_Utilisation.ForeColor = Color.Orange
+                    Onglets.Visible = True
+                    Onglets.SelectedIndex = 0
+                    TextBox_Evaluation.Font = New Font(Trad.StockCar(451), 9, FontStyle.Regular)
+                    TextBox_Evaluation.Text = Trad.StockCar(41) & Date_Limite_Licence
                 End If
 
                 'Si la date limite est dépassée
                 If IntervalJours <= 0 Then
                     Verif_Compte = False
-                    Licence_Client.Text = Trad.StockCar(55)
-                    Rouage_Label_Licence.ForeColor = Color.OrangeRed
-                    Rouage_Label_Licence.Text = Trad.StockCar(82)
-                    If Date_Limite_Licence = Trad.StockCar(34) Then Rouage_Label_Licence.Text = Trad.StockCar(30)
-                    Arr_Plan_Compta.Visible = True
-                    Arr_Plan_Compta.SelectedIndex = 0
+                    TextBox_Evaluation.Text = Trad.StockCar(55)
+                    Label_Mode_Utilisation.ForeColor = Color.OrangeRed
+                    Label_Mode_Utilisation.Text = Trad.StockCar(82)
+                    If Date_Limite_Licence = Trad.StockCar(34) Then Label_Mode_Utilisation.Text = Trad.StockCar(30)
+                    Onglets.Visible = True
+                    Onglets.SelectedIndex = 0
 
                     'Mise à jour des clés de Registry
                     My.Computer.Registry.SetValue(Cle_Application, "CommandMoins", Trad.StockCar(43))
@@ -104,9 +117,9 @@ Partial Public Class Collector
 
                     Imprimeur_Compte.Text = Trad.StockCar(43)
                     Val_Imprimeur = Trad.StockCar(43)
-                    Arr_Plan_Compta.Visible = True
-                    Arr_Plan_Compta.SelectedIndex = 0
-                    CptJour = -1
+                    Onglets.Visible = True
+                    Onglets.SelectedIndex = 0
+                    CompteurEvaluationDemarrage = -1
                 End If
             End If
 
@@ -115,37 +128,37 @@ Partial Public Class Collector
             If Verif_Compte = False Then
                 ' This counts down from 10 days after the last connection. A connection 3 days ago
                 ' gives 7; 12 days ago gives -2, which blocks the program.
-                CptJour = 10 - DateDiff(DateInterval.Day, Date_Connect, Now)
+                CompteurEvaluationDemarrage = 10 - DateDiff(DateInterval.Day, Date_Connect, Now)
 
                 ' A count of 0 or 1 shows only the last-day text. A negative count blocks.
-                If CptJour <= 1 Then
+                If CompteurEvaluationDemarrage <= 1 Then
 
                     'Controle de la validité de la licence
-                    If CptJour < 0 Then
+                    If CompteurEvaluationDemarrage < 0 Then
                         BackColor = Color.White
                         Cursor = Cursors.Default
-                        Licence_Client.Font = New Font(Trad.StockCar(451), 10, FontStyle.Regular)
-                        Rouage_Label_Licence.ForeColor = Color.OrangeRed
+                        TextBox_Evaluation.Font = New Font(Trad.StockCar(451), 10, FontStyle.Regular)
+                        Label_Mode_Utilisation.ForeColor = Color.OrangeRed
                         If IsDate(Date_Limite_Licence) = True Then
-                            Rouage_Label_Licence.Text = Trad.StockCar(82)
-                            Licence_Client.Text = Trad.StockCar(70)
+                            Label_Mode_Utilisation.Text = Trad.StockCar(82)
+                            TextBox_Evaluation.Text = Trad.StockCar(70)
                         Else
-                            Rouage_Label_Licence.Text = Trad.StockCar(30)
-                            Licence_Client.Text = Trad.StockCar(18)
+                            Label_Mode_Utilisation.Text = Trad.StockCar(30)
+                            TextBox_Evaluation.Text = Trad.StockCar(18)
                         End If
-                        Arr_Plan_Compta.Visible = True
-                        Arr_Plan_Compta.SelectedIndex = 0
+                        Onglets.Visible = True
+                        Onglets.SelectedIndex = 0
                         ' This overwrites the StockCar(463) key, which was read earlier as
-                        ' Date_Limite_Registre. Exit Sub then leaves the form without settings,
+                        ' Date_Limite_Licence_Renouvellement. Exit Sub then leaves the form without settings,
                         ' licence lists or database.
                         My.Computer.Registry.SetValue(Cle_Application, Trad.StockCar(463), Trad.StockCar(464))
                         Exit Sub
                     Else
-                        Licence_Client.Text = Trad.StockCar(74)
+                        TextBox_Evaluation.Text = Trad.StockCar(74)
                     End If
                 Else
-                    Rouage_Label_Licence.Text = Trad.StockCar(23)
-                    Licence_Client.Text = Trad.StockCar(20) & CptJour & Trad.StockCar(21)
+                    Label_Mode_Utilisation.Text = Trad.StockCar(23)
+                    TextBox_Evaluation.Text = Trad.StockCar(20) & CompteurEvaluationDemarrage & Trad.StockCar(21)
                 End If
             End If
 
@@ -153,28 +166,28 @@ Partial Public Class Collector
             ' test below fails and the second one can apply.
             Date_FTP = My.Computer.Registry.GetValue(Cle_Application, "CommandPlus", Nothing)
             If Date_FTP <> Trad.StockCar(43) And Val_Imprimeur <> Trad.StockCar(43) Then
-                If Licence_Client.Text = Trad.StockCar(43) Then
-                    Licence_Client.Text = Val_Imprimeur
+                If TextBox_Evaluation.Text = Trad.StockCar(43) Then
+                    TextBox_Evaluation.Text = Val_Imprimeur
                 Else
-                    Licence_Client.Text &= Trad.StockCar(44) & Val_Imprimeur
+                    TextBox_Evaluation.Text &= Trad.StockCar(44) & Val_Imprimeur
                 End If
-                Licence_Client.Text &= Trad.StockCar(45)
+                TextBox_Evaluation.Text &= Trad.StockCar(45)
                 Imprimeur_Compte.Enabled = False
             End If
 
             Imprimeur_Compte.Text = Val_Imprimeur
 
             If Date_FTP = Trad.StockCar(43) And Val_Imprimeur <> Trad.StockCar(43) Then
-                If Licence_Client.Text = Trad.StockCar(43) Then
-                    Licence_Client.Text = Val_Imprimeur
+                If TextBox_Evaluation.Text = Trad.StockCar(43) Then
+                    TextBox_Evaluation.Text = Val_Imprimeur
                 Else
-                    Licence_Client.Text &= Trad.StockCar(44) & Val_Imprimeur
+                    TextBox_Evaluation.Text &= Trad.StockCar(44) & Val_Imprimeur
                 End If
             End If
 
             ' DriveSystem is the first three characters of the startup path, such as "E:\".
             Dim Objet As Object = CreateObject(Trad.StockCar(38), Trad.StockCar(43))
-            If Objet.GetDrive(DriveSystem).IsReady = 1 Then CléUSB = True
+            If Objet.GetDrive(DriveSystem).IsReady = True Then CléUSB = True
 
             Activate()
 
@@ -185,9 +198,9 @@ Partial Public Class Collector
             Verifications()
 
             If PingBeltebex = False Or PingFTP = False Then
-                WebGoogle.Navigate(New Uri(Trad.StockCar(0)))
+                WebCDCollector.Navigate(New Uri(Trad.StockCar(0)))
 
-                CheckGoogle.Checked = True
+                CheckBox_Hors_Connexion.Checked = True
 
                 Lab_GoogleFTP.ForeColor = Color.OrangeRed
                 Lab_GoogleFTP.Text = Trad.StockCar(466)
@@ -205,58 +218,58 @@ Partial Public Class Collector
                 ' included, resets the size to 180 by 260 and writes that back.
                 Select Case Largeur_Site
                     Case 150
-                        Combo_Zoom.SelectedIndex = 0
+                        ComboBox_Cadre.SelectedIndex = 0
                     Case 155
-                        Combo_Zoom.SelectedIndex = 1
+                        ComboBox_Cadre.SelectedIndex = 1
                     Case 160
-                        Combo_Zoom.SelectedIndex = 2
+                        ComboBox_Cadre.SelectedIndex = 2
                     Case 170
-                        Combo_Zoom.SelectedIndex = 3
+                        ComboBox_Cadre.SelectedIndex = 3
                     Case 180
-                        Combo_Zoom.SelectedIndex = 4
+                        ComboBox_Cadre.SelectedIndex = 4
                     Case 182
-                        Combo_Zoom.SelectedIndex = 5
+                        ComboBox_Cadre.SelectedIndex = 5
                     Case 190
-                        Combo_Zoom.SelectedIndex = 6
+                        ComboBox_Cadre.SelectedIndex = 6
                     Case 194
-                        Combo_Zoom.SelectedIndex = 7
+                        ComboBox_Cadre.SelectedIndex = 7
                     Case 200
-                        Combo_Zoom.SelectedIndex = 8
+                        ComboBox_Cadre.SelectedIndex = 8
                     Case 205
-                        Combo_Zoom.SelectedIndex = 9
+                        ComboBox_Cadre.SelectedIndex = 9
                     Case Else
                         Largeur_Site = 180
-                        Combo_Zoom.Text = Trad.StockCar(123)
+                        ComboBox_Cadre.Text = Trad.StockCar(123)
                         LCadre = 180
                         HCadre = 260
                         My.Computer.Registry.SetValue(Cle_Application, "Width_Cadre", 180)
                         My.Computer.Registry.SetValue(Cle_Application, "Height_Cadre", 260)
                 End Select
 
-                Années_Timbres = My.Computer.Registry.GetValue(Cle_Reglages, "Defaut_Ann", Nothing)
-                Format_Moyen = My.Computer.Registry.GetValue(Cle_Reglages, "Defaut_MedFormat", Nothing)
-                Années_Feuilles = My.Computer.Registry.GetValue(Cle_Reglages, "Defaut_Series_Ann", Nothing)
-                Séries = My.Computer.Registry.GetValue(Cle_Reglages, "Defaut_Series", Nothing)
-                Valeurs_Séries = My.Computer.Registry.GetValue(Cle_Reglages, "Defaut_Series_Val", Nothing)
-                Langue_Timbres = My.Computer.Registry.GetValue(Cle_Reglages, "Language_Timbres", Nothing)
-                Affiche_SérieNe = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(468), Nothing)
+                Années_Timbres = My.Computer.Registry.GetValue(Cle_Application, "Defaut_Ann", Nothing)
+                Format_Moyen = My.Computer.Registry.GetValue(Cle_Application, "Defaut_MedFormat", Nothing)
+                Années_Feuilles = My.Computer.Registry.GetValue(Cle_Application, "Defaut_Series_Ann", Nothing)
+                Séries = My.Computer.Registry.GetValue(Cle_Application, "Defaut_Series", Nothing)
+                Valeurs_Séries = My.Computer.Registry.GetValue(Cle_Application, "Defaut_Series_Val", Nothing)
+                Langue_Timbres = My.Computer.Registry.GetValue(Cle_Application, "Language_Timbres", Nothing)
+                Affiche_SérieNe = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(468), Nothing)
                 If Affiche_SérieNe = Nothing Then Affiche_SérieNe = Trad.StockCar(467)
-                Blocage = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(469), Nothing)
-                Valeur_Faciale = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(470), Nothing)
-                Afficher_Loupe = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(471), Nothing)
-                Période = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(472), Nothing)
-                Afficher_Couleurs = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(473), Nothing)
-                Cases_Années_Moyen = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(474), Nothing)
-                Valeurs_Moyen = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(475), Nothing)
-                Afficher_Colonne = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(476), Nothing)
-                Afficher_Date = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(477), Nothing)
-                Valeurs_Autres = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(478), Nothing)
-                Taille_Moyen = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(479), Nothing)
+                Blocage = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(469), Nothing)
+                Valeur_Faciale = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(470), Nothing)
+                Afficher_Loupe = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(471), Nothing)
+                Période = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(472), Nothing)
+                Afficher_Couleurs = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(473), Nothing)
+                Cases_Années_Moyen = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(474), Nothing)
+                Valeurs_Moyen = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(475), Nothing)
+                Afficher_Colonne = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(476), Nothing)
+                Afficher_Date = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(477), Nothing)
+                Valeurs_Autres = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(478), Nothing)
+                Taille_Moyen = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(479), Nothing)
                 If Taille_Moyen = Nothing Then Taille_Moyen = Trad.StockCar(467)
-                Afficher_Série = My.Computer.Registry.GetValue(Cle_Parametres, Trad.StockCar(480), Nothing)
+                Afficher_Série = My.Computer.Registry.GetValue(Cle_Application, Trad.StockCar(480), Nothing)
                 If Afficher_Série = Nothing Then Afficher_Série = Trad.StockCar(467)
-                Affiche_Loupe = My.Computer.Registry.GetValue(Cle_Parametres, "Default_Loupe", Nothing)
-                If Affiche_Loupe = 1 Then Loupe.Image = My.Resources.btn_loupe
+                Affiche_Loupe = My.Computer.Registry.GetValue(Cle_Application, "Default_Loupe", Nothing)
+                If Affiche_Loupe = 1 Then Bouton_Loupe.Image = My.Resources.btn_loupe
 
                 ' StockCar(467) checks the box, and StockCar(42) or StockCar(43) clears it. Any
                 ' other value leaves the designer state.
@@ -271,23 +284,23 @@ Partial Public Class Collector
                     Bloquer.BackColor = Color.White
                 End If
 
-                If CStr(Afficher_Loupe) = Trad.StockCar(467) Then Pays.Checked = True
+                If CStr(Afficher_Loupe) = Trad.StockCar(467) Then CheckBox_Loupe.Checked = True
                 If CStr(Période) <> Trad.StockCar(43) Then Langue_Periode.Text = CStr(Période)
                 If CStr(Afficher_Couleurs) = Trad.StockCar(467) Then Couleur_Moyen.Checked = True
                 If CStr(Valeur_Faciale) = Trad.StockCar(467) Then
-                    Value_Moyen.Checked = True
-                    Val_Period_Moyen.Active = True
+                    CheckBox_InfoBulles.Checked = True
+                    ToolTip_Aide.Active = True
                 End If
                 If CStr(Valeur_Faciale) = Trad.StockCar(42) Then
-                    Value_Moyen.Checked = False
-                    Val_Period_Moyen.Active = False
+                    CheckBox_InfoBulles.Checked = False
+                    ToolTip_Aide.Active = False
                 End If
 
                 If CStr(Afficher_Colonne) = Trad.StockCar(467) Then Check_Date_Moy.Checked = True
                 If CStr(Afficher_Date) = Trad.StockCar(467) Then Check_Date_Autre.Checked = True
                 If CStr(Taille_Moyen) = Trad.StockCar(467) Then Check_Value_Moy.Checked = True
                 If CStr(Taille_Moyen) = Trad.StockCar(42) Then Check_Value_Moy.Checked = False
-                If CStr(Afficher_Série) = Trad.StockCar(467) Then CheckGoogle.Checked = True Else CheckGoogle.Checked = False
+                If CStr(Afficher_Série) = Trad.StockCar(467) Then CheckBox_Hors_Connexion.Checked = True Else CheckBox_Hors_Connexion.Checked = False
                 If CStr(Affiche_SérieNe) = Trad.StockCar(42) Then Check_SeNePas.Checked = False
 
                 ' Each character of Cases_Années_Moyen is one CheckState digit: positions 1 to 8
@@ -310,7 +323,7 @@ Partial Public Class Collector
                     If TailleStr > 8 Then Check_NO.CheckState = CType(Mid(Cases_Années_Moyen, 9, 1), CheckState)
                     ' This runs whatever the string length is. When Check_NO ends unchecked, index
                     ' 10 replaces the zoom index chosen from Width_Cadre above.
-                    If Check_NO.Checked = False Then Combo_Zoom.SelectedIndex = 10
+                    If Check_NO.Checked = False Then ComboBox_Cadre.SelectedIndex = 10
                     If TailleStr > 9 Then Check_Pos_Neg.CheckState = CType(Mid(Cases_Années_Moyen, 10, 1), CheckState)
                     If TailleStr > 10 Then Check_Num_Moyen.CheckState = CType(Mid(Cases_Années_Moyen, 11, 1), CheckState)
                     If TailleStr > 11 Then Check_Perforation.CheckState = CType(Mid(Cases_Années_Moyen, 12, 1), CheckState)
@@ -351,7 +364,7 @@ Partial Public Class Collector
                 Taille_Coin = Recup_Coin_Aut.Text.Replace(Trad.StockCar(85), Trad.StockCar(43)).Replace(Trad.StockCar(86), Trad.StockCar(43)) / 100
                 Taille_Coin_Lig = Recup_Val_Period_Aut.Text.Replace(Trad.StockCar(85), Trad.StockCar(43)).Replace(Trad.StockCar(86), Trad.StockCar(43)) / 100
 
-                Val_Onglet = My.Computer.Registry.GetValue(Cle_Parametres, "Default_Tab", Nothing)
+                Val_Onglet = My.Computer.Registry.GetValue(Cle_Application, "Default_Tab", Nothing)
 
                 ' An absent key or the StockCar(40) value falls back to StockCar(118).
                 If Val_Onglet = Nothing Or Val_Onglet = Trad.StockCar(40) Then
@@ -361,7 +374,7 @@ Partial Public Class Collector
                     Recup_Onglet.Text = Val_Onglet
                 End If
 
-                Value_Onglet = My.Computer.Registry.GetValue(Cle_Parametres, "CommandOnglet", Nothing)
+                Value_Onglet = My.Computer.Registry.GetValue(Cle_Application, "CommandOnglet", Nothing)
 
                 ' CommandOnglet is used as an index into Check_Onglet.Items. An index beyond the
                 ' list throws and is swallowed below.
@@ -387,13 +400,13 @@ Partial Public Class Collector
                 If File.Exists(Dossier_Appli & Trad.StockCar(461)) = False Then GoTo label1
 
                 'controle de la licence
-                Fic_Licence = File.OpenText(Dossier_Appli & Trad.StockCar(461))
+                Fichier_Chemin_Utilisateur = File.OpenText(Dossier_Appli & Trad.StockCar(461))
 
                 For i = 0 To 24
                     ' ReadLine returns Nothing past the end of the file, so a short file leaves
                     ' the later entries as Nothing. The reader stays open on the label2 path until
                     ' the lists are filled.
-                    Tabl_Licence(i) = Fic_Licence.ReadLine()
+                    Tabl_Licence(i) = Fichier_Chemin_Utilisateur.ReadLine()
                 Next i
 
                 Num_Licence = Tabl_Licence(0)
@@ -404,7 +417,7 @@ Partial Public Class Collector
 
                 TopMost = True
 
-                Fic_Licence.Close()
+                Fichier_Chemin_Utilisateur.Close()
 
                 ' Trouvé keeps the message to the first pass.
                 If Trouvé = False Then MsgBox(Trad.StockCar(79), MsgBoxStyle.ApplicationModal + MsgBoxStyle.Exclamation, Trad.StockCar(481))
@@ -425,32 +438,32 @@ label2:
             'Récupération des infos licence
             i = 1
             Do
-                Recup_Licence.Items(i - 1) = Tabl_Licence(i)
-                If Num_Licence = Recup_Licence.Items(i - 1) Then
-                    Recup_Licence.SetItemChecked(i - 1, True)
-                    Recup_Licence.SetSelected(i - 1, True)
-                    Num_Soc_Num = i - 1
+                CheckedList_Collections.Items(i - 1) = Tabl_Licence(i)
+                If Num_Licence = CheckedList_Collections.Items(i - 1) Then
+                    CheckedList_Collections.SetItemChecked(i - 1, True)
+                    CheckedList_Collections.SetSelected(i - 1, True)
+                    Index_Classeur_Courant = i - 1
                 End If
                 i = i + 1
             Loop Until i = 11
-            Val_Licence.Text = Recup_Licence.SelectedItem
-            Fic_Licence.Close()
+            TextBox_Bdd.Text = CheckedList_Collections.SelectedItem
+            Fichier_Chemin_Utilisateur.Close()
 
             i = 0
 
             Do
-                Check_Perfos.Items(i) = Tabl_Licence(i + 12)
-                If NumLicence = Check_Perfos.Items(i) Then
-                    Check_Perfos.SetItemChecked(i, True)
-                    Check_Perfos.SetSelected(i, True)
+                CheckedList_Utilisateurs.Items(i) = Tabl_Licence(i + 12)
+                If NumLicence = CheckedList_Utilisateurs.Items(i) Then
+                    CheckedList_Utilisateurs.SetItemChecked(i, True)
+                    CheckedList_Utilisateurs.SetSelected(i, True)
                 End If
                 i = i + 1
             Loop Until i = 5
 
-            If Check_Perfos.CheckedItems.Count = 0 Then
-                NumLicence = Check_Perfos.Items(0)
-                Check_Perfos.SetItemChecked(0, True)
-                Check_Perfos.SetSelected(0, True)
+            If CheckedList_Utilisateurs.CheckedItems.Count = 0 Then
+                NumLicence = CheckedList_Utilisateurs.Items(0)
+                CheckedList_Utilisateurs.SetItemChecked(0, True)
+                CheckedList_Utilisateurs.SetSelected(0, True)
             End If
 
             GoTo label3
@@ -462,14 +475,14 @@ label1:
             End
 label3:
 
-            TitreClient.Text = TitreClient.Text & Trad.StockCar(39) & Trim(Str(Num_Soc_Num)) & Trad.StockCar(36)
+            TitreClient.Text = TitreClient.Text & Trad.StockCar(39) & Trim(Str(Index_Classeur_Courant)) & Trad.StockCar(36)
 
-            ' The file name is built from Num_Soc_Num. Its last-write date and time are shown when
+            ' The file name is built from Index_Classeur_Courant. Its last-write date and time are shown when
             ' the file exists.
-            If File.Exists(Dossier_Appli & Trad.StockCar(485) & Trim(Str(Num_Soc_Num)) & Trad.StockCar(36)) = True Then
-                Client_Licencié.Text = Trad.StockCar(117) & Trim(Str(Num_Soc_Num)) & Trad.StockCar(49) & FormatDateTime(File.GetLastWriteTime(Dossier_Appli & Trad.StockCar(485) & Trim(Str(Num_Soc_Num)) & Trad.StockCar(36)), DateFormat.LongDate) & Trad.StockCar(486) & FormatDateTime(File.GetLastWriteTime(Dossier_Appli & Trad.StockCar(485) & Trim(Str(Num_Soc_Num)) & Trad.StockCar(36)), DateFormat.ShortTime)
+            If File.Exists(Dossier_Appli & Trad.StockCar(485) & Trim(Str(Index_Classeur_Courant)) & Trad.StockCar(36)) = True Then
+                TextBox_Sauve.Text = Trad.StockCar(117) & Trim(Str(Index_Classeur_Courant)) & Trad.StockCar(49) & FormatDateTime(File.GetLastWriteTime(Dossier_Appli & Trad.StockCar(485) & Trim(Str(Index_Classeur_Courant)) & Trad.StockCar(36)), DateFormat.LongDate) & Trad.StockCar(486) & FormatDateTime(File.GetLastWriteTime(Dossier_Appli & Trad.StockCar(485) & Trim(Str(Index_Classeur_Courant)) & Trad.StockCar(36)), DateFormat.ShortTime)
             Else
-                Client_Licencié.Text = Trad.StockCar(62)
+                TextBox_Sauve.Text = Trad.StockCar(62)
             End If
 
             ' VB treats an empty string as equal to Nothing, so an empty line also gives the
@@ -519,10 +532,10 @@ label3:
                         ' not exceed it.
                         DAOBase.SetOption(SetOptionEnum.dbMaxLocksPerFile, 100000)
 
-                        ' The three ALTER statements run together whenever B_Id's size differs
-                        ' from 16. A failure is ignored, and the database is closed on both paths
+                        ' The three ALTER statements run together while B_Id is still a 16-byte
+                        ' GUID. A failure is ignored, and the database is closed on both paths
                         ' before OLE DB opens the same file.
-                        If MyDatabase.TableDefs("Trans").Fields("B_Id").Size <> 16 Then
+                        If MyDatabase.TableDefs("Trans").Fields("B_Id").Size = 16 Then
                             MyDatabase.Execute("ALTER TABLE Trans ALTER COLUMN B_Id Counter")
                             MyDatabase.Execute("ALTER TABLE Trans_CV ALTER COLUMN TB_PARENT_IMAGE Long")
                             MyDatabase.Execute("ALTER TABLE Images_Timbres ALTER COLUMN IT_Trans_Id Long")
@@ -538,12 +551,12 @@ label3:
 
                     Try
                         Chargement_Choix()
-                        Choix_Collection.SelectedIndex = CType(Tabl_Licence(21), Integer)
+                        Liste_Lots_Thèmes.SelectedIndex = CType(Tabl_Licence(21), Integer)
                         Liste_Pays.SelectedIndex = CType(Tabl_Licence(22), Integer)
-                        Choix_Etat.SelectedIndex = CType(Tabl_Licence(23), Integer)
-                        Choix_Type.SelectedIndex = CType(Tabl_Licence(24), Integer)
+                        Liste_Années.SelectedIndex = CType(Tabl_Licence(23), Integer)
+                        Liste_Timbres.SelectedIndex = CType(Tabl_Licence(24), Integer)
                         If Tabl_Licence(24) <> Trad.StockCar(40) Then
-                            Choix_Référence = Choix_Type.Items(CType(Tabl_Licence(24), Integer))
+                            Choix_Référence = Liste_Timbres.Items(CType(Tabl_Licence(24), Integer))
                         Else
                             Choix_Référence = Trad.StockCar(43)
                         End If
@@ -562,8 +575,8 @@ label3:
                         ' Each list gets the distinct non-null values of the first column. An OLE
                         ' DB connection allows one open reader at a time, so each reader is closed
                         ' before the next command runs.
-                        If IsDBNull(Reader.GetValue(0)) = False And Me.Code_Monétaire.Items.IndexOf(Reader.GetValue(0)) = -1 Then
-                            Me.Code_Monétaire.Items.Add(Reader.GetValue(0))
+                        If IsDBNull(Reader.GetValue(0)) = False And Me.ComboBox_Dentelure.Items.IndexOf(Reader.GetValue(0)) = -1 Then
+                            Me.ComboBox_Dentelure.Items.Add(Reader.GetValue(0))
                         End If
                     End While
                     Reader.Close()
@@ -573,8 +586,8 @@ label3:
                     Dim Reader2 As OleDbDataReader = SQLCommand2.ExecuteReader
 
                     While Reader2.Read()
-                        If IsDBNull(Reader2.GetValue(0)) = False And Origine_Catalogue.Items.IndexOf(Reader2.GetValue(0)) = -1 Then
-                            Origine_Catalogue.Items.Add(Reader2.GetValue(0))
+                        If IsDBNull(Reader2.GetValue(0)) = False And ComboBox_Impression.Items.IndexOf(Reader2.GetValue(0)) = -1 Then
+                            ComboBox_Impression.Items.Add(Reader2.GetValue(0))
                         End If
                     End While
                     Reader2.Close()
@@ -584,8 +597,8 @@ label3:
                     Dim Reader3 As OleDbDataReader = SQLCommand3.ExecuteReader
 
                     While Reader3.Read()
-                        If IsDBNull(Reader3.GetValue(0)) = False And Texture_Papier.Items.IndexOf(Reader3.GetValue(0)) = -1 Then
-                            Texture_Papier.Items.Add(Reader3.GetValue(0))
+                        If IsDBNull(Reader3.GetValue(0)) = False And ComboBox_Graveur.Items.IndexOf(Reader3.GetValue(0)) = -1 Then
+                            ComboBox_Graveur.Items.Add(Reader3.GetValue(0))
                         End If
                     End While
                     Reader3.Close()
@@ -595,8 +608,8 @@ label3:
                     Dim Reader4 As OleDbDataReader = SQLCommand4.ExecuteReader
 
                     While Reader4.Read()
-                        If IsDBNull(Reader4.GetValue(0)) = False And Source_Timbres.Items.IndexOf(Reader4.GetValue(0)) = -1 Then
-                            Source_Timbres.Items.Add(Reader4.GetValue(0))
+                        If IsDBNull(Reader4.GetValue(0)) = False And ComboBox_Dessinateur.Items.IndexOf(Reader4.GetValue(0)) = -1 Then
+                            ComboBox_Dessinateur.Items.Add(Reader4.GetValue(0))
                         End If
                     End While
                     Reader4.Close()
@@ -608,16 +621,18 @@ label3:
                     Désactivation_Gammes.Enabled = False
 
                     find_option = 1
+                    ' The album views wait for the database: they may redraw from now on.
+                    zd = 1
 
                 Else
                     Titre_Base.Text = Trad.StockCar(347)
-                    Arr_Plan_Compta.SelectedIndex = 0
+                    Onglets.SelectedIndex = 0
                     TopMost = True
                     Activate()
                     MsgBox(Trad.StockCar(491), MsgBoxStyle.ApplicationModal + MsgBoxStyle.Exclamation, Trad.StockCar(332))
 
                     MyString = Trad.StockCar(333)
-                    Arr_Plan_Compta.Enabled = False
+                    Onglets.Enabled = False
                 End If
 
                 Me.Cursor = Cursors.Default
@@ -642,8 +657,8 @@ label3:
                 Recup_Taille()
 
                 If Taille_Moyen = Trad.StockCar(467) Then
-                    Visuel_Dernier_Site(Nothing, Nothing)
-                    Choix_Etat_SelectedIndexChanged(Nothing, Nothing)
+                    Pays_SelectedIndexChanged(Nothing, Nothing)
+                    Reference_SelectedIndexChanged(Nothing, Nothing)
                 End If
 
                 'Récupération de l'image d'arrière plan
@@ -672,11 +687,11 @@ label3:
                 ' This file is deleted at every start.
                 If File.Exists(Dossier_Appli & Trad.StockCar(495)) = True Then File.Delete(Dossier_Appli & Trad.StockCar(495))
 
-                Open_Fenetre_Photo.InitialDirectory = Dossier_Appli & Trad.StockCar(489)
+                OpenFileDialog1.InitialDirectory = Dossier_Appli & Trad.StockCar(489)
                 Photo_Primaire.InitialDirectory = Dossier_Appli & Trad.StockCar(488)
                 ' The window is placed 147 pixels above the bottom edge of Label_Album, in screen
                 ' coordinates. PointAlbum keeps the same point.
-                My.Forms.FineScan.Location = New Point(Label_Album.Location.X + Location.X + 5, Label_Album.Location.Y + Label_Album.Height + Location.Y + -147)
+                My.Forms.MiseEnPage.Location = New Point(Label_Album.Location.X + Location.X + 5, Label_Album.Location.Y + Label_Album.Height + Location.Y + -147)
                 PointAlbum = New Point(Label_Album.Location.X + Location.X + 5, Label_Album.Location.Y + Label_Album.Height + Location.Y + -147)
 
                 'Avertissement mise à jour des données d'estimation
@@ -695,7 +710,7 @@ label3:
             Catch ex As Exception
                 ' Any error in the database part lands here. The cursor reset above may then never
                 ' have run.
-                Arr_Plan_Compta.Enabled = False
+                Onglets.Enabled = False
                 If File.Exists(Dossier_Appli & Trad.StockCar(498)) = False Then
                     Label_ExportMC.Text = Trad.StockCar(83)
                     Label_ExportMC.Visible = True
@@ -706,6 +721,48 @@ label3:
             End Try
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Vide les listes du catalogue puis remplit celles des pays et des lots depuis la table Timbres,
+    ''' avec leurs nombres. Appelée à l'ouverture de la base et après chaque rechargement.
+    ''' </summary>
+    Private Sub Chargement_Choix()
+        Liste_Pays.Items.Clear()
+        Liste_Lots_Thèmes.Items.Clear()
+        Liste_Années.Items.Clear()
+        Liste_Timbres.Items.Clear()
+        Dim Commande As OleDbCommand = BddTimbres.CreateCommand()
+        Commande.CommandText = "SELECT DISTINCT Pays FROM Timbres WHERE Pays IS NOT NULL ORDER BY Pays"
+        Dim Lecteur As OleDbDataReader = Commande.ExecuteReader()
+        While Lecteur.Read()
+            Liste_Pays.Items.Add(Lecteur.GetValue(0))
+        End While
+        Lecteur.Close()
+        Commande.CommandText = "SELECT DISTINCT Lot FROM Timbres WHERE Lot IS NOT NULL ORDER BY Lot"
+        Lecteur = Commande.ExecuteReader()
+        While Lecteur.Read()
+            Liste_Lots_Thèmes.Items.Add(Lecteur.GetValue(0))
+        End While
+        Lecteur.Close()
+        TextBox_Nb_Pays.Text = Liste_Pays.Items.Count
+        TextBox_Nb_Lots.Text = Liste_Lots_Thèmes.Items.Count
+    End Sub
+
+    ''' <summary>
+    ''' Lit la taille de cadre par défaut (première ligne de Trad.StockCar(492), « largeur x hauteur »)
+    ''' quand le registre n'en donne pas, et la couleur de fond (première ligne de Trad.StockCar(493)).
+    ''' </summary>
+    Private Sub Recup_Taille()
+        Dim Taille() As String = Split(File.ReadAllLines(Dossier_Appli & Trad.StockCar(492))(0), "x")
+        If IsNumeric(Largeur_Site) And IsNumeric(Hauteur_Site) Then
+            LCadre = Largeur_Site
+            HCadre = Hauteur_Site
+        Else
+            LCadre = Val(Taille(0))
+            HCadre = Val(Taille(1))
+        End If
+        BackColor = Color.FromName(Trim(File.ReadAllLines(Dossier_Appli & Trad.StockCar(493))(0)))
     End Sub
 
 End Class

@@ -11,8 +11,8 @@ Partial Public Class Collector
     Dim C_Enregistrement_Config As Object
     Dim C_Dernier_Numéro_de_Série_Saisi As Object
     Dim C_Numéro_de_Série As Object
-    Private ReadOnly C_Enregistrement As Object
-    Private ReadOnly C_Registre_Licence As Object
+    Private ReadOnly C_Enregistrement As Object = Cle_Application
+    Private ReadOnly C_Registre_Licence As Object = Cle_Application
     Private ReadOnly C_Créateur_NumSérie As Object
     Private ReadOnly C_Licence As Object
     Private ReadOnly C_Clef As Object
@@ -159,12 +159,12 @@ Partial Public Class Collector
                         Label_Mode_Utilisation.Text = MU_Version_Complète
                         Licence_StartUp = True
                         Compteur_Erreur_Création_Config = 10
-                        TextBox_Message_Démarrage.Font = New Font(LFR, 11, Drawing.FontStyle.Regular)
-                        TextBox_Message_Démarrage.ForeColor = Color.FromArgb(80, 80, 80)
-                        TextBox_Message_Démarrage.Text = C_Numéro_de_Série
+                        TextBox_Evaluation.Font = New Font(LFR, 11, Drawing.FontStyle.Regular)
+                        TextBox_Evaluation.ForeColor = Color.FromArgb(80, 80, 80)
+                        TextBox_Evaluation.Text = C_Numéro_de_Série
 
                         If C_Versions_Lues <> Nouvelle_Chaine Then
-                            TextBox_Message_Démarrage.Text &= vbCrLf
+                            TextBox_Evaluation.Text &= vbCrLf
                             WorkSheet.Enabled = False
                         End If
                         My.Computer.Registry.SetValue(C_Enregistrement, "Dernier Numéro de Série Saisi", Nouvelle_Clef)

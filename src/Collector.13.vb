@@ -21,11 +21,10 @@ Partial Public Class Collector
     Private Emplacement_FTP As Object
 
     Private Changement_Ignoré As Object
-    Private Indicateur_Accès As Double
     Private Type_Recherche_Retenu As Integer
     Private Dernier_Pays_Album As Object
 
-    Private Sub ComboBoxPays_Change(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxPays_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_Pays.SelectedIndexChanged
 
         Dim TimbreTrouvé As Boolean
         Dim IndexTrouvé As Integer
@@ -34,29 +33,29 @@ Partial Public Class Collector
 
         ' Step through tab 1 before tab 2 so that two selection changes occur; assigning 2
         ' directly would skip tab 1.
-        If ListePays.Items.Count = 0 And ListeSéries.Items.Count = 0 Then
-            VueDesPays.SelectedIndex = 1
-            VueDesPays.SelectedIndex = 2
+        If Liste_Pays.Items.Count = 0 And Liste_Lots_Thèmes.Items.Count = 0 Then
+            Onglets.SelectedIndex = 1
+            Onglets.SelectedIndex = 2
         End If
 
-        ' Any country or series shown on the stamps tab but absent from ListePaysAlbums routes
+        ' Any country or series shown on the stamps tab but absent from ListBox_Pays_Lots routes
         ' this event to the reload branch below.
-        For Each Item In ListePays.Items
-            If ListePaysAlbums.Items.IndexOf(Item) = -1 Then
+        For Each Item In Liste_Pays.Items
+            If ListBox_Pays_Lots.Items.IndexOf(Item) = -1 Then
                 Elements_Chargés = True
                 Exit For
             End If
         Next
 
-        For Each Item In ListeSéries.Items
-            If ListePaysAlbums.Items.IndexOf(Item) = -1 Then
+        For Each Item In Liste_Lots_Thèmes.Items
+            If ListBox_Pays_Lots.Items.IndexOf(Item) = -1 Then
                 Elements_Chargés = True
                 Exit For
             End If
         Next
 
-        If Indicateur_Accès < 0 Then
-            VueDesPays.SelectedIndex = 0
+        If 뀭뀧 < 0 Then
+            Onglets.SelectedIndex = 0
             Exit Sub
         End If
 
@@ -74,26 +73,26 @@ Partial Public Class Collector
         'Retenir le type de recherche si on ne change pas de pages
         If Type_Recherche_Retenu <> 9 And Type_Recherche_Retenu <> 10 Then
             ' Values 9 and 10 are kept as they are; any other value is replaced by the current
-            ' PaysTypes index, which the reload assigns back to PaysTypes.
-            Type_Recherche_Retenu = PaysTypes.SelectedIndex
+            ' ListBox_Recherches index, which the reload assigns back to ListBox_Recherches.
+            Type_Recherche_Retenu = ListBox_Recherches.SelectedIndex
         End If
 
         'Retenir le pays actuellement sélectionné
-        Dim Pays_Retenu = ComboBoxPaysAlbums.SelectedItem
+        Dim Pays_Retenu = ListBox_Pays_Lots.SelectedItem
 
         If Not Evènement_Automatique Then
 
-            ' The index read from ComboBoxPays is used in ComboBoxPaysAlbums, so both combos must
+            ' The index read from ComboBox_Pays is used in ListBox_Pays_Lots, so both combos must
             ' list the same items in the same order.
-            If ComboBoxPays.SelectedIndex <> -1 Then
-                Pays_Retenu = ComboBoxPaysAlbums.Items(ComboBoxPays.SelectedIndex)
+            If ComboBox_Pays.SelectedIndex <> -1 Then
+                Pays_Retenu = ListBox_Pays_Lots.Items(ComboBox_Pays.SelectedIndex)
             End If
 
             'Vérifier que le pays retenu est toujours disponible dans la liste
             IndexTrouvé = -1
 
-            For IndexItem = 0 To ListeTimbresAlbums.Rows.Count - 1
-                If ListeTimbresAlbums(0, IndexItem).Value = Pays_Retenu Then
+            For IndexItem = 0 To DataGrid_Listes.Rows.Count - 1
+                If DataGrid_Listes(0, IndexItem).Value = Pays_Retenu Then
                     TimbreTrouvé = True
                     IndexTrouvé = IndexItem
                     Exit For
@@ -102,28 +101,28 @@ Partial Public Class Collector
 
             If TimbreTrouvé Then
                 'Le timbre sélectionné précédemment est toujours affiché, le sélectionner en gras
-                ListeTimbresAlbums.Rows(0).Selected = False
-                ListeTimbresAlbums.Rows(0).DefaultCellStyle.Font = New Font(ListeTimbresAlbums.Font, FontStyle.Regular)
-                ListeTimbresAlbums.Rows(IndexTrouvé).DefaultCellStyle.Font = New Font(ListeTimbresAlbums.Font, FontStyle.Bold)
+                DataGrid_Listes.Rows(0).Selected = False
+                DataGrid_Listes.Rows(0).DefaultCellStyle.Font = New Font(DataGrid_Listes.Font, FontStyle.Regular)
+                DataGrid_Listes.Rows(IndexTrouvé).DefaultCellStyle.Font = New Font(DataGrid_Listes.Font, FontStyle.Bold)
 
                 ' A match in a hidden row keeps the bold font but is not selected, and the handler
                 ' ends without reloading.
-                If ListeTimbresAlbums.Rows(IndexTrouvé).Visible Then
+                If DataGrid_Listes.Rows(IndexTrouvé).Visible Then
                     ' Cell 5 is selected before the row, so the grid must have at least six
                     ' columns.
-                    ListeTimbresAlbums.Rows(IndexTrouvé).Cells(5).Selected = True
-                    ListeTimbresAlbums.Rows(IndexTrouvé).Selected = True
+                    DataGrid_Listes.Rows(IndexTrouvé).Cells(5).Selected = True
+                    DataGrid_Listes.Rows(IndexTrouvé).Selected = True
                     Exit Sub
                 End If
 
             Else
                 'Le pays retenu n'est pas disponible dans les résultats, laisser sélectionnée la dernière sélection
-                If ListeTimbresAlbums.SelectedCells.Count > 0 Then
-                    IndexTrouvé = ListeTimbresAlbums.SelectedCells(0).RowIndex
+                If DataGrid_Listes.SelectedCells.Count > 0 Then
+                    IndexTrouvé = DataGrid_Listes.SelectedCells(0).RowIndex
 
-                    ListeTimbresAlbums.Rows(IndexTrouvé).DefaultCellStyle.Font = New Font(ListeTimbresAlbums.Font, FontStyle.Bold)
-                    ListeTimbresAlbums.Rows(IndexTrouvé).Selected = True
-                    ListeTimbresAlbums.Rows(IndexTrouvé).Selected = True
+                    DataGrid_Listes.Rows(IndexTrouvé).DefaultCellStyle.Font = New Font(DataGrid_Listes.Font, FontStyle.Bold)
+                    DataGrid_Listes.Rows(IndexTrouvé).Selected = True
+                    DataGrid_Listes.Rows(IndexTrouvé).Selected = True
                     Exit Sub
                 End If
             End If
@@ -133,18 +132,18 @@ Partial Public Class Collector
             'Redéfinir le pays à celui qui est sélectionné dans la liste des pays, sinon celui sélectionné dans la liste des séries
             'Sinon, redéfinir avec le premier pays de la liste des pays ou de la liste des séries
 
-            If ComboBoxPays.SelectedIndex <> -1 Then
-                Pays_Retenu = ComboBoxPaysAlbums.Items(ComboBoxPays.SelectedIndex)
+            If ComboBox_Pays.SelectedIndex <> -1 Then
+                Pays_Retenu = ListBox_Pays_Lots.Items(ComboBox_Pays.SelectedIndex)
 
-            ElseIf ListeChoixSéries.SelectedIndex <> 0 Then
+            ElseIf ListBox_Années.SelectedIndex <> 0 Then
                 ' Equal country and series choices mean the chosen entry is a series; the first
-                ' album entry is then used, so ComboBoxPaysAlbums must not be empty here.
-                If ListeChoixPays.SelectedItem = ListeChoixSéries.SelectedItem And ListeChoixPays.SelectedItem <> Nothing Then
+                ' album entry is then used, so ListBox_Pays_Lots must not be empty here.
+                If ListBox_Pays_Lots.SelectedItem = ListBox_Années.SelectedItem And ListBox_Pays_Lots.SelectedItem <> Nothing Then
                     'Pays sélectionné est une série, ne pas sélectionner de pays
-                    Pays_Retenu = ComboBoxPaysAlbums.Items(0)
+                    Pays_Retenu = ListBox_Pays_Lots.Items(0)
                 Else
-                    If ListeTimbresAlbums.Rows.Count <> 0 Then
-                        Pays_Retenu = ListeTimbresAlbums(0, 0).Value
+                    If DataGrid_Listes.Rows.Count <> 0 Then
+                        Pays_Retenu = DataGrid_Listes(0, 0).Value
                     Else
                         ' -1 marks that no country is retained.
                         Pays_Retenu = -1
@@ -157,17 +156,17 @@ Partial Public Class Collector
             'Vérifier que le pays retenu est toujours disponible dans la liste
             IndexTrouvé = -1
 
-            For IndexItem = 0 To ListeTimbresAlbums.Rows.Count - 1
-                If ListeTimbresAlbums(0, IndexItem).Value = Pays_Retenu Then
+            For IndexItem = 0 To DataGrid_Listes.Rows.Count - 1
+                If DataGrid_Listes(0, IndexItem).Value = Pays_Retenu Then
                     TimbreTrouvé = True
                     IndexTrouvé = IndexItem
                     ' Setting the counter to its last value ends the loop after this pass, so the
                     ' first matching row wins, as with Exit For in the other branch.
-                    IndexItem = ListeTimbresAlbums.Rows.Count - 1
+                    IndexItem = DataGrid_Listes.Rows.Count - 1
                 End If
             Next
 
-            If Not TimbreTrouvé And ListeTimbresAlbums.Rows.Count <> 0 And Not Evènement_Automatique Then
+            If Not TimbreTrouvé And DataGrid_Listes.Rows.Count <> 0 And Not Evènement_Automatique Then
                 'Sauvegarder les valeurs
                 Evènement_Automatique = False
                 Recherche_Modifiée = True
@@ -176,16 +175,16 @@ Partial Public Class Collector
 
             ' Clear the grid and disable the option groups before reloading; this method never
             ' enables them again.
-            ListeTimbresAlbums.Rows.Clear()
+            DataGrid_Listes.Rows.Clear()
             GroupBoxFormat.Enabled = False
             GroupBoxTypeAlbum.Enabled = False
             GroupBoxContenu.Enabled = False
             GroupBoxLettre.Enabled = False
             GroupBoxAnnée.Enabled = False
 
-            ' Series choices are cleared only when nothing is selected in ListePaysAlbums.
-            If ListePaysAlbums.SelectedItems.Count = 0 Then
-                ListeChoixSéries.Items.Clear()
+            ' Series choices are cleared only when nothing is selected in ListBox_Pays_Lots.
+            If ListBox_Pays_Lots.SelectedItems.Count = 0 Then
+                ListBox_Années.Items.Clear()
             End If
 
             Dim Commande_SQL = BddTimbres.CreateCommand()
@@ -194,36 +193,36 @@ Partial Public Class Collector
 
             ' Capture the selection before Items.Clear below, which drops it; after the reload it
             ' is restored only if the same text is listed again.
-            Dim PaysSélectionné As String = ListePaysAlbums.SelectedItem
+            Dim PaysSélectionné As String = ListBox_Pays_Lots.SelectedItem
             Dim NouvelleSéries As Object
 
-            ListePaysAlbums.Items.Clear()
+            ListBox_Pays_Lots.Items.Clear()
 
             Do While Rs_BddTimbres.Read
 
                 If Not IsDBNull(Rs_BddTimbres.GetValue(0)) Then
                     ' NULL names are skipped; duplicate rows are kept in this list, unlike the
                     ' albums tab reload.
-                    ListePaysAlbums.Items.Add(Rs_BddTimbres.GetString(0))
+                    ListBox_Pays_Lots.Items.Add(Rs_BddTimbres.GetString(0))
                 End If
             Loop
 
             Rs_BddTimbres.Close()
 
             'Ajouter les séries
-            NouvelleSéries = ListeSéries.Items.Count
+            NouvelleSéries = Liste_Lots_Thèmes.Items.Count
             If NouvelleSéries <> 0 Then
                 For Index_Item As Integer = 0 To NouvelleSéries - 1
-                    ListePaysAlbums.Items.Add(ListeSéries.Items(Index_Item))
+                    ListBox_Pays_Lots.Items.Add(Liste_Lots_Thèmes.Items(Index_Item))
                 Next
             End If
 
             ' Three countries plus two series give 5 items and the plural suffix; one item takes
             ' the singular suffix, none the not-found text.
-            If ListePaysAlbums.Items.Count = 1 Then
-                LabelPays_Trouvés.Text = ListePaysAlbums.Items.Count.ToString & DicoRM.GetString("_pays_trouvé")
-            ElseIf ListePaysAlbums.Items.Count > 1 Then
-                LabelPays_Trouvés.Text = ListePaysAlbums.Items.Count.ToString & DicoRM.GetString("_pays_trouvé_p")
+            If ListBox_Pays_Lots.Items.Count = 1 Then
+                LabelPays_Trouvés.Text = ListBox_Pays_Lots.Items.Count.ToString & DicoRM.GetString("_pays_trouvé")
+            ElseIf ListBox_Pays_Lots.Items.Count > 1 Then
+                LabelPays_Trouvés.Text = ListBox_Pays_Lots.Items.Count.ToString & DicoRM.GetString("_pays_trouvé_p")
             Else
                 LabelPays_Trouvés.Text = DicoRM.GetString("Aucun_Pays_Trouvé")
             End If
@@ -231,42 +230,42 @@ Partial Public Class Collector
             ' Prefer the earlier selection when the reloaded list still holds it, otherwise fall
             ' back to the stored country and lot choices.
             If Not IsNothing(PaysSélectionné) Then
-                If ListePaysAlbums.Items.IndexOf(PaysSélectionné) <> -1 Then
-                    ListePaysAlbums.SelectedItem = PaysSélectionné
+                If ListBox_Pays_Lots.Items.IndexOf(PaysSélectionné) <> -1 Then
+                    ListBox_Pays_Lots.SelectedItem = PaysSélectionné
                 Else
-                    If Not Choix_Pays = DicoRM.GetString("Choix") Then ListePaysAlbums.SelectedIndex = ListePaysAlbums.Items.IndexOf(Choix_Pays)
-                    If Not Choix_Lot = DicoRM.GetString("Choix") Then ListePaysAlbums.SelectedIndex = ListePaysAlbums.Items.IndexOf(Choix_Lot)
+                    If Not Choix_Pays = DicoRM.GetString("Choix") Then ListBox_Pays_Lots.SelectedIndex = ListBox_Pays_Lots.Items.IndexOf(Choix_Pays)
+                    If Not Choix_Lot = DicoRM.GetString("Choix") Then ListBox_Pays_Lots.SelectedIndex = ListBox_Pays_Lots.Items.IndexOf(Choix_Lot)
                 End If
             Else
                 ' Choix_Lot is applied after Choix_Pays, so it wins when both are set; a value not
                 ' in the list gives IndexOf -1, which clears the selection.
-                If Not Choix_Pays = DicoRM.GetString("Choix") Then ListePaysAlbums.SelectedIndex = ListePaysAlbums.Items.IndexOf(Choix_Pays)
-                If Not Choix_Lot = DicoRM.GetString("Choix") Then ListePaysAlbums.SelectedIndex = ListePaysAlbums.Items.IndexOf(Choix_Lot)
+                If Not Choix_Pays = DicoRM.GetString("Choix") Then ListBox_Pays_Lots.SelectedIndex = ListBox_Pays_Lots.Items.IndexOf(Choix_Pays)
+                If Not Choix_Lot = DicoRM.GetString("Choix") Then ListBox_Pays_Lots.SelectedIndex = ListBox_Pays_Lots.Items.IndexOf(Choix_Lot)
             End If
 
-            If ListePaysAlbums.Items.Count = 0 Then
-                ListeChoixSéries.Items.Clear()
+            If ListBox_Pays_Lots.Items.Count = 0 Then
+                ListBox_Années.Items.Clear()
 
                 GroupBoxTypeAlbum.Enabled = False
                 GroupBoxContenu.Enabled = False
                 GroupBoxLettre.Enabled = False
                 GroupBoxAnnée.Enabled = False
-                PaysTypes.ClearSelected()
+                ListBox_Recherches.ClearSelected()
             End If
 
             'Restaurer le type de recherche
-            PaysTypes.SelectedIndex = Type_Recherche_Retenu
-            ' PaysTypes.SelectedIndex has just been set from Type_Recherche_Retenu, which must be
+            ListBox_Recherches.SelectedIndex = Type_Recherche_Retenu
+            ' ListBox_Recherches.SelectedIndex has just been set from Type_Recherche_Retenu, which must be
             ' a valid index for that list. Any exception from re-selecting the found row is
             ' discarded so the flag reset below always runs.
             Try
                 If TimbreTrouvé Then
-                    ListeTimbresAlbums.Rows(0).Selected = False
-                    ListeTimbresAlbums.Rows(0).DefaultCellStyle.Font = New Font(ListeTimbresAlbums.Font, FontStyle.Regular)
-                    ListeTimbresAlbums.Rows(IndexTrouvé).DefaultCellStyle.Font = New Font(ListeTimbresAlbums.Font, FontStyle.Bold)
+                    DataGrid_Listes.Rows(0).Selected = False
+                    DataGrid_Listes.Rows(0).DefaultCellStyle.Font = New Font(DataGrid_Listes.Font, FontStyle.Regular)
+                    DataGrid_Listes.Rows(IndexTrouvé).DefaultCellStyle.Font = New Font(DataGrid_Listes.Font, FontStyle.Bold)
 
-                    ListeTimbresAlbums.Rows(IndexTrouvé).Cells(5).Selected = True
-                    ListeTimbresAlbums.Rows(IndexTrouvé).Selected = True
+                    DataGrid_Listes.Rows(IndexTrouvé).Cells(5).Selected = True
+                    DataGrid_Listes.Rows(IndexTrouvé).Selected = True
                 End If
             Catch ex As Exception
             End Try
@@ -276,7 +275,7 @@ Partial Public Class Collector
             ' Clearing the flags ends the reload; the next change takes the manual path unless new
             ' entries appear on the stamps tab.
             Evènement_Automatique = False
-            ListeChoixSéries.Focus()
+            ListBox_Années.Focus()
             Elements_Chargés = False
         End If
 
@@ -287,36 +286,36 @@ Partial Public Class Collector
     ''' resource address; ComboBoxAlbum_Série is left as is.
     ''' </summary>
     Private Sub Actualiser_Locale_Albums()
-        ComboBoxAlbum_Pays.Items.Clear()
-        ComboBoxAlbum_Année.Items.Clear()
-        ComboBoxAlbum_Classeur.Items.Clear()
-        NavigateurAlbum1.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
-        NavigateurAlbum2.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
-        NavigateurAlbum3.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
-        NavigateurAlbum4.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
+        ListBox_PaysAlbum.Items.Clear()
+        ListBox_AnnéesAlbum.Items.Clear()
+        ListBox_AnnéesAlbum.Items.Clear()
+        WebBrowser_Pages.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
+        WebBrowser_Photos.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
+        WebBrowser_Aperçu.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
+        WebBrowser_Diaporama.Navigate(New Uri(DicoRM.GetString("Adresse_Navigation")))
         ComboBoxAlbum_Type.Text = DicoRM.GetString("Choix")
     End Sub
 
-    Sub TabPageAlbums_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Sub TabPageAlbums_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageAlbums.Enter
 
         Dim Timbres_Album_Disponibles As Boolean
         Dim Timbre As Object
 
-        ' A negative Indicateur_Accès sends the view back to tab 0, a disabled grid to tab 2.
-        If Indicateur_Accès < 0 Then
-            VueDesPays.SelectedIndex = 0
+        ' A negative 뀭뀧 sends the view back to tab 0, a disabled grid to tab 2.
+        If 뀭뀧 < 0 Then
+            Onglets.SelectedIndex = 0
             Exit Sub
         End If
 
-        If ListeTimbresAlbums.Enabled = False Then
-            VueDesPays.SelectedIndex = 2
+        If DataGrid_Listes.Enabled = False Then
+            Onglets.SelectedIndex = 2
             Exit Sub
         End If
 
         'Sauvegarder
-        Dim Album_Pays = ComboBoxAlbum_Pays.SelectedItem
-        Dim Album_Annee = ComboBoxAlbum_Année.SelectedItem
-        Dim Album_Classeur = ComboBoxAlbum_Classeur.SelectedItem
+        Dim Album_Pays = ListBox_PaysAlbum.SelectedItem
+        Dim Album_Annee = ListBox_AnnéesAlbum.SelectedItem
+        Dim Album_Classeur = ListBox_AnnéesAlbum.SelectedItem
 
         ' Replace missing selections by the placeholder text so the comparisons below test a
         ' string rather than Nothing.
@@ -335,34 +334,34 @@ Partial Public Class Collector
 
         ' With no countries and no series there is nothing to show: reset the album controls and
         ' disable cell deletion.
-        If ListePays.Items.Count = 0 And ListeSéries.Items.Count = 0 Then
+        If Liste_Pays.Items.Count = 0 And Liste_Lots_Thèmes.Items.Count = 0 Then
             Actualiser_Locale_Albums()
             BoutonSupprimerCelluleAlbum.Enabled = False
             Exit Sub
         End If
 
-        ' Differences in either direction between the stamps-tab lists and ComboBoxAlbum_Pays
+        ' Differences in either direction between the stamps-tab lists and ListBox_PaysAlbum
         ' reset the album controls.
-        For Each Timbre In ListePays.Items
-            If ComboBoxAlbum_Pays.Items.IndexOf(Timbre) = -1 Then
+        For Each Timbre In Liste_Pays.Items
+            If ListBox_PaysAlbum.Items.IndexOf(Timbre) = -1 Then
                 Timbres_Album_Disponibles = True
                 Actualiser_Locale_Albums()
                 Exit For
             End If
         Next
 
-        ' After a reset the combo is empty, so this loop resets again whenever ListeSéries has
+        ' After a reset the combo is empty, so this loop resets again whenever Liste_Lots_Thèmes has
         ' items.
-        For Each Timbre In ListeSéries.Items
-            If ComboBoxAlbum_Pays.Items.IndexOf(Timbre) = -1 Then
+        For Each Timbre In Liste_Lots_Thèmes.Items
+            If ListBox_PaysAlbum.Items.IndexOf(Timbre) = -1 Then
                 Timbres_Album_Disponibles = True
                 Actualiser_Locale_Albums()
                 Exit For
             End If
         Next
 
-        For Each Timbre In ComboBoxAlbum_Pays.Items
-            If ListePays.Items.IndexOf(Timbre) = -1 AndAlso ListeSéries.Items.IndexOf(Timbre) = -1 Then
+        For Each Timbre In ListBox_PaysAlbum.Items
+            If Liste_Pays.Items.IndexOf(Timbre) = -1 AndAlso Liste_Lots_Thèmes.Items.IndexOf(Timbre) = -1 Then
                 Timbres_Album_Disponibles = True
                 Actualiser_Locale_Albums()
                 Exit For
@@ -370,10 +369,10 @@ Partial Public Class Collector
         Next
 
         ' Only when no reset happened and the combo still shows the placeholder, pick the first
-        ' country and year; ComboBoxAlbum_Année must then hold at least one item.
-        If Timbres_Album_Disponibles = False And ComboBoxAlbum_Pays.Items.Count > 0 And ComboBoxAlbum_Pays.SelectedItem = DicoRM.GetString("Choix") Then
-            ComboBoxAlbum_Pays.SelectedIndex = 0
-            ComboBoxAlbum_Année.SelectedIndex = 0
+        ' country and year; ListBox_AnnéesAlbum must then hold at least one item.
+        If Timbres_Album_Disponibles = False And ListBox_PaysAlbum.Items.Count > 0 And ListBox_PaysAlbum.SelectedItem = DicoRM.GetString("Choix") Then
+            ListBox_PaysAlbum.SelectedIndex = 0
+            ListBox_AnnéesAlbum.SelectedIndex = 0
         End If
 
         'Si des changements dans les pays sélectionnés sont enregistrés, exécuter l'action demandée
@@ -398,13 +397,13 @@ Partial Public Class Collector
             Commande_SQL.CommandText = ConstruireSQL()
             Dim Rs_BddTimbres As OleDb.OleDbDataReader = Commande_SQL.ExecuteReader
 
-            ComboBoxAlbum_Pays.Items.Clear()
+            ListBox_PaysAlbum.Items.Clear()
 
             Do While Rs_BddTimbres.Read
                 If Not IsDBNull(Rs_BddTimbres.GetValue(0)) Then
                     ' Skip NULL names and names already listed.
-                    If ComboBoxAlbum_Pays.Items.IndexOf(Rs_BddTimbres.GetString(0)) = -1 Then
-                        ComboBoxAlbum_Pays.Items.Add(Rs_BddTimbres.GetString(0))
+                    If ListBox_PaysAlbum.Items.IndexOf(Rs_BddTimbres.GetString(0)) = -1 Then
+                        ListBox_PaysAlbum.Items.Add(Rs_BddTimbres.GetString(0))
                     End If
                 End If
             Loop
@@ -414,21 +413,21 @@ Partial Public Class Collector
             ComboBoxAlbum_Série.Items.Clear()
             ' Series go into both the country combo and the series combo; the series combo is
             ' rebuilt from scratch each time.
-            Dim Ajouter_Série_Album As Object = ListeSéries.Items.Count
+            Dim Ajouter_Série_Album As Object = Liste_Lots_Thèmes.Items.Count
 
             If Ajouter_Série_Album <> 0 Then
                 For Index_Item As Integer = 0 To Ajouter_Série_Album - 1
                     'Ajouter les séries
-                    ComboBoxAlbum_Pays.Items.Add(ListeSéries.Items(Index_Item))
-                    ComboBoxAlbum_Série.Items.Add(ListeSéries.Items(Index_Item))
+                    ListBox_PaysAlbum.Items.Add(Liste_Lots_Thèmes.Items(Index_Item))
+                    ComboBoxAlbum_Série.Items.Add(Liste_Lots_Thèmes.Items(Index_Item))
                 Next
 
             End If
 
-            If ComboBoxAlbum_Pays.Items.Count = 1 Then
-                LabelAlbum_Pays_Trouvé.Text = ComboBoxAlbum_Pays.Items.Count.ToString & DicoRM.GetString("_pays_trouvé")
-            ElseIf ComboBoxAlbum_Pays.Items.Count > 1 Then
-                LabelAlbum_Pays_Trouvé.Text = ComboBoxAlbum_Pays.Items.Count.ToString & DicoRM.GetString("_pays_trouvé_p")
+            If ListBox_PaysAlbum.Items.Count = 1 Then
+                LabelAlbum_Pays_Trouvé.Text = ListBox_PaysAlbum.Items.Count.ToString & DicoRM.GetString("_pays_trouvé")
+            ElseIf ListBox_PaysAlbum.Items.Count > 1 Then
+                LabelAlbum_Pays_Trouvé.Text = ListBox_PaysAlbum.Items.Count.ToString & DicoRM.GetString("_pays_trouvé_p")
             Else
                 LabelAlbum_Pays_Trouvé.Text = DicoRM.GetString("Aucun_Pays_Trouvé")
             End If
@@ -437,79 +436,79 @@ Partial Public Class Collector
             'voir si le choix est toujours disponible
             'si le choix n'est plus disponible, mettre sur le choix automatique
 
-            If ListeSéries.SelectedItem <> DicoRM.GetString("Choix") And Album_Pays = DicoRM.GetString("Choix") And CStr(Album_Annee) = DicoRM.GetString("Choix") Then
+            If Liste_Lots_Thèmes.SelectedItem <> DicoRM.GetString("Choix") And Album_Pays = DicoRM.GetString("Choix") And CStr(Album_Annee) = DicoRM.GetString("Choix") Then
 
                 'Sélectionner la série choisie dans l'onglet des timbres
-                ComboBoxAlbum_Pays.SelectedItem = ListeSéries.SelectedItem
+                ListBox_PaysAlbum.SelectedItem = Liste_Lots_Thèmes.SelectedItem
 
                 ' A series choice on the stamps tab outranks a country choice; either applies only
                 ' while album country and year are still the placeholder. Here the binder is reset
                 ' only in mode 0, in the country branch in every mode.
-                If ComboBoxAlbum_Classeur.Items.Count <> 0 And ComboBoxClasseurAlbums.SelectedIndex = 0 Then
-                    ComboBoxAlbum_Classeur.SelectedIndex = 0
+                If ListBox_AnnéesAlbum.Items.Count <> 0 And ComboBoxClasseurAlbums.SelectedIndex = 0 Then
+                    ListBox_AnnéesAlbum.SelectedIndex = 0
                 End If
 
-                ' ComboBoxAlbum_Année must hold at least one item here; Exit Sub then skips the
+                ' ListBox_AnnéesAlbum must hold at least one item here; Exit Sub then skips the
                 ' binder and year restore below.
-                ComboBoxAlbum_Année.SelectedIndex = 0
+                ListBox_AnnéesAlbum.SelectedIndex = 0
                 Exit Sub
 
-            ElseIf ListePays.SelectedItem <> DicoRM.GetString("Choix") And Album_Pays = DicoRM.GetString("Choix") And CStr(Album_Annee) = DicoRM.GetString("Choix") Then
+            ElseIf Liste_Pays.SelectedItem <> DicoRM.GetString("Choix") And Album_Pays = DicoRM.GetString("Choix") And CStr(Album_Annee) = DicoRM.GetString("Choix") Then
 
                 'Sélectionner le pays choisi dans l'onglet des timbres
-                ComboBoxAlbum_Pays.SelectedItem = ListePays.SelectedItem
+                ListBox_PaysAlbum.SelectedItem = Liste_Pays.SelectedItem
 
-                If ComboBoxAlbum_Classeur.Items.Count <> 0 Then
-                    ComboBoxAlbum_Classeur.SelectedIndex = 0
+                If ListBox_AnnéesAlbum.Items.Count <> 0 Then
+                    ListBox_AnnéesAlbum.SelectedIndex = 0
                 End If
 
-                ComboBoxAlbum_Année.SelectedIndex = 0
+                ListBox_AnnéesAlbum.SelectedIndex = 0
                 Exit Sub
 
             ElseIf Album_Pays <> DicoRM.GetString("Choix") Then
 
                 ' Keep the previous album country if it survived the reload, else take the first.
-                If ComboBoxAlbum_Pays.Items.IndexOf(Album_Pays) <> -1 Then
-                    ComboBoxAlbum_Pays.SelectedItem = Album_Pays
+                If ListBox_PaysAlbum.Items.IndexOf(Album_Pays) <> -1 Then
+                    ListBox_PaysAlbum.SelectedItem = Album_Pays
                 Else
-                    If ComboBoxAlbum_Pays.Items.Count > 0 Then ComboBoxAlbum_Pays.SelectedIndex = 0
+                    If ListBox_PaysAlbum.Items.Count > 0 Then ListBox_PaysAlbum.SelectedIndex = 0
                 End If
 
             ElseIf Dernier_Pays_Album <> DicoRM.GetString("Choix") Then
 
                 ' If Dernier_Pays_Album is no longer listed, the country combo is left without a
                 ' selection.
-                If ComboBoxAlbum_Pays.Items.IndexOf(Dernier_Pays_Album) <> -1 Then
+                If ListBox_PaysAlbum.Items.IndexOf(Dernier_Pays_Album) <> -1 Then
                     'Le choix dans l'onglet des timbres n'a pas été modifié. Restaurer le dernier choix de l'onglet des albums
-                    ComboBoxAlbum_Pays.SelectedItem = Dernier_Pays_Album
+                    ListBox_PaysAlbum.SelectedItem = Dernier_Pays_Album
                 End If
             Else
-                If ComboBoxAlbum_Pays.Items.Count > 0 Then ComboBoxAlbum_Pays.SelectedIndex = 0
+                If ListBox_PaysAlbum.Items.Count > 0 Then ListBox_PaysAlbum.SelectedIndex = 0
             End If
 
             ' Mode 0 restores the binder, any other mode the year; each falls back to the first
             ' item when the saved value is gone.
             If ComboBoxClasseurAlbums.SelectedIndex = 0 Then
                 If Not Album_Classeur.ToString = DicoRM.GetString("Choix") Then
-                    If Not ComboBoxAlbum_Classeur.Items.IndexOf(Album_Classeur) = -1 Then
-                        ComboBoxAlbum_Classeur.SelectedItem = Album_Classeur
-                    ElseIf ComboBoxAlbum_Classeur.Items.Count > 0 Then
-                        ComboBoxAlbum_Classeur.SelectedIndex = 0
+                    If Not ListBox_AnnéesAlbum.Items.IndexOf(Album_Classeur) = -1 Then
+                        ListBox_AnnéesAlbum.SelectedItem = Album_Classeur
+                    ElseIf ListBox_AnnéesAlbum.Items.Count > 0 Then
+                        ListBox_AnnéesAlbum.SelectedIndex = 0
                     End If
-                ElseIf ComboBoxAlbum_Classeur.Items.Count > 0 Then
-                    ComboBoxAlbum_Classeur.SelectedIndex = 0
+                ElseIf ListBox_AnnéesAlbum.Items.Count > 0 Then
+                    ListBox_AnnéesAlbum.SelectedIndex = 0
                 End If
 
             Else
 
                 If Not Album_Annee.ToString = DicoRM.GetString("Choix") Then
-                    If Not ComboBoxAlbum_Année.Items.IndexOf(Album_Annee) = -1 Then
-                        ComboBoxAlbum_Année.SelectedItem = Album_Annee
-                    ElseIf ComboBoxAlbum_Année.Items.Count > 0 Then
-                        ComboBoxAlbum_Année.SelectedIndex = 0
+                    If Not ListBox_AnnéesAlbum.Items.IndexOf(Album_Annee) = -1 Then
+                        ListBox_AnnéesAlbum.SelectedItem = Album_Annee
+                    ElseIf ListBox_AnnéesAlbum.Items.Count > 0 Then
+                        ListBox_AnnéesAlbum.SelectedIndex = 0
                     End If
-                ElseIf ComboBoxAlbum_Année.Items.Count > 0 Then
-                    ComboBoxAlbum_Année.SelectedIndex = 0
+                ElseIf ListBox_AnnéesAlbum.Items.Count > 0 Then
+                    ListBox_AnnéesAlbum.SelectedIndex = 0
                 End If
 
             End If
@@ -545,6 +544,14 @@ Partial Public Class Collector
 
     End Function
 
+    ''' <summary>
+    ''' The query of the country names (column 0) that the search and albums lists start with: the
+    ''' same countries, in the same order, as Liste_Pays (Chargement_Choix, Collector.10).
+    ''' </summary>
+    Private Function ConstruireSQL() As String
+        Return "SELECT DISTINCT Pays FROM Timbres WHERE Pays IS NOT NULL ORDER BY Pays"
+    End Function
+
 
 #Region "TimbresSérieCliCli_Change"
 
@@ -552,42 +559,42 @@ Partial Public Class Collector
     ''' Without Exit Sub both checks can apply, and tab 2 is then the one left selected.
     ''' </summary>
     Private Sub ComboBoxSérieTypes_Change(ByVal sender As Object, ByVal e As System.EventArgs)
-        If Indicateur_Accès < 0 Then
-            VueDesPays.SelectedIndex = 0
+        If 뀭뀧 < 0 Then
+            Onglets.SelectedIndex = 0
         End If
 
-        If ListeTimbresAlbums.Enabled = False Then
-            VueDesPays.SelectedIndex = 2
+        If DataGrid_Listes.Enabled = False Then
+            Onglets.SelectedIndex = 2
         End If
     End Sub
 
 #End Region
 
 #Region "SerieTypes_Click"
-    Private Sub ComboBoxSérieTypes_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBoxSérieTypes_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageImport.Enter
 
-        If Indicateur_Accès < 0 Then
-            VueDesPays.SelectedIndex = 0
+        If 뀭뀧 < 0 Then
+            Onglets.SelectedIndex = 0
             Exit Sub
         End If
 
-        If ListeTimbresAlbums.Enabled = False Then
-            VueDesPays.SelectedIndex = 2
+        If DataGrid_Listes.Enabled = False Then
+            Onglets.SelectedIndex = 2
             Exit Sub
         End If
 
         ' Reset the progress bar to 0 of 100, enable import and disable download.
-        ProgressBar1.Minimum = 0
-        ProgressBar1.Maximum = 100
-        ProgressBar1.Value = 0
+        ProgressBar_Import.Minimum = 0
+        ProgressBar_Import.Maximum = 100
+        ProgressBar_Import.Value = 0
 
-        ButtonImportDataFTP.Enabled = True
+        Bouton_ImportBdd.Enabled = True
         BoutonLancerTéléchargement.Enabled = False
 
-        ButtonImportDataFTP.Focus()
+        Bouton_ImportBdd.Focus()
 
         If PingFTP = False Then
-            MenuItem207.Checked = True
+            CheckBox_Hors_Connexion.Checked = True
 
         Else
             If Emplacement_FTP = DicoRM.GetString("FTP_Loc") Then
@@ -600,17 +607,17 @@ Partial Public Class Collector
 
 #Region "Choix_Lot_Click"
 
-    Private Sub Choix_Lot_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Choix_Lot_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageBudget.Enter
         Dim Commande_SQL As OleDb.OleDbCommand
         Dim Rs_BddTimbres As OleDb.OleDbDataReader
 
-        If Indicateur_Accès < 0 Then
-            VueDesPays.SelectedIndex = 0
+        If 뀭뀧 < 0 Then
+            Onglets.SelectedIndex = 0
             Exit Sub
         End If
 
-        If ListeTimbresAlbums.Enabled = False Then
-            VueDesPays.SelectedIndex = 2
+        If DataGrid_Listes.Enabled = False Then
+            Onglets.SelectedIndex = 2
             Exit Sub
         End If
 
@@ -622,11 +629,11 @@ Partial Public Class Collector
 
         ' The lists are never cleared, so repeated clicks only add new values; a typed value not
         ' yet listed, other than the placeholder, is kept as an item ahead of the query rows.
-        If ListeAge.Items.IndexOf(ListeAge.Text) = -1 And ListeAge.Text <> DicoRM.GetString("Choix") Then ListeAge.Items.Add(ListeAge.Text)
+        If ComboBox_Activités.Items.IndexOf(ComboBox_Activités.Text) = -1 And ComboBox_Activités.Text <> DicoRM.GetString("Choix") Then ComboBox_Activités.Items.Add(ComboBox_Activités.Text)
 
         Do While Rs_BddTimbres.Read
-            If Not IsDBNull(Rs_BddTimbres.GetValue(0)) And ListeAge.Items.IndexOf(Rs_BddTimbres.GetValue(0)) = -1 Then
-                ListeAge.Items.Add(Rs_BddTimbres.GetValue(0))
+            If Not IsDBNull(Rs_BddTimbres.GetValue(0)) And ComboBox_Activités.Items.IndexOf(Rs_BddTimbres.GetValue(0)) = -1 Then
+                ComboBox_Activités.Items.Add(Rs_BddTimbres.GetValue(0))
             End If
         Loop
 
@@ -638,23 +645,23 @@ Partial Public Class Collector
 
         Rs_BddTimbres = Commande_SQL.ExecuteReader
 
-        If ListeDétailsLots.Items.IndexOf(ListeDétailsLots.Text) = -1 And ListeDétailsLots.Text <> DicoRM.GetString("Choix") Then ListeDétailsLots.Items.Add(ListeDétailsLots.Text)
+        If ComboBox_Produits.Items.IndexOf(ComboBox_Produits.Text) = -1 And ComboBox_Produits.Text <> DicoRM.GetString("Choix") Then ComboBox_Produits.Items.Add(ComboBox_Produits.Text)
 
         Do While Rs_BddTimbres.Read
-            If Not IsDBNull(Rs_BddTimbres.GetValue(0)) And ListeDétailsLots.Items.IndexOf(Rs_BddTimbres.GetValue(0)) = -1 Then
-                ListeDétailsLots.Items.Add(Rs_BddTimbres.GetValue(0))
+            If Not IsDBNull(Rs_BddTimbres.GetValue(0)) And ComboBox_Produits.Items.IndexOf(Rs_BddTimbres.GetValue(0)) = -1 Then
+                ComboBox_Produits.Items.Add(Rs_BddTimbres.GetValue(0))
             End If
         Loop
 
         Rs_BddTimbres.Close()
 
         'Actualiser
-        Actualiser_Locale_Lots()
+        AfficherListePays()
         ' Refresh the dependent lists only after both readers are closed.
-        Actualiser_Locale_Séries()
-        Actualiser_Locale_Poinçons()
-        ListeÉtatTimbres.Focus()
-        ListeÉtatTimbres.SelectAll()
+        ChargeComboLot(Nothing, Nothing)
+        AfficherBilan()
+        TextBox_CoteActivité.Focus()
+        TextBox_CoteActivité.SelectAll()
 
     End Sub
 

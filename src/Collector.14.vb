@@ -16,58 +16,58 @@ Partial Public Class Collector
 
 #Region " Sélection par pays puis lot par timbre "
 
-    Private Sub Pays_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Pays_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Liste_Pays.SelectedIndexChanged
 
         뀭뀚 = False
         뀭꿑 = 0
 
-        Choix_Pays = 꿒().SelectedItem
-        zr = 꿒().SelectedIndex
+        Choix_Pays = Liste_Pays.SelectedItem
+        zr = Liste_Pays.SelectedIndex
 
-        꿍꿭()
+        Initialise_Controles()
 
         If Not Choix_Pays = a.f.뀫() Then
 
             ' Choix_Lot is reset before the queries below, so cmdA to cmdD keep their country text
             ' instead of the lot text.
             Choix_Lot = a.f.뀫()
-            꿤().ClearSelected()
+            Liste_Lots_Thèmes.ClearSelected()
             뀭꿿 = a.f.꿒꿋()
-            뀭(a.f.꿒꿋())
-            뀄().Text = Choix_Pays
-            꿪().Text = a.f.뀫()
+            Changer_Type_Affichage(a.f.꿒꿋())
+            ComboBox_Pays.Text = Choix_Pays
+            ComboBox_Lots.Text = a.f.뀫()
 
             Dim cmdRef As OleDbCommand
             cmdRef = BddTimbres.CreateCommand()
             cmdRef.CommandText = a.f.꿐뀰() + GetStringSQL(Choix_Pays) + a.f.꿐뀻()
             Dim drRef As OleDbDataReader
             drRef = cmdRef.ExecuteReader()
-            꿇().Items.Clear() : 뀩().Items.Clear() : 뀩뀍().Items.Clear() : 뀩꿠().Items.Clear() : 뀩꿞().Items.Clear()
+            Liste_Années.Items.Clear() : Liste_Timbres.Items.Clear() : Liste_Timbres2.Items.Clear() : ListBox_Mancoliste.Items.Clear() : ListBox_Dispoliste.Items.Clear()
             While drRef.Read()
-                꿇().Items.Add(drRef.GetValue(0))
+                Liste_Années.Items.Add(drRef.GetValue(0))
             End While
-            ' No rows sets both 꿒꿇() and 꿒꿍(). One row uses the single text. Three rows give "3"
+            ' No rows sets both Nombre_Lot and Nombre_Timbre. One row uses the single text. Three rows give "3"
             ' followed by a.f.꿐뀤().
-            If Not 꿇().Items.Count = 0 Then
-                If 꿇().Items.Count = 1 Then
-                    꿒꿇().Text = a.f.꿐뀘()
+            If Not Liste_Années.Items.Count = 0 Then
+                If Liste_Années.Items.Count = 1 Then
+                    Nombre_Lot.Text = a.f.꿐뀘()
                 End If
-                If 꿇().Items.Count > 1 Then
-                    꿒꿇().Text = 꿇().Items.Count & a.f.꿐뀤()
+                If Liste_Années.Items.Count > 1 Then
+                    Nombre_Lot.Text = Liste_Années.Items.Count & a.f.꿐뀤()
                 End If
             Else
-                꿒꿇().Text = a.f.뀐()
-                꿒꿍().Text = a.f.뀶()
+                Nombre_Lot.Text = a.f.뀐()
+                Nombre_Timbre.Text = a.f.뀶()
             End If
 
-            꿵().Text = Str(꿇().Items.Count)
+            TextBox_Nb_Années.Text = Str(Liste_Années.Items.Count)
             drRef.Close()
 
-            꿬(True, True, False)
+            ActiverPagesEtapes(True, True, False)
 
-            뀩뀣().Enabled = False
-            꿇뀝().Enabled = False
-            뀩꿗().BackColor = Color.WhiteSmoke
+            historiquePays.Enabled = False
+            Historique_Filtre.Enabled = False
+            Cadre_Historique.BackColor = Color.WhiteSmoke
 
             ' Each reader below is closed before the next command runs on BddTimbres, so only one
             ' reader is open at a time.
@@ -83,13 +83,13 @@ Partial Public Class Collector
             End If
             Dim drA As OleDbDataReader
             drA = cmdA.ExecuteReader()
-            꿑().Items.Clear()
+            Lots_Pays.Items.Clear()
             While drA.Read()
                 ' Null values and repeats are skipped, and values keep the order they were first
                 ' read in. And evaluates both sides, so IndexOf also runs for null values, and
                 ' each IndexOf scans the whole list.
-                If Not IsDBNull(drA.GetValue(0)) And 꿑().Items.IndexOf(drA.GetValue(0)) = -1 Then
-                    꿑().Items.Add(drA.GetValue(0))
+                If Not IsDBNull(drA.GetValue(0)) And Lots_Pays.Items.IndexOf(drA.GetValue(0)) = -1 Then
+                    Lots_Pays.Items.Add(drA.GetValue(0))
                 End If
             End While
             drA.Close()
@@ -105,10 +105,10 @@ Partial Public Class Collector
             End If
             Dim drB As OleDbDataReader
             drB = cmdB.ExecuteReader()
-            꿔().Items.Clear()
+            Lot_Desc.Items.Clear()
             While drB.Read()
-                If Not IsDBNull(drB.GetValue(0)) And 꿔().Items.IndexOf(drB.GetValue(0)) = -1 Then
-                    꿔().Items.Add(drB.GetValue(0))
+                If Not IsDBNull(drB.GetValue(0)) And Lot_Desc.Items.IndexOf(drB.GetValue(0)) = -1 Then
+                    Lot_Desc.Items.Add(drB.GetValue(0))
                 End If
             End While
             drB.Close()
@@ -123,10 +123,10 @@ Partial Public Class Collector
             End If
             Dim drC As OleDbDataReader
             drC = cmdC.ExecuteReader()
-            뀚().Items.Clear()
+            Dates.Items.Clear()
             While drC.Read()
-                If Not IsDBNull(drC.GetValue(0)) And 뀚().Items.IndexOf(drC.GetValue(0)) = -1 Then
-                    뀚().Items.Add(drC.GetValue(0))
+                If Not IsDBNull(drC.GetValue(0)) And Dates.Items.IndexOf(drC.GetValue(0)) = -1 Then
+                    Dates.Items.Add(drC.GetValue(0))
                 End If
             End While
             drC.Close()
@@ -141,10 +141,10 @@ Partial Public Class Collector
             End If
             Dim drD As OleDbDataReader
             drD = cmdD.ExecuteReader()
-            꿣().Items.Clear()
+            codeLot.Items.Clear()
             While drD.Read()
-                If Not IsDBNull(drD.GetValue(0)) And 꿣().Items.IndexOf(drD.GetValue(0)) = -1 Then
-                    꿣().Items.Add(drD.GetValue(0))
+                If Not IsDBNull(drD.GetValue(0)) And codeLot.Items.IndexOf(drD.GetValue(0)) = -1 Then
+                    codeLot.Items.Add(drD.GetValue(0))
                 End If
             End While
             drD.Close()
@@ -154,46 +154,48 @@ Partial Public Class Collector
             cmdPays.CommandText = a.f.꿐꿑()
             Dim drPays As OleDbDataReader
             drPays = cmdPays.ExecuteReader()
-            뀩뀣().Items.Clear()
+            historiquePays.Items.Clear()
             While drPays.Read()
-                If Not IsDBNull(drPays.GetValue(0)) And 뀩뀣().Items.IndexOf(drPays.GetValue(0)) = -1 Then
-                    뀩뀣().Items.Add(drPays.GetValue(0))
+                If Not IsDBNull(drPays.GetValue(0)) And historiquePays.Items.IndexOf(drPays.GetValue(0)) = -1 Then
+                    historiquePays.Items.Add(drPays.GetValue(0))
                 End If
             End While
             ' The chosen country is added if the query did not return it, so it always appears in
-            ' 뀩뀣().
+            ' historiquePays.
             If Not Choix_Pays = a.f.뀫() Then
-                If 뀩뀣().Items.IndexOf(Choix_Pays) = -1 Then
-                    뀩뀣().Items.Add(Choix_Pays)
+                If historiquePays.Items.IndexOf(Choix_Pays) = -1 Then
+                    historiquePays.Items.Add(Choix_Pays)
                 End If
             End If
             drPays.Close()
-            뀩뀣().Text = a.f.꿌뀇() : 꿒꿍().Text = a.f.꿐뀪() : 뀩꿲().Text = a.f.꿐뀪()
+            historiquePays.Text = a.f.꿌뀇() : Nombre_Timbre.Text = a.f.꿐뀪() : Total_Timbre.Text = a.f.꿐뀪()
         End If
     End Sub
-    Private Sub Pays_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 뀀뀯().Checked = True Then
-            꿒().Width = 240 : 꿤().Width = 155 : 꿇().Width = 155
+    Private Sub Pays_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Liste_Pays.Click
+        If CheckBlocage.Checked = True Then
+            Liste_Pays.Width = 240 : Liste_Lots_Thèmes.Width = 155 : Liste_Années.Width = 155
         End If
-        뀩꿋().Text = 뀀뀫().GetToolTip(꿒()).Replace(a.f.꿐뀮(), a.f.뀫())
-        ' Or evaluates all four counts. 꿍꿯() runs if any of the four lists has a selection.
-        If 뀩().SelectedItems.Count <> 0 Or 뀩뀍().SelectedItems.Count <> 0 Or 뀩꿠().SelectedItems.Count <> 0 Or 뀩꿞().SelectedItems.Count <> 0 Then : 꿍꿯() : End If
+        Label_ListeTimbresInfoOrigine.Text = ToolTip_Aide.GetToolTip(Liste_Pays).Replace(a.f.꿐뀮(), a.f.뀫())
+        ' Or evaluates all four counts. ReSet_choix_theme_pays_mat() runs if any of the four lists
+        ' has a selection.
+        If Liste_Timbres.SelectedItems.Count <> 0 Or Liste_Timbres2.SelectedItems.Count <> 0 Or ListBox_Mancoliste.SelectedItems.Count <> 0 Or ListBox_Dispoliste.SelectedItems.Count <> 0 Then : ReSet_choix_theme_pays_mat() : End If
     End Sub
-    Private Sub Selection_Reinitialiser(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosed, FtpClient.DownloadFileCompleted
+    Private Sub Selection_Reinitialiser(ByVal sender As Object, ByVal e As System.EventArgs) Handles Liste_Pays.Click, Liste_Lots_Thèmes.Click
         Dim source As Object = sender
-        ' CallByName reads the property named by a.f.꿐뀫() through late binding, because sender can
-        ' be the form or FtpClient. The reset is skipped when that value is a.f.꿍뀭() and 꿒() has
-        ' no selection, or when it is a.f.꿍꿒() and 꿤() has no selection.
-        If Not ((CallByName(source, a.f.꿐뀫(), CallType.Get) = a.f.꿍뀭()) And 꿒().SelectedIndices.Count = 0) Then
-            If Not ((CallByName(source, a.f.꿐뀫(), CallType.Get) = a.f.꿍꿒()) And 꿤().SelectedIndices.Count = 0) Then
-                Catal_Collec = 0 : 꿍뀄()
+        ' CallByName reads the property named by a.f.꿐뀫() through late binding, because sender is
+        ' typed Object (Liste_Pays or Liste_Lots_Thèmes). The reset is skipped when that value is
+        ' a.f.꿍뀭() and Liste_Pays has no selection, or when it is a.f.꿍꿒() and Liste_Lots_Thèmes
+        ' has no selection.
+        If Not ((CallByName(source, a.f.꿐뀫(), CallType.Get) = a.f.꿍뀭()) And Liste_Pays.SelectedIndices.Count = 0) Then
+            If Not ((CallByName(source, a.f.꿐뀫(), CallType.Get) = a.f.꿍꿒()) And Liste_Lots_Thèmes.SelectedIndices.Count = 0) Then
+                Catal_Collec = 0 : Changer_Type_Affichage("Standard")
             End If
         End If
     End Sub
 #End Region
 #Region " Sélection par lot puis timbre "
 
-    Private Sub Reference_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Reference_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Liste_Années.SelectedIndexChanged
 
         뀭뀚 = False
         뀭꿑 = 0
@@ -201,11 +203,11 @@ Partial Public Class Collector
         ' The whole refresh is skipped while 꿍끀 is True.
         If 꿍끀 = False Then
 
-            Choix_Pays = 꿒().SelectedItem : Choix_Lot = 꿤().SelectedItem
-            zx = 꿇().SelectedItem : zw = 꿇().SelectedIndex : Choix_Référence = a.f.뀫()
-            꿇뀝().Enabled = False : 뀩꿗().BackColor = Color.WhiteSmoke
+            Choix_Pays = Liste_Pays.SelectedItem : Choix_Lot = Liste_Lots_Thèmes.SelectedItem
+            zx = Liste_Années.SelectedItem : zw = Liste_Années.SelectedIndex : Choix_Référence = a.f.뀫()
+            Historique_Filtre.Enabled = False : Cadre_Historique.BackColor = Color.WhiteSmoke
             If Not zx = a.f.뀫() Then
-                뀩뀣().Enabled = True
+                historiquePays.Enabled = True
 
             End If
 
@@ -224,7 +226,7 @@ Partial Public Class Collector
                 Dim drTimbres As OleDbDataReader
                 drTimbres = cmdTimbres.ExecuteReader()
 
-                뀩().Items.Clear() : 뀩꿊().Items.Clear() : 뀩뀍().Items.Clear() : 뀩끁().Items.Clear() : 뀩꿠().Items.Clear() : 뀩뀗().Items.Clear() : 뀩꿞().Items.Clear() : 뀩꿡().Items.Clear()
+                Liste_Timbres.Items.Clear() : ListBox_Clés_Timbres.Items.Clear() : Liste_Timbres2.Items.Clear() : ListBox_Clés_Collection.Items.Clear() : ListBox_Mancoliste.Items.Clear() : ListBox_Clés_Mancoliste.Items.Clear() : ListBox_Dispoliste.Items.Clear() : ListBox_Clés_Dispoliste.Items.Clear()
                 ' Each array shrinks to one slot. Every fill writes at the current count and then
                 ' grows the array by one, so an array always holds count + 1 elements. For
                 ' example, after 3 rows nbTous is 3 and 뀭꿛 spans 0 to 3.
@@ -241,9 +243,9 @@ Partial Public Class Collector
                     ' With a lot chosen, every row enters the full list. Without one, only rows
                     ' whose type equals a.f.뀫() enter it.
                     If typeValeur = a.f.뀫() Or Not Choix_Lot = a.f.뀫() Then
-                        뀩().Items.Add(numero)
+                        Liste_Timbres.Items.Add(numero)
                         뀭꿛(nbTous) = drTimbres.GetValue(1)
-                        뀩꿊().Items.Add(뀭꿛(nbTous))
+                        ListBox_Clés_Timbres.Items.Add(뀭꿛(nbTous))
                         nbTous = nbTous + 1
                         ReDim Preserve 뀭꿛(nbTous)
                     End If
@@ -252,19 +254,19 @@ Partial Public Class Collector
                     If InStr(typeValeur, a.f.꿐뀇()) = 0 And Val(drTimbres.GetValue(2)) > 0 Then
 
                         If Choix_Lot = a.f.뀫() And typeValeur = a.f.뀫() Then
-                            뀩뀍().Items.Add(drTimbres.GetString(0))
+                            Liste_Timbres2.Items.Add(drTimbres.GetString(0))
                             뀭꿤(nbDispo) = drTimbres.GetValue(1)
-                            뀩끁().Items.Add(뀭꿤(nbDispo))
+                            ListBox_Clés_Collection.Items.Add(뀭꿤(nbDispo))
                             nbDispo = nbDispo + 1
                             ReDim Preserve 뀭꿤(nbDispo)
                         End If
 
                         ' This branch and the one above exclude each other, so a row is added at
-                        ' most once to 뀩뀍().
+                        ' most once to Liste_Timbres2.
                         If Not Choix_Lot = a.f.뀫() And Not typeValeur = a.f.뀫() Then
-                            뀩뀍().Items.Add(drTimbres.GetString(0))
+                            Liste_Timbres2.Items.Add(drTimbres.GetString(0))
                             뀭꿤(nbDispo) = drTimbres.GetValue(1)
-                            뀩끁().Items.Add(뀭꿤(nbDispo))
+                            ListBox_Clés_Collection.Items.Add(뀭꿤(nbDispo))
                             nbDispo = nbDispo + 1
                             ReDim Preserve 뀭꿤(nbDispo)
                         End If
@@ -275,57 +277,57 @@ Partial Public Class Collector
                     ' two type lists.
                     If typeValeur = a.f.꿐꿮() Then
 
-                        뀩꿞().Items.Add(numero)
+                        ListBox_Dispoliste.Items.Add(numero)
                         뀭뀄(nbTypeA) = drTimbres.GetValue(1)
-                        뀩꿡().Items.Add(뀭뀄(nbTypeA))
+                        ListBox_Clés_Dispoliste.Items.Add(뀭뀄(nbTypeA))
                         nbTypeA = nbTypeA + 1
                         ReDim Preserve 뀭뀄(nbTypeA)
                     End If
 
                     If typeValeur = a.f.꿐꿝() Then
 
-                        뀩꿠().Items.Add(numero)
+                        ListBox_Mancoliste.Items.Add(numero)
                         뀭뀔(nbTypeB) = drTimbres.GetValue(1)
-                        뀩뀗().Items.Add(뀭뀔(nbTypeB))
+                        ListBox_Clés_Mancoliste.Items.Add(뀭뀔(nbTypeB))
                         nbTypeB = nbTypeB + 1
                         ReDim Preserve 뀭뀔(nbTypeB)
                     End If
                 End While
-                If Not 뀩().Items.Count = 0 Then
-                    If 뀩().Items.Count = 1 Then
-                        꿒꿍().Text = a.f.꿐뀿()
+                If Not Liste_Timbres.Items.Count = 0 Then
+                    If Liste_Timbres.Items.Count = 1 Then
+                        Nombre_Timbre.Text = a.f.꿐뀿()
                     End If
-                    If 뀩().Items.Count > 1 Then
-                        꿒꿍().Text = 뀩().Items.Count & a.f.꿐뀞()
+                    If Liste_Timbres.Items.Count > 1 Then
+                        Nombre_Timbre.Text = Liste_Timbres.Items.Count & a.f.꿐뀞()
                     End If
                 Else
-                    꿒꿍().Text = a.f.뀶()
+                    Nombre_Timbre.Text = a.f.뀶()
                 End If
-                ' 뀭꿿 decides which count goes into 뀩꿲(). The country handler sets it to a.f.꿒꿋().
-                If 뀭꿿 = a.f.꿒꿋() Then : 뀩꿲().Text = 뀩뀍().Items.Count & a.f.꿐꿟() : End If
-                If 뀭꿿 = a.f.꿒뀒() Then : 뀩꿲().Text = 뀩꿠().Items.Count & a.f.꿐꿴() : End If
-                If 뀭꿿 = a.f.뀓() Then : 뀩꿲().Text = 뀩꿞().Items.Count & a.f.꿐끀() : End If
-                뀄().Text = Choix_Pays : 꿪().Text = Choix_Lot : 뀔().Text = Str(뀩().Items.Count)
-                뀓().Text = zx
+                ' 뀭꿿 decides which count goes into Total_Timbre. The country handler sets it to a.f.꿒꿋().
+                If 뀭꿿 = a.f.꿒꿋() Then : Total_Timbre.Text = Liste_Timbres2.Items.Count & a.f.꿐꿟() : End If
+                If 뀭꿿 = a.f.꿒뀒() Then : Total_Timbre.Text = ListBox_Mancoliste.Items.Count & a.f.꿐꿴() : End If
+                If 뀭꿿 = a.f.뀓() Then : Total_Timbre.Text = ListBox_Dispoliste.Items.Count & a.f.꿐끀() : End If
+                ComboBox_Pays.Text = Choix_Pays : ComboBox_Lots.Text = Choix_Lot : TextBox_Nb_Timbres.Text = Str(Liste_Timbres.Items.Count)
+                TextBox_Année.Text = zx
                 drTimbres.Close()
-                꿬(False, True, True)
-                뀩뀣().Text = a.f.꿌뀇()
+                ActiverPagesEtapes(False, True, True)
+                historiquePays.Text = a.f.꿌뀇()
                 뀭뀚 = False
 
             End If
 
         End If
     End Sub
-    Private Sub Reference_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Reference_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Liste_Années.Click
 
-        ' The widths change only while 뀀뀯() is checked. Otherwise the current widths stay.
-        If 뀀뀯().Checked = True Then
-            꿒().Width = 155
-            꿤().Width = 155
-            꿇().Width = 240
+        ' The widths change only while CheckBlocage is checked. Otherwise the current widths stay.
+        If CheckBlocage.Checked = True Then
+            Liste_Pays.Width = 155
+            Liste_Lots_Thèmes.Width = 155
+            Liste_Années.Width = 240
         End If
-        뀩꿋().Text = 뀀뀫().GetToolTip(꿇()).Replace(a.f.꿐뀮(), a.f.뀫())
-        If 뀩().SelectedItems.Count <> 0 Or 뀩뀍().SelectedItems.Count <> 0 Or 뀩꿠().SelectedItems.Count <> 0 Or 뀩꿞().SelectedItems.Count <> 0 Then : 꿍꿯() : End If
+        Label_ListeTimbresInfoOrigine.Text = ToolTip_Aide.GetToolTip(Liste_Années).Replace(a.f.꿐뀮(), a.f.뀫())
+        If Liste_Timbres.SelectedItems.Count <> 0 Or Liste_Timbres2.SelectedItems.Count <> 0 Or ListBox_Mancoliste.SelectedItems.Count <> 0 Or ListBox_Dispoliste.SelectedItems.Count <> 0 Then : ReSet_choix_theme_pays_mat() : End If
     End Sub
 #End Region
 

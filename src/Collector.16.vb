@@ -34,21 +34,21 @@ Partial Public Class Collector
 
     '------------------------------------------------------ Pays classés par  Continent ------------------------------------------------------
 
-    Private Sub Choix_Pays_DropDownOpened(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Choix_Pays_DropDownOpened(ByVal sender As Object, ByVal e As System.EventArgs) Handles Liste_Timbres.Click
         '-------------------------Ici, il faut imposer que la listeboite des pays ait la même largeur que la listeboite des lots
-        By_Pays.Width = 155
-        ' All three lists get the same width here, whatever Largeur_Auto holds.
-        By_Lot.Width = 155
-        By_Sous_Lot.Width = 155
-        Bouton_Rouge.Text = Label_Help.GetToolTip(pays).Replace("Informations pour : ", "")
+        Liste_Pays.Width = 155
+        ' All three lists get the same width here, whatever CheckBox_LongPays holds.
+        Liste_Lots_Thèmes.Width = 155
+        Liste_Années.Width = 155
+        Label_ListeTimbresInfoOrigine.Text = ToolTip_Aide.GetToolTip(Liste_Timbres).Replace("Informations pour : ", "")
         '-------------------------- Pour une remise à zéro des timbres--------------------------
-        If pays.SelectedItems.Count <> 0 Or List_filtre.SelectedItems.Count <> 0 Or For_prog.SelectedItems.Count <> 0 Or For_theme.SelectedItems.Count <> 0 Then
+        If Liste_Timbres.SelectedItems.Count <> 0 Or Liste_Timbres2.SelectedItems.Count <> 0 Or ListBox_Mancoliste.SelectedItems.Count <> 0 Or ListBox_Dispoliste.SelectedItems.Count <> 0 Then
             ReSet_choix_theme_pays_mat()
         End If
 
     End Sub
 
-    Private Sub Champ_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Champ_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Choix_Archive.TextChanged, Recto_Verso.TextChanged, ComboBox_Lots.TextChanged, RichTextBox_Observation.TextChanged, TextBox_Description.TextChanged
         ' Any edit marks the detail as changed; the branches below take the mark back when the
         ' text only matches the stored value.
         Detail_30 = True
@@ -78,11 +78,11 @@ Partial Public Class Collector
             Exit Sub
         End If
 
-        If sender.Name = "Lot" Then
+        If sender.Name = "ComboBox_Lots" Then
             ' T.N and T.P lots lock the lot and denomination fields and leave at once; any other
             ' lot text unlocks them again.
-            If Lot.Text = "T.N" Then
-                Lot.Enabled = False
+            If ComboBox_Lots.Text = "T.N" Then
+                ComboBox_Lots.Enabled = False
                 Denomination.Enabled = False
                 Choix_Denomination.Enabled = False
                 Num_Denomination.Enabled = False
@@ -90,8 +90,8 @@ Partial Public Class Collector
                 Num_Denomination.BackColor = Color.WhiteSmoke
                 Exit Sub
             End If
-            If Lot.Text = "T.P" Then
-                Lot.Enabled = False
+            If ComboBox_Lots.Text = "T.P" Then
+                ComboBox_Lots.Enabled = False
                 Denomination.Enabled = False
                 Choix_Denomination.Enabled = False
                 Num_Denomination.Enabled = False
@@ -99,7 +99,7 @@ Partial Public Class Collector
                 Num_Denomination.BackColor = Color.WhiteSmoke
                 Exit Sub
             End If
-            Lot.Enabled = True
+            ComboBox_Lots.Enabled = True
             Denomination.Enabled = True
             Choix_Denomination.Enabled = True
             Num_Denomination.Enabled = True
@@ -107,12 +107,12 @@ Partial Public Class Collector
             Num_Denomination.BackColor = Color.LemonChiffon
         End If
 
-        If sender.Name = "Note" Then
-            Compteur_Note.Text = Note.Text.Length & " caractères"
+        If sender.Name = "RichTextBox_Observation" Then
+            Label_Car_Obs.Text = RichTextBox_Observation.Text.Length & " caractères"
         End If
 
-        If sender.Name = "Commentaire" Then
-            Compteur_Commentaire.Text = Commentaire.Text.Length & " caractères"
+        If sender.Name = "TextBox_Description" Then
+            Label_Car_Desc.Text = TextBox_Description.Text.Length & " caractères"
         End If
     End Sub
 
@@ -140,15 +140,15 @@ Partial Public Class Collector
         Detail_30 = False
     End Sub
 
-    Private Sub Choix_Lots_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Choix_Lots_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Liste_Lots_Thèmes.SelectedIndexChanged
         Detail_30 = False
         Debrayage_30 = 0
-        Choix_Lot = By_Lot.SelectedItem
-        Ancien_Pays_Lot2 = By_Lot.SelectedIndex
+        Choix_Lot = Liste_Lots_Thèmes.SelectedItem
+        Ancien_Pays_Lot2 = Liste_Lots_Thèmes.SelectedIndex
         Initialise_Controles()
 
         If Choix_Lot <> "" Then
-            By_Pays.ClearSelected()
+            Liste_Pays.ClearSelected()
             ' Choix_Pays is emptied here, so each query below always takes its Lot branch.
             Choix_Pays = ""
 
@@ -156,53 +156,53 @@ Partial Public Class Collector
             ' display mode as they were.
             If InStr(Choix_Lot, "T.") = 0 Then
                 Orientation_30 = "Standard"
-                Afficher_Mode("Standard")
+                Changer_Type_Affichage("Standard")
             End If
             If Choix_Lot = "T.N" Then
                 Orientation_30 = "Special_TN"
-                Afficher_Mode("Special_TN")
+                Changer_Type_Affichage("Special_TN")
             End If
             If Choix_Lot = "T.P" Then
                 Orientation_30 = "Special_TP"
-                Afficher_Mode("Special_TP")
+                Changer_Type_Affichage("Special_TP")
             End If
 
-            Lot.Text = Choix_Lot
+            ComboBox_Lots.Text = Choix_Lot
 
             'Utilisation de la base BddTimbres pour renseigner les listes
             Dim Cmd_Lot As OleDbCommand = BddTimbres.CreateCommand
-            ' Every row returned carries the same value Choix_Lot, so By_Sous_Lot gets one entry
+            ' Every row returned carries the same value Choix_Lot, so Liste_Années gets one entry
             ' per stamp of the lot and its count is the number of stamps.
             Cmd_Lot.CommandText = "SELECT Lot FROM Timbres " & "WHERE Lot=" + GetStringSQL(Choix_Lot) + " ORDER BY Lot "
             Dim Data_Lot As OleDbDataReader = Cmd_Lot.ExecuteReader()
 
-            By_Sous_Lot.Items.Clear()
-            pays.Items.Clear()
-            List_filtre.Items.Clear()
-            For_prog.Items.Clear()
-            For_theme.Items.Clear()
+            Liste_Années.Items.Clear()
+            Liste_Timbres.Items.Clear()
+            Liste_Timbres2.Items.Clear()
+            ListBox_Mancoliste.Items.Clear()
+            ListBox_Dispoliste.Items.Clear()
             While Data_Lot.Read = True
-                By_Sous_Lot.Items.Add(Data_Lot.GetValue(0))
+                Liste_Années.Items.Add(Data_Lot.GetValue(0))
             End While
             ' One row shows "Lot" and several show the count, e.g. 3 rows give "3 Titres". No row
             ' resets both labels to their plain captions.
-            If By_Sous_Lot.Items.Count <> 0 Then
-                If By_Sous_Lot.Items.Count = 1 Then
+            If Liste_Années.Items.Count <> 0 Then
+                If Liste_Années.Items.Count = 1 Then
                     Nombre_Lot.Text = "Lot"
                 End If
-                If By_Sous_Lot.Items.Count > 1 Then
-                    Nombre_Lot.Text = By_Sous_Lot.Items.Count & " Titres"
+                If Liste_Années.Items.Count > 1 Then
+                    Nombre_Lot.Text = Liste_Années.Items.Count & " Titres"
                 End If
             Else
                 Nombre_Lot.Text = "Titres"
                 Nombre_Timbre.Text = "Timbres"
             End If
             ' Str keeps a leading space for the sign, so a count of 3 shows as " 3".
-            Total_Lot.Text = Str(By_Sous_Lot.Items.Count)
+            TextBox_Nb_Années.Text = Str(Liste_Années.Items.Count)
             Nombre_Pays.Text = ""
             Data_Lot.Close()
 
-            uniformisation(False, True, False)
+            ActiverPagesEtapes(False, True, False)
 
             historiquePays.Enabled = False
             Historique_Filtre.Enabled = False
@@ -213,7 +213,7 @@ Partial Public Class Collector
             Dim view_Lot As OleDbCommand = BddTimbres.CreateCommand
 
             If Choix_Pays <> "" Then
-                view_Lot.CommandText = "SELECT DISTINCT Pays FROM Timbres " & "WHERE Lot=" + GetStringSQL(Choix_Pays) + " ORDER BY Pays" & " ASC"
+                view_Lot.CommandText = "SELECT DISTINCT Pays FROM Timbres " & "WHERE Pays=" + GetStringSQL(Choix_Pays) + " ORDER BY Pays" & " ASC"
             End If
 
             If Choix_Lot <> "" Then
@@ -301,11 +301,11 @@ Partial Public Class Collector
             '------------------------------Historique des timbres, un timbre peut y avoir plusieurs historiques (ou provenances différentes)-------------------------
             Dim view_Lot_Proveniences As OleDbCommand = BddTimbres.CreateCommand
             If Choix_Pays <> "" Then
-                view_Lot_Proveniences.CommandText = "SELECT DISTINCT HistoriqueTimbre FROM Timbres " & "WHERE Pays=" + GetStringSQL(Choix_Pays) + " ORDER BY Historique" & " Asc"
+                view_Lot_Proveniences.CommandText = "SELECT DISTINCT HistoriqueTimbre FROM Timbres " & "WHERE Pays=" + GetStringSQL(Choix_Pays) + " ORDER BY HistoriqueTimbre" & " Asc"
             End If
 
             If Choix_Lot <> "" Then
-                view_Lot_Proveniences.CommandText = "SELECT DISTINCT HistoriqueTimbre FROM Timbres " & "WHERE Lot=" + GetStringSQL(Choix_Lot) + " ORDER BY Historique" & " Asc"
+                view_Lot_Proveniences.CommandText = "SELECT DISTINCT HistoriqueTimbre FROM Timbres " & "WHERE Lot=" + GetStringSQL(Choix_Lot) + " ORDER BY HistoriqueTimbre" & " Asc"
             End If
 
             Dim Ds_view_Lot_Proveniences As OleDbDataReader = view_Lot_Proveniences.ExecuteReader()
@@ -332,22 +332,22 @@ Partial Public Class Collector
 
 #End Region
 
-    Private Sub Choix_Lot_DropDownOpened(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Choix_Lot_DropDownOpened(ByVal sender As Object, ByVal e As System.EventArgs) Handles Liste_Lots_Thèmes.Click
 
         '------------------------Ici, il faut imposer que la liste boite des pays ait la même largeur que la listeboite des lots
-        If Largeur_Auto.Checked Then
-            By_Pays.Width = 155
-            By_Lot.Width = 240
-            By_Sous_Lot.Width = 155
+        If CheckBox_LongPays.Checked Then
+            Liste_Pays.Width = 155
+            Liste_Lots_Thèmes.Width = 240
+            Liste_Années.Width = 155
         End If
 
         ' The tooltip text, without its "Informations pour : " prefix, becomes the caption of
-        ' Bouton_Rouge.
-        Bouton_Rouge.Text = Label_Help.GetToolTip(By_Lot).Replace("Informations pour : ", "")
+        ' Label_ListeTimbresInfoOrigine.
+        Label_ListeTimbresInfoOrigine.Text = ToolTip_Aide.GetToolTip(Liste_Lots_Thèmes).Replace("Informations pour : ", "")
 
         '-------------------------- Pour une remise à zéro des timbres--------------------------
 
-        If pays.SelectedItems.Count <> 0 Or List_filtre.SelectedItems.Count <> 0 Or For_prog.SelectedItems.Count <> 0 Or For_theme.SelectedItems.Count <> 0 Then
+        If Liste_Timbres.SelectedItems.Count <> 0 Or Liste_Timbres2.SelectedItems.Count <> 0 Or ListBox_Mancoliste.SelectedItems.Count <> 0 Or ListBox_Dispoliste.SelectedItems.Count <> 0 Then
             ReSet_choix_theme_pays_mat()
         End If
 
@@ -355,86 +355,86 @@ Partial Public Class Collector
 
 #End Region
 
-    Private Sub Choix_pays_mat(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Choix_pays_mat(ByVal sender As Object, ByVal e As System.EventArgs) Handles Liste_Timbres2.SelectedIndexChanged
 
-        ' Dezoom stops this handler from running again while it changes the pays selection itself.
+        ' Dezoom stops this handler from running again while it changes the Liste_Timbres selection itself.
         If Not Dezoom Then
-            ' With nothing selected y is -1, both loops are skipped, and pays is left cleared.
-            Dim y As Object = List_filtre.SelectedItems.Count - 1
+            ' With nothing selected y is -1, both loops are skipped, and Liste_Timbres is left cleared.
+            Dim y As Object = Liste_Timbres2.SelectedItems.Count - 1
             Dezoom = True
-            pays.ClearSelected()
+            Liste_Timbres.ClearSelected()
 
             ' z grows by one slot per pass, so after the loop it holds the selected items plus one
             ' empty slot at the end.
             Dim z(0) As Object
             For A As Integer = 0 To y
-                z(A) = ListBox_filtre.Items(List_filtre.SelectedIndices.Item(A))
+                z(A) = ListBox_Clés_Collection.Items(Liste_Timbres2.SelectedIndices.Item(A))
                 ReDim Preserve z(A + 1)
             Next
-            ' The items are copied first, then each one is looked up by value in Actifs to pick
-            ' the pays index.
+            ' The items are copied first, then each one is looked up by value in ListBox_Clés_Timbres
+            ' to pick the Liste_Timbres index.
             For A As Integer = 0 To y
-                pays.SelectedIndex = Actifs.Items.IndexOf(z(A))
+                Liste_Timbres.SelectedIndex = ListBox_Clés_Timbres.Items.IndexOf(z(A))
             Next
 
             Dezoom = False
             Orientation_30 = "Standard"
-            Afficher_Mode(Orientation_30)
+            Changer_Type_Affichage(Orientation_30)
             Detail_30 = False
         End If
     End Sub
 
-    Private Sub Marquage_thème_pays_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Marquage_thème_pays_DropDownClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Liste_Timbres2.Click, ListBox_Mancoliste.Click, ListBox_Dispoliste.Click
 
         Dim other As Object
         other = sender
-        By_Pays.Width = 155
-        By_Lot.Width = 155
-        Bouton_Rouge.Text = Label_Help.GetToolTip(other).Replace("Informations pour : ", "")
+        Liste_Pays.Width = 155
+        Liste_Lots_Thèmes.Width = 155
+        Label_ListeTimbresInfoOrigine.Text = ToolTip_Aide.GetToolTip(other).Replace("Informations pour : ", "")
         '-------------------------- Pour une remise à zéro des timbres--------------------------
-        If pays.SelectedItems.Count <> 0 Or List_filtre.SelectedItems.Count <> 0 Or For_prog.SelectedItems.Count <> 0 Or For_theme.SelectedItems.Count <> 0 Then
+        If Liste_Timbres.SelectedItems.Count <> 0 Or Liste_Timbres2.SelectedItems.Count <> 0 Or ListBox_Mancoliste.SelectedItems.Count <> 0 Or ListBox_Dispoliste.SelectedItems.Count <> 0 Then
             ReSet_choix_theme_pays_mat()
         End If
     End Sub
 
-    Private Sub Choix_Pays_Lots_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Choix_Pays_Lots_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox_Pays_Lots.Click
 
         Try
-            Dim Index_Pays_Lots As Integer = Pays_Lots.SelectedIndex
-            Ancien_Lot = Choix_Pays_Lots.SelectedIndex
+            Dim Index_Pays_Lots As Integer = ListBox_Recherches.SelectedIndex
+            Ancien_Lot = ListBox_Pays_Lots.SelectedIndex
 
-            ' When nothing is selected in Choix_Pays_Lots, leave without touching the other
+            ' When nothing is selected in ListBox_Pays_Lots, leave without touching the other
             ' controls.
             If Ancien_Lot = -1 Then
                 Exit Sub
             End If
 
-            Choix_Pays_Lots2 = Choix_Pays_Lots.SelectedItem
+            Choix_Pays_Lots2 = ListBox_Pays_Lots.SelectedItem
 
             If Ancien_Lot = -1 Then
-                idem.Enabled = False
+                ListBox_Années.Enabled = False
                 Exit Sub
             End If
 
-            Pays_Lots.ClearSelected()
-            idem.Enabled = True
+            ListBox_Recherches.ClearSelected()
+            ListBox_Années.Enabled = True
             By_Materiaux.Enabled = False
-            By_Mat.Enabled = False
-            Lots.Enabled = False
+            ComboBox_Filtrer_Recherche.Enabled = False
+            Lots_Recherche.Enabled = False
             Filtre_Theme.Enabled = False
             Filtre_Materiau.Enabled = False
             Filtre_Filigrane.Enabled = False
-            Catalogue.Text = "Catalogue"
-            Catalogue.Enabled = False
+            Bouton_Catalogue.Text = "Catalogue"
+            Bouton_Catalogue.Enabled = False
 
             Dim Idem_pays As OleDbCommand = BddTimbres.CreateCommand
 
-            If By_Pays.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
+            If Liste_Pays.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
                 Idem_pays.CommandText = "SELECT Lot FROM Timbres " & "WHERE Pays=" + GetStringSQL(Choix_Pays_Lots2) + " ORDER BY Lot"
             End If
 
             ' A name found in both lists is queried as a lot, since this assignment comes last.
-            If By_Lot.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
+            If Liste_Lots_Thèmes.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
                 Idem_pays.CommandText = "SELECT Lot FROM Timbres " & "WHERE Lot=" + GetStringSQL(Choix_Pays_Lots2) + " ORDER BY Lot ASC"
             End If
 
@@ -442,67 +442,67 @@ Partial Public Class Collector
             ' The Catch then leaves silently, with the controls above already disabled.
             Dim DS_idem_Pays As OleDbDataReader = Idem_pays.ExecuteReader()
             Dim mmm As Object
-            ' The previous idem index is kept before the list is refilled, so it can be restored
+            ' The previous ListBox_Années index is kept before the list is refilled, so it can be restored
             ' afterwards.
-            mmm = idem.SelectedIndex
-            idem.Items.Clear()
+            mmm = ListBox_Années.SelectedIndex
+            ListBox_Années.Items.Clear()
             ' Index 0 is always "Tous les Lots", so the counts below subtract one: 4 items give "3
             ' Titres" and 2 give "1 Lot".
-            idem.Items.Add("Tous les Lots")
+            ListBox_Années.Items.Add("Tous les Lots")
 
             While DS_idem_Pays.Read = True
-                idem.Items.Add(DS_idem_Pays.GetValue(0))
+                ListBox_Années.Items.Add(DS_idem_Pays.GetValue(0))
             End While
 
             DS_idem_Pays.Close()
 
-            '-----------------------------------------Ici pour afficher le nombre ,dans idem------------------------
+            '-----------------------------------------Ici pour afficher le nombre ,dans ListBox_Années------------------------
 
-            If idem.Items.Count = 2 Then
-                Titres.Text = (idem.Items.Count - 1).ToString & " Lot"
-            ElseIf idem.Items.Count > 2 Then
-                Titres.Text = (idem.Items.Count - 1).ToString & " Titres"
+            If ListBox_Années.Items.Count = 2 Then
+                Titres.Text = (ListBox_Années.Items.Count - 1).ToString & " Lot"
+            ElseIf ListBox_Années.Items.Count > 2 Then
+                Titres.Text = (ListBox_Années.Items.Count - 1).ToString & " Titres"
             Else
                 Titres.Text = "Titres"
             End If
 
             If Ancien_Pays_Lots2 <> "" And mmm = -1 Then
-                ' IndexOf matches by value and type, so the stored lot is found only when idem
+                ' IndexOf matches by value and type, so the stored lot is found only when ListBox_Années
                 ' holds it as a Double. CDbl throws on non-numeric text, and the Catch then
                 ' leaves.
-                idem.SelectedIndex = idem.Items.IndexOf(CDbl(Ancien_Pays_Lots2))
-                Ancien_Pays = idem.SelectedItem
-            ElseIf idem.Items.Count > mmm Then
+                ListBox_Années.SelectedIndex = ListBox_Années.Items.IndexOf(CDbl(Ancien_Pays_Lots2))
+                Ancien_Pays = ListBox_Années.SelectedItem
+            ElseIf ListBox_Années.Items.Count > mmm Then
                 ' With no previous selection, index 1 is chosen, which is the first real lot after
                 ' "Tous les Lots".
                 If mmm = -1 Then
                     mmm = 1
                 End If
-                idem.SelectedIndex = mmm
+                ListBox_Années.SelectedIndex = mmm
             Else
-                ' When the old index lies beyond the new list, index 1 is selected and Pays_Lots
+                ' When the old index lies beyond the new list, index 1 is selected and ListBox_Recherches
                 ' gets back the index it had before ClearSelected.
-                idem.SelectedIndex = 1
-                Pays_Lots.SelectedIndex = Index_Pays_Lots
+                ListBox_Années.SelectedIndex = 1
+                ListBox_Recherches.SelectedIndex = Index_Pays_Lots
             End If
 
-            TicketcataloguesDataGridView.Columns(7).HeaderText = "Filigranes du Pays"
+            DataGrid_Listes.Columns(7).HeaderText = "Filigranes du Pays"
 
             If Choix_Pays_Lots2 = "T.P" Then
-                TicketcataloguesDataGridView.Columns(7).HeaderText = "Filigranes des Lots"
-                ' For each special lot, id_30 and Pays_Lots.SelectedIndex are set to the same
+                DataGrid_Listes.Columns(7).HeaderText = "Filigranes des Lots"
+                ' For each special lot, id_30 and ListBox_Recherches.SelectedIndex are set to the same
                 ' value. T.P exits before the T.N check is reached.
                 id_30 = 9
-                Pays_Lots.SelectedIndex = 9
+                ListBox_Recherches.SelectedIndex = 9
                 Affiche_Lots()
                 Exit Sub
             End If
 
             If Choix_Pays_Lots2 = "T.N" Then
                 '-----------------------------Ici, option choix pays/lots--------------
-                TicketcataloguesDataGridView.Columns(7).HeaderText = "Filigranes du Pays"
+                DataGrid_Listes.Columns(7).HeaderText = "Filigranes du Pays"
                 id_30 = 10
-                Pays_Lots.SelectedIndex = 10
+                ListBox_Recherches.SelectedIndex = 10
                 Affiche_Lots()
             End If
         Catch ex As Exception
@@ -511,32 +511,56 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub returnTotimbres(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub returnTotimbres(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox_Années.SelectedIndexChanged
         '------------------------ gestion de toutes les procédures dont la valeur pays_Lots2 est déclarée----------------------------------------------
-        If idem.SelectedIndex <> (-1) Then
-            ' While paused, only the Pays_Lots controls are re-enabled; the grid and the
+        If ListBox_Années.SelectedIndex <> (-1) Then
+            ' While paused, only the ListBox_Recherches controls are re-enabled; the grid and the
             ' selections stay as they are.
             If App_Paused_30 Then
 
-                Pays_Lots.Enabled = True
-                Lots.Enabled = False
+                ListBox_Recherches.Enabled = True
+                Lots_Recherche.Enabled = False
                 Valider_Pays_Lots.Enabled = True
                 Filtre_Theme.Enabled = False
                 Filtre_Materiau.Enabled = False
                 Filtre_Filigrane.Enabled = False
             Else
-                TicketcataloguesDataGridView.Rows.Clear()
-                By_Mat.SelectedIndex = 0
-                By_Mat.Enabled = False
-                Dim g As Object = Pays_Lots.SelectedIndex
+                DataGrid_Listes.Rows.Clear()
+                ComboBox_Filtrer_Recherche.SelectedIndex = 0
+                ComboBox_Filtrer_Recherche.Enabled = False
+                Dim g As Object = ListBox_Recherches.SelectedIndex
                 Ancien_Index_Recherche = -1
                 ' Clearing before assigning the same index again makes it a change, so the
                 ' selection events fire even though the index ends up unchanged.
-                Pays_Lots.ClearSelected()
-                Pays_Lots.SelectedIndex = g
+                ListBox_Recherches.ClearSelected()
+                ListBox_Recherches.SelectedIndex = g
             End If
         End If
     End Sub
 
+    ' Texte comparé par Champ_TextChanged : sans les espaces de début et de fin (Nothing donne "").
+    Private Function Nettoyer(ByVal Texte As String) As String
+        Return Trim(Texte)
+    End Function
+
+    '-------------------------- Remise à zéro de la recherche : aucun timbre sélectionné, fiche vidée--------------------------
+    Private Sub Bouton_RAZ_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bouton_RAZ.Click
+        Liste_Timbres.ClearSelected()
+        Liste_Timbres2.ClearSelected()
+        ListBox_Mancoliste.ClearSelected()
+        ListBox_Dispoliste.ClearSelected()
+        Initialise_Controles()
+        Bouton_RAZ.BackColor = Color.White
+    End Sub
+
+    ''' <summary>
+    ''' Affiche dans la grille des recherches les timbres du lot spécial choisi : la Mancoliste pour
+    ''' le type 9 (T.P), la Dispoliste pour le type 10 (T.N).
+    ''' </summary>
+    Private Sub Affiche_Lots()
+        Dim Lot_Spécial As String = If(id_30 = 9, "Mancoliste", "Dispoliste")
+        zp = uSQL.uAllFields & uSQL.uAndNotLike & GetStringSQL(Lot_Spécial) & " ORDER BY Numero"
+        Lire_Timbres_Recherche()
+    End Sub
 
 End Class

@@ -10,36 +10,36 @@ Partial Public Class Collector
     Private Action_Editslip_Changed As Boolean
     Private Action_GridTimbres_Changed As Boolean
 
-    Private Sub GridTimbres_CellStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FormClosed, FtpClient.DownloadFileCompleted
+    Private Sub GridTimbres_CellStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid_Listes.CellStateChanged
 
-        If GridTimbres.SelectedCells.Count <> 0 Then
-            If IsDBNull(GridTimbres.CurrentCell.Value) Then
+        If DataGrid_Listes.SelectedCells.Count <> 0 Then
+            If IsDBNull(DataGrid_Listes.CurrentCell.Value) Then
 
-                GridTimbres.CurrentCell.Value = EMPTY_TXT
+                DataGrid_Listes.CurrentCell.Value = EMPTY_TXT
 
 
             End If
 
-            GridTimbres.CurrentRow.DefaultCellStyle.Font = New Font(GridTimbres.Font, FontStyle.Bold)
+            DataGrid_Listes.CurrentRow.DefaultCellStyle.Font = New Font(DataGrid_Listes.Font, FontStyle.Bold)
 
-            If GridTimbres.CurrentCell.ReadOnly = False Then
-                Champ(1) = GridTimbres.CurrentCell.Value
-                Clef_Lue = GridTimbres.Item(0, GridTimbres.CurrentCell.RowIndex).Value
-                CptChamp = GridTimbres.CurrentCell.ColumnIndex
+            If DataGrid_Listes.CurrentCell.ReadOnly = False Then
+                Champ(1) = DataGrid_Listes.CurrentCell.Value
+                Clef_Lue = DataGrid_Listes.Item(0, DataGrid_Listes.CurrentCell.RowIndex).Value
+                CptChamp = DataGrid_Listes.CurrentCell.ColumnIndex
             End If
         End If
 
 
     End Sub
 
-    Private Sub GridTimbres_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles FtpClientUpload.UploadFileCompleted
+    Private Sub GridTimbres_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGrid_Listes.CellValueChanged
         Dim Cde_Timbres As OleDbCommand
         Dim Tot_Timbres As Object
         Dim Cout_Unitaire As Object
         Dim Cout_Total As Double
         Cde_Timbres = BddTimbres.CreateCommand
-        Tot_Timbres = Val(GetDoubleSQL(CStr(GridTimbres.Item(5, GridTimbres.CurrentCell.RowIndex).Value)))
-        Cout_Unitaire = Val(GetDoubleSQL(CStr(GridTimbres.Item(6, GridTimbres.CurrentCell.RowIndex).Value)))
+        Tot_Timbres = Val(GetDoubleSQL(CStr(DataGrid_Listes.Item(5, DataGrid_Listes.CurrentCell.RowIndex).Value)))
+        Cout_Unitaire = Val(GetDoubleSQL(CStr(DataGrid_Listes.Item(6, DataGrid_Listes.CurrentCell.RowIndex).Value)))
 
         Action_GridTimbres_Changed = False
         Using BddTimbres
@@ -52,20 +52,20 @@ Partial Public Class Collector
                 If CptChamp = 3 Then
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    Champ(2) = GetStringSQL(CStr(GridTimbres.CurrentCell.Value))
+                    Champ(2) = GetStringSQL(CStr(DataGrid_Listes.CurrentCell.Value))
                     Cde_Timbres.CommandText = BUP_MVTIMBRESPART + Champ(2) + BUP_MVTIMBRESPART_FIN + Str(Clef_Lue)
                 End If
                 If CptChamp = 4 Then
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    Champ(2) = GetStringSQL(CStr(GridTimbres.CurrentCell.Value))
+                    Champ(2) = GetStringSQL(CStr(DataGrid_Listes.CurrentCell.Value))
                     Cde_Timbres.CommandText = BUP_MVTIMBRESLIB + Champ(2) + BUP_MVTIMBRESPART_FIN + Str(Clef_Lue)
                 End If
                 If CptChamp = 5 Then
                     Dim V_Nbr_Timbres_Live As Object
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    V_Nbr_Timbres_Live = GridTimbres.CurrentCell.Value
+                    V_Nbr_Timbres_Live = DataGrid_Listes.CurrentCell.Value
                     V_Nbr_Timbres_Live = V_Nbr_Timbres_Live.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE)
 
                     If Not (IsNumeric(V_Nbr_Timbres_Live)) Then
@@ -76,14 +76,14 @@ Partial Public Class Collector
                         V_Nbr_Timbres_Live = 0
                     End If
                     Champ(2) = GetDoubleSQL(CStr(V_Nbr_Timbres_Live))
-                    GridTimbres.CurrentCell.Value = CDec(V_Nbr_Timbres_Live)
+                    DataGrid_Listes.CurrentCell.Value = CDec(V_Nbr_Timbres_Live)
                     Cde_Timbres.CommandText = BUP_MVTIMBRESPART_LIVRE + Champ(2) + BUP_MVTIMBRESPART_FIN + Str(Clef_Lue)
                 End If
                 If CptChamp = 6 Then
                     Dim V_Nbr_Timbres_Used As Object
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    V_Nbr_Timbres_Used = GridTimbres.CurrentCell.Value
+                    V_Nbr_Timbres_Used = DataGrid_Listes.CurrentCell.Value
                     V_Nbr_Timbres_Used = V_Nbr_Timbres_Used.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE)
 
                     If Not (IsNumeric(V_Nbr_Timbres_Used)) Then
@@ -94,7 +94,7 @@ Partial Public Class Collector
                         V_Nbr_Timbres_Used = 0
                     End If
                     Champ(2) = GetDoubleSQL(CStr(V_Nbr_Timbres_Used))
-                    GridTimbres.CurrentCell.Value = CDec(V_Nbr_Timbres_Used)
+                    DataGrid_Listes.CurrentCell.Value = CDec(V_Nbr_Timbres_Used)
                     Cde_Timbres.CommandText = BUP_MVTIMBRESCONSOMMEE + Champ(2) + BUP_MVTIMBRESPART_FIN + Str(Clef_Lue)
                 End If
 
@@ -102,7 +102,7 @@ Partial Public Class Collector
                     Dim V_Nbr_Timbres_Recus As Object
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    V_Nbr_Timbres_Recus = GridTimbres.CurrentCell.Value
+                    V_Nbr_Timbres_Recus = DataGrid_Listes.CurrentCell.Value
                     V_Nbr_Timbres_Recus = V_Nbr_Timbres_Recus.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE)
 
                     If Not (IsNumeric(V_Nbr_Timbres_Recus)) Then
@@ -113,25 +113,25 @@ Partial Public Class Collector
                         V_Nbr_Timbres_Recus = 0
                     End If
                     Champ(2) = GetDoubleSQL(CStr(V_Nbr_Timbres_Recus))
-                    GridTimbres.CurrentCell.Value = CDec(V_Nbr_Timbres_Recus)
+                    DataGrid_Listes.CurrentCell.Value = CDec(V_Nbr_Timbres_Recus)
                     Cde_Timbres.CommandText = BUP_MVTIMBRESTBP + Champ(2) + BUP_MVTIMBRESPART_FIN + Str(Clef_Lue)
                 End If
 
                 If CptChamp = 8 Then
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    Champ(2) = GridTimbres.CurrentCell.Value
+                    Champ(2) = DataGrid_Listes.CurrentCell.Value
                     If Champ(2) <> Nothing Then Champ(2) = Trim(Champ(2).Replace(EMPTY_NULL_ZERO, EMPTY_TXT))
-                    GridTimbres.CurrentCell.Value = Champ(2)
-                    If Champ(2) = EMPTY_NULL_COMA Or Champ(2) = EMPTY_TXT Then GridTimbres.CurrentCell.Value = EMPTY_TXT
+                    DataGrid_Listes.CurrentCell.Value = Champ(2)
+                    If Champ(2) = EMPTY_NULL_COMA Or Champ(2) = EMPTY_TXT Then DataGrid_Listes.CurrentCell.Value = EMPTY_TXT
                     Cde_Timbres.CommandText = BUP_NOMFILE + GetStringSQL(Champ(2)) + BUP_MVTIMBRESPART_FIN + Str(Clef_Lue)
                 End If
                 If CptChamp = 9 Then
                     Dim Large As Object
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    Champ(2) = GridTimbres.CurrentCell.Value
-                    If Champ(2) <> Nothing Then Champ(2) = Trim(GridTimbres.CurrentCell.Value.Replace(EMPTY_NULL_ZERO, EMPTY_TXT))
+                    Champ(2) = DataGrid_Listes.CurrentCell.Value
+                    If Champ(2) <> Nothing Then Champ(2) = Trim(DataGrid_Listes.CurrentCell.Value.Replace(EMPTY_NULL_ZERO, EMPTY_TXT))
                     Large = InStr(1, Champ(2), BUP_CROIX_MINUSCULE)
                     Dim Scale1 As String = "0"
                     Dim Scale2 As String = "0"
@@ -145,14 +145,14 @@ Partial Public Class Collector
                         Champ(2) = Int(Val(Scale1)) & BUP_CROIX_MINUSCULE & Int(Val(Scale2))
                     End If
                     Cde_Timbres.CommandText = BUP_ENVELOPPE + GetStringSQL(Champ(2).ToLower) + BUP_MVTIMBRESPART_FIN + Str(Clef_Lue)
-                    GridTimbres.CurrentCell.Value = Champ(2).Replace(EMPTY_NULL_ZERO, EMPTY_TXT).Replace(EMPTY_NULL_COMA, EMPTY_TXT).ToLower
+                    DataGrid_Listes.CurrentCell.Value = Champ(2).Replace(EMPTY_NULL_ZERO, EMPTY_TXT).Replace(EMPTY_NULL_COMA, EMPTY_TXT).ToLower
                 End If
                 If CptChamp = 10 Then
                     Dim Large As Object
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    Champ(2) = GridTimbres.CurrentCell.Value
-                    If Champ(2) <> Nothing Then Champ(2) = Trim(GridTimbres.CurrentCell.Value.Replace(EMPTY_NULL_ZERO, EMPTY_TXT))
+                    Champ(2) = DataGrid_Listes.CurrentCell.Value
+                    If Champ(2) <> Nothing Then Champ(2) = Trim(DataGrid_Listes.CurrentCell.Value.Replace(EMPTY_NULL_ZERO, EMPTY_TXT))
                     Large = InStr(1, Champ(2), BUP_CROIX_MINUSCULE)
                     Dim Scale1 As String = "0"
                     Dim Scale2 As String = "0"
@@ -166,7 +166,7 @@ Partial Public Class Collector
                         Champ(2) = Int(Val(Scale1)) & BUP_CROIX_MINUSCULE & Int(Val(Scale2))
                     End If
                     Cde_Timbres.CommandText = BUP_GUIDELINEEXP + GetStringSQL(Champ(2).ToLower) + BUP_MVTIMBRESPART_FIN + Str(Clef_Lue)
-                    GridTimbres.CurrentCell.Value = Champ(2).Replace(EMPTY_NULL_ZERO, EMPTY_TXT).Replace(EMPTY_NULL_COMA, EMPTY_TXT).ToLower
+                    DataGrid_Listes.CurrentCell.Value = Champ(2).Replace(EMPTY_NULL_ZERO, EMPTY_TXT).Replace(EMPTY_NULL_COMA, EMPTY_TXT).ToLower
                 End If
                 If CptChamp = 11 Then
                     Dim CptChamp2 As Integer
@@ -174,22 +174,22 @@ Partial Public Class Collector
                     Dim Unite As Object
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    CptChamp2 = (GridTimbres.CurrentCell.ColumnIndex) + 1
-                    CptChamp3 = GridTimbres.CurrentCell.RowIndex
-                    If Val(GridTimbres.CurrentCell.Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE).Replace(EMPTY_NULL_ZERO, EMPTY_TXT)) <= 0 Then
+                    CptChamp2 = (DataGrid_Listes.CurrentCell.ColumnIndex) + 1
+                    CptChamp3 = DataGrid_Listes.CurrentCell.RowIndex
+                    If Val(DataGrid_Listes.CurrentCell.Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE).Replace(EMPTY_NULL_ZERO, EMPTY_TXT)) <= 0 Then
                         Champ(2) = EMPTY_NULL_ZERO
-                        GridTimbres.CurrentCell.Value = 0
+                        DataGrid_Listes.CurrentCell.Value = 0
                     Else
-                        Champ(2) = Fix(Val(GridTimbres.CurrentCell.Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE)))
+                        Champ(2) = Fix(Val(DataGrid_Listes.CurrentCell.Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE)))
                     End If
 
-                    Champ(3) = Fix(Val(GridTimbres.Item(CptChamp2, CptChamp3).Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE)))
-                    GridTimbres.CurrentCell.Value = CDec(Champ(2))
-                    GridTimbres.Item(CptChamp2, CptChamp3).Value = CDec(Champ(3))
+                    Champ(3) = Fix(Val(DataGrid_Listes.Item(CptChamp2, CptChamp3).Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE)))
+                    DataGrid_Listes.CurrentCell.Value = CDec(Champ(2))
+                    DataGrid_Listes.Item(CptChamp2, CptChamp3).Value = CDec(Champ(3))
                     If Champ(2) = EMPTY_NULL_ZERO Then
-                        GridTimbres.Item(11, CptChamp3).Style.ForeColor = Color.Red
+                        DataGrid_Listes.Item(11, CptChamp3).Style.ForeColor = Color.Red
                     Else
-                        GridTimbres.Item(11, CptChamp3).Style.ForeColor = Color.Green
+                        DataGrid_Listes.Item(11, CptChamp3).Style.ForeColor = Color.Green
                     End If
                     Unite = Val(Champ(3)) + Val(Champ(2))
                     Cout_Total = (Val(Champ(2)) * Tot_Timbres) + (Val(Champ(3)) * Cout_Unitaire)
@@ -202,22 +202,22 @@ Partial Public Class Collector
                     Dim Unite As Object
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    CptChamp2 = (GridTimbres.CurrentCell.ColumnIndex) - 1
-                    CptChamp3 = GridTimbres.CurrentCell.RowIndex
-                    If Val(GridTimbres.CurrentCell.Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE).Replace(EMPTY_NULL_ZERO, EMPTY_TXT)) <= 0 Then
+                    CptChamp2 = (DataGrid_Listes.CurrentCell.ColumnIndex) - 1
+                    CptChamp3 = DataGrid_Listes.CurrentCell.RowIndex
+                    If Val(DataGrid_Listes.CurrentCell.Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE).Replace(EMPTY_NULL_ZERO, EMPTY_TXT)) <= 0 Then
                         Champ(2) = EMPTY_NULL_ZERO
-                        GridTimbres.CurrentCell.Value = 0
+                        DataGrid_Listes.CurrentCell.Value = 0
                     Else
-                        Champ(2) = Fix(Val(GridTimbres.CurrentCell.Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE)))
+                        Champ(2) = Fix(Val(DataGrid_Listes.CurrentCell.Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE)))
                     End If
 
-                    Champ(3) = Fix(Val(GridTimbres.Item(CptChamp2, CptChamp3).Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE)))
-                    GridTimbres.CurrentCell.Value = CDec(Champ(2))
-                    GridTimbres.Item(CptChamp2, CptChamp3).Value = CDec(Champ(3))
+                    Champ(3) = Fix(Val(DataGrid_Listes.Item(CptChamp2, CptChamp3).Value.ToString.Replace(EMPTY_NULL_DOT, BUP_VIRGULE)))
+                    DataGrid_Listes.CurrentCell.Value = CDec(Champ(2))
+                    DataGrid_Listes.Item(CptChamp2, CptChamp3).Value = CDec(Champ(3))
                     If Champ(2) = EMPTY_NULL_ZERO Then
-                        GridTimbres.Item(12, CptChamp3).Style.ForeColor = Color.Red
+                        DataGrid_Listes.Item(12, CptChamp3).Style.ForeColor = Color.Red
                     Else
-                        GridTimbres.Item(12, CptChamp3).Style.ForeColor = Color.Green
+                        DataGrid_Listes.Item(12, CptChamp3).Style.ForeColor = Color.Green
                     End If
 
                     Unite = Val(Champ(3)) + Val(Champ(2))
@@ -228,29 +228,29 @@ Partial Public Class Collector
                 If CptChamp = 14 Then
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    If Trim(GridTimbres.CurrentCell.Value) <> EMPTY_TXT Then
-                        GridTimbres.CurrentCell.Value = EMPTY_NULL_X
+                    If Trim(DataGrid_Listes.CurrentCell.Value) <> EMPTY_TXT Then
+                        DataGrid_Listes.CurrentCell.Value = EMPTY_NULL_X
                     Else
-                        GridTimbres.CurrentCell.Value = EMPTY_TXT
+                        DataGrid_Listes.CurrentCell.Value = EMPTY_TXT
                     End If
                 End If
 
                 If CptChamp = 14 Then
                     Dim V_Plu As String
-                    If GridTimbres.Item(14, GridTimbres.CurrentCell.RowIndex).Value = EMPTY_NULL_X Then
+                    If DataGrid_Listes.Item(14, DataGrid_Listes.CurrentCell.RowIndex).Value = EMPTY_NULL_X Then
                         V_Plu = VALUE_YES_SHORT
                     Else
                         V_Plu = EMPTY_NULL_X
                     End If
                     V_Plu = V_Plu + EMPTY_NULL_X
 
-                    If GridTimbres.Item(16, GridTimbres.CurrentCell.RowIndex).Value = EMPTY_NULL_X Then
+                    If DataGrid_Listes.Item(16, DataGrid_Listes.CurrentCell.RowIndex).Value = EMPTY_NULL_X Then
                         V_Plu = V_Plu + VALUE_YES_OPACITY
                     Else
                         V_Plu = V_Plu + EMPTY_NULL_X
                     End If
 
-                    If GridTimbres.Item(15, GridTimbres.CurrentCell.RowIndex).Value = EMPTY_NULL_X Then
+                    If DataGrid_Listes.Item(15, DataGrid_Listes.CurrentCell.RowIndex).Value = EMPTY_NULL_X Then
                         V_Plu = V_Plu + VALUE_YES_FAKRA
                     Else
                         V_Plu = V_Plu + EMPTY_NULL_X
@@ -277,15 +277,15 @@ Partial Public Class Collector
                 If CptChamp = 18 Then
                     Action_GridTimbres_Changed = True
                     Action_Editslip_Changed = True
-                    Champ(2) = GetStringSQL(CStr(GridTimbres.CurrentCell.Value))
+                    Champ(2) = GetStringSQL(CStr(DataGrid_Listes.CurrentCell.Value))
                     Cde_Timbres.CommandText = BUP_MVTIMBRESAM + Champ(2) + BUP_MVTIMBRESPART_FIN + Str(Clef_Lue)
                 End If
 
                 Cde_Timbres.ExecuteNonQuery()
-                If InStr(CStr(ComboRubriques.SelectedItem), BUP_WRI_RBRLIB, CompareMethod.Binary) And CptChamp <> 7 Then
+                If InStr(CStr(ListBox_Recherches.SelectedItem), BUP_WRI_RBRLIB, CompareMethod.Binary) And CptChamp <> 7 Then
                     Cde_Timbres.CommandText = BUP_MVTIMBRESTBP + GetDoubleSQL(Cout_Total) + BUP_MVTIMBRESPART_FIN + Str(Clef_Lue)
                     Cde_Timbres.ExecuteNonQuery()
-                    GridTimbres.Item(7, GridTimbres.CurrentCell.RowIndex).Value = CDec(Cout_Total)
+                    DataGrid_Listes.Item(7, DataGrid_Listes.CurrentCell.RowIndex).Value = CDec(Cout_Total)
                 End If
 
                 ConnectBddTimbres.Commit()
@@ -300,9 +300,9 @@ Partial Public Class Collector
         End Using
 
 
-        GridTimbres.Item(13, GridTimbres.CurrentCell.RowIndex).Value = CDec((GridTimbres.Item(11, GridTimbres.CurrentCell.RowIndex).Value * GridTimbres.Item(5, GridTimbres.CurrentCell.RowIndex).Value) + (GridTimbres.Item(12, GridTimbres.CurrentCell.RowIndex).Value * GridTimbres.Item(6, GridTimbres.CurrentCell.RowIndex).Value))
+        DataGrid_Listes.Item(13, DataGrid_Listes.CurrentCell.RowIndex).Value = CDec((DataGrid_Listes.Item(11, DataGrid_Listes.CurrentCell.RowIndex).Value * DataGrid_Listes.Item(5, DataGrid_Listes.CurrentCell.RowIndex).Value) + (DataGrid_Listes.Item(12, DataGrid_Listes.CurrentCell.RowIndex).Value * DataGrid_Listes.Item(6, DataGrid_Listes.CurrentCell.RowIndex).Value))
 
-        Calcul_Budget_Timbres()
+        INDICATEURS()
     End Sub
 
 End Class

@@ -4,7 +4,6 @@ Imports System.IO
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
-    Private SQLrecherche As String
     Private Choix_LotsCombo As Integer
     Private Total_Possedes As Double
     Private Total_Colonne8 As Double
@@ -14,18 +13,21 @@ Partial Public Class Collector
     Private Total_Cotes_Affaires As Double
     Private DebutChargeTexte As Object
     Private Indice_Des_Lots_Choisis_De_La_Page_Courante As Integer
+    ' Folder of the colour presentation images, tried before the \Images folder (the same folder
+    ' as Collector.30's "\Images en couleur"), with its separators.
+    Private ReadOnly Dossier_Images_Presentation As String = "\Images en couleur\"
 
     Private Sub Lire_Timbres_Recherche()
-        If SQLrecherche <> dfzr Then
+        If zp <> dfzr Then
             Dim myOleDbCommandc As OleDbCommand = BddTimbres.CreateCommand
-            myOleDbCommandc.CommandText = SQLrecherche
+            myOleDbCommandc.CommandText = zp
             Dim myOleDbDataReaderc As OleDbDataReader = myOleDbCommandc.ExecuteReader()
-            DataGridView_detail.Rows.Clear()
-            ComboBox_ChoixAffichage.SelectedIndex = 0
-            ComboBox_ChoixAffichage.Enabled = False
-            DataGridView_detail.Columns.Item(3).HeaderText = "Cote"
-            DataGridView_detail.Columns.Item(19).Width = 100
-            DataGridView_detail.RowTemplate.Height = 64
+            DataGrid_Listes.Rows.Clear()
+            ComboBox_Filtrer_Recherche.SelectedIndex = 0
+            ComboBox_Filtrer_Recherche.Enabled = False
+            DataGrid_Listes.Columns.Item(3).HeaderText = "Cote"
+            DataGrid_Listes.Columns.Item(19).Width = 100
+            DataGrid_Listes.RowTemplate.Height = 64
 
             Dim Indice_Ligne As Integer = 0
             Total_Cotations = 0
@@ -51,7 +53,7 @@ Partial Public Class Collector
                 .Close()
             End With
 
-            Dim Choix_Affichage_Images As Integer = ListBox_Pays.SelectedIndex
+            Dim Choix_Affichage_Images As Integer = ListBox_Années.SelectedIndex
 
             GroupBox_Zoom.Enabled = False
 
@@ -62,32 +64,32 @@ Partial Public Class Collector
             CheckBox_FormulePrix.Enabled = False
 
             CheckBox_Affichage_Images.Enabled = False
-            DataGridView_detail.Enabled = False
-            DataGridView_detail.Visible = False
+            DataGrid_Listes.Enabled = False
+            DataGrid_Listes.Visible = False
 
             Dim myOleDbCommand As OleDbCommand = BddTimbres.CreateCommand
-            myOleDbCommand.CommandText = SQLrecherche
+            myOleDbCommand.CommandText = zp
             Dim myOleDbDataReader As OleDbDataReader = myOleDbCommand.ExecuteReader()
             Dim Racine_Collection As String = String.Concat(Dossier_Appli, "\")
-            DataGridView_detail.Columns.Item(19).Visible = CheckBox_Images_Selection.CheckState
+            DataGrid_Listes.Columns.Item(19).Visible = CheckBox_Images_Selection.CheckState
             ' Thumbnails are hidden and rows shrink to 16 when forced display is off and any of
-            ' these holds: the first ListBox_Pays entry is chosen, selection images are off, or
+            ' these holds: the first ListBox_Années entry is chosen, selection images are off, or
             ' several entries are selected.
-            If CheckBox_Affichage_Images.CheckState = CheckState.Unchecked AndAlso (Choix_Affichage_Images = 0 Or CheckBox_Images_Selection.CheckState = CheckState.Unchecked Or ListBox_Pays.SelectedItems.Count > 1) Then
-                DataGridView_detail.Columns.Item(19).Visible = False
-                DataGridView_detail.RowTemplate.Height = 16
+            If CheckBox_Affichage_Images.CheckState = CheckState.Unchecked AndAlso (Choix_Affichage_Images = 0 Or CheckBox_Images_Selection.CheckState = CheckState.Unchecked Or ListBox_Années.SelectedItems.Count > 1) Then
+                DataGrid_Listes.Columns.Item(19).Visible = False
+                DataGrid_Listes.RowTemplate.Height = 16
             End If
             ' Selection thumbnails need the box checked, a non-zero index and exactly one selected
             ' entry. CheckBox_Affichage_Images turns them on regardless.
-            Dim Affichage_Image_Lot As Boolean = CheckBox_Images_Selection.CheckState And CBool(Choix_Affichage_Images) And ListBox_Pays.SelectedItems.Count = 1
+            Dim Affichage_Image_Lot As Boolean = CheckBox_Images_Selection.CheckState And CBool(Choix_Affichage_Images) And ListBox_Années.SelectedItems.Count = 1
             If CheckBox_Affichage_Images.CheckState Then Affichage_Image_Lot = True
 
             ' 115 + 100 = 215, so column 3 gives up exactly the width of the thumbnail column set
             ' earlier.
             If Affichage_Image_Lot = True Then
-                DataGridView_detail.Columns.Item(3).Width = 115
+                DataGrid_Listes.Columns.Item(3).Width = 115
             Else
-                DataGridView_detail.Columns.Item(3).Width = 215
+                DataGrid_Listes.Columns.Item(3).Width = 215
             End If
             ' Lets the disabled and hidden state paint before the long loop starts.
             Application.DoEvents()
@@ -100,88 +102,90 @@ Partial Public Class Collector
                 ' Shorter results never show the label.
                 If Indice_Ligne > 50 Then
 
-                    ListBox_ChoixNiveau.Enabled = False
-                    ListBox_Pays.Enabled = False
-                    ListBox_Languages.Enabled = False
+                    ListBox_Pays_Lots.Enabled = False
+                    ListBox_Années.Enabled = False
+                    ListBox_Recherches.Enabled = False
                     Label_ExportMC.Enabled = True
                     Label_ExportMC.Visible = True
                 End If
 
                 ' The grid grows one row per record, so the row index always equals Indice_Ligne.
-                DataGridView_detail.RowCount = Indice_Ligne + 1
+                DataGrid_Listes.RowCount = Indice_Ligne + 1
 
-                DataGridView_detail.Item(0, Indice_Ligne).Value = myOleDbDataReader.GetValue(0)
+                DataGrid_Listes.Item(0, Indice_Ligne).Value = myOleDbDataReader.GetValue(0)
 
                 ' GetString needs field 1 to be non-null text. The code is also part of the image
                 ' file name.
                 Dim Code_Timbre As String = myOleDbDataReader.GetString(1)
 
-                DataGridView_detail.Item(1, Indice_Ligne).Value = Code_Timbre
-                DataGridView_detail.Item(2, Indice_Ligne).Value = myOleDbDataReader.GetValue(2)
+                DataGrid_Listes.Item(1, Indice_Ligne).Value = Code_Timbre
+                DataGrid_Listes.Item(2, Indice_Ligne).Value = myOleDbDataReader.GetValue(2)
 
-                DataGridView_detail.Item(3, Indice_Ligne).Value = myOleDbDataReader.GetValue(3).ToString
-                DataGridView_detail.Item(3, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(3, Indice_Ligne).Value = myOleDbDataReader.GetValue(3).ToString
+                DataGrid_Listes.Item(3, Indice_Ligne).ReadOnly = False
 
-                DataGridView_detail.Item(4, Indice_Ligne).Value = myOleDbDataReader.GetValue(4)
-                DataGridView_detail.Item(4, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(4, Indice_Ligne).Value = myOleDbDataReader.GetValue(4)
+                DataGrid_Listes.Item(4, Indice_Ligne).ReadOnly = False
 
-                DataGridView_detail.Item(5, Indice_Ligne).Value = myOleDbDataReader.GetValue(5)
+                DataGrid_Listes.Item(5, Indice_Ligne).Value = myOleDbDataReader.GetValue(5)
                 ' Fields 5 to 8 are used in late-bound arithmetic. They must hold numbers, because
                 ' a DBNull there makes the sum throw and ends the read.
                 Somme_Colonne5 += myOleDbDataReader.GetValue(5)
-                DataGridView_detail.Item(5, Indice_Ligne).ReadOnly = False
-                DataGridView_detail.Item(6, Indice_Ligne).Value = myOleDbDataReader.GetValue(6)
+                DataGrid_Listes.Item(5, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(6, Indice_Ligne).Value = myOleDbDataReader.GetValue(6)
                 Somme_Colonne6 += myOleDbDataReader.GetValue(6)
-                DataGridView_detail.Item(6, Indice_Ligne).ReadOnly = False
-                DataGridView_detail.Item(7, Indice_Ligne).Value = myOleDbDataReader.GetValue(12)
+                DataGrid_Listes.Item(6, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(7, Indice_Ligne).Value = myOleDbDataReader.GetValue(12)
                 'inverser la cote affaires et sujet
 
-                DataGridView_detail.Item(7, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(7, Indice_Ligne).ReadOnly = False
 
-                DataGridView_detail.Item(8, Indice_Ligne).Value = myOleDbDataReader.GetValue(9).ToString
+                DataGrid_Listes.Item(8, Indice_Ligne).Value = myOleDbDataReader.GetValue(9).ToString
 
-                DataGridView_detail.Item(8, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(8, Indice_Ligne).ReadOnly = False
 
-                DataGridView_detail.Item(9, Indice_Ligne).Value = myOleDbDataReader.GetValue(10).ToString
+                DataGrid_Listes.Item(9, Indice_Ligne).Value = myOleDbDataReader.GetValue(10).ToString
 
-                DataGridView_detail.Item(9, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(9, Indice_Ligne).ReadOnly = False
 
-                DataGridView_detail.Item(10, Indice_Ligne).Value = myOleDbDataReader.GetValue(11).ToString
+                DataGrid_Listes.Item(10, Indice_Ligne).Value = myOleDbDataReader.GetValue(11).ToString
 
-                DataGridView_detail.Item(10, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(10, Indice_Ligne).ReadOnly = False
 
-                DataGridView_detail.Item(11, Indice_Ligne).Value = CDec(myOleDbDataReader.GetValue(7)) - CDec(myOleDbDataReader.GetValue(8))
-                DataGridView_detail.Item(12, Indice_Ligne).Value = CDec(myOleDbDataReader.GetValue(8))
-                If DataGridView_detail.Item(11, Indice_Ligne).Value = "manquant" Then
-                    DataGridView_detail.Item(11, Indice_Ligne).Style.ForeColor = Color.Red
+                DataGrid_Listes.Item(11, Indice_Ligne).Value = CDec(myOleDbDataReader.GetValue(7)) - CDec(myOleDbDataReader.GetValue(8))
+                DataGrid_Listes.Item(12, Indice_Ligne).Value = CDec(myOleDbDataReader.GetValue(8))
+                ' A count of 0 is shown in red, any other count in green; the two counters keep
+                ' the rows that hold mint (column 11) and used (field 8, column 12) copies.
+                If DataGrid_Listes.Item(11, Indice_Ligne).Value = 0 Then
+                    DataGrid_Listes.Item(11, Indice_Ligne).Style.ForeColor = Color.Red
                 Else
                     compteur_possede = compteur_possede + 1
-                    DataGridView_detail.Item(11, Indice_Ligne).Style.ForeColor = Color.Green
+                    DataGrid_Listes.Item(11, Indice_Ligne).Style.ForeColor = Color.Green
                 End If
-                If myOleDbDataReader.GetValue(8) = "manquant" Then
-                    DataGridView_detail.Item(12, Indice_Ligne).Style.ForeColor = Color.Red
+                If myOleDbDataReader.GetValue(8) = 0 Then
+                    DataGrid_Listes.Item(12, Indice_Ligne).Style.ForeColor = Color.Red
                 Else
                     compteur_manquant = compteur_manquant + 1
-                    DataGridView_detail.Item(12, Indice_Ligne).Style.ForeColor = Color.Green
+                    DataGrid_Listes.Item(12, Indice_Ligne).Style.ForeColor = Color.Green
                 End If
 
-                DataGridView_detail.Item(11, Indice_Ligne).ReadOnly = False
-                DataGridView_detail.Item(12, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(11, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(12, Indice_Ligne).ReadOnly = False
 
-                DataGridView_detail.Item(16, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(16, Indice_Ligne).ReadOnly = False
 
                 ' The row value is (field 7 − field 8) × field 5 plus field 8 × field 6, so column
                 ' 11 counts at the field 5 price and column 12 at the field 6 price. For example,
                 ' 3 and 1 at 2.00 and 0.50 give 2 × 2.00 + 1 × 0.50 = 4.50.
                 Cote_Ligne = (myOleDbDataReader.GetValue(7) - myOleDbDataReader.GetValue(8)) * myOleDbDataReader.GetValue(5) + myOleDbDataReader.GetValue(6) * myOleDbDataReader.GetValue(8)
                 Cote_Affaires_Ligne = CDbl(myOleDbDataReader.GetValue(12))
-                DataGridView_detail.Item(13, Indice_Ligne).Value = CDec(Cote_Ligne)
+                DataGrid_Listes.Item(13, Indice_Ligne).Value = CDec(Cote_Ligne)
                 Dim Sous_Dossier As String = myOleDbDataReader.GetValue(14).ToString
                 Dim Valeur_Colonne15 As String = myOleDbDataReader.GetValue(15).ToString
-                DataGridView_detail.Item(17, Indice_Ligne).Value = Sous_Dossier
-                DataGridView_detail.Item(18, Indice_Ligne).ReadOnly = False
-                DataGridView_detail.Item(18, Indice_Ligne).Value = myOleDbDataReader.GetValue(16).ToString
-                DataGridView_detail.Item(20, Indice_Ligne).Value = Valeur_Colonne15
+                DataGrid_Listes.Item(17, Indice_Ligne).Value = Sous_Dossier
+                DataGrid_Listes.Item(18, Indice_Ligne).ReadOnly = False
+                DataGrid_Listes.Item(18, Indice_Ligne).Value = myOleDbDataReader.GetValue(16).ToString
+                DataGrid_Listes.Item(20, Indice_Ligne).Value = Valeur_Colonne15
 
                 If Affichage_Image_Lot = True Then
 
@@ -236,7 +240,7 @@ Partial Public Class Collector
                             End Try
                         End If
                     End If
-                    DataGridView_detail.Item(19, Indice_Ligne).Value = ImageTimbre.GetThumbnailImage(largeur_image, hauteur_image, Nothing, Nothing)
+                    DataGrid_Listes.Item(19, Indice_Ligne).Value = ImageTimbre.GetThumbnailImage(largeur_image, hauteur_image, Nothing, Nothing)
                 End If
 
                 Indice_Ligne += 1
@@ -269,36 +273,36 @@ Partial Public Class Collector
 
             myOleDbDataReader.Close()
             Dim Texte_Mode As Object = dfzr
-            If ListBox_Languages.SelectedIndex > 16 And ListBox_Languages.SelectedIndex < 31 Then
-                Texte_Mode = " (mode expert sur " & ComboBox_PaysExpert.Text & ", lot "
+            If ListBox_Recherches.SelectedIndex > 16 And ListBox_Recherches.SelectedIndex < 31 Then
+                Texte_Mode = " (mode expert sur " & Texte_NumeroLot.Text & ", lot "
             End If
             ' Languages 17 to 30 swap the help-mode marker for the expert-mode text. If the title
             ' lacks that marker, Replace leaves it as it is and the row count is still appended.
-            GroupBox_Langues.Text = GroupBox_Langues.Text.Replace(" (mode aide, lot ", Texte_Mode) & ": " & DataGridView_detail.RowCount
-            GroupBox_Langues.Text = GroupBox_Langues.Text & " - Cotations en " & FormatCurrency(Somme_Colonne5, 2, TriState.UseDefault, TriState.True, TriState.True)
-            GroupBox_Langues.Text = GroupBox_Langues.Text & ") - valeurs non certifiées" & FormatCurrency(Somme_Colonne6, 2, TriState.UseDefault, TriState.True, TriState.True)
+            TextBox_Résultat.Text = TextBox_Résultat.Text.Replace(" (mode aide, lot ", Texte_Mode) & ": " & DataGrid_Listes.RowCount
+            TextBox_Résultat.Text = TextBox_Résultat.Text & " - Cotations en " & FormatCurrency(Somme_Colonne5, 2, TriState.UseDefault, TriState.True, TriState.True)
+            TextBox_Résultat.Text = TextBox_Résultat.Text & ") - valeurs non certifiées" & FormatCurrency(Somme_Colonne6, 2, TriState.UseDefault, TriState.True, TriState.True)
 
-            If ListBox_Languages.SelectedIndex = 9 Or ListBox_ChoixNiveau.SelectedItem = "Année" Then
-                GroupBox_Langues.Text = GroupBox_Langues.Text & " - Achat: " & Total_Possedes & " timbres possédés dont " & Total_Possedes - Total_Colonne8 & " de bon état pour une valeur de " & Total_Colonne8 & " euros. "
-                GroupBox_Langues.Text = GroupBox_Langues.Text & " - Stocks: " & compteur_possede & " possédés et  " & compteur_manquant & " euros. "
-                GroupBox_Langues.Text = GroupBox_Langues.Text & " - Cotations en " & FormatCurrency(Total_Cotations, 2, TriState.UseDefault, TriState.True, TriState.True)
-                GroupBox_Langues.Text = GroupBox_Langues.Text & ") - valeurs non certifiées" & FormatCurrency(Total_Cotes_Affaires, 2, TriState.UseDefault, TriState.True, TriState.True)
-            ElseIf ListBox_Languages.SelectedIndex = 10 Or ListBox_ChoixNiveau.SelectedItem = "Lot" Then
-                GroupBox_Langues.Text = GroupBox_Langues.Text & " - Achat: " & Total_Possedes & " timbres possédés dont " & Total_Possedes - Total_Colonne8 & " de bon état pour une valeur de " & Total_Colonne8 & " euros. "
-                GroupBox_Langues.Text = GroupBox_Langues.Text & " - Stocks: " & compteur_possede & " possédés et  " & compteur_manquant & " euros. "
-                GroupBox_Langues.Text = GroupBox_Langues.Text & " - Cotations en " & FormatCurrency(Total_Cotations, 2, TriState.UseDefault, TriState.True, TriState.True)
-                GroupBox_Langues.Text = GroupBox_Langues.Text & ") - valeurs non certifiées" & FormatCurrency(Total_Cotes_Affaires, 2, TriState.UseDefault, TriState.True, TriState.True)
-            ElseIf ListBox_Languages.SelectedIndex <> 9 And ListBox_Languages.SelectedIndex <> 10 Then
-                GroupBox_Langues.Text = GroupBox_Langues.Text & " - Achat: " & Total_Possedes & " timbres possédés dont " & Total_Possedes - Total_Colonne8 & " de bon état pour une valeur de " & Total_Colonne8 & " euros. "
-                GroupBox_Langues.Text = GroupBox_Langues.Text & " - Stocks: " & compteur_possede & " possédés et  " & compteur_manquant & " euros. "
-                GroupBox_Langues.Text = GroupBox_Langues.Text & " - Cotations en " & FormatCurrency(Total_Cotations, 2, TriState.UseDefault, TriState.True, TriState.True)
-                GroupBox_Langues.Text = GroupBox_Langues.Text & ") - cotations moyennes hors-lot/oblitérés" & FormatCurrency(Total_Cotations - Cote_Lots_Obliteres, 2, TriState.UseDefault, TriState.True, TriState.True) & " et lots/oblitéré" & FormatCurrency(Cote_Lots_Obliteres, 2, TriState.UseDefault, TriState.True, TriState.True) & ")"
-                GroupBox_Langues.Text = GroupBox_Langues.Text & " - Cotations en " & FormatCurrency(Total_Cotes_Affaires, 2, TriState.UseDefault, TriState.True, TriState.True)
+            If ListBox_Recherches.SelectedIndex = 9 Or ListBox_Pays_Lots.SelectedItem = "Année" Then
+                TextBox_Résultat.Text = TextBox_Résultat.Text & " - Achat: " & Total_Possedes & " timbres possédés dont " & Total_Possedes - Total_Colonne8 & " de bon état pour une valeur de " & Total_Colonne8 & " euros. "
+                TextBox_Résultat.Text = TextBox_Résultat.Text & " - Stocks: " & compteur_possede & " possédés et  " & compteur_manquant & " euros. "
+                TextBox_Résultat.Text = TextBox_Résultat.Text & " - Cotations en " & FormatCurrency(Total_Cotations, 2, TriState.UseDefault, TriState.True, TriState.True)
+                TextBox_Résultat.Text = TextBox_Résultat.Text & ") - valeurs non certifiées" & FormatCurrency(Total_Cotes_Affaires, 2, TriState.UseDefault, TriState.True, TriState.True)
+            ElseIf ListBox_Recherches.SelectedIndex = 10 Or ListBox_Pays_Lots.SelectedItem = "Lot" Then
+                TextBox_Résultat.Text = TextBox_Résultat.Text & " - Achat: " & Total_Possedes & " timbres possédés dont " & Total_Possedes - Total_Colonne8 & " de bon état pour une valeur de " & Total_Colonne8 & " euros. "
+                TextBox_Résultat.Text = TextBox_Résultat.Text & " - Stocks: " & compteur_possede & " possédés et  " & compteur_manquant & " euros. "
+                TextBox_Résultat.Text = TextBox_Résultat.Text & " - Cotations en " & FormatCurrency(Total_Cotations, 2, TriState.UseDefault, TriState.True, TriState.True)
+                TextBox_Résultat.Text = TextBox_Résultat.Text & ") - valeurs non certifiées" & FormatCurrency(Total_Cotes_Affaires, 2, TriState.UseDefault, TriState.True, TriState.True)
+            ElseIf ListBox_Recherches.SelectedIndex <> 9 And ListBox_Recherches.SelectedIndex <> 10 Then
+                TextBox_Résultat.Text = TextBox_Résultat.Text & " - Achat: " & Total_Possedes & " timbres possédés dont " & Total_Possedes - Total_Colonne8 & " de bon état pour une valeur de " & Total_Colonne8 & " euros. "
+                TextBox_Résultat.Text = TextBox_Résultat.Text & " - Stocks: " & compteur_possede & " possédés et  " & compteur_manquant & " euros. "
+                TextBox_Résultat.Text = TextBox_Résultat.Text & " - Cotations en " & FormatCurrency(Total_Cotations, 2, TriState.UseDefault, TriState.True, TriState.True)
+                TextBox_Résultat.Text = TextBox_Résultat.Text & ") - cotations moyennes hors-lot/oblitérés" & FormatCurrency(Total_Cotations - Cote_Lots_Obliteres, 2, TriState.UseDefault, TriState.True, TriState.True) & " et lots/oblitéré" & FormatCurrency(Cote_Lots_Obliteres, 2, TriState.UseDefault, TriState.True, TriState.True) & ")"
+                TextBox_Résultat.Text = TextBox_Résultat.Text & " - Cotations en " & FormatCurrency(Total_Cotes_Affaires, 2, TriState.UseDefault, TriState.True, TriState.True)
             End If
             ' Keeps the finished title for use outside this method.
-            Texte_Temp2 = GroupBox_Langues.Text
+            Texte_Temp2 = TextBox_Résultat.Text
             ' At least one row is required, and languages 37 and 38 never enable these groups.
-            If Indice_Ligne > 0 And ListBox_Languages.SelectedIndex <> 38 And ListBox_Languages.SelectedIndex <> 37 Then
+            If Indice_Ligne > 0 And ListBox_Recherches.SelectedIndex <> 38 And ListBox_Recherches.SelectedIndex <> 37 Then
                 GroupBox_Zoom.Enabled = True
                 GroupBox_Images.Enabled = True
                 ComboBox_Affichage.Enabled = True
@@ -307,28 +311,28 @@ Partial Public Class Collector
                 GroupBox_Images.Enabled = False
                 ComboBox_Affichage.Enabled = False
             End If
-            ListBox_ChoixNiveau.Enabled = True
-            ListBox_Pays.Enabled = True
-            ListBox_Languages.Enabled = True
+            ListBox_Pays_Lots.Enabled = True
+            ListBox_Années.Enabled = True
+            ListBox_Recherches.Enabled = True
             CheckBox_FormulePrix.Enabled = True
             CheckBox_Affichage_Images.Enabled = True
-            DataGridView_detail.Visible = True
+            DataGrid_Listes.Visible = True
             Me.Label_ExportMC.Visible = False
-            DataGridView_detail.Enabled = True
-            DataGridView_detail.PerformLayout()
-            If Not IsNothing(DataGridView_detail.CurrentCell) Then
-                DataGridView_detail.CurrentRow.Selected = True
+            DataGrid_Listes.Enabled = True
+            DataGrid_Listes.PerformLayout()
+            If Not IsNothing(DataGrid_Listes.CurrentCell) Then
+                DataGrid_Listes.CurrentRow.Selected = True
             End If
-            If DataGridView_detail.Rows.Count > 0 Then
-                ComboBox_ChoixAffichage.Enabled = True
-                ComboBox_ChoixAffichage.BackColor = Color.LemonChiffon
+            If DataGrid_Listes.Rows.Count > 0 Then
+                ComboBox_Filtrer_Recherche.Enabled = True
+                ComboBox_Filtrer_Recherche.BackColor = Color.LemonChiffon
             End If
-            ListBox_Pays.Focus()
+            ListBox_Années.Focus()
             Cursor = Cursors.Default
         End If
     End Sub
 
-    Public Sub ListBox_PaysAlbum_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub ListBox_PaysAlbum_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox_PaysAlbum.SelectedIndexChanged
 
 
         ' The index is -1 whenever the selection is cleared. Nothing else is touched in that case.
@@ -338,9 +342,9 @@ Partial Public Class Collector
 
         ' These lists are cleared before the item-count exit, so they end up empty even when the
         ' album list has no items.
-        Form_Manuscrit.ListBox_Lots.Items.Clear()
+        My.Forms.MiseEnPage.Liste_Timbres_Page.Items.Clear()
 
-        Form_Manuscrit.ListBox_Defauts.Items.Clear()
+        My.Forms.MiseEnPage.Liste_Textes.Items.Clear()
 
         Indice_Des_Lots_Choisis_De_La_Page_Courante = 0
 
@@ -355,19 +359,19 @@ Partial Public Class Collector
             Exit Sub
         End If
 
-        ' The choice is remembered only while tab 4 is selected.
-        If ListBox_PaysAlbum.SelectedItem <> dfzr And TabControl1.SelectedIndex = 4 Then
+        ' The choice is remembered only while the albums tab (3) is selected.
+        If ListBox_PaysAlbum.SelectedItem <> dfzr And Onglets.SelectedIndex = 3 Then
             SauvePaysLotAlbum = CStr(ListBox_PaysAlbum.SelectedItem)
         End If
         Dim myOleDbCommand2 As OleDbCommand = BddTimbres.CreateCommand
         Dim myOleDbCommand3 As OleDbCommand = BddTimbres.CreateCommand
 
-        ' Later matches overwrite earlier ones. The choice must appear in ListBox_ListePays or
-        ' ListBox_Lots, or be "Lot" or "Année"; otherwise the command has no text when it runs.
-        If ListBox_ListePays.Items.IndexOf(Choix_Pays_Lots) <> -1 Then
+        ' Later matches overwrite earlier ones. The choice must appear in Liste_Pays or
+        ' Liste_Lots_Thèmes, or be "Lot" or "Année"; otherwise the command has no text when it runs.
+        If Liste_Pays.Items.IndexOf(Choix_Pays_Lots) <> -1 Then
             myOleDbCommand2.CommandText = String.Concat("SELECT LotsTimbres.LOT_TI_Numero FROM LotsTimbres WHERE LotsTimbres.LOT_TI_Pays = ", GetStringSQL(CStr(ListBox_PaysAlbum.SelectedItem)), " AND LotsTimbres.LOT_TI_Annees <> ", GetStringSQL(" non renseigné"), " ORDER BY LotsTimbres.LOT_TI_Numero;")
         End If
-        If ListBox_Lots.Items.IndexOf(Choix_Pays_Lots) <> -1 Then
+        If Liste_Lots_Thèmes.Items.IndexOf(Choix_Pays_Lots) <> -1 Then
             myOleDbCommand2.CommandText = String.Concat("SELECT LotsTimbres.LOT_TI_Numero FROM LotsTimbres WHERE LotsTimbres.LOT_TI_Lots = ", GetStringSQL(CStr(ListBox_PaysAlbum.SelectedItem)), " AND LotsTimbres.LOT_TI_Annees <> ", GetStringSQL(" non renseigné"), " ORDER BY LotsTimbres.LOT_TI_Numero;")
         End If
         If ListBox_PaysAlbum.SelectedItem = "Lot" Or ListBox_PaysAlbum.SelectedItem = "Année" Then
@@ -375,10 +379,10 @@ Partial Public Class Collector
         End If
 
         ' A country lists its distinct lots, and a lot lists its distinct countries.
-        If ListBox_ListePays.Items.IndexOf(Choix_Pays_Lots) <> -1 Then
+        If Liste_Pays.Items.IndexOf(Choix_Pays_Lots) <> -1 Then
             myOleDbCommand3.CommandText = String.Concat("SELECT DISTINCT LotsTimbres.LOT_TI_Lots FROM LotsTimbres WHERE LotsTimbres.LOT_TI_Pays =", GetStringSQL(CStr(ListBox_PaysAlbum.SelectedItem)), " ORDER BY LotsTimbres.LOT_TI_Lots;")
         End If
-        If ListBox_Lots.Items.IndexOf(Choix_Pays_Lots) <> -1 Then
+        If Liste_Lots_Thèmes.Items.IndexOf(Choix_Pays_Lots) <> -1 Then
             myOleDbCommand3.CommandText = String.Concat("SELECT DISTINCT LotsTimbres.LOT_TI_Pays FROM LotsTimbres WHERE LotsTimbres.LOT_TI_Lots =", GetStringSQL(CStr(ListBox_PaysAlbum.SelectedItem)), " ORDER BY LotsTimbres.LOT_TI_Pays;")
         End If
         If ListBox_PaysAlbum.SelectedItem = "Lot" Or ListBox_PaysAlbum.SelectedItem = "Année" Then
@@ -386,7 +390,7 @@ Partial Public Class Collector
         End If
 
         Dim myOleDbDataReader As OleDbDataReader = myOleDbCommand2.ExecuteReader()
-        ListBox_Item_Liste.Items.Clear()
+        ListBox_AnnéesAlbum.Items.Clear()
         ListBox_Libre.Items.Clear()
         ' Reset to -1 because the lists these indexes refer to were just cleared.
         Ancien_Index_Année_Album = -1
@@ -399,17 +403,17 @@ Partial Public Class Collector
                 ' Null values are skipped. Apostrophes are removed before Retirer_Préfixe_Année is
                 ' applied, and GetString needs a text column.
                 If Not IsDBNull(.GetValue(0)) Then
-                    ListBox_Item_Liste.Items.Add(Retirer_Préfixe_Année(.GetString(0).ToString.Replace("'", dfzr)))
+                    ListBox_AnnéesAlbum.Items.Add(Retirer_Préfixe_Année(.GetString(0).ToString.Replace("'", dfzr)))
                 End If
 
             Loop
             .Close()
         End With
 
-        If ListBox_Item_Liste.Items.Count = 1 Then
-            TextBox_Nombre_Annees_Lots_Choisis.Text = ListBox_Item_Liste.Items.Count.ToString & " page choisie"
-        ElseIf ListBox_Item_Liste.Items.Count > 1 Then
-            TextBox_Nombre_Annees_Lots_Choisis.Text = ListBox_Item_Liste.Items.Count.ToString & " pages choisies"
+        If ListBox_AnnéesAlbum.Items.Count = 1 Then
+            TextBox_Nombre_Annees_Lots_Choisis.Text = ListBox_AnnéesAlbum.Items.Count.ToString & " page choisie"
+        ElseIf ListBox_AnnéesAlbum.Items.Count > 1 Then
+            TextBox_Nombre_Annees_Lots_Choisis.Text = ListBox_AnnéesAlbum.Items.Count.ToString & " pages choisies"
         Else
             TextBox_Nombre_Annees_Lots_Choisis.Text = "Aucune page choisie"
         End If
@@ -436,11 +440,11 @@ Partial Public Class Collector
 
         ' New Uri needs an absolute address in dfzr_SiteInternet, or this line throws before the
         ' rest runs. All three browsers load the same page.
-        WebBrowser_AffichageTimbres.Navigate(New Uri(CStr(Adresse_Site)))
+        WebBrowser_Pages.Navigate(New Uri(CStr(Adresse_Site)))
 
-        BrowserMuseophile.Navigate(New Uri(CStr(Adresse_Site)))
+        WebBrowser_Photos.Navigate(New Uri(CStr(Adresse_Site)))
 
-        WebBrowser_NavigationPays.Navigate(New Uri(CStr(Adresse_Site)))
+        WebBrowser_Aperçu.Navigate(New Uri(CStr(Adresse_Site)))
 
         TextBox_Choix_Pays_Lots_Manuscrit.Text = dfzr
 
@@ -452,12 +456,19 @@ Partial Public Class Collector
         End If
         ' Adding stamps is allowed only on the first manuscript tab and only when no "Aucune année
         ' disponible" entry is listed.
-        If TabControl_Manuscrit.SelectedIndex = 0 And ListBox_Item_Liste.Items.IndexOf("Aucune année disponible") = -1 Then
+        If TabControl_Albums.SelectedIndex = 0 And ListBox_AnnéesAlbum.Items.IndexOf("Aucune année disponible") = -1 Then
             Button_AjouterTimbres.Enabled = True
         Else
             Button_AjouterTimbres.Enabled = False
         End If
-        TextBox_Nombre_Lots_Choisis.Text = ListBox_Item_Liste.Items.Count
+        TextBox_NbPages.Text = ListBox_AnnéesAlbum.Items.Count
     End Sub
+
+    ' An entry of LotsTimbres without the word "Année " that may open it ("Année 1998" gives
+    ' "1998"); any other entry is returned as it is.
+    Private Function Retirer_Préfixe_Année(ByVal Texte As String) As String
+        If Texte.StartsWith("Année ") Then Return Texte.Substring(6)
+        Return Texte
+    End Function
 
 End Class

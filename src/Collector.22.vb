@@ -3,7 +3,6 @@ Partial Public Class Collector
 
     Inherits System.Windows.Forms.Form
 
-    Dim Init_Globale_OK As Integer
 
     Dim Chemin_Destination As String
     Dim Chemin_Vers_Dupliquer As String
@@ -26,15 +25,15 @@ Partial Public Class Collector
     Dim Label_Activé As Boolean
     Dim Lbl_Gd_Clic_Utiliser As String
 
-    Public Sub ListBox_PagesAlbum_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub ListBox_PagesAlbum_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox_PagesAlbum.SelectedIndexChanged
 
         Dim WQuerypushcmd As OleDb.OleDbCommand
         Dim WQuerypushreader As OleDb.OleDbDataReader
         Dim cptlignes As Integer
 
-        ' Selection changes are ignored until Init_Globale_OK is non-zero, and when no page is
+        ' Selection changes are ignored until zd is non-zero, and when no page is
         ' selected.
-        If Init_Globale_OK = 0 Then Exit Sub
+        If zd = 0 Then Exit Sub
         If Me.ListBox_PagesAlbum.SelectedIndex = -1 Then Exit Sub
 
         If Me.ListBox_PagesAlbum.Items.Count = 0 Then
@@ -43,7 +42,7 @@ Partial Public Class Collector
             Exit Sub
         End If
 
-        If Me.ComboBox_TypeAlbum.SelectedIndex = 0 Or PaysExisteDeja = True Then
+        If Me.ComboBoxClasseurAlbums.SelectedIndex = 0 Or PaysExisteDeja = True Then
             ' The page is redrawn only when the selected index differs from the last one shown.
             If Ancien_Index_Page_Album <> Me.ListBox_PagesAlbum.SelectedIndex Then Call AfficheHTML()
             Ancien_Index_Page_Album = Me.ListBox_PagesAlbum.SelectedIndex
@@ -66,26 +65,26 @@ Partial Public Class Collector
         ' These tests run in order and a later match overrides an earlier one. Lot wins over
         ' Classeur, and "Liktor" or "Scott" always filter on Lot. When none match, CommandText is
         ' left unset.
-        If Me.ComboBox_Pays.Items.IndexOf(Me.TitresClasseur.SelectedItem) <> -1 Then _
-            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Classeur = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+        If Me.Liste_Pays.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) <> -1 Then _
+            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Classeur = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
-        If Me.ComboBox_Lot.Items.IndexOf(Me.TitresClasseur.SelectedItem) <> -1 Then _
-            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Lot = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+        If Me.Liste_Lots_Thèmes.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) <> -1 Then _
+            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
-        If Me.TitresClasseur.SelectedItem = "Liktor" Or Me.TitresClasseur.SelectedItem = "Scott" Then _
-            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Lot = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+        If Me.ListBox_PaysAlbum.SelectedItem = "Liktor" Or Me.ListBox_PaysAlbum.SelectedItem = "Scott" Then _
+            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
         WQuerypushreader = WQuerypushcmd.ExecuteReader()
 
-        Collector.List_Timbres.Items.Clear()
-        Collector.TextBox_TexteDescrMini_2.Enabled = False
+        Me.List_Timbres.Items.Clear()
+        Me.TextBox_TexteDescrMini_2.Enabled = False
 
         ' Textes rows start at 1, and row 0 is not filled. No cap is applied here, so Textes must
         ' have a row for every image on the page.
         Do While WQuerypushreader.Read()
             cptlignes += 1
 
-            Collector.List_Timbres.Items.Add(WQuerypushreader.GetString(1))
+            Me.List_Timbres.Items.Add(WQuerypushreader.GetString(1))
             Textes(cptlignes, 0) = CStr(WQuerypushreader.GetValue(0))
             Textes(cptlignes, 1) = WQuerypushreader.GetString(1)
             ' NULL columns are stored as "", so these cells never hold Nothing.
@@ -112,17 +111,17 @@ Partial Public Class Collector
         'FIN DE STOCKAGE DES DESCRIPTIFS DES IMAGES
 
         Dim WReqPurge As OleDb.OleDbCommand = BddTimbres.CreateCommand()
-        If Me.ComboBox_Pays.Items.IndexOf(Me.TitresClasseur.SelectedItem) <> -1 Then _
-            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Classeur = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+        If Me.Liste_Pays.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) <> -1 Then _
+            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Classeur = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
-        If Me.ComboBox_Lot.Items.IndexOf(Me.TitresClasseur.SelectedItem) <> -1 Then _
-            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Lot = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+        If Me.Liste_Lots_Thèmes.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) <> -1 Then _
+            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
-        If Me.TitresClasseur.SelectedItem = "Liktor" Or Me.TitresClasseur.SelectedItem = "Scott" Then _
-            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Lot = " + GetStringSQL(Me.TitresClasseur.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+        If Me.ListBox_PaysAlbum.SelectedItem = "Liktor" Or Me.ListBox_PaysAlbum.SelectedItem = "Scott" Then _
+            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
         Dim WRdxPurge As OleDb.OleDbDataReader = WReqPurge.ExecuteReader()
-        Collector.ComboBoxListArticles.Items.Clear()
+        Me.ComboBoxListArticles.Items.Clear()
         Dim Counter As Object = 1
         Dim Nom_Num As Object = ""
 
@@ -132,7 +131,7 @@ Partial Public Class Collector
                 Nom_Num = WRdxPurge.GetValue(2)
             End If
 
-            Collector.ComboBoxListArticles.Items.Add(WRdxPurge.GetString(0))
+            Me.ComboBoxListArticles.Items.Add(WRdxPurge.GetString(0))
 
             Clef_Timbre(CInt(Counter), 0) = WRdxPurge.GetValue(1)
             Clef_Timbre(CInt(Counter), 1) = WRdxPurge.GetValue(3)
@@ -150,23 +149,23 @@ Partial Public Class Collector
 
         WRdxPurge.Close()
 
-        If Collector.List_Timbres.Items.Count <> 0 Then
+        If Me.List_Timbres.Items.Count <> 0 Then
             ' The counter is the last two characters of the last stamp in Nom_Image order, plus
             ' one, padded to three digits: a last entry ending in "07" gives "N° 008". Those two
             ' characters must be digits or CInt throws. An empty page shows "N° 00 ".
-            Collector.LabelCompt.Text = "N° " & Format(CInt(Microsoft.VisualBasic.Right(CStr(Collector.List_Timbres.Items(Collector.List_Timbres.Items.Count - 1)), 2)) + 1, "000")
+            Me.LabelCompt.Text = "N° " & Format(CInt(Microsoft.VisualBasic.Right(CStr(Me.List_Timbres.Items(Me.List_Timbres.Items.Count - 1)), 2)) + 1, "000")
         Else
-            Collector.LabelCompt.Text = "N° 00 "
+            Me.LabelCompt.Text = "N° 00 "
         End If
 
-        Collector.Txt_Nom_Lagom.Text = ""
-        Collector.TextBoxNom_Img_Precedente.Text = ""
+        Me.Txt_Nom_Lagom.Text = ""
+        Me.TextBoxNom_Img_Precedente.Text = ""
 
         ' Setting SelectedIndex may raise that list's own selection handler.
-        If Collector.List_Timbres.Items.Count > 0 Then
-            Collector.List_Timbres.SelectedIndex = 0
-        ElseIf Collector.ComboBoxListArticles.Items.Count > 0 Then
-            Collector.ComboBoxListArticles.SelectedIndex = 0
+        If Me.List_Timbres.Items.Count > 0 Then
+            Me.List_Timbres.SelectedIndex = 0
+        ElseIf Me.ComboBoxListArticles.Items.Count > 0 Then
+            Me.ComboBoxListArticles.SelectedIndex = 0
         End If
 
         DeplacerWeb = False
@@ -198,7 +197,7 @@ Partial Public Class Collector
 
         ' Returning to index 0 lets the next page selection pass the test at the start of this
         ' handler.
-        Me.ComboBox_TypeAlbum.SelectedIndex = 0
+        Me.ComboBoxClasseurAlbums.SelectedIndex = 0
         Me.ListBox_PagesAlbum.Focus()
 
     End Sub
@@ -208,98 +207,98 @@ Partial Public Class Collector
     ''' Refills the year or binder list for the chosen album type. Type 0 is treated as 1, and
     ''' anything from 2 up is set to 2.
     ''' </summary>
-    Private Sub Choix_NumPageAlbum(ByVal e As System.Object, ByVal o As System.EventArgs)
+    Private Sub Choix_NumPageAlbum(ByVal e As System.Object, ByVal o As System.EventArgs) Handles ComboBoxClasseurAlbums.SelectedIndexChanged
 
-        If Init_Globale_OK = 0 Then Exit Sub
+        If zd = 0 Then Exit Sub
         If affichage1fois Then Exit Sub
 
-        If Me.ComboBoxTitreAnnéeClasseur.Items.Count = 0 Then Exit Sub
-        If Me.ComboBoxTitreAnnéeClasseur.SelectedIndex = -1 Then Exit Sub
+        If Me.ListBox_AnnéesAlbum.Items.Count = 0 Then Exit Sub
+        If Me.ListBox_AnnéesAlbum.SelectedIndex = -1 Then Exit Sub
 
-        Collector.List_Timbres.Items.Clear()
-        Collector.ComboBoxListArticles.Items.Clear()
+        Me.List_Timbres.Items.Clear()
+        Me.ComboBoxListArticles.Items.Clear()
         Me.Cursor = Cursors.WaitCursor
         Me.Button_Création_Nouvelle_Page.Enabled = True
         Me.Button_Supprimer_Image.Enabled = False
         Me.ButtonEnregistrer__TextDescriMini.Enabled = False
 
-        If Me.ComboBox_TypeAlbum.SelectedIndex <= 1 Then
+        If Me.ComboBoxClasseurAlbums.SelectedIndex <= 1 Then
             ' The combo is disabled while it is being refilled and re-enabled after.
-            Me.ComboBoxTitreAnnéeClasseur.Enabled = False
+            Me.ListBox_AnnéesAlbum.Enabled = False
             Call Get_Années()
             ' The index is taken right after the refill, so it matches the new content.
-            Me.Ancien_Index_Année_Album = Me.ComboBoxTitreAnnéeClasseur.SelectedIndex
-            Me.ComboBox_TypeAlbum.SelectedIndex = 1
+            Me.Ancien_Index_Année_Album = Me.ListBox_AnnéesAlbum.SelectedIndex
+            Me.ComboBoxClasseurAlbums.SelectedIndex = 1
             Me.Cursor = Cursors.Default
-            Me.ComboBoxTitreAnnéeClasseur.Enabled = True
-            Me.ComboBoxTitreAnnéeClasseur.Focus()
+            Me.ListBox_AnnéesAlbum.Enabled = True
+            Me.ListBox_AnnéesAlbum.Focus()
             Exit Sub
-        ElseIf Me.ComboBox_TypeAlbum.SelectedIndex >= 2 Then
-            Me.ComboBoxTitreAnnéeClasseur.Enabled = False
+        ElseIf Me.ComboBoxClasseurAlbums.SelectedIndex >= 2 Then
+            Me.ListBox_AnnéesAlbum.Enabled = False
             Call Get_Classeurs()
-            Me.Ancien_Index_Classeur_Album = Me.ComboBoxTitreAnnéeClasseur.SelectedIndex
-            Me.ComboBox_TypeAlbum.SelectedIndex = 2
+            Me.Ancien_Index_Classeur_Album = Me.ListBox_AnnéesAlbum.SelectedIndex
+            Me.ComboBoxClasseurAlbums.SelectedIndex = 2
             Me.Cursor = Cursors.Default
-            Me.ComboBoxTitreAnnéeClasseur.Enabled = True
-            Me.ComboBoxTitreAnnéeClasseur.Focus()
+            Me.ListBox_AnnéesAlbum.Enabled = True
+            Me.ListBox_AnnéesAlbum.Focus()
         End If
 
     End Sub
 
-    Private Sub GestionCurseurSouris(ByVal e As System.Object, ByVal o As System.EventArgs)
+    Private Sub GestionCurseurSouris(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Bouton_Supprimer.MouseEnter
 
         Label_Activé = True
 
         ' In this branch the message depends on Chaine_Labels. A value matching none of the three
-        ' cases leaves LabelSuppr unchanged.
-        If Me.ListNom_Timbre.BackColor <> couleur_enregistrement_possible And (Me.RichTextBox_DescrImage.SelectedItems.Count <> 0 Or Me.RichTextBox_RechImagesMéthP.SelectedItems.Count <> 0 Or Me.RichTextBox_Utilisation_Clé.SelectedItems.Count <> 0) Then
+        ' cases leaves Label_ListeTimbresInfoOrigine unchanged.
+        If Me.Liste_Timbres.BackColor <> couleur_enregistrement_possible And (Me.Liste_Timbres2.SelectedItems.Count <> 0 Or Me.ListBox_Dispoliste.SelectedItems.Count <> 0 Or Me.ListBox_Mancoliste.SelectedItems.Count <> 0) Then
             Select Case Chaine_Labels
 
-                Case Intitule_Pays : Me.LabelSuppr.Text = SupprDescr_Pays
-                Case Intitule_Lot : Me.LabelSuppr.Text = SupprDescr_Lot
-                Case Intitule_Réf : Me.LabelSuppr.Text = SupprDescr_Ref
+                Case Intitule_Pays : Me.Label_ListeTimbresInfoOrigine.Text = SupprDescr_Pays
+                Case Intitule_Lot : Me.Label_ListeTimbresInfoOrigine.Text = SupprDescr_Lot
+                Case Intitule_Réf : Me.Label_ListeTimbresInfoOrigine.Text = SupprDescr_Ref
 
             End Select
             Exit Sub
-        ElseIf Me.ListBox_Numeros.SelectedItems.Count > 0 And Me.ListNom_Timbre.SelectedItems.Count = 0 Then
-            Me.LabelSuppr.Text = SupprDescrLoc
+        ElseIf Me.Liste_Années.SelectedItems.Count > 0 And Me.Liste_Timbres.SelectedItems.Count = 0 Then
+            Me.Label_ListeTimbresInfoOrigine.Text = SupprDescrLoc
         Else
 
-            If Me.ComboBox_Pays.SelectedItems.Count > 0 Then
-                Me.LabelSuppr.Text = SupprDescrPays + Me.ComboBox_Pays.SelectedItem + Guillemet
+            If Me.Liste_Pays.SelectedItems.Count > 0 Then
+                Me.Label_ListeTimbresInfoOrigine.Text = SupprDescrPays + Me.Liste_Pays.SelectedItem + Guillemet
             End If
             ' When both a country and a lot are selected, the lot message is the one kept.
-            If Me.ComboBox_Lot.SelectedItems.Count > 0 Then
-                Me.LabelSuppr.Text = SupprDescrLot + Me.ComboBox_Lot.SelectedItem + Guillemet
+            If Me.Liste_Lots_Thèmes.SelectedItems.Count > 0 Then
+                Me.Label_ListeTimbresInfoOrigine.Text = SupprDescrLot + Me.Liste_Lots_Thèmes.SelectedItem + Guillemet
             End If
         End If
 
     End Sub
 
-    Private Sub Ajout_Photo_Dossier(ByVal e As System.Object, ByVal o As System.EventArgs)
+    Private Sub Ajout_Photo_Dossier(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Bouton_Chemin_Image.Click
 
         If Me.Dossier_JPG = "" Then
-            Me.OpenFileImages.InitialDirectory = Me.Dossier_Appli & "\" & LesJeuxGD
+            Me.OpenFileDialog1.InitialDirectory = Me.Dossier_Appli & "\" & LesJeuxGD
         Else
-            Me.OpenFileImages.InitialDirectory = Me.Dossier_JPG
+            Me.OpenFileDialog1.InitialDirectory = Me.Dossier_JPG
         End If
 
-        Me.OpenFileImages.FileName = ""
-        Me.OpenFileImages.Filter = "Tous Fichiers *.*|*.*|BMP, GIF|*.bmp;*.gif|JPEG|*.jpg|Tout_Image|*.bmp;*.gif;*.jpg"
+        Me.OpenFileDialog1.FileName = ""
+        Me.OpenFileDialog1.Filter = "Tous Fichiers *.*|*.*|BMP, GIF|*.bmp;*.gif|JPEG|*.jpg|Tout_Image|*.bmp;*.gif;*.jpg"
 
-        Me.OpenFileImages.Title = Titre_Dlg_Photo
-        Me.OpenFileImages.ShowDialog()
+        Me.OpenFileDialog1.Title = Titre_Dlg_Photo
+        Me.OpenFileDialog1.ShowDialog()
 
         Dim Chemin_Fichier_Image As Object
 
-        Chemin_Fichier_Image = Me.OpenFileImages.FileName
+        Chemin_Fichier_Image = Me.OpenFileDialog1.FileName
 
         ' A cancelled dialog returns an empty name, and nothing is changed.
         If Chemin_Fichier_Image <> "" Then
             ' Remembers the folder up to and including the last RepDossier, so the next dialog
             ' opens there.
             Dossier_JPG = Mid(CStr(Chemin_Fichier_Image), 1, InStrRev(CStr(Chemin_Fichier_Image), RepDossier))
-            Me.OpenFileImages.Dispose()
+            Me.OpenFileDialog1.Dispose()
 
             ' This is set before the duplicate prompt, so it stays True even when the user answers
             ' No.
@@ -363,7 +362,7 @@ Partial Public Class Collector
                             System.IO.File.Delete(Chemin_Destination)
                         End If
 
-                        Me.LabelSuppr.Text = Chemin_Destination & Pas_Disponible
+                        Me.Label_ListeTimbresInfoOrigine.Text = Chemin_Destination & Pas_Disponible
                         Me.Half_Image.BackgroundImage = My.Resources.Pas_Dispo
                     End If
 
@@ -398,7 +397,7 @@ Partial Public Class Collector
                             System.IO.File.Delete(Dossier_Single_Blocs)
                         End If
 
-                        Me.LabelSuppr.Text = Dossier_Single_Blocs & Pas_Disponible
+                        Me.Label_ListeTimbresInfoOrigine.Text = Dossier_Single_Blocs & Pas_Disponible
                         Me.Txt_Nom_Image.ForeColor = Color.OrangeRed
                     End If
 
@@ -419,7 +418,7 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub Enregistrer_Descriptifs_Mini(ByVal e As System.Object, ByVal o As System.EventArgs)
+    Private Sub Enregistrer_Descriptifs_Mini(ByVal e As System.Object, ByVal o As System.EventArgs) Handles ButtonEnregistrer__TextDescriMini.Click
 
         Dim WTxt1, WTxt2, WTxt3, WTxt4 As Object
         WTxt1 = Trim(Me.TextBox_TexteDescrMini_1.Text)
@@ -427,11 +426,11 @@ Partial Public Class Collector
         WTxt2 = Trim(Me.TextBox_TexteDescrMini_2.Text)
 
         ' A lot text equal to an existing country name is refused, and nothing is saved.
-        If Me.ComboBox_Pays.Items.IndexOf(WTxt2) <> -1 Then
+        If Me.Liste_Pays.Items.IndexOf(WTxt2) <> -1 Then
             Label_Activé = True
-            Me.LabelSuppr.ForeColor = Color.DarkRed
-            Me.LabelSuppr.Font = New Font(Me.LabelSuppr.Font, FontStyle.Bold)
-            Me.LabelSuppr.Text = ""
+            Me.Label_ListeTimbresInfoOrigine.ForeColor = Color.DarkRed
+            Me.Label_ListeTimbresInfoOrigine.Font = New Font(Me.Label_ListeTimbresInfoOrigine.Font, FontStyle.Bold)
+            Me.Label_ListeTimbresInfoOrigine.Text = ""
             Exit Sub
         End If
 
@@ -439,7 +438,7 @@ Partial Public Class Collector
 
         WTxt4 = Trim(Me.TextBoxNom_Img_Precedente.Text)
 
-        Dim Image_Sélectionnée As String = CStr(Me.ListNom_Timbre.SelectedItem)
+        Dim Image_Sélectionnée As String = CStr(Me.Liste_Timbres.SelectedItem)
 
         Dim cptlignes As Integer
         Dim cptimages As Integer
@@ -450,29 +449,29 @@ Partial Public Class Collector
         PaysExisteDeja = True
 
         ' With no selected image the upper bound is -1, which gives an empty array.
-        Dim Tab_Img_Sel(CInt(Me.ListNom_Timbre.SelectedItems.Count - 1)) As Object
+        Dim Tab_Img_Sel(CInt(Me.Liste_Timbres.SelectedItems.Count - 1)) As Object
 
         Dim cpt_img As Integer
         Dim Select_Index As Object
 
-        For cpt_img = 0 To CInt(Me.ListNom_Timbre.SelectedItems.Count - 1)
-            Tab_Img_Sel(cpt_img) = Me.ListNom_Timbre.SelectedItems(cpt_img)
+        For cpt_img = 0 To CInt(Me.Liste_Timbres.SelectedItems.Count - 1)
+            Tab_Img_Sel(cpt_img) = Me.Liste_Timbres.SelectedItems(cpt_img)
         Next
 
-        Select_Index = Me.ListNom_Timbre.SelectedIndex
+        Select_Index = Me.Liste_Timbres.SelectedIndex
 
-        If Me.ListNom_Timbre.SelectedItems.Count = 1 Then
+        If Me.Liste_Timbres.SelectedItems.Count = 1 Then
 
             Call Enregistrer_Seule_Image()
 
-        ElseIf Me.ListNom_Timbre.SelectedItems.Count > 1 Then
+        ElseIf Me.Liste_Timbres.SelectedItems.Count > 1 Then
 
             Call Enreg_Multi_Image(CStr(WTxt1), CStr(WTxt2), CStr(WTxt3))
 
         Else
             ' With nothing selected, a loose number is saved only when a number, a country and a
             ' lot text are all present. Otherwise this is saved as a blank page.
-            If (Me.ListBox_Numeros.SelectedIndex <> -1 And Me.ComboBox_Pays.SelectedIndex <> -1) And WTxt2 <> "" Then
+            If (Me.Liste_Années.SelectedIndex <> -1 And Me.Liste_Pays.SelectedIndex <> -1) And WTxt2 <> "" Then
                 Call Enreg_Num_Avulse(CStr(WTxt1), CStr(WTxt2), CStr(WTxt3))
             Else
                 'We envisage ici l'enregistrement d'une page vierge
@@ -481,14 +480,14 @@ Partial Public Class Collector
 
         End If
         ' Erreur is reset to 0 before the save calls. When one of them sets it to 1, the folder
-        ' copy, Maj_Champ and the reselection are all skipped.
+        ' copy, Chargement_Choix and the reselection are all skipped.
         If Erreur = 1 Then Call Erreur_Enregistrement() : Exit Sub
 
         Try
 
             ' Every occurrence of the old country in the path is replaced: "...\France\x.jpg" with
             ' "Italie" gives "...\Italie\x.jpg". An empty Choix_Pays makes Replace throw. Any
-            ' error in this block is swallowed, so no copy is made and Maj_Champ still runs.
+            ' error in this block is swallowed, so no copy is made and Chargement_Choix still runs.
             Dim Chemin_Dossier_Pays As Object = Me.Chemin_Destination.Replace(Me.Choix_Pays, CStr(WTxt1))
 
             If Me.Choix_Pays <> WTxt1 Then
@@ -508,31 +507,31 @@ Partial Public Class Collector
         Catch ex As Exception
         End Try
 
-        ' Choix_Pays, Choix_Lot and Choix_Référence still hold the previous values while Maj_Champ
+        ' Choix_Pays, Choix_Lot and Choix_Référence still hold the previous values while Chargement_Choix
         ' runs. They are updated only after it.
-        Call Maj_Champ()
+        Call Chargement_Choix()
 
         Choix_Pays = CStr(WTxt1)
         Choix_Lot = CStr(WTxt2)
         Choix_Référence = CStr(WTxt4)
 
         If Choix_Pays <> "" And Choix_Lot = "" Then
-            Me.ComboBox_Pays.SelectedItem = Choix_Pays
+            Me.Liste_Pays.SelectedItem = Choix_Pays
         Else
-            Me.ComboBox_Lot.SelectedItem = Choix_Lot
+            Me.Liste_Lots_Thèmes.SelectedItem = Choix_Lot
         End If
 
         Numéro_Saisi = CStr(WTxt3)
         ' The number field must be numeric, or CDbl throws here. IndexOf compares a Double, so it
         ' only matches list items stored as Double.
-        Me.ListBox_Numeros.SelectedIndex = Me.ListBox_Numeros.Items.IndexOf(CDbl(Numéro_Saisi))
+        Me.Liste_Années.SelectedIndex = Me.Liste_Années.Items.IndexOf(CDbl(Numéro_Saisi))
 
         cptimages = 0
         Nom_Image_Affichee = ""
 
-        For cptlignes = 0 To Me.ListNom_Timbre.Items.Count - 1
+        For cptlignes = 0 To Me.Liste_Timbres.Items.Count - 1
 
-            If Me.ListNom_Timbre.Items(cptlignes) = WTxt4 Then
+            If Me.Liste_Timbres.Items(cptlignes) = WTxt4 Then
 
                 If Nom_Image_Affichee = "" Then Nom_Image_Affichee = CStr(cptlignes)
 
@@ -542,13 +541,13 @@ Partial Public Class Collector
 
         Next
 
-        If Me.ListNom_Timbre.Items.Count = 1 Then
-            Me.ListNom_Timbre.SelectedIndex = 0
+        If Me.Liste_Timbres.Items.Count = 1 Then
+            Me.Liste_Timbres.SelectedIndex = 0
         Else
             ' Selects the last entry equal to WTxt4, which assumes matching entries are adjacent.
             ' Matches at 4, 5 and 6 give 4 + 3 - 1 = 6. With more than one entry and no match,
             ' Nom_Image_Affichee stays "" and CDbl throws.
-            Me.ListNom_Timbre.SelectedIndex = CInt(CDbl(Nom_Image_Affichee) + cptimages - 1)
+            Me.Liste_Timbres.SelectedIndex = CInt(CDbl(Nom_Image_Affichee) + cptimages - 1)
         End If
 
         If System.IO.File.Exists(Me.Chemin_Destination) Then
@@ -561,5 +560,34 @@ Partial Public Class Collector
 
     End Sub
 
+    ' Routines that only this file calls and that no file defines, under any name: their bodies
+    ' are lost. They are declared here so the callers run; each does nothing.
+    ' Get_Années / Get_Classeurs: refill ListBox_AnnéesAlbum with the years or the binders.
+    Private Sub Get_Années()
+    End Sub
+
+    Private Sub Get_Classeurs()
+    End Sub
+
+    ' Check that the large photo named by the argument exists, then show it.
+    Private Sub Verif_Existance_Fichier_Photo_Grande(ByVal Photo As String)
+    End Sub
+
+    Private Sub Afficher_Photo_Grande(ByVal Photo As String)
+    End Sub
+
+    ' Save the descriptions of one image, of several images, or of a loose number; a failure
+    ' sets Erreur = 1. Erreur_Enregistrement shows the outcome.
+    Private Sub Enregistrer_Seule_Image()
+    End Sub
+
+    Private Sub Enreg_Multi_Image(ByVal Pays As String, ByVal Lot As String, ByVal Numero As String)
+    End Sub
+
+    Private Sub Enreg_Num_Avulse(ByVal Pays As String, ByVal Lot As String, ByVal Numero As String)
+    End Sub
+
+    Private Sub Erreur_Enregistrement()
+    End Sub
 
 End Class

@@ -12,11 +12,11 @@ Partial Public Class Collector
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim OldValue(liste.Items.Count - 1) As Object
-        Dim item(liste.Items.Count - 1) As Object
+        Dim OldValue(Liste_Timbres.Items.Count - 1) As Object
+        Dim item(Liste_Timbres.Items.Count - 1) As Object
 
-        liste.Items.CopyTo(OldValue, 0)
-        liste_modif.Items.CopyTo(item, 0)
+        Liste_Timbres.Items.CopyTo(OldValue, 0)
+        ListBox_Clés_Timbres.Items.CopyTo(item, 0)
 
         Using BddTimbres
 
@@ -25,7 +25,7 @@ Partial Public Class Collector
                 ConnectBddTimbres = BddTimbres.BeginTransaction
                 RequeteBddTimbres.Connection = BddTimbres
                 RequeteBddTimbres.Transaction = ConnectBddTimbres
-                For i = 0 To liste.Items.Count - 1
+                For i = 0 To Liste_Timbres.Items.Count - 1
 
                     'Rercherche dans la base de donnée si l'UEN existe
                     RequeteBddTimbres.CommandText = Requete_Simple1 & Reference & Requete_Simple2 & Critere & Requete_Simple3 & Value & Requete_Simple4 & CStr(OldValue(i)) & Requete_Simple5
@@ -65,15 +65,15 @@ Partial Public Class Collector
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim OldValue(liste.SelectedItems.Count - 1) As Object
-        Dim item(liste.SelectedItems.Count - 1) As Object
-        Dim selectedIndexes(liste.SelectedItems.Count - 1) As Integer
+        Dim OldValue(Liste_Timbres.SelectedItems.Count - 1) As Object
+        Dim item(Liste_Timbres.SelectedItems.Count - 1) As Object
+        Dim selectedIndexes(Liste_Timbres.SelectedItems.Count - 1) As Integer
 
-        liste.SelectedItems.CopyTo(item, 0)
-        liste.SelectedIndices.CopyTo(selectedIndexes, 0)
+        Liste_Timbres.SelectedItems.CopyTo(item, 0)
+        Liste_Timbres.SelectedIndices.CopyTo(selectedIndexes, 0)
 
-        For i = 0 To liste.SelectedItems.Count - 1
-            OldValue(i) = liste_modif.Items.Item(selectedIndexes(i))
+        For i = 0 To Liste_Timbres.SelectedItems.Count - 1
+            OldValue(i) = ListBox_Clés_Timbres.Items.Item(selectedIndexes(i))
         Next i
 
         Using BddTimbres
@@ -83,9 +83,9 @@ Partial Public Class Collector
                 ConnectBddTimbres = BddTimbres.BeginTransaction
                 RequeteBddTimbres.Connection = BddTimbres
                 RequeteBddTimbres.Transaction = ConnectBddTimbres
-                For i = 0 To liste.SelectedItems.Count - 1
+                For i = 0 To Liste_Timbres.SelectedItems.Count - 1
 
-                    If choix_items.SelectedItems.Count = 1 Then
+                    If Liste_Années.SelectedItems.Count = 1 Then
                         RequeteBddTimbres.CommandText = Requete_Simple1 & Reference & Requete_Simple2 & Critere & Requete_Simple3 & Ancien_Item & Requete_Simple4 & CStr(item(i)) & Requete_Simple5
                         Dim reader As OleDbDataReader = RequeteBddTimbres.ExecuteReader()
                         reader.Read()
@@ -123,40 +123,40 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub togglePopup_Modif(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub togglePopup_Modif(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bouton_Modifier.MouseEnter
         'Tooltip du bouton modif
         'Tooltip dynamique suivant si le texte inclus dans la textbox est null la fonction modif est inactive
         Composant_Actif = Me.ActiveControl.Name
-        POPUP_MODIF.Text = ToolTipModif.GetToolTip(BtnModifBDD).Replace("#", " " & "#")
+        Label_ListeTimbresInfoOrigine.Text = ToolTip_Aide.GetToolTip(Bouton_Modifier).Replace("#", " " & "#")
         If Recherche_type.Text.ToUpper = "UEN" Then
-            BtnModifBDD.Enabled = False
-            POPUP_MODIF.Text = "La modification de l'UEN n'est pas possible"
+            Bouton_Modifier.Enabled = False
+            Label_ListeTimbresInfoOrigine.Text = "La modification de l'UEN n'est pas possible"
         Else
-            POPUP_MODIF.Text = "La modification affectera : "
+            Label_ListeTimbresInfoOrigine.Text = "La modification affectera : "
             If Critere1.Text <> "#" Then
-                POPUP_MODIF.Text += Critere1.Text
+                Label_ListeTimbresInfoOrigine.Text += Critere1.Text
             End If
             If Critere2.Text <> "#" Then
-                POPUP_MODIF.Text += " - " & Critere2.Text
+                Label_ListeTimbresInfoOrigine.Text += " - " & Critere2.Text
             End If
             If Critere3.Text <> "#" Then
-                POPUP_MODIF.Text += " - " & Critere3.Text
+                Label_ListeTimbresInfoOrigine.Text += " - " & Critere3.Text
             End If
             If Critere1.Text <> "#" And Recherche_type.Text = "#" Then
-                POPUP_MODIF.Text += " de " & Critere1.Text & " " & vbCrLf
+                Label_ListeTimbresInfoOrigine.Text += " de " & Critere1.Text & " " & vbCrLf
             End If
             If Critere1.Text <> "#" And Recherche_type.Text <> "#" Then
-                POPUP_MODIF.Text += " de " & Recherche_type.Text & vbCrLf
+                Label_ListeTimbresInfoOrigine.Text += " de " & Recherche_type.Text & vbCrLf
             End If
 
-            If combo_item.SelectedIndex <> -1 And Recherche_type.Text <> "#" And zx <> "#" And liste.SelectedItems.Count > 1 Then
-                POPUP_MODIF.Text = "La modification concernera tous les items de la fenêtre item sélectionnés et associés à " + Recherche_type.Text + " " + vbCrLf
-            ElseIf choix_items.SelectedIndex <> -1 And Recherche_type.Text = "#" And zx <> "#" And liste.SelectedItems.Count > 1 Then
-                POPUP_MODIF.Text = "La modification concernera toutes les références de la fenêtre référence sélectionnées" & Critere1.Text & vbCrLf
-            ElseIf choix_items.SelectedIndex <> -1 And Recherche_type.Text <> "#" And zx <> "#" And Choix_Référence <> "#" Then
-                POPUP_MODIF.Text = "La modification concernera tous les items de la fenêtre item sélectionnés et associés à " + Recherche_type.Text + " "
-            ElseIf choix_items.SelectedIndex <> -1 And Recherche_type.Text <> "#" And zx <> "#" And Choix_Référence = "#" Then
-                POPUP_MODIF.Text = "La modification concernera toutes les valeurs de la liste item sélectionné " & zx & " de " & Recherche_type.Text & " "
+            If combo_item.SelectedIndex <> -1 And Recherche_type.Text <> "#" And zx <> "#" And Liste_Timbres.SelectedItems.Count > 1 Then
+                Label_ListeTimbresInfoOrigine.Text = "La modification concernera tous les items de la fenêtre item sélectionnés et associés à " + Recherche_type.Text + " " + vbCrLf
+            ElseIf Liste_Années.SelectedIndex <> -1 And Recherche_type.Text = "#" And zx <> "#" And Liste_Timbres.SelectedItems.Count > 1 Then
+                Label_ListeTimbresInfoOrigine.Text = "La modification concernera toutes les références de la fenêtre référence sélectionnées" & Critere1.Text & vbCrLf
+            ElseIf Liste_Années.SelectedIndex <> -1 And Recherche_type.Text <> "#" And zx <> "#" And Choix_Référence <> "#" Then
+                Label_ListeTimbresInfoOrigine.Text = "La modification concernera tous les items de la fenêtre item sélectionnés et associés à " + Recherche_type.Text + " "
+            ElseIf Liste_Années.SelectedIndex <> -1 And Recherche_type.Text <> "#" And zx <> "#" And Choix_Référence = "#" Then
+                Label_ListeTimbresInfoOrigine.Text = "La modification concernera toutes les valeurs de la liste item sélectionné " & zx & " de " & Recherche_type.Text & " "
             End If
         End If
     End Sub

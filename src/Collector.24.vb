@@ -34,54 +34,54 @@ Partial Public Class Collector
     Dim _IndexSelect As Integer
     Dim Message_Affiche As Boolean
 
-    Private Sub Valider_Modification(sender As Object, e As EventArgs)
+    Private Sub Valider_Modification(sender As Object, e As EventArgs) Handles Bouton_Modifier.Click
         Dim Modifie As Boolean = False
-        If Not (ListBox_Pays.Items.Count = 0 And ListBox_Lots.Items.Count = 0) AndAlso Not (ListBox_Pays.SelectedItems.Count = 0 And ListBox_Lots.SelectedItems.Count = 0) Then
-            Dim Nouveau_Pays As Object = Trim(TextBox_Pays.Text)
-            Dim Nouveau_Lot As Object = Trim(TextBox_Lot.Text)
+        If Not (Liste_Pays.Items.Count = 0 And Liste_Lots_Thèmes.Items.Count = 0) AndAlso Not (Liste_Pays.SelectedItems.Count = 0 And Liste_Lots_Thèmes.SelectedItems.Count = 0) Then
+            Dim Nouveau_Pays As Object = Trim(ComboBox_Pays.Text)
+            Dim Nouveau_Lot As Object = Trim(ComboBox_Lots.Text)
             If Nouveau_Pays = Nouveau_Lot Then
                 Message_Affiche = True
-                Label_Message.ForeColor = Color.DarkRed
-                Label_Message.Font = New Font(Label_Message.Font, FontStyle.Bold)
-                Label_Message.Text = ""
+                Label_ListeTimbresInfoOrigine.ForeColor = Color.DarkRed
+                Label_ListeTimbresInfoOrigine.Font = New Font(Label_ListeTimbresInfoOrigine.Font, FontStyle.Bold)
+                Label_ListeTimbresInfoOrigine.Text = ""
                 Exit Sub
             End If
             Dim Ancien_Pays As Object = Choix_Pays
-            Dim Nouvelle_Valeur As Object = TextBox_Valeur.Text
-            Dim Nouvelle_Reference As Object = TextBox_Reference.Text
+            Dim Nouvelle_Valeur As Object = TextBox_Année.Text
+            Dim Nouvelle_Reference As Object = TextBox_Numero_Timbre.Text
             Dim Identifiant As Object = 0
-            Dim Couleur_Grille As Color = ListBox_Timbres.BackColor
-            ListBox_Details.BackColor = Color.White
+            Dim Couleur_Grille As Color = Liste_Timbres.BackColor
+            Descriptif_tsr_num_Tb.BackColor = Color.White
             Saisie_Modifiee = False
             Mise_A_Jour = True
             Dim Texte_Commentaire, Texte_Description As Object
             Select Case Nom_Grille_Active
                 Case ""
-                    If ListBox_Grille_1.SelectedIndex <> -1 Then
-                        Identifiant = ListBox_Grille_1_Id.Items(ListBox_Grille_1.SelectedIndex)
+                    If Liste_Timbres2.SelectedIndex <> -1 Then
+                        Identifiant = ListBox_Clés_Collection.Items(Liste_Timbres2.SelectedIndex)
                     End If
                 Case ""
-                    If ListBox_Grille_2.SelectedIndex <> -1 Then
-                        Identifiant = ListBox_Grille_2_Id.Items(ListBox_Grille_2.SelectedIndex)
+                    If ListBox_Dispoliste.SelectedIndex <> -1 Then
+                        Identifiant = ListBox_Clés_Dispoliste.Items(ListBox_Dispoliste.SelectedIndex)
                     End If
                 Case ""
-                    If ListBox_Grille_3.SelectedIndex <> -1 Then
-                        Identifiant = ListBox_Grille_3_Id.Items(ListBox_Grille_3.SelectedIndex)
+                    If ListBox_Mancoliste.SelectedIndex <> -1 Then
+                        Identifiant = ListBox_Clés_Mancoliste.Items(ListBox_Mancoliste.SelectedIndex)
                     End If
             End Select
-            If Not (ListBox_Timbres.SelectedIndex = -1) And ListBox_Timbres.BackColor = Couleur_Selection Then
-                Identifiant = ListBox_Timbres_Id.Items(ListBox_Timbres.SelectedIndex)
+            If Not (Liste_Timbres.SelectedIndex = -1) And Liste_Timbres.BackColor = Couleur_Selection Then
+                Identifiant = ListBox_Clés_Timbres.Items(Liste_Timbres.SelectedIndex)
             End If
             Erreur = 0
             If Identifiant = 0 Then
-                If ListBox_Pays.Items.IndexOf(Nouveau_Pays) <> -1 Then
+                If Liste_Pays.Items.IndexOf(Nouveau_Pays) <> -1 Then
                     Message_Affiche = True
-                    Label_Message.ForeColor = Color.DarkRed
-                    Label_Message.Font = New Font(Label_Message.Font, FontStyle.Bold)
-                    Label_Message.Text = "" + ListBox_Pays.SelectedItem.ToString() + "" + Nouveau_Pays + ""
+                    Label_ListeTimbresInfoOrigine.ForeColor = Color.DarkRed
+                    Label_ListeTimbresInfoOrigine.Font = New Font(Label_ListeTimbresInfoOrigine.Font, FontStyle.Bold)
+                    Label_ListeTimbresInfoOrigine.Text = "" + Liste_Pays.SelectedItem.ToString() + "" + Nouveau_Pays + ""
                     Exit Sub
                 End If
-                If MsgBox("" + ListBox_Pays.SelectedItem.ToString() + "" + Nouveau_Pays + "" + "" + "", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "") = MsgBoxResult.Cancel Then
+                If MsgBox("" + Liste_Pays.SelectedItem.ToString() + "" + Nouveau_Pays + "" + "" + "", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical, "") = MsgBoxResult.Cancel Then
                     Exit Sub
                 End If
                 Using BddTimbres
@@ -105,11 +105,11 @@ Partial Public Class Collector
                         Directory.Move(Dossier_Appli & "" & CStr(Ancien_Pays), Dossier_Appli & "" & CStr(Nouveau_Pays))
                     End If
                 Catch ex As Exception
-                    MsgBox("" + ListBox_Pays.SelectedItem.ToString() + "" + Nouveau_Pays + "" + "" + "", MsgBoxStyle.Critical, "")
+                    MsgBox("" + Liste_Pays.SelectedItem.ToString() + "" + Nouveau_Pays + "" + "" + "", MsgBoxStyle.Critical, "")
                 End Try
                 Choix_Pays = CStr(Nouveau_Pays)
-                Actualiser_Listes()
-                ListBox_Pays.SelectedItem = Nouveau_Pays
+                Chargement_Choix()
+                Liste_Pays.SelectedItem = Nouveau_Pays
             End If
             If Ancien_Pays = "" And Choix_Lot <> "" Then
                 Dim Commande As OleDbCommand = BddTimbres.CreateCommand()
@@ -121,11 +121,11 @@ Partial Public Class Collector
                 End If
                 Lecteur.Close()
             End If
-            Texte_Commentaire = TextBox_Commentaire.Text
+            Texte_Commentaire = RichTextBox_Observation.Text
             Texte_Description = TextBox_Description.Text
-            Enregistrer_Timbre(Identifiant)
+            Modifie_Timbre(Identifiant)
             If Erreur <> 1 Then
-                Choix_Lot = CStr(ListBox_Lots.SelectedItem)
+                Choix_Lot = CStr(Liste_Lots_Thèmes.SelectedItem)
                 If Choix_Lot <> "" Then
                     Choix_Pays = CStr(Nouveau_Pays)
                 End If
@@ -202,48 +202,48 @@ Partial Public Class Collector
                     Choix_Lot = CStr(Nouveau_Lot)
                     Choix_Valeur = CStr(Nouvelle_Valeur)
                     Choix_Référence = CStr(Nouvelle_Reference)
-                    Actualiser_Listes()
+                    Chargement_Choix()
                     If Nouveau_Pays <> "" And Nouveau_Lot = "" Then
-                        ListBox_Pays.SelectedItem = Nouveau_Pays
-                        ComboBox_Valeur.SelectedIndex = ComboBox_Valeur.Items.IndexOf(CDbl(Nouvelle_Valeur))
-                        ListBox_Timbres.SelectedIndex = ListBox_Timbres_Id.Items.IndexOf(Identifiant)
+                        Liste_Pays.SelectedItem = Nouveau_Pays
+                        Liste_Années.SelectedIndex = Liste_Années.Items.IndexOf(CDbl(Nouvelle_Valeur))
+                        Liste_Timbres.SelectedIndex = ListBox_Clés_Timbres.Items.IndexOf(Identifiant)
                         If Couleur_Grille = Couleur_Selection Then
-                            Activer_Grille("")
+                            Changer_Type_Affichage("")
                         End If
                     ElseIf Nouveau_Lot <> "" And Nouveau_Lot <> "" Then
-                        ListBox_Lots.SelectedItem = Nouveau_Lot
-                        ComboBox_Valeur.SelectedIndex = ComboBox_Valeur.Items.IndexOf(CDbl(Nouvelle_Valeur))
-                        ListBox_Timbres.SelectedIndex = ListBox_Timbres_Id.Items.IndexOf(Identifiant)
+                        Liste_Lots_Thèmes.SelectedItem = Nouveau_Lot
+                        Liste_Années.SelectedIndex = Liste_Années.Items.IndexOf(CDbl(Nouvelle_Valeur))
+                        Liste_Timbres.SelectedIndex = ListBox_Clés_Timbres.Items.IndexOf(Identifiant)
                         If Couleur_Grille = Couleur_Selection Then
-                            Activer_Grille("")
+                            Changer_Type_Affichage("")
                         End If
                     Else
-                        ListBox_Lots.SelectedItem = Nouveau_Lot
-                        ComboBox_Valeur.SelectedIndex = ComboBox_Valeur.Items.IndexOf(CDbl(Nouvelle_Valeur))
+                        Liste_Lots_Thèmes.SelectedItem = Nouveau_Lot
+                        Liste_Années.SelectedIndex = Liste_Années.Items.IndexOf(CDbl(Nouvelle_Valeur))
                         If Nouveau_Lot = "" Then
-                            ListBox_Grille_2.SelectedItem = Nouvelle_Reference
+                            ListBox_Dispoliste.SelectedItem = Nouvelle_Reference
                         End If
                         If Nouveau_Lot = "" Then
-                            ListBox_Grille_3.SelectedItem = Nouvelle_Reference
+                            ListBox_Mancoliste.SelectedItem = Nouvelle_Reference
                         End If
                     End If
                 Else
                     If Nouveau_Pays <> "" And Nouveau_Lot = "" Then
-                        ListBox_Timbres.SelectedIndex = ListBox_Timbres_Id.Items.IndexOf(Identifiant)
+                        Liste_Timbres.SelectedIndex = ListBox_Clés_Timbres.Items.IndexOf(Identifiant)
                     End If
                     If Nouveau_Lot <> "" And Nouveau_Lot <> "" Then
-                        ListBox_Timbres.SelectedIndex = ListBox_Timbres_Id.Items.IndexOf(Identifiant)
+                        Liste_Timbres.SelectedIndex = ListBox_Clés_Timbres.Items.IndexOf(Identifiant)
                     Else
                         If Nouveau_Lot = "" Then
-                            ListBox_Grille_2.SelectedItem = Nouvelle_Reference
+                            ListBox_Dispoliste.SelectedItem = Nouvelle_Reference
                         End If
                         If Nouveau_Lot = "" Then
-                            ListBox_Grille_3.SelectedItem = Nouvelle_Reference
+                            ListBox_Mancoliste.SelectedItem = Nouvelle_Reference
                         End If
                     End If
                 End If
                 TextBox_Description.Text = CStr(Texte_Description)
-                TextBox_Commentaire.Text = CStr(Texte_Commentaire)
+                RichTextBox_Observation.Text = CStr(Texte_Commentaire)
                 Restaurer_Focus()
             End If
         End If
@@ -252,138 +252,138 @@ Partial Public Class Collector
     Private Sub Restaurer_Focus()
         If TabControl_Fiche.SelectedIndex = 0 Then
             If Composant_Actif = "" Then
-                TextBox_Onglet1_01.Focus()
-                TextBox_Onglet1_01.SelectAll()
-                TextBox_Onglet1_01.Height = 43
+                TextBox_ValeurCouleur.Focus()
+                TextBox_ValeurCouleur.SelectAll()
+                TextBox_ValeurCouleur.Height = 43
                 Panel_Onglet1_01.Height = 45
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet1_02.Focus()
-                TextBox_Onglet1_02.SelectAll()
+                TextBox_CoteNeuf.Focus()
+                TextBox_CoteNeuf.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet1_03.Focus()
-                TextBox_Onglet1_03.SelectAll()
+                TextBox_CoteOblitere.Focus()
+                TextBox_CoteOblitere.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet1_04.Focus()
-                TextBox_Onglet1_04.SelectAll()
+                ComboBox_Dessinateur.Focus()
+                ComboBox_Dessinateur.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet1_05.Focus()
-                TextBox_Onglet1_05.SelectAll()
+                TextBox_DateEmission.Focus()
+                TextBox_DateEmission.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Commentaire.Focus()
-                TextBox_Commentaire.SelectAll()
+                RichTextBox_Observation.Focus()
+                RichTextBox_Observation.SelectAll()
             End If
             If Composant_Actif = "" Then
                 TextBox_Description.Focus()
                 TextBox_Description.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet1_06.Focus()
-                TextBox_Onglet1_06.SelectAll()
+                TextBox_DateRetrait.Focus()
+                TextBox_DateRetrait.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet1_07.Focus()
-                TextBox_Onglet1_07.SelectAll()
+                TextBox_Tirage.Focus()
+                TextBox_Tirage.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet1_08.Focus()
-                TextBox_Onglet1_08.SelectAll()
+                ComboBox_Dentelure.Focus()
+                ComboBox_Dentelure.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet1_09.Focus()
-                TextBox_Onglet1_09.SelectAll()
+                ComboBox_Impression.Focus()
+                ComboBox_Impression.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet1_10.Focus()
-                TextBox_Onglet1_10.SelectAll()
+                ComboBox_Graveur.Focus()
+                ComboBox_Graveur.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Année.Focus()
+                TextBox_Année.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                TextBox_Numero_Timbre.Focus()
+                TextBox_Numero_Timbre.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                ComboBox_Lots.Focus()
+                ComboBox_Lots.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                ComboBox_Pays.Focus()
+                ComboBox_Pays.SelectAll()
+            End If
+        End If
+        If TabControl_Fiche.SelectedIndex = 1 Then
+            If Composant_Actif = "" Then
+                ComboBox_NbNeuf.Focus()
+                ComboBox_NbNeuf.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                ComboBox_NbOblitere.Focus()
+                ComboBox_NbOblitere.SelectAll()
+            End If
+            If Composant_Actif = "" Then
+                ComboBox_Qualité.Focus()
+                ComboBox_Qualité.SelectAll()
             End If
             If Composant_Actif = "" Then
                 TextBox_Valeur.Focus()
                 TextBox_Valeur.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Reference.Focus()
-                TextBox_Reference.SelectAll()
+                ComboBox_NbNeuf2.Focus()
+                ComboBox_NbNeuf2.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Lot.Focus()
-                TextBox_Lot.SelectAll()
+                ComboBox_NbOblitere2.Focus()
+                ComboBox_NbOblitere2.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Pays.Focus()
-                TextBox_Pays.SelectAll()
-            End If
-        End If
-        If TabControl_Fiche.SelectedIndex = 1 Then
-            If Composant_Actif = "" Then
-                TextBox_Onglet2_01.Focus()
-                TextBox_Onglet2_01.SelectAll()
+                ComboBox_QualitéDispo.Focus()
+                ComboBox_QualitéDispo.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet2_02.Focus()
-                TextBox_Onglet2_02.SelectAll()
+                TextBox_Valeur2.Focus()
+                TextBox_Valeur2.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet2_03.Focus()
-                TextBox_Onglet2_03.SelectAll()
+                ComboBox_NbNeuf1.Focus()
+                ComboBox_NbNeuf1.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet2_04.Focus()
-                TextBox_Onglet2_04.SelectAll()
+                ComboBox_NbOblitere1.Focus()
+                ComboBox_NbOblitere1.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet2_05.Focus()
-                TextBox_Onglet2_05.SelectAll()
+                ComboBox_QualitéManco.Focus()
+                ComboBox_QualitéManco.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet2_06.Focus()
-                TextBox_Onglet2_06.SelectAll()
-            End If
-            If Composant_Actif = "" Then
-                TextBox_Onglet2_07.Focus()
-                TextBox_Onglet2_07.SelectAll()
-            End If
-            If Composant_Actif = "" Then
-                TextBox_Onglet2_08.Focus()
-                TextBox_Onglet2_08.SelectAll()
-            End If
-            If Composant_Actif = "" Then
-                TextBox_Onglet2_09.Focus()
-                TextBox_Onglet2_09.SelectAll()
-            End If
-            If Composant_Actif = "" Then
-                TextBox_Onglet2_10.Focus()
-                TextBox_Onglet2_10.SelectAll()
-            End If
-            If Composant_Actif = "" Then
-                TextBox_Onglet2_11.Focus()
-                TextBox_Onglet2_11.SelectAll()
-            End If
-            If Composant_Actif = "" Then
-                TextBox_Onglet2_12.Focus()
-                TextBox_Onglet2_12.SelectAll()
+                TextBox_Valeur1.Focus()
+                TextBox_Valeur1.SelectAll()
             End If
         End If
         If TabControl_Fiche.SelectedIndex = 2 Then
             If Composant_Actif = "" Then
-                TextBox_Onglet3_01.Focus()
-                TextBox_Onglet3_01.SelectAll()
+                ComboBox_Album.Focus()
+                ComboBox_Album.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet3_02.Focus()
-                TextBox_Onglet3_02.SelectAll()
+                TextBox_Numero2.Focus()
+                TextBox_Numero2.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet3_03.Focus()
-                TextBox_Onglet3_03.SelectAll()
+                ComboBox_Numero3.Focus()
+                ComboBox_Numero3.SelectAll()
             End If
             If Composant_Actif = "" Then
-                TextBox_Onglet3_04.Focus()
-                TextBox_Onglet3_04.SelectAll()
+                ComboBox_Thème.Focus()
+                ComboBox_Thème.SelectAll()
             End If
         End If
     End Sub

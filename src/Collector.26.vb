@@ -5,22 +5,17 @@ Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
     Dim MyStream As System.IO.StreamReader
-    Dim destination_file_timbrecollect As String
     Dim Index_Pays_Lot_Sortie As String
     Dim Actualite_cherchee_encours As String
-    Dim Changement_lot As Boolean
-    Dim Changement_pays As Boolean
-    Dim Tout_cocher As Boolean
-    Dim valeur_dossier_resultats As Integer
 #Region "Liste"
 
 
-    Private Sub Liste_Pays_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Liste_Pays_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Choix_edition_sort.DoubleClick, Liste_actualites.DoubleClick
         Label_etat_edition.Text = APP_EDIT_tout_charger
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
-        Tout_cocher = True
-        Changement_pays = True
+        꿍뀕 = True
+        꿍뀷 = True
 
         Dim Pays_encours = Choix_Pays
         Dim ind = Choix_Pays_Collec.SelectedIndex - 1
@@ -181,13 +176,13 @@ Partial Public Class Collector
 
         Dim Commande_edition_lot_existence = BddTimbres.CreateCommand
         If Pays_encours <> APP_EDIT_separation And Lot_encours = APP_EDIT_separation Then
-            Commande_edition_lot_existence.CommandText = "select Count(*) from LOTS where Pays='" & GetStringSQL(Pays_encours) & "'"
+            Commande_edition_lot_existence.CommandText = "select Count(*) from LOTS where Pays=" & GetStringSQL(Pays_encours)
 
         End If
 
         If Lot_encours <> APP_EDIT_separation Then
 
-            Commande_edition_lot_existence.CommandText = "select Count(*) from LOTS where [Lot/Annee- jour]='" & GetStringSQL(Lot_encours) & "'"
+            Commande_edition_lot_existence.CommandText = "select Count(*) from LOTS where [Lot/Annee- jour]=" & GetStringSQL(Lot_encours)
         End If
 
         If Commande_edition_lot_existence.CommandText <> APP_EDIT_separation Then
@@ -195,13 +190,13 @@ Partial Public Class Collector
 
                 Dim RequeteBddTimbres2 = BddTimbres.CreateCommand
                 If Pays_encours <> APP_EDIT_separation And Lot_encours = APP_EDIT_separation Then
-                    RequeteBddTimbres2.CommandText = "delete * from LOTS where Pays='" & GetStringSQL(Pays_encours) & "'"
+                    RequeteBddTimbres2.CommandText = "delete * from LOTS where Pays=" & GetStringSQL(Pays_encours)
 
                 End If
 
                 If Lot_encours <> APP_EDIT_separation Then
 
-                    RequeteBddTimbres2.CommandText = "delete * from LOTS where [Lot/Annee- jour]='" & GetStringSQL(Lot_encours) & "'"
+                    RequeteBddTimbres2.CommandText = "delete * from LOTS where [Lot/Annee- jour]=" & GetStringSQL(Lot_encours)
                 End If
 
                 RequeteBddTimbres2.ExecuteNonQuery()
@@ -215,7 +210,7 @@ Partial Public Class Collector
                     valeur_pour_si_pays_existe = Lot_encours
                 End If
                 If Choix_Pays_Collec.Items.IndexOf(valeur_pour_si_pays_existe) = -1 Then
-                    Dim Fichier_pays_Recherche As String = Dossier_Appli & "Historique_Pays\Historique_Pays" & Choix_edition_lot_ecriture.SelectedIndex & ".txt"
+                    Dim Fichier_pays_Recherche As String = Dossier_Appli & "\Historique_Pays\Historique_Pays" & CheckedList_Collections.SelectedIndex & ".txt"
                     If System.IO.File.Exists(Fichier_pays_Recherche) Then
 
                         MyStream = System.IO.File.OpenText(Fichier_pays_Recherche)
@@ -341,19 +336,19 @@ Partial Public Class Collector
                         RequeteBddTimbres.CommandText = APP_EDIT_requete_select_pays & elements(Y)
                         RequeteBddTimbres.ExecuteNonQuery()
                         If Choix_Pays <> APP_EDIT_separation Then
-                            RequeteBddTimbres.CommandText = "delete * from LOTS where Pays='" & GetStringSQL(Choix_Pays) & "' and Choix_edition_sort=" & Actualite_cherchee_encours & " and [Lot/Annee- jour]='" & GetStringSQL(valeurs(Y)) & "'"
+                            RequeteBddTimbres.CommandText = "delete * from LOTS where Pays=" & GetStringSQL(Choix_Pays) & " and Choix_edition_sort=" & Actualite_cherchee_encours & " and [Lot/Annee- jour]=" & GetStringSQL(valeurs(Y))
                         End If
                         RequeteBddTimbres.ExecuteNonQuery()
                     End If
 
                     If action = APP_EDIT_supprimer_selection Then
-                        RequeteBddTimbres.CommandText = "delete * from LOTS where Choix_edition_sort=" & valeurs(Y) & " and Pays='" & GetStringSQL(Choix_Pays) & "'"
+                        RequeteBddTimbres.CommandText = "delete * from LOTS where Choix_edition_sort=" & valeurs(Y) & " and Pays=" & GetStringSQL(Choix_Pays)
                         RequeteBddTimbres.ExecuteNonQuery()
 
                     End If
 
                     If action = APP_EDIT_supprimer_tout_soit_afficher Then
-                        RequeteBddTimbres.CommandText = "delete * from LOTS where Choix_edition_sort=" & valeurs(Y) & " and Pays='" & GetStringSQL(Choix_Pays) & "'"
+                        RequeteBddTimbres.CommandText = "delete * from LOTS where Choix_edition_sort=" & valeurs(Y) & " and Pays=" & GetStringSQL(Choix_Pays)
                         RequeteBddTimbres.ExecuteNonQuery()
 
                     End If
@@ -361,12 +356,12 @@ Partial Public Class Collector
                         Dim in_fusionner = CStr(elements(Y))
 
                         If Choix_Pays <> APP_EDIT_separation Then
-                            RequeteBddTimbres.CommandText = "delete * from LOTS where Pays='" & GetStringSQL(Choix_Pays) & "' and Choix_edition_sort=" & in_fusionner & ""
+                            RequeteBddTimbres.CommandText = "delete * from LOTS where Pays=" & GetStringSQL(Choix_Pays) & " and Choix_edition_sort=" & in_fusionner & ""
                         End If
 
 
                         If Choix_Lot <> APP_EDIT_separation Then
-                            RequeteBddTimbres.CommandText = "delete * from LOTS where [Lot/Annee- jour]='" & GetStringSQL(Choix_Lot) & "' and Choix_edition_sort=" & in_fusionner & "'"
+                            RequeteBddTimbres.CommandText = "delete * from LOTS where [Lot/Annee- jour]=" & GetStringSQL(Choix_Lot) & " and Choix_edition_sort=" & in_fusionner
                         End If
                         RequeteBddTimbres.ExecuteNonQuery()
 
@@ -385,21 +380,163 @@ Partial Public Class Collector
         BddTimbres.Open()
 
     End Sub
+    ''' <summary>
+    ''' Refills the lists of the countries and of the lots that have entries in LOTS (a lot's
+    ''' entries have no country), then shows Index_Pays_Lot_Sortie in the status label.
+    ''' </summary>
+    Private Sub Affichage_grille_edit()
+        Choix_Pays_Collec.Items.Clear()
+        Lot_Collec.Items.Clear()
+        Dim Commande As OleDbCommand = BddTimbres.CreateCommand()
+        Commande.CommandText = "SELECT DISTINCT Pays FROM LOTS WHERE Pays IS NOT NULL ORDER BY Pays"
+        Dim Lecteur As OleDbDataReader = Commande.ExecuteReader()
+        While Lecteur.Read()
+            Choix_Pays_Collec.Items.Add(Lecteur.GetValue(0))
+        End While
+        Lecteur.Close()
+        Commande.CommandText = "SELECT DISTINCT [Lot/Annee- jour] FROM LOTS WHERE Pays IS NULL AND [Lot/Annee- jour] IS NOT NULL ORDER BY [Lot/Annee- jour]"
+        Lecteur = Commande.ExecuteReader()
+        While Lecteur.Read()
+            Lot_Collec.Items.Add(Lecteur.GetValue(0))
+        End While
+        Lecteur.Close()
+        Label_etat_edition.Text = Index_Pays_Lot_Sortie
+    End Sub
+
+    ''' <summary>
+    ''' Lists the numbers (Choix_edition_sort) of the chosen country, and shows its entries in the grid.
+    ''' </summary>
+    Private Sub Affichage_grille_edit_pays()
+        Affichage_grille_numeros("Pays = ?", Choix_Pays)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the numbers of the chosen lot, and shows its entries in the grid.
+    ''' </summary>
+    Private Sub Affichage_grille_edit_lot()
+        Affichage_grille_numeros("Pays IS NULL AND [Lot/Annee- jour] = ?", Choix_Lot)
+    End Sub
+
+    ''' <summary>
+    ''' Fills Choix_edition_sort with the distinct numbers of the LOTS rows that match Condition (one
+    ''' parameter, Valeur), as Double so that IndexOf(CDbl(...)) finds them.
+    ''' </summary>
+    Private Sub Affichage_grille_numeros(ByVal Condition As String, ByVal Valeur As String)
+        Choix_edition_sort.Items.Clear()
+        Dim Commande As OleDbCommand = BddTimbres.CreateCommand()
+        Commande.CommandText = "SELECT DISTINCT Choix_edition_sort FROM LOTS WHERE " & Condition & " AND Choix_edition_sort IS NOT NULL ORDER BY Choix_edition_sort"
+        Commande.Parameters.AddWithValue("Valeur", Valeur)
+        Dim Lecteur As OleDbDataReader = Commande.ExecuteReader()
+        While Lecteur.Read()
+            Choix_edition_sort.Items.Add(CDbl(Lecteur.GetValue(0)))
+        End While
+        Lecteur.Close()
+        Affichage_grille_edit_actualites()
+    End Sub
+
+    ''' <summary>
+    ''' Lists the entries of the chosen country that carry the number Actualite_cherchee_encours, with
+    ''' their keys (LOTS.Id) in the parallel hidden list Liste_actualites_valeurs.
+    ''' </summary>
+    Private Sub Affichage_grille_edit_lot_pour_pays()
+        Liste_actualites.Items.Clear()
+        Liste_actualites_valeurs.Items.Clear()
+        If Choix_Pays = APP_EDIT_separation Or Not IsNumeric(Actualite_cherchee_encours) Then Exit Sub
+        Dim Commande As OleDbCommand = BddTimbres.CreateCommand()
+        Commande.CommandText = "SELECT Id, [Lot/Annee- jour] FROM LOTS WHERE Pays = ? AND Choix_edition_sort = ? ORDER BY [Lot/Annee- jour]"
+        Commande.Parameters.AddWithValue("Pays", Choix_Pays)
+        Commande.Parameters.AddWithValue("Numero", CDbl(Actualite_cherchee_encours))
+        Dim Lecteur As OleDbDataReader = Commande.ExecuteReader()
+        While Lecteur.Read()
+            Liste_actualites_valeurs.Items.Add(Lecteur.GetValue(0))
+            Liste_actualites.Items.Add(Lecteur.GetValue(1))
+        End While
+        Lecteur.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Shows in the grid the LOTS rows of the chosen country, or of the chosen lot when no country is
+    ''' chosen: country, entry and number.
+    ''' </summary>
+    Private Sub Affichage_grille_edit_actualites()
+        Annuaire_affiche.Rows.Clear()
+        Dim Commande As OleDbCommand = BddTimbres.CreateCommand()
+        If Choix_Pays <> APP_EDIT_separation Then
+            Commande.CommandText = "SELECT Pays, [Lot/Annee- jour], Choix_edition_sort FROM LOTS WHERE Pays = ? ORDER BY Choix_edition_sort, [Lot/Annee- jour]"
+            Commande.Parameters.AddWithValue("Pays", Choix_Pays)
+        ElseIf Choix_Lot <> APP_EDIT_separation Then
+            Commande.CommandText = "SELECT Pays, [Lot/Annee- jour], Choix_edition_sort FROM LOTS WHERE Pays IS NULL AND [Lot/Annee- jour] = ? ORDER BY Choix_edition_sort"
+            Commande.Parameters.AddWithValue("Lot", Choix_Lot)
+        Else
+            Exit Sub
+        End If
+        Dim Lecteur As OleDbDataReader = Commande.ExecuteReader()
+        While Lecteur.Read()
+            Annuaire_affiche.Rows.Add(Lecteur.GetValue(0), Lecteur.GetValue(1), Lecteur.GetValue(2))
+        End While
+        Lecteur.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Empties the grid and the lists of numbers and entries (nothing left to show).
+    ''' </summary>
+    Private Sub Affichage_grille_vide()
+        Annuaire_affiche.Rows.Clear()
+        Choix_edition_sort.Items.Clear()
+        Liste_actualites.Items.Clear()
+        Liste_actualites_valeurs.Items.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Lists the lines of the current binder's history file (Historique_Pays&lt;binder&gt;.txt, UTF-8);
+    ''' an absent file leaves the list empty.
+    ''' </summary>
+    Private Sub Affichage_grille_historique()
+        Pays_de_edit.Items.Clear()
+        Dim Fichier_historique As String = Dossier_Appli & "\Historique_Pays\Historique_Pays" & CheckedList_Collections.SelectedIndex & ".txt"
+        If File.Exists(Fichier_historique) Then
+            For Each Ligne As String In File.ReadAllLines(Fichier_historique, System.Text.Encoding.UTF8)
+                If Ligne <> APP_EDIT_separation Then Pays_de_edit.Items.Add(Ligne)
+            Next
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Starts a new, empty collection in the live database: every stamp (Timbres) and every entry
+    ''' (LOTS) is deleted in one transaction (the file was saved first by Bouton_Vider_Click), then the
+    ''' catalogue lists are reloaded.
+    ''' </summary>
+    Private Sub Nouvelle_collecte()
+        Dim Transaction As OleDbTransaction = BddTimbres.BeginTransaction()
+        Try
+            Dim Commande As OleDbCommand = BddTimbres.CreateCommand()
+            Commande.Transaction = Transaction
+            Commande.CommandText = "DELETE FROM Timbres"
+            Commande.ExecuteNonQuery()
+            Commande.CommandText = "DELETE FROM LOTS"
+            Commande.ExecuteNonQuery()
+            Transaction.Commit()
+        Catch ex As Exception
+            Transaction.Rollback()
+        End Try
+        Chargement_Choix()
+    End Sub
+
 #End Region
 #Region "téléchargement"
 
-    Private Sub FtpClient_DownloadFileCompleted(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Bouton_Sauvegarde_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bouton_Sauvegarde.Click
         Try
-            Download_links_sidebar1.Enabled = False
+            Bouton_Vider.Enabled = False
             BddTimbres.Close()
-            If File.Exists(Dossier_Appli & APP_EDIT_annuaire & Trim(Str(valeur_dossier_resultats)) & file_extension_DAO) Then
-                File.Delete(Dossier_Appli & APP_EDIT_annuaire & Trim(Str(valeur_dossier_resultats)) & file_extension_DAO)
+            If File.Exists(Dossier_Appli & APP_EDIT_annuaire & Trim(Str(Index_Classeur_Courant)) & file_extension_DAO) Then
+                File.Delete(Dossier_Appli & APP_EDIT_annuaire & Trim(Str(Index_Classeur_Courant)) & file_extension_DAO)
             End If
-            File.Copy(destination_file_timbrecollect, Dossier_Appli & APP_EDIT_annuaire & Trim(Str(valeur_dossier_resultats)) & file_extension_DAO, True)
-            Copie_de_travail.Text = msge_copie & destination_file_timbrecollect & msg_copie & Trim(Str(valeur_dossier_resultats)) & msg_copie_1
-            If File.Exists(Dossier_Appli & APP_EDIT_annuaire & Trim(Str(valeur_dossier_resultats)) & file_extension_DAO) Then
-                Label126.Text = msge_derniere_met_a_jour & Trim(Str(valeur_dossier_resultats)) & msg_derniere_met_a_jour_1 & FormatDateTime(File.GetLastWriteTime(Dossier_Appli & APP_EDIT_annuaire & Trim(Str(valeur_dossier_resultats)) & file_extension_DAO), DateFormat.LongDate) & msge_derniere_met_a_jour_point & FormatDateTime(File.GetLastWriteTime(Dossier_Appli & APP_EDIT_annuaire & Trim(Str(valeur_dossier_resultats)) & file_extension_DAO), DateFormat.ShortTime)
-                Dim BddTimbres As New OleDbConnection(ConnectionString_00 & Dossier_Appli & APP_EDIT_annuaire & Trim(Str(valeur_dossier_resultats)) & file_extension_DAO)
+            File.Copy(zf, Dossier_Appli & APP_EDIT_annuaire & Trim(Str(Index_Classeur_Courant)) & file_extension_DAO, True)
+            뀀뀊.Text = msge_copie & zf & msg_copie & Trim(Str(Index_Classeur_Courant)) & msg_copie_1
+            If File.Exists(Dossier_Appli & APP_EDIT_annuaire & Trim(Str(Index_Classeur_Courant)) & file_extension_DAO) Then
+                TextBox_Sauve.Text = msge_derniere_met_a_jour & Trim(Str(Index_Classeur_Courant)) & msg_derniere_met_a_jour_1 & FormatDateTime(File.GetLastWriteTime(Dossier_Appli & APP_EDIT_annuaire & Trim(Str(Index_Classeur_Courant)) & file_extension_DAO), DateFormat.LongDate) & msge_derniere_met_a_jour_point & FormatDateTime(File.GetLastWriteTime(Dossier_Appli & APP_EDIT_annuaire & Trim(Str(Index_Classeur_Courant)) & file_extension_DAO), DateFormat.ShortTime)
+                Dim BddTimbres As New OleDbConnection(ConnectionString_00 & Dossier_Appli & APP_EDIT_annuaire & Trim(Str(Index_Classeur_Courant)) & file_extension_DAO)
                 BddTimbres.Open()
                 Try
                     Dim RequeteBddTimbres As OleDbCommand
@@ -416,29 +553,29 @@ Partial Public Class Collector
         BddTimbres = New OleDbConnection(APP_OPEN_avec_extension)
         BddTimbres.Open()
 
-        Timer003.Start()
-        Download_links_sidebar1.Enabled = True
-        Download_links_sidebar5.Enabled = True
+        Timer_025.Start()
+        Bouton_Vider.Enabled = True
+        Bouton_Restaurer.Enabled = True
 
     End Sub
 
-    Private Sub Download_links_sidebar1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Download_links_sidebar2.Enabled = False
-        Download_links_sidebar5.Enabled = False
-        If File.Exists(destination_file_timbrecollect) Then
+    Private Sub Bouton_Vider_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bouton_Vider.Click
+        Bouton_Exportmdb.Enabled = False
+        Bouton_Restaurer.Enabled = False
+        If File.Exists(zf) Then
             BddTimbres.Close()
         End If
 
         If File.Exists(Dossier_Appli & file_name_dao_timbrecollect) Then
             File.Copy(Dossier_Appli & file_name_dao_timbrecollect, Dossier_Appli & file_name_dao_timbrecollect_backnd, True)
 
-            Copie_de_travail.Text = msge_copie & destination_file_timbrecollect & msg_copie
+            뀀뀊.Text = msge_copie & zf & msg_copie
 
             BddTimbres = New OleDbConnection(APP_OPEN_avec_extension)
             BddTimbres.Open()
 
-            Dim Fichier_historique = Dossier_Appli & "Historique_Pays\Historique_Pays" & Choix_edition_lot_ecriture.SelectedIndex & ".txt"
-            Dim Fichier_historique_sauvegarde = Dossier_Appli & "Historique_Pays\Historique_Pays" & Choix_edition_lot_ecriture.SelectedIndex & ""
+            Dim Fichier_historique = Dossier_Appli & "\Historique_Pays\Historique_Pays" & CheckedList_Collections.SelectedIndex & ".txt"
+            Dim Fichier_historique_sauvegarde = Dossier_Appli & "\Historique_Pays\Historique_Pays" & CheckedList_Collections.SelectedIndex & ""
             If File.Exists(Fichier_historique) Then
                 File.Copy(Fichier_historique, Fichier_historique_sauvegarde, True)
                 File.Delete(Fichier_historique)
@@ -448,7 +585,7 @@ Partial Public Class Collector
             Affichage_grille_vide()
             Affichage_grille_historique()
         Else
-            Copie_de_travail.Text = msg_pas_de_dao
+            뀀뀊.Text = msg_pas_de_dao
             BddTimbres = New OleDbConnection(APP_OPEN_avec_extension)
             BddTimbres.Open()
         End If
@@ -482,13 +619,13 @@ Partial Public Class Collector
         Me.Action_choisie.ClearSelected()
         Pays_Collectes.Text = APP_EDIT_separation
         Tout_cocher_button.Text = APP_EDIT_separation
-        chargement_progression(0.2)
-        Timer003.Start()
-        Download_links_sidebar4.Enabled = False
-        Download_links_sidebar3.Focus()
-        Tout_cocher = True
-        Changement_pays = True
-        Changement_lot = True
+        MajProgBar(0.2)
+        Timer_025.Start()
+        뀀뀧.Enabled = False
+        Bouton_ImportAccess.Focus()
+        꿍뀕 = True
+        꿍뀷 = True
+        꿍꿋 = True
 
         Nouvelle_collecte()
     End Sub

@@ -23,8 +23,8 @@ Partial Public Class Collector
             strSaveMSI = CStr(CallByName(eventSender, a.f.꿐뀼, CallType.Get))
         End If
 
-        뀀뀊().Text = a.f.뀫
-        뀀뀴().Enabled = False
+        뀀뀊.Text = a.f.뀫
+        Bouton_Restaurer.Enabled = False
 
         '清除BHI的连接 disonnect BHI
         If System.IO.File.Exists(zf) Then
@@ -32,11 +32,11 @@ Partial Public Class Collector
         End If
         '如存在该网站的信息，复制到PIMS文件然后链接
         'Copy site file + attach it
-        If System.IO.File.Exists(Dossier_Appli & a.f.꿢꿥 & Trim(Str(꿍뀥)) & a.f.꿢뀒) Then
+        If System.IO.File.Exists(Dossier_Appli & a.f.꿢꿥 & Trim(Str(Index_Classeur_Courant)) & a.f.꿢뀒) Then
             ' Overwrites the previous working copy on every switch.
-            System.IO.File.Copy(Dossier_Appli & a.f.꿢꿥 & Trim(Str(꿍뀥)) & a.f.꿢뀒, Dossier_Appli & a.f.꿢꿒, True)
+            System.IO.File.Copy(Dossier_Appli & a.f.꿢꿥 & Trim(Str(Index_Classeur_Courant)) & a.f.꿢뀒, Dossier_Appli & a.f.꿢꿒, True)
 
-            뀀뀊().Text = zf & a.f.꿎꿾
+            뀀뀊.Text = zf & a.f.꿎꿾
             '检查PIMS文件的格式
             Dim MyEngine As New DAO.DBEngineClass
             Dim MyDB As DAO.Database '定义db变量
@@ -47,7 +47,8 @@ Partial Public Class Collector
                 MyEngine.SetOption(DAO.SetOptionEnum.dbMaxLocksPerFile, 100000)
                 '得到苗圃地域的长度 Get nursery name size
                 '更新数据库的结构 Modify size of fields
-                If MyDB.TableDefs(a.f.뀶).Fields(a.f.꿢꿔).Size <> 16 Then
+                ' Only while the field is still a 16-byte GUID (as Collector.10 and 48 test it).
+                If MyDB.TableDefs(a.f.뀶).Fields(a.f.꿢꿔).Size = 16 Then
                     MyDB.Execute(a.f.꿢뀯)
                     MyDB.Execute(a.f.꿢꿱)
                     MyDB.Execute(a.f.꿢꿓)
@@ -64,8 +65,8 @@ Partial Public Class Collector
             BddTimbres.Open()
 
             Dim PathPin_Out, PathPin_In As Object
-            PathPin_Out = Dossier_Appli & a.f.꿢뀏 & 뀀뀣().SelectedIndex & a.f.꿢뀶
-            PathPin_In = Dossier_Appli & a.f.꿢뀏 & 뀀뀣().SelectedIndex & a.f.꿎꿖
+            PathPin_Out = Dossier_Appli & a.f.꿢뀏 & CheckedList_Collections.SelectedIndex & a.f.꿢뀶
+            PathPin_In = Dossier_Appli & a.f.꿢뀏 & CheckedList_Collections.SelectedIndex & a.f.꿎꿖
             ' The pending file is copied over the target and then deleted, so it is applied once.
             ' If absent, the current file stays.
             If File.Exists(PathPin_In) Then
@@ -74,29 +75,29 @@ Partial Public Class Collector
             End If
 
             zq = a.f.꿎뀯
-            꿍꿎()
-            꿍꿛()
-            꿍뀓()
-            꿍뀘()
-            꿍꿏()
+            Chargement_Choix()
+            Classeur_Choix_Ville_Charge()
+            Classeur_Choix_Annee_Charge()
+            Classeur_Choix_Thematique_Classeur_Charge()
+            Creer_Xml_Theme()
         Else '如不存在该网站，建立新网站
 
-            뀀뀊().Text = a.f.꿎뀬 & Trim(Str(꿍뀥)) & a.f.꿎꿨
+            뀀뀊.Text = a.f.꿎뀬 & Trim(Str(Index_Classeur_Courant)) & a.f.꿎꿨
 
             '连接BHI
             BddTimbres = New System.Data.OleDb.OleDbConnection(a.f.꿢뀑)
             BddTimbres.Open()
 
         End If
-        뀀(0.2)
-        뀀뀵().Start()
-        뀀뀧().Enabled = False '网站不可更改
-        뀀뀴().Enabled = True
+        MajProgBar(0.2)
+        Timer_025.Start()
+        뀀뀧.Enabled = False '网站不可更改
+        Bouton_Restaurer.Enabled = True
         꿍뀕 = True
         꿍뀷 = True
         꿍꿋 = True
         If strSaveMSI = a.f.꿯꿤 Then
-            꿠().SelectedIndex = 1
+            Onglets.SelectedIndex = 1
         End If
 
     End Sub

@@ -7,7 +7,15 @@ Imports Microsoft.Office.Interop
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
-    Private Sub BError_Click(ByVal e As System.Object, ByVal o As System.EventArgs)
+    ' The Access file to import (empty: ask for it), its name, the country and lot of its first row,
+    ' and the UPDATE statement being built for each row.
+    Dim CopyFichier As String
+    Dim CheminImport As String
+    Dim Publicite As String
+    Dim Lot_Import As String
+    Dim ReqSQL As String
+
+    Private Sub Bouton_ImportAccess_Click(ByVal e As System.Object, ByVal o As System.EventArgs) Handles Bouton_ImportAccess.Click
         Dim sUserClick As String = a.f.뀫
         If IsNothing(e) = False Then
             sUserClick = CStr(CallByName(e, a.f.꿐뀼, CallType.Get))
@@ -15,11 +23,11 @@ Partial Public Class Collector
         '
         'CONNEXION
         '
-        BExcel.Enabled = False
-        BError.Enabled = False
-        BCerner.Enabled = False
-        PBar.Maximum = 100
-        PBar.Value = 0
+        Bouton_Exportmdb.Enabled = False
+        Bouton_ImportAccess.Enabled = False
+        Bouton_ImportBdd.Enabled = False
+        ProgressBar_Import.Maximum = 100
+        ProgressBar_Import.Value = 0
         Dim i = 0
         Dim m1 = 0
         '
@@ -27,13 +35,13 @@ Partial Public Class Collector
         ProgressExcel.Value = 1
         '
         If CopyFichier = a.f.뀫 Then
-            Dialog_File_Open.InitialDirectory = Dossier_Appli + a.f.꿢뀾
-            Dialog_File_Open.FileName = a.f.뀫
-            Dialog_File_Open.Filter = a.f.꿎꿼
-            Dialog_File_Open.Title = a.f.꿎뀐
-            Dialog_File_Open.FilterIndex = 1
-            Dialog_File_Open.ShowDialog()
-            CopyFichier = Dialog_File_Open.FileName
+            OpenFileDialog1.InitialDirectory = Dossier_Appli + a.f.꿢뀾
+            OpenFileDialog1.FileName = a.f.뀫
+            OpenFileDialog1.Filter = a.f.꿎꿼
+            OpenFileDialog1.Title = a.f.꿎뀐
+            OpenFileDialog1.FilterIndex = 1
+            OpenFileDialog1.ShowDialog()
+            CopyFichier = OpenFileDialog1.FileName
         End If
         Dim NFich As String = a.f.뀫
         '
@@ -48,7 +56,7 @@ Partial Public Class Collector
                 '
                 LEcrire.Text = a.f.뀫
                 Me.Cursor = Cursors.WaitCursor
-                Country.Enabled = False
+                Onglets.Enabled = False
                 Me.Refresh()
                 GroupBox_Reporting.Refresh()
                 Panel_Progress.Refresh()
@@ -94,17 +102,17 @@ Partial Public Class Collector
                     Dim ReadBufMC As OleDbDataReader = CmdBufMC.ExecuteReader
                     Dim MaxEnreg = cmdImport2.ExecuteScalar
                     '
-                    PBar.Minimum = 0
+                    ProgressBar_Import.Minimum = 0
                     ProgressExcel.Minimum = 0
-                    PBar.Maximum = MaxEnreg
+                    ProgressBar_Import.Maximum = MaxEnreg
                     ProgressExcel.Maximum = MaxEnreg
                     '
-                    If PBar.Maximum = 0 Then
+                    If ProgressBar_Import.Maximum = 0 Then
                         LEcrire.Text = a.f.뀸뀩
-                        PBar.Maximum = 1
+                        ProgressBar_Import.Maximum = 1
                         GoTo Fin_Import
                     Else
-                        PBar.Step = 1
+                        ProgressBar_Import.Step = 1
                         ProgressExcel.Step = 1
                     End If
 
@@ -139,7 +147,7 @@ Partial Public Class Collector
                         '
                         Dim NumEnreg As Integer = 0
                         '
-                        Publicite = a.f.뀫 : Lot = a.f.뀫
+                        Publicite = a.f.뀫 : Lot_Import = a.f.뀫
                         Label_ExportMC.Visible = True
                         '
                         Do While ReadBufMC.Read
@@ -176,9 +184,9 @@ Partial Public Class Collector
                                     Publicite = SauveRS
                                     '
                                     'Recup le lot
-                                    Lot = Mid(Champ(20), 2, Champ(20).Length - 2).Replace(a.f.뀸꿇, a.f.뀫).Replace(a.f.꿅꿪, a.f.꿐꿔)
+                                    Lot_Import = Mid(Champ(20), 2, Champ(20).Length - 2).Replace(a.f.뀸꿇, a.f.뀫).Replace(a.f.꿅꿪, a.f.꿐꿔)
                                     '
-                                    For Each Pays As Object In ListCountry.Items
+                                    For Each Pays As Object In Liste_Pays.Items
                                         If InStr(Pays, SauveRS) > 0 Then
                                             ListP = True
                                             Exit For
@@ -366,7 +374,7 @@ Partial Public Class Collector
                                 End If
                             End If
                             '
-                            PBar.PerformStep()
+                            ProgressBar_Import.PerformStep()
                             ProgressExcel.PerformStep()
                             Etat_Progres.Text = Str(ProgressExcel.Value)
                             LabelBox_Reporting.Text = Etat_Progres.Text
@@ -411,9 +419,9 @@ Partial Public Class Collector
                         LEcrire.Text = a.f.뀸꿋 + Str(m1) + a.f.뀸뀷
                     End If
                     Choix_Pays = Publicite
-                    Choix_Lot = Lot
+                    Choix_Lot = Lot_Import
                     '
-                    Label_Recap()
+                    Chargement_Choix()
                     Label_ExportMC.Visible = False
                     Me.Cursor = Cursors.Default
                 End If
@@ -436,34 +444,46 @@ Verif_Chemin:
         LabelBox_Reporting.Text = a.f.뀫
         '
 Fin_Import:
-        PBar.Value = 0
+        ProgressBar_Import.Value = 0
         ProgressExcel.Value = 0
         '
-        BExcel.Enabled = True
-        BCerner.Enabled = False
+        Bouton_Exportmdb.Enabled = True
+        Bouton_ImportBdd.Enabled = True
         '
         CopyFichier = a.f.뀫
         Etat_Progres.Text = a.f.뀫
         LabelBox_Reporting.Text = a.f.뀫
         Time60.Text = a.f.뀸뀿
         '
-        Country.Enabled = True
+        Onglets.Enabled = True
         Label_ExportMC.Visible = False
         Me.Cursor = Cursors.Default
         '
-        Country.Refresh()
-        Temps60.Start()
+        Onglets.Refresh()
+        Timer_025.Start()
         '
-        BError.Enabled = True
+        Bouton_ImportAccess.Enabled = True
         '
-        BError.Focus()
-        RazMaj = True
-        Start = True
-        Premier_Passage = True
+        Bouton_ImportAccess.Focus()
+        꿍뀕 = True
+        꿍뀷 = True
+        꿍꿋 = True
         '
-        If sUserClick = a.f.꿯꿹 Then Country.SelectedIndex = 1
+        If sUserClick = a.f.꿯꿹 Then Onglets.SelectedIndex = 1
         '
         Tri()
         '
+    End Sub
+
+    ''' <summary>
+    ''' Puts the catalogue on what was imported: the country of the first row, or its lot when the
+    ''' country is not in the list.
+    ''' </summary>
+    Private Sub Tri()
+        If Liste_Pays.Items.IndexOf(Choix_Pays) <> -1 Then
+            Liste_Pays.SelectedItem = Choix_Pays
+        ElseIf Liste_Lots_Thèmes.Items.IndexOf(Choix_Lot) <> -1 Then
+            Liste_Lots_Thèmes.SelectedItem = Choix_Lot
+        End If
     End Sub
 End Class

@@ -9,8 +9,8 @@ Partial Public Class Collector
 #Region "BddTimbres"
 
     Private Sub AjoutTimbre()
-        AjoutTimbre_ValidationTimbre_EtatV_Label.ForeColor = System.Drawing.Color.OrangeRed
-        AjoutTimbre_ValidationTimbre_EtatV_Label.Font = New Font(AjoutTimbre_ValidationTimbre_EtatV_Label.Font, FontStyle.Bold)
+        Label_ListeTimbresInfoOrigine.ForeColor = System.Drawing.Color.OrangeRed
+        Label_ListeTimbresInfoOrigine.Font = New Font(Label_ListeTimbresInfoOrigine.Font, FontStyle.Bold)
 
         'Initialisation (supprime l'Êventuelle erreur d'enregistrement prÊcÊdent)
         Erreur = 0
@@ -29,79 +29,79 @@ Partial Public Class Collector
         BddTimbres_Reader_ClefMax.Close()
 
         'première vérification (champ pays absent), et l'on rÊupËre les diffÊrents Textes contenu dans la Form
-        Champ(11) = GetStringPays(Trim(AjoutTimbre_Principal_Pays_Text.Text)) ' On vÊrifie ce qui est contenu dans la ComboBox Pays
-        If Champ(11) = Textes(63491) Then
+        Champ(11) = GetStringPays(Trim(ComboBox_Pays.Text)) ' On vÊrifie ce qui est contenu dans la ComboBox Pays
+        If Champ(11) = AjoutTimbre_Textes(63491) Then
             ErreurSaisie = True
-            AjoutTimbre_ValidationTimbre_EtatV_Label.Text = Textes(63502)
-            AjoutTimbre_Principal_Pays_Text.Focus()
-            AjoutTimbre_Principal_Pays_Text.Select()
+            Label_ListeTimbresInfoOrigine.Text = AjoutTimbre_Textes(63502)
+            ComboBox_Pays.Focus()
+            ComboBox_Pays.Select()
             Erreur = 1
             Exit Sub
         End If
 
         'deuxiËme vÊrification (champ annÊe absent), et l'on rÊupËre les diffÊrents Textes contenu dans la Form
-        If IsNumeric(Trim(AjoutTimbre_Principal_Annee_Text.Text)) Then
-            Champ(2) = CDbl(Trim(AjoutTimbre_Principal_Annee_Text.Text))
+        If IsNumeric(Trim(TextBox_Année.Text)) Then
+            Champ(2) = CDbl(Trim(TextBox_Année.Text))
         Else
-            Champ(2) = Textes(63512)
+            Champ(2) = AjoutTimbre_Textes(63512)
         End If
-        If IsNumeric(Trim(AjoutTimbre_Principal_Annee_Text.Text)) And CDbl(GetDoubleSQL(Trim(AjoutTimbre_Principal_Annee_Text.Text))) < 1801 Then
-            Champ(2) = Textes(63512)
+        If IsNumeric(Trim(TextBox_Année.Text)) And CDbl(GetDoubleSQL(Trim(TextBox_Année.Text))) < 1801 Then
+            Champ(2) = AjoutTimbre_Textes(63512)
         Else
-            Champ(2) = CDbl(GetDoubleSQL(Trim(AjoutTimbre_Principal_Annee_Text.Text)))
+            Champ(2) = CDbl(GetDoubleSQL(Trim(TextBox_Année.Text)))
         End If
-        If Champ(2) = Textes(63512) Or Champ(2) = Textes(63500) Then
+        If Champ(2) = AjoutTimbre_Textes(63512) Or Champ(2) = AjoutTimbre_Textes(63500) Then
             ErreurSaisie = True
-            AjoutTimbre_ValidationTimbre_EtatV_Label.Text = Textes(63513)
-            AjoutTimbre_Principal_Annee_Text.Focus()
-            AjoutTimbre_Principal_Annee_Text.Select()
+            Label_ListeTimbresInfoOrigine.Text = AjoutTimbre_Textes(63513)
+            TextBox_Année.Focus()
+            TextBox_Année.Select()
             Erreur = 1
             Exit Sub
         End If
 
         'troisiËme vÊrification (champ Symbol absent), et l'on rÊupËre les diffÊrents Textes contenu dans la Form
-        Champ(1) = Trim(AjoutTimbre_Principal_Symbol_Text.Text.Replace(Textes(63515), Textes(63512)))
-        If Champ(1) = Textes(63512) Then
+        Champ(1) = Trim(TextBox_Numero_Timbre.Text.Replace(AjoutTimbre_Textes(63515), AjoutTimbre_Textes(63512)))
+        If Champ(1) = AjoutTimbre_Textes(63512) Then
             ErreurSaisie = True
-            AjoutTimbre_ValidationTimbre_EtatV_Label.Text = Textes(63514)
-            AjoutTimbre_Principal_Symbol_Text.Focus()
-            AjoutTimbre_Principal_Symbol_Text.Select()
+            Label_ListeTimbresInfoOrigine.Text = AjoutTimbre_Textes(63514)
+            TextBox_Numero_Timbre.Focus()
+            TextBox_Numero_Timbre.Select()
             Erreur = 1
             Exit Sub
         End If
 
-        Champ(3) = GetStringSQL(AjoutTimbre_Principal_Denomination_Text.Text.Replace(Textes(63517), Textes(63512)))
-        Champ(4) = GetStringSQL(AjoutTimbre_Principal_AutreDesc_Text.Text)
-        Champ(5) = GetDoubleSQL(AjoutTimbre_Principal_ValeurFaciale_Text.Text)
-        Champ(6) = GetDoubleSQL(AjoutTimbre_Principal_CoteMonetaire_Text.Text)
+        Champ(3) = GetStringSQL(TextBox_ValeurCouleur.Text.Replace(AjoutTimbre_Textes(63517), AjoutTimbre_Textes(63512)))
+        Champ(4) = GetStringSQL(TextBox_Description.Text)
+        Champ(5) = GetDoubleSQL(TextBox_CoteNeuf.Text)
+        Champ(6) = GetDoubleSQL(TextBox_CoteOblitere.Text)
         Champ(7) = 0      'AjoutTimbre_Principal_TypeCote_Combobox 
         Champ(8) = 0      'AjoutTimbre_Principal_DegreeCote_Combobox
-        Champ(9) = GetDoubleSQL(Textes(63500))      'AjoutTimbre_Principal_Type_Combobox
-        Champ(10) = GetStringSQL(AjoutTimbre_Principal_Entier_Text.Text)
-        If IsDate(AjoutTimbre_Perfor_DateEmission_MaskedTextBox.Text) Then
-            Champ(12) = GetStringSQL(AjoutTimbre_Perfor_DateEmission_MaskedTextBox.Text)
+        Champ(9) = GetDoubleSQL(AjoutTimbre_Textes(63500))      'AjoutTimbre_Principal_Type_Combobox
+        Champ(10) = GetStringSQL(RichTextBox_Observation.Text)
+        If IsDate(TextBox_DateEmission.Text) Then
+            Champ(12) = GetStringSQL(TextBox_DateEmission.Text)
         Else
-            Champ(12) = Textes(63596)  'Rentrer une date d'archive par dÊfaut si celle-ci n'est pas renseigner
+            Champ(12) = AjoutTimbre_Textes(63596)  'Rentrer une date d'archive par dÊfaut si celle-ci n'est pas renseigner
         End If
-        If IsDate(AjoutTimbre_Perfor_DateSurcharge_MaskedTextBox.Text) Then
-            Champ(13) = GetStringSQL(AjoutTimbre_Perfor_DateSurcharge_MaskedTextBox.Text)
+        If IsDate(TextBox_DateRetrait.Text) Then
+            Champ(13) = GetStringSQL(TextBox_DateRetrait.Text)
         Else
-            Champ(13) = Textes(63596)  'Rentrer une date d'archive par dÊfaut si celle-ci n'est pas renseigner
+            Champ(13) = AjoutTimbre_Textes(63596)  'Rentrer une date d'archive par dÊfaut si celle-ci n'est pas renseigner
         End If
-        Champ(14) = GetDoubleSQL(Val(AjoutTimbre_Perfor_Numerisation_Text.Text))
-        Champ(15) = GetStringSQL(AjoutTimbre_Perfor_Observation_Text.Text)
-        Champ(16) = GetStringSQL(AjoutTimbre_Principal_NumeroYvert_Text.Text)
-        Champ(17) = GetStringSQL(AjoutTimbre_Principal_NumeroYT_Text.Text)
-        Champ(18) = GetStringSQL(AjoutTimbre_Principal_NumeroMichel_Text.Text)
-        Champ(19) = GetStringSQL(AjoutTimbre_Principal_Autres_Text.Text)
-        Champ(20) = GetStringPays(Trim(AjoutTimbre_Principal_Adminis_Text.Text)) 'AdminIS
-        If Champ(20) = Textes(63491) Then
-            Champ(20) = Textes(63596)
+        Champ(14) = GetDoubleSQL(Val(TextBox_Tirage.Text))
+        Champ(15) = GetStringSQL(ComboBox_Dentelure.Text)
+        Champ(16) = GetStringSQL(ComboBox_Impression.Text)
+        Champ(17) = GetStringSQL(ComboBox_Graveur.Text)
+        Champ(18) = GetStringSQL(Descriptif_tsr_num_Tb.Text)
+        Champ(19) = GetStringSQL(ComboBox_Dessinateur.Text)
+        Champ(20) = GetStringPays(Trim(ComboBox_Lots.Text)) 'AdminIS
+        If Champ(20) = AjoutTimbre_Textes(63491) Then
+            Champ(20) = AjoutTimbre_Textes(63596)
         End If
-        Champ(21) = Textes(63596) 'Statut
+        Champ(21) = AjoutTimbre_Textes(63596) 'Statut
         Champ(22) = GetStringSQL(AjoutTimbre_Principal_AutreAdmin_Text.Text)  'Administration annexe
-        Champ(23) = Textes(63596) 'Etat
-        Champ(24) = GetStringSQL(Textes(63519)) ' Chemin de l'image du timbre
+        Champ(23) = AjoutTimbre_Textes(63596) 'Etat
+        Champ(24) = GetStringSQL(AjoutTimbre_Textes(63519)) ' Chemin de l'image du timbre
 
         'INSERTION des valeurs du Champ(x) dans la base actuelle
         Using BddTimbres
@@ -176,25 +176,25 @@ Partial Public Class Collector
         FormMultiObjet_Echange_Pays.Items.Clear()
         FormMultiObjet_Cadeau_Pays_Combobox.Items.Clear()
         FormMultiObjet_Obl_Pays_Combobox.Items.Clear()
-        AjoutTimbre_Principal_Pays_Text.Items.Clear()
-        AjoutTimbre_Principal_Adminis_Text.Items.Clear()
+        ComboBox_Pays.Items.Clear()
+        ComboBox_Lots.Items.Clear()
         FicheTimbre_Principal_Pays_Combobox.Items.Clear()
         ModifForm_Principal_Pays_Combobox.Items.Clear()
-        FicheTimbre_Principal_Pays_Combobox.Items.Add(Textes(63518))
+        FicheTimbre_Principal_Pays_Combobox.Items.Add(AjoutTimbre_Textes(63518))
         While Reader_Pays.Read()
             If Not IsDBNull(Reader_Pays.GetValue(0)) Then
                 AjoutTimbre_Principal_Symbol_Combobox.Items.Add(Reader_Pays.GetString(0))
-                AjoutTimbre_Principal_Pays_Text.Items.Add(Reader_Pays.GetString(0))
+                ComboBox_Pays.Items.Add(Reader_Pays.GetString(0))
                 FicheTimbre_Principal_Pays_Combobox.Items.Add(Reader_Pays.GetString(0))
             End If
         End While
 
         If AjoutTimbre_Principal_Symbol_Combobox.Items.Count <> 0 Then
-            AjoutTimbre_Principal_Symbol_Label.Text = AjoutTimbre_Principal_Symbol_Combobox.Items.Count & Textes(63497)
+            AjoutTimbre_Principal_Symbol_Label.Text = AjoutTimbre_Principal_Symbol_Combobox.Items.Count & AjoutTimbre_Textes(63497)
         Else
-            AjoutTimbre_Principal_Symbol_Label.Text = Textes(63468)
-            AjoutTimbre_Principal_Denomination_Label.Text = Textes(63458)
-            AjoutTimbre_Principal_Annee_Label.Text = Textes(63457)
+            AjoutTimbre_Principal_Symbol_Label.Text = AjoutTimbre_Textes(63468)
+            AjoutTimbre_Principal_Denomination_Label.Text = AjoutTimbre_Textes(63458)
+            AjoutTimbre_Principal_Annee_Label.Text = AjoutTimbre_Textes(63457)
         End If
         Reader_Pays.Close()
         Dim Reader_Adminis As OleDbDataReader = BddAdminis_Cmd_Admin.ExecuteReader
@@ -203,10 +203,10 @@ Partial Public Class Collector
         Dim MOSO As Boolean = False
         While Reader_Adminis.Read()
             If Not IsDBNull(Reader_Adminis.GetValue(0)) Then
-                AjoutTimbre_Principal_Adminis_Text.Items.Add(Reader_Adminis.GetString(0))
-                If Reader_Adminis.GetString(0) = Textes(64421) Then
+                ComboBox_Lots.Items.Add(Reader_Adminis.GetString(0))
+                If Reader_Adminis.GetString(0) = AjoutTimbre_Textes(64421) Then
                     TAAF = True
-                ElseIf Reader_Adminis.GetString(0) = Textes(64420) Then
+                ElseIf Reader_Adminis.GetString(0) = AjoutTimbre_Textes(64420) Then
                     MOSO = True
                 Else
                     FormMultiObjet_Obl_Pays_Combobox.Items.Add(Reader_Adminis.GetString(0))
@@ -216,29 +216,29 @@ Partial Public Class Collector
         'Pour Êviter de mÊlanger les administrations et les pays cela est nÊcessaire
         Reader_Adminis.Close()
         If MOSO = True Then
-            FormMultiObjet_Obl_Pays_Combobox.Items.Insert(0, Textes(64420))
+            FormMultiObjet_Obl_Pays_Combobox.Items.Insert(0, AjoutTimbre_Textes(64420))
         End If
         If TAAF = True Then
-            FormMultiObjet_Obl_Pays_Combobox.Items.Insert(0, Textes(64421))
+            FormMultiObjet_Obl_Pays_Combobox.Items.Insert(0, AjoutTimbre_Textes(64421))
         End If
         If FormMultiObjet_Obl_Pays_Combobox.Items.Count <> 0 Then
             If FormMultiObjet_Obl_Pays_Combobox.Items.Count = 1 Then
-                FormMultiObjet_Obl_Pays_Label.Text = Textes(63521)
+                FormMultiObjet_Obl_Pays_Label.Text = AjoutTimbre_Textes(63521)
             End If
             If FormMultiObjet_Obl_Pays_Combobox.Items.Count > 1 Then
-                FormMultiObjet_Obl_Pays_Label.Text = FormMultiObjet_Obl_Pays_Combobox.Items.Count & Textes(63522)
+                FormMultiObjet_Obl_Pays_Label.Text = FormMultiObjet_Obl_Pays_Combobox.Items.Count & AjoutTimbre_Textes(63522)
             End If
         Else
-            FormMultiObjet_Obl_Pays_Label.Text = Textes(63466)
-            AjoutTimbre_Principal_Denomination_Label.Text = Textes(63458)
-            AjoutTimbre_Principal_Annee_Label.Text = Textes(63457)
+            FormMultiObjet_Obl_Pays_Label.Text = AjoutTimbre_Textes(63466)
+            AjoutTimbre_Principal_Denomination_Label.Text = AjoutTimbre_Textes(63458)
+            AjoutTimbre_Principal_Annee_Label.Text = AjoutTimbre_Textes(63457)
         End If
         i = AjoutTimbre_Principal_Symbol_Combobox.Items.Count
         FormMultiObjet_Obl_Titre_Combobox.Text = i
         j = FormMultiObjet_Obl_Pays_Combobox.Items.Count
         FormMultiObjet_Obl_Pays_Text.Text = j
-        ModifForm_Principal_Symbol_Combobox.Text = Textes(63512)
-        MultiObjetit_Principal_Symbol_Combobox.Text = Textes(63512)
+        ModifForm_Principal_Symbol_Combobox.Text = AjoutTimbre_Textes(63512)
+        MultiObjetit_Principal_Symbol_Combobox.Text = AjoutTimbre_Textes(63512)
 
         If i = 0 And j = 0 Then
             FormMultiObjet_Obl_Valider_Button.Enabled = False
@@ -253,16 +253,16 @@ Partial Public Class Collector
         Dim j
         Dim Reader_Adminis As OleDbDataReader = BddAdminis_Cmd_Admin.ExecuteReader
         FormMultiObjet_Obl_Pays_Combobox.Items.Clear()
-        AjoutTimbre_Principal_Adminis_Text.Items.Clear()
+        ComboBox_Lots.Items.Clear()
         Dim AdminIS As Object = FicheTimbre_Principal_Adminis_Combobox.Items.Count
         Dim NonDefini As Boolean = False
         Dim DomTom As Boolean = False
         While Reader_Adminis.Read()
             If Not IsDBNull(Reader_Adminis.GetValue(0)) Then
-                AjoutTimbre_Principal_Adminis_Text.Items.Add(Reader_Adminis.GetString(0))
-                If Reader_Adminis.GetString(0) = Textes(64421) Then
+                ComboBox_Lots.Items.Add(Reader_Adminis.GetString(0))
+                If Reader_Adminis.GetString(0) = AjoutTimbre_Textes(64421) Then
                     NonDefini = True
-                ElseIf Reader_Adminis.GetString(0) = Textes(64420) Then
+                ElseIf Reader_Adminis.GetString(0) = AjoutTimbre_Textes(64420) Then
                     DomTom = True
                 Else
                     FormMultiObjet_Obl_Pays_Combobox.Items.Add(Reader_Adminis.GetString(0))
@@ -271,27 +271,27 @@ Partial Public Class Collector
             End If
         End While
         If NonDefini = True Then
-            FormMultiObjet_Obl_Pays_Combobox.Items.Insert(0, Textes(64421))
+            FormMultiObjet_Obl_Pays_Combobox.Items.Insert(0, AjoutTimbre_Textes(64421))
         End If
         If DomTom = True Then
-            FormMultiObjet_Obl_Pays_Combobox.Items.Insert(0, Textes(64420))
+            FormMultiObjet_Obl_Pays_Combobox.Items.Insert(0, AjoutTimbre_Textes(64420))
         End If
         If FormMultiObjet_Obl_Pays_Combobox.Items.Count <> 0 Then
             If FormMultiObjet_Obl_Pays_Combobox.Items.Count = 1 Then
-                FormMultiObjet_Obl_Pays_Label.Text = Textes(63521)
+                FormMultiObjet_Obl_Pays_Label.Text = AjoutTimbre_Textes(63521)
             End If
             If FormMultiObjet_Obl_Pays_Combobox.Items.Count > 1 Then
-                FormMultiObjet_Obl_Pays_Label.Text = FormMultiObjet_Obl_Pays_Combobox.Items.Count & Textes(63522)
+                FormMultiObjet_Obl_Pays_Label.Text = FormMultiObjet_Obl_Pays_Combobox.Items.Count & AjoutTimbre_Textes(63522)
             End If
         Else
-            FormMultiObjet_Obl_Pays_Label.Text = Textes(63466)
-            AjoutTimbre_Principal_Denomination_Label.Text = Textes(63458)
-            AjoutTimbre_Principal_Annee_Label.Text = Textes(63457)
+            FormMultiObjet_Obl_Pays_Label.Text = AjoutTimbre_Textes(63466)
+            AjoutTimbre_Principal_Denomination_Label.Text = AjoutTimbre_Textes(63458)
+            AjoutTimbre_Principal_Annee_Label.Text = AjoutTimbre_Textes(63457)
         End If
         j = FormMultiObjet_Obl_Pays_Combobox.Items.Count
         FormMultiObjet_Obl_Pays_Text.Text = j
-        ModifForm_Principal_Symbol_Combobox.Text = Textes(63512)
-        MultiObjetit_Principal_Symbol_Combobox.Text = Textes(63512)
+        ModifForm_Principal_Symbol_Combobox.Text = AjoutTimbre_Textes(63512)
+        MultiObjetit_Principal_Symbol_Combobox.Text = AjoutTimbre_Textes(63512)
         Reader_Adminis.Close()
     End Sub
 

@@ -18,10 +18,6 @@ Partial Public Class Collector
     Dim Quantité_exemplaires_de_base, Quantité_exemplaires_déclarés As Double
     Dim Valeur_déclarée, Cotation_déclarée As Double
     Dim Bloqué, Cliquer_RadioButton, Cliquer_Case_à_Cocher, Lecture_base As Boolean
-    Dim Type_de_document As Object()
-    Dim Type_de_catalogue As Object()
-    Dim Domaine_de_collection As Object()
-    Dim Type_de_timbre As Object()
 
 #End Region
 
@@ -64,7 +60,7 @@ Partial Public Class Collector
 
         ' With nothing selected in either list, no query runs and the photo path shows
         ' Langue.Aucune_photographie.
-        If Me.LstPays.SelectedIndices.Count + Me.LstLots.SelectedIndices.Count = 0 Then
+        If Me.Liste_Pays.SelectedIndices.Count + Me.Liste_Lots_Thèmes.SelectedIndices.Count = 0 Then
             Chemin_Photographie.Text = Langue.Aucune_photographie
             Exit Sub
         End If
@@ -252,18 +248,18 @@ Partial Public Class Collector
 
         End If
 
-        Informations_sur_les_photographies.Text = Répertoire
+        Label_Nb_Images.Text = Répertoire
 
         ' Choix_Pays and Choix_Lot are re-read from the lists only here, after the command texts
         ' above were built from them. So the queries use the values held on entry, while the
         ' labels below use the current selection.
-        Choix_Pays = Me.LstPays.SelectedItem
-        Choix_Lot = Me.LstLots.SelectedItem
+        Choix_Pays = Me.Liste_Pays.SelectedItem
+        Choix_Lot = Me.Liste_Lots_Thèmes.SelectedItem
 
         ' With neither a country nor a lot chosen, only placeholder texts are set and none of the
         ' scalar queries below runs.
         If Choix_Pays = Langue.Aucun_pays_trouvé And Choix_Lot = Langue.Aucun_pays_trouvé Then
-            Informations_sur_les_cases_cochées.Text = Langue.Aucune_case_cochée
+            Label_NbTimbres_Pays.Text = Langue.Aucune_case_cochée
             Informations_sur_la_cotation_déclarée.Text = Langue.Aucun_pays_trouvé
         Else
 
@@ -308,23 +304,23 @@ Partial Public Class Collector
 
             If Choix_Pays <> Langue.Aucun_pays_trouvé And Choix_Lot = Langue.Aucun_pays_trouvé Then
 
-                Libellé_du_pays.Text = Langue.Territoire & " " & Choix_Pays
-                Informations_sur_les_cases_cochées.Text = Langue.Lot & " " & Choix_Pays & " : " & Quantité_de_base & " " _
+                Label_Titre_Pays.Text = Langue.Territoire & " " & Choix_Pays
+                Label_NbTimbres_Pays.Text = Langue.Lot & " " & Choix_Pays & " : " & Quantité_de_base & " " _
                                                             & Langue.Lots
 
             Else
 
-                Libellé_du_pays.Text = Langue.Lot & " " & Choix_Lot
-                Informations_sur_les_cases_cochées.Text = Langue.Valeurs & " " & Choix_Lot & " : " & Quantité_de_base & " " _
+                Label_Titre_Pays.Text = Langue.Lot & " " & Choix_Lot
+                Label_NbTimbres_Pays.Text = Langue.Valeurs & " " & Choix_Lot & " : " & Quantité_de_base & " " _
                                                             & Langue.Lots
 
                 If Choix_Lot = Langue.Manque Then
-                    Informations_sur_les_cases_cochées.Text = Langue.Manques & " " & Choix_Lot & " : " & Quantité_de_base & " " _
+                    Label_NbTimbres_Pays.Text = Langue.Manques & " " & Choix_Lot & " : " & Quantité_de_base & " " _
                                                                 & Langue.Lots
                 End If
 
                 If Choix_Lot = Langue.Substitution Then
-                    Informations_sur_les_cases_cochées.Text = Langue.Manques & " " & Choix_Lot & " : " & Quantité_de_base & " " _
+                    Label_NbTimbres_Pays.Text = Langue.Substitutions & " " & Choix_Lot & " : " & Quantité_de_base & " " _
                                                                 & Langue.Lots
                 End If
 
@@ -377,14 +373,15 @@ Partial Public Class Collector
                                                                 & " " & Langue.Timbres & "."
             End If
 
-            ' This label shows the declared value first and the declared rating second.
-            Informations_sur_la_cotation_déclarée.Text = Langue.Cotation & " " & FormatCurrency(Valeur_déclarée, 2, TriState.UseDefault, TriState.True, TriState.True) _
-                                               & " - " & FormatCurrency(Cotation_déclarée, 2, TriState.UseDefault, TriState.True, TriState.True) & " € "
+            ' Like the other rating labels, this one shows the declared rating first and the declared
+            ' value second.
+            Informations_sur_la_cotation_déclarée.Text = Langue.Cotation & " " & FormatCurrency(Cotation_déclarée, 2, TriState.UseDefault, TriState.True, TriState.True) _
+                                               & " - " & FormatCurrency(Valeur_déclarée, 2, TriState.UseDefault, TriState.True, TriState.True) & " € "
 
             If Choix_Lot <> Langue.Aucun_pays_trouvé Then
-                Etat_déclaré_du_pays_de_base.Text = Langue.Aucun_pays_trouvé
+                Label_EtatPays.Text = Langue.Aucun_pays_trouvé
             Else
-                Etat_déclaré_du_pays_de_base.Text = Langue.Etat_déclaré1 & CStr(Type_de_cliché) & Langue.Etat_déclaré2 _
+                Label_EtatPays.Text = Langue.Etat_déclaré1 & CStr(Type_de_cliché) & Langue.Etat_déclaré2 _
                                                     & CStr(Sens_d_impression) & Langue.Etat_déclaré3
             End If
 
@@ -396,12 +393,19 @@ Partial Public Class Collector
 
     End Sub
 
+    ''' <summary>
+    ''' Refresh that follows the statistics. No file defines it or shows what it refreshes, so it
+    ''' does nothing.
+    ''' </summary>
+    Private Sub Mise_à_jour_des_nouveaux_objets()
+    End Sub
+
 #End Region
 
 #Region " Sub 'Nouvelle ligne par rapport aux objects déjà sélectionnés"
 
     ''' <summary>
-    ''' Chooses the country row from Niveau_de_choix. Routine calls this only when LstPays has
+    ''' Chooses the country row from Niveau_de_choix. Routine calls this only when Liste_Pays has
     ''' items, so index 0 exists there.
     ''' </summary>
     Private Sub Se_positionner_sur_nouvelle_ligne()
@@ -410,53 +414,53 @@ Partial Public Class Collector
 
         If Niveau_de_choix = Langue.Démarrage Then
             'Aucun catalogue n'a déjà été choisi.
-            LstPays.SelectedIndex = 0
-            LstNuméros.SelectedIndex = 0
+            Liste_Pays.SelectedIndex = 0
+            Liste_Années.SelectedIndex = 0
 
             ' The first document is preferred. The first document type is selected only when
-            ' LstDocuments is empty.
-            If LstDocuments.Items.Count > 0 Then
-                LstDocuments.SelectedIndex = 0
+            ' Liste_Timbres2 is empty.
+            If Liste_Timbres2.Items.Count > 0 Then
+                Liste_Timbres2.SelectedIndex = 0
             Else
-                LstTypeDeDocument.SelectedIndex = 0
+                Liste_Timbres.SelectedIndex = 0
             End If
 
         ElseIf Niveau_de_choix = Langue.Sélection_Catalogue Then
             'Catalogue sélectionné.
 
-            Index_Pays = LstPays.Items.IndexOf(CatalogueSélectionné.Text)
-            ' IndexOf gives -1 when CatalogueSélectionné.Text is not in the list, which clears the
+            Index_Pays = Liste_Pays.Items.IndexOf(ComboBox_Pays.Text)
+            ' IndexOf gives -1 when ComboBox_Pays.Text is not in the list, which clears the
             ' selection.
-            LstPays.SelectedIndex = Index_Pays
+            Liste_Pays.SelectedIndex = Index_Pays
 
         ElseIf Niveau_de_choix = Langue.Récupération_du_catalogue Then
             'Catalogue choisi à partir d'une chaine de recherche.
 
-            Index_Pays = LstPays.Items.IndexOf(CatalogueSélectionné.Text)
-            LstPays.SelectedIndex = Index_Pays
+            Index_Pays = Liste_Pays.Items.IndexOf(ComboBox_Pays.Text)
+            Liste_Pays.SelectedIndex = Index_Pays
 
         ElseIf Niveau_de_choix = Langue.Sélection_Lot AndAlso Choix_Pays <> Langue.Aucun_pays_trouvé Then
             'Des lots ont été choisis mais on a toujours le pays de base.
 
-            Index_Pays = LstPays.Items.IndexOf(Choix_Pays)
+            Index_Pays = Liste_Pays.Items.IndexOf(Choix_Pays)
 
             ' Fallback order: the kept country, then the first country, then the first lot.
             If Index_Pays <> -1 Then
                 'Sélectionne le pays de base
-                LstPays.SelectedIndex = Index_Pays
-            ElseIf LstPays.Items.Count <> 0 Then
+                Liste_Pays.SelectedIndex = Index_Pays
+            ElseIf Liste_Pays.Items.Count <> 0 Then
                 'Sélectionne le premier pays
-                LstPays.SelectedIndex = 0
-            ElseIf LstLots.Items.Count <> 0 Then
+                Liste_Pays.SelectedIndex = 0
+            ElseIf Liste_Lots_Thèmes.Items.Count <> 0 Then
                 'Sélectionne le premier lot
-                LstLots.SelectedIndex = 0
+                Liste_Lots_Thèmes.SelectedIndex = 0
             End If  'Index_Pays <> -1
         End If  'Niveau_de_choix
 
     End Sub
 
     ''' <summary>
-    ''' Selects the catalogue number for the current Niveau_de_choix. LstNuméros items are matched
+    ''' Selects the catalogue number for the current Niveau_de_choix. Liste_Années items are matched
     ''' against a Double, so a text that does not convert to Double throws InvalidCastException, and
     ''' an item stored as another numeric type is not found.
     ''' </summary>
@@ -467,36 +471,36 @@ Partial Public Class Collector
         If Niveau_de_choix = Langue.Sélection_Catalogue Then
             'Catalogue sélectionné.
 
-            Index_Catalogue = LstNuméros.Items.IndexOf(CType(Quantité_Catalogue.Text, Double))
+            Index_Catalogue = Liste_Années.Items.IndexOf(CType(TextBox_Année.Text, Double))
             ' Cliquer_Case_à_Cocher is True only while the selection is cleared, and is back to
             ' False before the new index is set.
             Cliquer_Case_à_Cocher = True
-            LstNuméros.ClearSelected()
+            Liste_Années.ClearSelected()
             Cliquer_Case_à_Cocher = False
             ' An index of -1, when the number is not in the list, leaves the list with no
             ' selection.
-            LstNuméros.SelectedIndex = Index_Catalogue
+            Liste_Années.SelectedIndex = Index_Catalogue
 
         ElseIf Niveau_de_choix = Langue.Récupération_du_catalogue Then
             'Catalogue choisi à partir d'une chaine de recherche.
 
-            Index_Catalogue = LstNuméros.Items.IndexOf(CType(Quantité_Catalogue.Text, Double))
-            LstNuméros.SelectedIndex = Index_Catalogue
+            Index_Catalogue = Liste_Années.Items.IndexOf(CType(TextBox_Année.Text, Double))
+            Liste_Années.SelectedIndex = Index_Catalogue
 
         ElseIf Niveau_de_choix = Langue.Sélection_Lot Then
             'Des lots ont été choisis mais on a toujours le pays de base.
 
-            Index_Catalogue = LstNuméros.Items.IndexOf(CType(Chaine_Recherche, Double))
+            Index_Catalogue = Liste_Années.Items.IndexOf(CType(Chaine_Recherche, Double))
 
             ' Chaine_Recherche must convert to Double. If its number is absent the first row is
             ' taken, and an empty list keeps no selection.
             If Index_Catalogue <> -1 Then
                 'Sélectionne le numéro de base.
-                LstNuméros.SelectedIndex = Index_Catalogue
+                Liste_Années.SelectedIndex = Index_Catalogue
             Else
                 'Sélectionne le premier numéro.
-                If LstNuméros.Items.Count <> 0 Then
-                    LstNuméros.SelectedIndex = 0
+                If Liste_Années.Items.Count <> 0 Then
+                    Liste_Années.SelectedIndex = 0
                 End If
             End If  'Index_Catalogue <> -1
         End If  'Niveau_de_choix
@@ -509,41 +513,41 @@ Partial Public Class Collector
 
         If Niveau_de_choix = Langue.Sélection_Catalogue Then
             'Catalogue sélectionné à partir de "Type_de_Catalogue"
-            LstTypeDeDocument.SelectedIndex = LstTypeDeDocument.Items.IndexOf(RechercheSélectionnée.Text)
+            Liste_Timbres.SelectedIndex = Liste_Timbres.Items.IndexOf(TextBox_Numero_Timbre.Text)
 
         ElseIf Niveau_de_choix = Langue.Récupération_du_catalogue Then
             'Catalogue choisi à partir d'une chaine de recherche
-            Index_Recherche = LstTypeDeDocument.Items.IndexOf(RechercheSélectionnée.Text)
-            LstTypeDeDocument.SelectedIndex = Index_Recherche
+            Index_Recherche = Liste_Timbres.Items.IndexOf(TextBox_Numero_Timbre.Text)
+            Liste_Timbres.SelectedIndex = Index_Recherche
 
         ElseIf Niveau_de_choix = Langue.Sélection_Lot Then
             'Des lots ont été choisis mais on a toujours le pays de base.
 
-            Index_Recherche = LstTypeDeDocument.Items.IndexOf(Choix_Référence)
+            Index_Recherche = Liste_Timbres.Items.IndexOf(Choix_Référence)
 
             If Index_Recherche <> -1 Then
                 'Sélectionne le type de référence de base.
-                LstTypeDeDocument.SelectedIndex = Index_Recherche
+                Liste_Timbres.SelectedIndex = Index_Recherche
             Else
                 'Sélectionne la première page.
-                If LstTypeDeDocument.Items.Count <> 0 Then
-                    LstTypeDeDocument.SelectedIndex = 0
+                If Liste_Timbres.Items.Count <> 0 Then
+                    Liste_Timbres.SelectedIndex = 0
                 End If
             End If  'Index_Recherche <> -1
         Else
             'Aucun catalogue est sélectionné lors du démarrage de l'application.
-            RechercheSélectionnée.Focus()
+            TextBox_Numero_Timbre.Focus()
             ' For any other level, including start-up, the caret goes to the end of the search
             ' text with nothing selected.
-            RechercheSélectionnée.Select(Len(RechercheSélectionnée.Text), 0)
+            TextBox_Numero_Timbre.Select(Len(TextBox_Numero_Timbre.Text), 0)
 
         End If  'Niveau_de_choix
 
     End Sub
 
     ''' <summary>
-    ''' Lot counterpart of the country positioning. Routine calls it only when LstPays is empty and
-    ''' LstLots has items.
+    ''' Lot counterpart of the country positioning. Routine calls it only when Liste_Pays is empty and
+    ''' Liste_Lots_Thèmes has items.
     ''' </summary>
     Private Sub Se_positionner_sur_nouvelle_ligne_lot()
 
@@ -551,41 +555,41 @@ Partial Public Class Collector
 
         If Niveau_de_choix = Langue.Démarrage Then
             'Aucun catalogue n'a déjà été choisi.
-            LstLots.SelectedIndex = 0
-            LstNuméros.SelectedIndex = 0
+            Liste_Lots_Thèmes.SelectedIndex = 0
+            Liste_Années.SelectedIndex = 0
 
-            If LstDocuments.Items.Count > 0 Then
-                LstDocuments.SelectedIndex = 0
+            If Liste_Timbres2.Items.Count > 0 Then
+                Liste_Timbres2.SelectedIndex = 0
             Else
-                LstTypeDeDocument.SelectedIndex = 0
+                Liste_Timbres.SelectedIndex = 0
             End If
 
         ElseIf Niveau_de_choix = Langue.Sélection_Catalogue Then
             'Catalogue sélectionné.
 
-            Index_Lot = LstLots.Items.IndexOf(LotSélectionné.Text)
-            LstLots.SelectedIndex = Index_Lot
+            Index_Lot = Liste_Lots_Thèmes.Items.IndexOf(ComboBox_Lots.Text)
+            Liste_Lots_Thèmes.SelectedIndex = Index_Lot
 
         ElseIf Niveau_de_choix = Langue.Récupération_du_catalogue Then
             'Catalogue choisi à partir d'une chaine de recherche.
 
-            Index_Lot = LstLots.Items.IndexOf(LotSélectionné.Text)
-            LstLots.SelectedIndex = Index_Lot
+            Index_Lot = Liste_Lots_Thèmes.Items.IndexOf(ComboBox_Lots.Text)
+            Liste_Lots_Thèmes.SelectedIndex = Index_Lot
 
         ElseIf Niveau_de_choix = Langue.Sélection_Lot AndAlso Choix_Lot <> Langue.Aucun_pays_trouvé Then
             'Un lot est sélectionné
 
-            Index_Lot = LstLots.Items.IndexOf(Choix_Lot)
+            Index_Lot = Liste_Lots_Thèmes.Items.IndexOf(Choix_Lot)
 
             If Index_Lot <> -1 Then
                 'Sélectionne le lot de base.
-                LstLots.SelectedIndex = Index_Lot
-            ElseIf LstLots.Items.Count <> 0 Then
+                Liste_Lots_Thèmes.SelectedIndex = Index_Lot
+            ElseIf Liste_Lots_Thèmes.Items.Count <> 0 Then
                 'Sélectionne le premier lot.
-                LstLots.SelectedIndex = 0
-            ElseIf LstPays.Items.Count <> 0 Then
+                Liste_Lots_Thèmes.SelectedIndex = 0
+            ElseIf Liste_Pays.Items.Count <> 0 Then
                 'Sélectionne le premier pays.
-                LstPays.SelectedIndex = 0
+                Liste_Pays.SelectedIndex = 0
             End If  'Index_Lot <> -1
         End If  'Niveau_de_choix
 
@@ -603,12 +607,12 @@ Partial Public Class Collector
 
         'Met en place la bonne séquence des évènements selon la sélection
 
-        If Me.LstPays.Items.Count <> 0 Then
+        If Me.Liste_Pays.Items.Count <> 0 Then
             Se_positionner_sur_nouvelle_ligne()
             Se_positionner_sur_nouvelle_ligne_numéro()
             Se_positionner_sur_nouvelle_ligne_type()
 
-        ElseIf Me.LstPays.Items.Count = 0 And Me.LstLots.Items.Count <> 0 Then
+        ElseIf Me.Liste_Pays.Items.Count = 0 And Me.Liste_Lots_Thèmes.Items.Count <> 0 Then
             Se_positionner_sur_nouvelle_ligne_lot()
             Se_positionner_sur_nouvelle_ligne_numéro()
             Se_positionner_sur_nouvelle_ligne_type()
@@ -621,7 +625,7 @@ Partial Public Class Collector
 #Region " Evènement 'Click' sur la case à cocher des types de document"
 
     ''' <summary>
-    ''' Rebuilds the chosen document types and passes them through Chercher_Redondance. It then
+    ''' Rebuilds the chosen document types and passes them through MiseAJourEtat. It then
     ''' repositions the number and reselects the types with Cliquer_RadioButton raised.
     ''' </summary>
     Private Sub Click_sur_Case_à_Cocher_LstTypeDeDocument(ByVal Expéditeur As Object, ByVal E As System.EventArgs)
@@ -637,41 +641,41 @@ Partial Public Class Collector
         Bloqué = True
 
         'Selection des objets sélectionnés
-        NuméroDeIndice = Me.LstTypeDeDocument.SelectedItems.Count - 1
+        NuméroDeIndice = Me.Liste_Timbres.SelectedItems.Count - 1
         Dim SélectionnerUnItem(NuméroDeIndice) As Object
         For i As Integer = 0 To NuméroDeIndice
-            ' Type_de_document must stay in step with LstTypeDeDocument's rows, since selected
+            ' 뀭꿛 must stay in step with Liste_Timbres's rows, since selected
             ' positions index it directly.
-            SélectionnerUnItem(i) = Type_de_document(LstTypeDeDocument.SelectedIndices(i))
+            SélectionnerUnItem(i) = 뀭꿛(Liste_Timbres.SelectedIndices(i))
         Next i
 
         'Mémorise l'objet sélectionné
         ValeurMémorisée = SélectionnerUnItem
-        Chercher_Redondance(ValeurMémorisée, NuméroDeIndice)
+        MiseAJourEtat(ValeurMémorisée, NuméroDeIndice)
         ' SélectionnerUnItem is read back from ValeurMémorisée. The loop below still counts from
         ' NuméroDeIndice, so that array needs at least NuméroDeIndice + 1 items.
         SélectionnerUnItem = ValeurMémorisée
 
         ' Set before the number positioning, which branches on it and under this level reads
-        ' Quantité_Catalogue.Text.
+        ' TextBox_Année.Text.
         Niveau_de_choix = Langue.Sélection_Catalogue
 
         Se_positionner_sur_nouvelle_ligne_numéro()
 
-        Actualiser_la_sélection(Nothing, Nothing)
+        Reference_SelectedIndexChanged(Nothing, Nothing)
 
         ' Cliquer_RadioButton is True only while the selection is restored.
         Cliquer_RadioButton = True
 
-        ' Each item's position is looked up in TypeDeDocumentsSélectionnés and set as
-        ' LstTypeDeDocument's index, last item first. An item not found gives -1.
+        ' Each item's position is looked up in ListBox_Clés_Timbres and set as
+        ' Liste_Timbres's index, last item first. An item not found gives -1.
         For i As Integer = NuméroDeIndice To 0 Step -1
-            LstTypeDeDocument.SelectedIndex = TypeDeDocumentsSélectionnés.Items.IndexOf(SélectionnerUnItem(i))
+            Liste_Timbres.SelectedIndex = ListBox_Clés_Timbres.Items.IndexOf(SélectionnerUnItem(i))
         Next i
 
         Cliquer_RadioButton = False
 
-        Evènement_bascule(Nothing, Nothing)
+        Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
         Cadre_Type_de_document.Enabled = True
 
@@ -696,51 +700,88 @@ Partial Public Class Collector
         Lecture_base = True
         Bloqué = True
 
-        Select Case Valeur
+        Select Case 뀭꿿
             Case Langue.Type_de_catalogue
                 ' Every case follows the same pattern: selected positions index the parallel
-                ' array, the result goes through Chercher_Redondance, then the matching handler
+                ' array, the result goes through MiseAJourEtat, then the matching handler
                 ' runs.
-                NuméroDeIndice = Me.LstDocuments.SelectedItems.Count - 1
+                NuméroDeIndice = Me.Liste_Timbres2.SelectedItems.Count - 1
                 Dim SélectionnerUnItem(NuméroDeIndice) As Object
                 For i As Integer = 0 To NuméroDeIndice
-                    SélectionnerUnItem(i) = Type_de_catalogue(LstDocuments.SelectedIndices(i))
+                    SélectionnerUnItem(i) = 뀭꿤(Liste_Timbres2.SelectedIndices(i))
                 Next i
 
                 ValeurMémorisée = SélectionnerUnItem
-                Chercher_Redondance(ValeurMémorisée, NuméroDeIndice)
+                MiseAJourEtat(ValeurMémorisée, NuméroDeIndice)
                 SélectionnerUnItem = ValeurMémorisée
 
-                Click_sur_Enregistrer_le_Document(Nothing, Nothing)
+                Choix_pays_mat(Nothing, Nothing)
 
             Case Langue.Type_de_collection
-                NuméroDeIndice = Me.LstDomaineDeCollection.SelectedItems.Count - 1
+                NuméroDeIndice = Me.ListBox_Mancoliste.SelectedItems.Count - 1
                 Dim SélectionnerUnItem(NuméroDeIndice) As Object
                 For i As Integer = 0 To NuméroDeIndice
-                    SélectionnerUnItem(i) = Domaine_de_collection(LstDomaineDeCollection.SelectedIndices(i))
+                    SélectionnerUnItem(i) = 뀭뀔(ListBox_Mancoliste.SelectedIndices(i))
                 Next i
 
                 ValeurMémorisée = SélectionnerUnItem
-                Chercher_Redondance(ValeurMémorisée, NuméroDeIndice)
+                MiseAJourEtat(ValeurMémorisée, NuméroDeIndice)
                 SélectionnerUnItem = ValeurMémorisée
 
                 Click_sur_code_pays(Nothing, Nothing)
 
             Case Langue.Type_de_timbre
-                NuméroDeIndice = Me.LstTypeDeTimbres.SelectedItems.Count - 1
+                NuméroDeIndice = Me.ListBox_Dispoliste.SelectedItems.Count - 1
                 Dim SélectionnerUnItem(NuméroDeIndice) As Object
                 For i As Integer = 0 To NuméroDeIndice
-                    SélectionnerUnItem(i) = Type_de_timbre(LstTypeDeTimbres.SelectedIndices(i))
+                    SélectionnerUnItem(i) = 뀭뀄(ListBox_Dispoliste.SelectedIndices(i))
                 Next i
 
                 ValeurMémorisée = SélectionnerUnItem
-                Chercher_Redondance(ValeurMémorisée, NuméroDeIndice)
+                MiseAJourEtat(ValeurMémorisée, NuméroDeIndice)
                 SélectionnerUnItem = ValeurMémorisée
 
                 Click_sur_numéro_de_catalogue(Nothing, Nothing)
 
         End Select
 
+    End Sub
+
+#End Region
+
+#Region " Marque de série"
+
+    ''' <summary>
+    ''' Inverse la marque de série (premier caractère de l'état, "C") des timbres dont les clés sont
+    ''' données, de 0 à Nbre.
+    ''' </summary>
+    Private Sub MiseAJourEtat(ByRef Clés As Object, ByVal Nbre As Integer)
+        Dim Lecture As OleDbCommand = BddTimbres.CreateCommand()
+        Dim Ecriture As OleDbCommand = BddTimbres.CreateCommand()
+        Lecture.CommandText = "SELECT Etat FROM Timbres WHERE Clef = ?"
+        Ecriture.CommandText = "UPDATE Timbres SET Etat = ? WHERE Clef = ?"
+        For i As Integer = 0 To Nbre
+            Lecture.Parameters.Clear()
+            Lecture.Parameters.AddWithValue("?", Clés(i))
+            Dim Etat As String = Lecture.ExecuteScalar() & ""
+            Etat = Etat.PadRight(10, "0"c)
+            Etat = If(Etat.StartsWith("C"), "0", "C") & Etat.Substring(1)
+            Ecriture.Parameters.Clear()
+            Ecriture.Parameters.AddWithValue("?", Etat)
+            Ecriture.Parameters.AddWithValue("?", Clés(i))
+            Ecriture.ExecuteNonQuery()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Après une marque dans la Mancoliste ou la Dispoliste : la fiche du timbre choisi est relue.
+    ''' </summary>
+    Private Sub Click_sur_code_pays(ByVal sender As Object, ByVal e As System.EventArgs)
+        Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
+    End Sub
+
+    Private Sub Click_sur_numéro_de_catalogue(ByVal sender As Object, ByVal e As System.EventArgs)
+        Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
     End Sub
 
 #End Region

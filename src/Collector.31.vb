@@ -3,36 +3,6 @@ Imports System.Data.OleDb
 Partial Public Class Collector
     Inherits Form
 
-#Region " DECLARATIONS "
-
-    Private Document As String
-
-    Private Individuel As Boolean
-
-    Private ColleLot As Boolean
-
-    Private EffaceSelection As Boolean
-
-    Private Piquage_Serie As Boolean
-
-    Private TabCatalog() As Object
-
-    Private TabHorSerie() As Object
-
-    Private TabReste() As Object
-
-    Private TabTypes() As Object
-
-    Private ReadOnly CouleurHorSerie As Color
-
-    Private ReadOnly CouleurReste As Color
-
-    Private ReadOnly CouleurTypes As Color
-
-    Private TypeAffichageLot As String
-
-#End Region
-
 #Region " PROCEDURES D'EVENEMENTS "
 
 #Region " FLECHES - COLLER -> DETRUIT "
@@ -41,17 +11,17 @@ Partial Public Class Collector
     ''' Marks the stamps selected in the catalogue as mounted and destroyed, then rebuilds the
     ''' collection view and restores the catalogue selection.
     ''' </summary>
-    Private Sub ColleSerieResteHorSerieDetruit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ColleSerieResteHorSerieDetruit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenu_Oblitéré.Click
 
         Me.Cursor = Cursors.WaitCursor
 
-        Piquage_Serie = True
+        Lecture_base = True
 
-        Individuel = True
+        Bloqué = True
 
         ' This is an upper bound, not a count: three selected stamps give 2, and the array gets
         ' indexes 0 to 2. No selection gives -1, an empty array, and loops that never run.
-        Dim Nbre As Integer = ListeCatalogue.SelectedItems.Count - 1
+        Dim Nbre As Integer = Liste_Timbres.SelectedItems.Count - 1
 
         Dim TableauCatalogue(Nbre) As Object
 
@@ -59,102 +29,102 @@ Partial Public Class Collector
 
         For NbreOeuvres As Integer = 0 To Nbre
 
-            ' TabCatalog must stay parallel to ListeCatalogue, because a list position is used
+            ' 뀭꿛 must stay parallel to Liste_Timbres, because a list position is used
             ' directly as an index into it.
-            TableauCatalogue(NbreOeuvres) = TabCatalog(ListeCatalogue.SelectedIndices(NbreOeuvres))
+            TableauCatalogue(NbreOeuvres) = 뀭꿛(Liste_Timbres.SelectedIndices(NbreOeuvres))
 
         Next
 
         Call MarqueColleDetruit(TableauCatalogue, Nbre)
 
-        Document = ""
+        Niveau_de_choix = ""
 
-        Call AffichageCollectionnees()
+        Call Se_positionner_sur_nouvelle_ligne_numéro()
 
-        Call CollectionFlecheDroiteBas(Nothing, Nothing)
+        Call Reference_SelectedIndexChanged(Nothing, Nothing)
 
-        ' ColleLot is True only while the selection is rebuilt. CatalogueFlecheDroite then runs
-        ' once with the final selection.
-        ColleLot = True
+        ' Cliquer_RadioButton is True only while the selection is rebuilt.
+        ' Objets_pour_vignette_SelectedIndexChanged then runs once with the final selection.
+        Cliquer_RadioButton = True
 
-        ' This index is looked up in ListeErgoCollection but applied to ListeCatalogue, so both
+        ' This index is looked up in ListBox_Clés_Timbres but applied to Liste_Timbres, so both
         ' lists must hold the same items in the same order. If an item is not found, IndexOf
         ' returns -1, and assigning -1 clears the whole selection built so far.
         For B = Nbre To 0 Step -1
 
-            ListeCatalogue.SelectedIndex = ListeErgoCollection.Items.IndexOf(TableauCatalogue(B))
+            Liste_Timbres.SelectedIndex = ListBox_Clés_Timbres.Items.IndexOf(TableauCatalogue(B))
 
         Next
 
-        ColleLot = False
+        Cliquer_RadioButton = False
 
-        Call CatalogueFlecheDroite(Nothing, Nothing)
+        Call Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
-        StockagePaysEnCours.Enabled = True
+        Cadre_Type_de_document.Enabled = True
 
         Me.Cursor = Cursors.Default
 
     End Sub
 
-    Private Sub ColleUnChoixDetruit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ColleUnChoixDetruit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenu_Oblitéré2.Click
 
-        Piquage_Serie = True
+        Lecture_base = True
 
-        Individuel = True
+        Bloqué = True
 
         ' Only the first matching Case runs, so exactly one lot list and its parallel array are
         ' used.
-        Select Case TypeAffichageLot
+        Select Case 뀭꿿
 
             Case ""
 
-                Dim Nbre As Object = ListeLotAffichageHorSerie.SelectedItems.Count - 1
+                Dim Nbre As Object = Liste_Timbres2.SelectedItems.Count - 1
 
                 Dim TableauHorSerie(Nbre) As Object
 
                 For NbreHorSerie As Integer = 0 To Nbre
 
-                    ' TabHorSerie, TabReste and TabTypes are indexed by list position and must
+                    ' 뀭꿤, 뀭뀔 and 뀭뀄 are indexed by list position and must
                     ' stay parallel to their lists.
-                    TableauHorSerie(NbreHorSerie) = TabHorSerie(ListeLotAffichageHorSerie.SelectedIndices(NbreHorSerie))
+                    TableauHorSerie(NbreHorSerie) = 뀭꿤(Liste_Timbres2.SelectedIndices(NbreHorSerie))
 
                 Next
 
                 Call MarqueColleDetruit(TableauHorSerie, Nbre)
 
-                Call HorSerieFlecheDroite(Nothing, Nothing)
+                Call Choix_pays_mat(Nothing, Nothing)
 
             Case ""
 
-                Dim Nbre As Object = ListeLotAffichageReste.SelectedItems.Count - 1
+                Dim Nbre As Object = ListBox_Mancoliste.SelectedItems.Count - 1
 
                 Dim TableauReste(Nbre) As Object
 
                 For NbreReste As Integer = 0 To Nbre
 
-                    TableauReste(NbreReste) = TabReste(ListeLotAffichageReste.SelectedIndices(NbreReste))
+                    TableauReste(NbreReste) = 뀭뀔(ListBox_Mancoliste.SelectedIndices(NbreReste))
 
                 Next
 
                 Call MarqueColleDetruit(TableauReste, Nbre)
 
-                Call ResteFlecheDroite(Nothing, Nothing)
+                Call Click_sur_code_pays(Nothing, Nothing)
 
             Case ""
 
-                Dim Nbre As Object = ListeLotAffichageTypes.SelectedItems.Count - 1
+                Dim Nbre As Object = ListBox_Dispoliste.SelectedItems.Count - 1
 
                 Dim TableauTypes(Nbre) As Object
 
                 For NbreTypes As Integer = 0 To Nbre
 
-                    TableauTypes(NbreTypes) = TabTypes(ListeLotAffichageTypes.SelectedIndices(NbreTypes))
+                    TableauTypes(NbreTypes) = 뀭뀄(ListBox_Dispoliste.SelectedIndices(NbreTypes))
 
                 Next
 
                 Call MarqueColleDetruit(TableauTypes, Nbre)
 
-                Call TypesFlecheDroite(Nothing, Nothing)
+                Call Click_sur_numéro_de_catalogue(Nothing, Nothing)
 
         End Select
 
@@ -164,105 +134,105 @@ Partial Public Class Collector
 
 #Region " FLECHES - COLLER "
 
-    Private Sub ColleSerieResteHorSerie_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ColleSerieResteHorSerie_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenu_Neuf.Click
 
         Me.Cursor = Cursors.WaitCursor
 
-        Piquage_Serie = True
+        Lecture_base = True
 
-        Individuel = True
+        Bloqué = True
 
-        Dim Nbre As Integer = ListeCatalogue.SelectedItems.Count - 1
+        Dim Nbre As Integer = Liste_Timbres.SelectedItems.Count - 1
 
         Dim TableauCatalogue(Nbre) As Object
 
         For NbreOeuvres As Integer = 0 To Nbre
 
-            TableauCatalogue(NbreOeuvres) = TabCatalog(ListeCatalogue.SelectedIndices(NbreOeuvres))
+            TableauCatalogue(NbreOeuvres) = 뀭꿛(Liste_Timbres.SelectedIndices(NbreOeuvres))
 
         Next
 
         Call MarqueColle(TableauCatalogue, Nbre)
 
-        Document = ""
+        Niveau_de_choix = ""
 
-        Call AffichageCollectionnees()
+        Call Se_positionner_sur_nouvelle_ligne_numéro()
 
-        Call CollectionFlecheDroiteBas(Nothing, Nothing)
+        Call Reference_SelectedIndexChanged(Nothing, Nothing)
 
-        ColleLot = True
+        Cliquer_RadioButton = True
 
         For B As Integer = Nbre To 0 Step -1
 
-            ListeCatalogue.SelectedIndex = ListeErgoCollection.Items.IndexOf(TableauCatalogue(B))
+            Liste_Timbres.SelectedIndex = ListBox_Clés_Timbres.Items.IndexOf(TableauCatalogue(B))
 
         Next
 
-        ColleLot = False
+        Cliquer_RadioButton = False
 
-        Call CatalogueFlecheDroite(Nothing, Nothing)
+        Call Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
-        StockagePaysEnCours.Enabled = True
+        Cadre_Type_de_document.Enabled = True
 
         Me.Cursor = Cursors.Default
 
     End Sub
 
-    Private Sub ColleUnChoix_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ColleUnChoix_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenu_Neuf2.Click
 
-        Piquage_Serie = True
+        Lecture_base = True
 
-        Individuel = True
+        Bloqué = True
 
-        Select Case TypeAffichageLot
+        Select Case 뀭꿿
 
             Case ""
 
-                Dim Nbre As Integer = ListeLotAffichageHorSerie.SelectedItems.Count - 1
+                Dim Nbre As Integer = Liste_Timbres2.SelectedItems.Count - 1
 
                 Dim TableauHorSerie(Nbre) As Object
 
                 For NbreHorSerie As Integer = 0 To Nbre
 
-                    TableauHorSerie(NbreHorSerie) = TabHorSerie(ListeLotAffichageHorSerie.SelectedIndices(NbreHorSerie))
+                    TableauHorSerie(NbreHorSerie) = 뀭꿤(Liste_Timbres2.SelectedIndices(NbreHorSerie))
 
                 Next
 
                 Call MarqueColle(TableauHorSerie, Nbre)
 
-                Call HorSerieFlecheDroite(Nothing, Nothing)
+                Call Choix_pays_mat(Nothing, Nothing)
 
             Case ""
 
-                Dim Nbre As Object = ListeLotAffichageReste.SelectedItems.Count - 1
+                Dim Nbre As Object = ListBox_Mancoliste.SelectedItems.Count - 1
 
                 Dim TableauReste(Nbre) As Object
 
                 For NbreReste As Integer = 0 To Nbre
 
-                    TableauReste(NbreReste) = TabReste(ListeLotAffichageReste.SelectedIndices(NbreReste))
+                    TableauReste(NbreReste) = 뀭뀔(ListBox_Mancoliste.SelectedIndices(NbreReste))
 
                 Next
 
                 Call MarqueColle(TableauReste, CInt(Nbre))
 
-                Call ResteFlecheDroite(Nothing, Nothing)
+                Call Click_sur_code_pays(Nothing, Nothing)
 
             Case ""
 
-                Dim Nbre As Object = ListeLotAffichageTypes.SelectedItems.Count - 1
+                Dim Nbre As Object = ListBox_Dispoliste.SelectedItems.Count - 1
 
                 Dim TableauTypes(Nbre) As Object
 
                 For NbreTypes As Integer = 0 To Nbre
 
-                    TableauTypes(NbreTypes) = TabTypes(ListeLotAffichageTypes.SelectedIndices(NbreTypes))
+                    TableauTypes(NbreTypes) = 뀭뀄(ListBox_Dispoliste.SelectedIndices(NbreTypes))
 
                 Next
 
                 Call MarqueColle(TableauTypes, CInt(Nbre))
 
-                Call TypesFlecheDroite(Nothing, Nothing)
+                Call Click_sur_numéro_de_catalogue(Nothing, Nothing)
 
         End Select
 
@@ -276,41 +246,41 @@ Partial Public Class Collector
 
         Me.Cursor = Cursors.WaitCursor
 
-        Piquage_Serie = True
+        Lecture_base = True
 
-        Individuel = True
+        Bloqué = True
 
-        Dim Nbre As Object = ListeCatalogue.SelectedItems.Count - 1
+        Dim Nbre As Object = Liste_Timbres.SelectedItems.Count - 1
 
         Dim TableauCatalogue(Nbre) As Object
 
         For NbreOeuvres As Integer = 0 To Nbre
 
-            TableauCatalogue(NbreOeuvres) = TabCatalog(ListeCatalogue.SelectedIndices(NbreOeuvres))
+            TableauCatalogue(NbreOeuvres) = 뀭꿛(Liste_Timbres.SelectedIndices(NbreOeuvres))
 
         Next
 
         Call MiseAJourEtat(TableauCatalogue, Nbre)
 
-        Document = ""
+        Niveau_de_choix = ""
 
-        Call AffichageCollectionnees()
+        Call Se_positionner_sur_nouvelle_ligne_numéro()
 
-        Call CollectionFlecheDroiteBas(Nothing, Nothing)
+        Call Reference_SelectedIndexChanged(Nothing, Nothing)
 
-        ColleLot = True
+        Cliquer_RadioButton = True
 
         For B As Integer = Nbre To 0 Step -1
 
-            ListeCatalogue.SelectedIndex = ListeErgoCollection.Items.IndexOf(TableauCatalogue(B))
+            Liste_Timbres.SelectedIndex = ListBox_Clés_Timbres.Items.IndexOf(TableauCatalogue(B))
 
         Next
 
-        ColleLot = False
+        Cliquer_RadioButton = False
 
-        Call CatalogueFlecheDroite(Nothing, Nothing)
+        Call Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
-        StockagePaysEnCours.Enabled = True
+        Cadre_Type_de_document.Enabled = True
 
         Me.Cursor = Cursors.Default
 
@@ -318,59 +288,59 @@ Partial Public Class Collector
 
     Private Sub MajUnChoix_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Piquage_Serie = True
+        Lecture_base = True
 
-        Individuel = True
+        Bloqué = True
 
-        Select Case TypeAffichageLot
+        Select Case 뀭꿿
 
             Case ""
 
-                Dim Nbre As Object = ListeLotAffichageHorSerie.SelectedItems.Count - 1
+                Dim Nbre As Object = Liste_Timbres2.SelectedItems.Count - 1
 
                 Dim TableauHorSerie(Nbre) As Object
 
                 For NbreHorSerie As Integer = 0 To Nbre
 
-                    TableauHorSerie(NbreHorSerie) = TabHorSerie(ListeLotAffichageHorSerie.SelectedIndices(NbreHorSerie))
+                    TableauHorSerie(NbreHorSerie) = 뀭꿤(Liste_Timbres2.SelectedIndices(NbreHorSerie))
 
                 Next
 
                 Call MiseAJourEtat(TableauHorSerie, Nbre)
 
-                Call HorSerieFlecheDroite(Nothing, Nothing)
+                Call Choix_pays_mat(Nothing, Nothing)
 
             Case ""
 
-                Dim Nbre As Object = ListeLotAffichageReste.SelectedItems.Count - 1
+                Dim Nbre As Object = ListBox_Mancoliste.SelectedItems.Count - 1
 
                 Dim TableauReste(Nbre) As Object
 
                 For NbreReste As Integer = 0 To Nbre
 
-                    TableauReste(NbreReste) = TabReste(ListeLotAffichageReste.SelectedIndices(NbreReste))
+                    TableauReste(NbreReste) = 뀭뀔(ListBox_Mancoliste.SelectedIndices(NbreReste))
 
                 Next
 
                 Call MiseAJourEtat(TableauReste, Nbre)
 
-                Call ResteFlecheDroite(Nothing, Nothing)
+                Call Click_sur_code_pays(Nothing, Nothing)
 
             Case ""
 
-                Dim Nbre As Object = ListeLotAffichageTypes.SelectedItems.Count - 1
+                Dim Nbre As Object = ListBox_Dispoliste.SelectedItems.Count - 1
 
                 Dim TableauTypes(Nbre) As Object
 
                 For NbreTypes As Integer = 0 To Nbre
 
-                    TableauTypes(NbreTypes) = TabTypes(ListeLotAffichageTypes.SelectedIndices(NbreTypes))
+                    TableauTypes(NbreTypes) = 뀭뀄(ListBox_Dispoliste.SelectedIndices(NbreTypes))
 
                 Next
 
                 Call MiseAJourEtat(TableauTypes, Nbre)
 
-                Call TypesFlecheDroite(Nothing, Nothing)
+                Call Click_sur_numéro_de_catalogue(Nothing, Nothing)
 
         End Select
 
@@ -382,49 +352,49 @@ Partial Public Class Collector
 
     Private Sub ColleLots_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Piquage_Serie = True
+        Lecture_base = True
 
-        Individuel = True
+        Bloqué = True
 
         Catal_Collec = 0
 
         Call ColleLotsComplets()
 
-        Call CollectionFlecheDroiteBas(Nothing, Nothing)
+        Call Reference_SelectedIndexChanged(Nothing, Nothing)
 
     End Sub
 
     Private Sub ColleLotsDetruit_Click(ByVal sender As Object, ByVal e As System.EventArgs)
 
-        Piquage_Serie = True
+        Lecture_base = True
 
-        Individuel = True
+        Bloqué = True
 
         Catal_Collec = 0
 
         Call ColleLotsCompletsDetruit()
 
-        Call CollectionFlecheDroiteBas(Nothing, Nothing)
+        Call Reference_SelectedIndexChanged(Nothing, Nothing)
 
     End Sub
 
-    Private Sub ToutSelectionner_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToutSelectionner_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripMenu_Tous.Click
 
         If CallByName(sender, "", CallType.Get) = "" Then
 
-            ColleLot = True
+            Cliquer_RadioButton = True
 
             ' Each item is selected by assigning its index in turn. This builds a full selection
             ' only in a multi-select list.
-            For X As Integer = ListeCatalogue.Items.Count - 1 To 0 Step -1
+            For X As Integer = Liste_Timbres.Items.Count - 1 To 0 Step -1
 
-                ListeCatalogue.SelectedIndex = X
+                Liste_Timbres.SelectedIndex = X
 
             Next
 
-            ColleLot = False
+            Cliquer_RadioButton = False
 
-            Call CatalogueFlecheDroite(Nothing, Nothing)
+            Call Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
             Exit Sub
 
@@ -433,51 +403,51 @@ Partial Public Class Collector
         ' A list's BackColor equal to its marker colour is what shows it is active. These colours
         ' are ReadOnly, so they are set only at declaration or in the constructor. More than one
         ' of these blocks can run on one click.
-        If ListeLotAffichageHorSerie.BackColor = CouleurHorSerie Then
+        If Liste_Timbres2.BackColor = CouleurBordSelection Then
 
-            ColleLot = True
+            Cliquer_RadioButton = True
 
-            For Y As Integer = ListeLotAffichageHorSerie.Items.Count - 1 To 0 Step -1
+            For Y As Integer = Liste_Timbres2.Items.Count - 1 To 0 Step -1
 
-                ListeLotAffichageHorSerie.SelectedIndex = Y
+                Liste_Timbres2.SelectedIndex = Y
 
             Next
 
-            ColleLot = False
+            Cliquer_RadioButton = False
 
-            Call HorSerieFlecheDroite(Nothing, Nothing)
+            Call Choix_pays_mat(Nothing, Nothing)
 
         End If
 
-        If ListeLotAffichageReste.BackColor = CouleurReste Then
+        If ListBox_Mancoliste.BackColor = CouleurCaseC Then
 
-            ColleLot = True
+            Cliquer_RadioButton = True
 
-            For Z As Integer = ListeLotAffichageReste.Items.Count - 1 To 0 Step -1
+            For Z As Integer = ListBox_Mancoliste.Items.Count - 1 To 0 Step -1
 
-                ListeLotAffichageReste.SelectedIndex = Z
+                ListBox_Mancoliste.SelectedIndex = Z
 
             Next
 
-            ColleLot = False
+            Cliquer_RadioButton = False
 
-            Call ResteFlecheDroite(Nothing, Nothing)
+            Call Click_sur_code_pays(Nothing, Nothing)
 
         End If
 
-        If ListeLotAffichageTypes.BackColor = CouleurTypes Then
+        If ListBox_Dispoliste.BackColor = CouleurAlerte Then
 
-            ColleLot = True
+            Cliquer_RadioButton = True
 
-            For W As Integer = ListeLotAffichageTypes.Items.Count - 1 To 0 Step -1
+            For W As Integer = ListBox_Dispoliste.Items.Count - 1 To 0 Step -1
 
-                ListeLotAffichageTypes.SelectedIndex = W
+                ListBox_Dispoliste.SelectedIndex = W
 
             Next
 
-            ColleLot = False
+            Cliquer_RadioButton = False
 
-            Call TypesFlecheDroite(Nothing, Nothing)
+            Call Click_sur_numéro_de_catalogue(Nothing, Nothing)
 
         End If
 
@@ -636,41 +606,41 @@ Partial Public Class Collector
     End Sub
 
     ''' <summary>
-    ''' Processes each selected lot or country in ListeChoix on its own, updating every stamp then
-    ''' shown in ListeCatalogue. Each lot gets its own transaction, so a failure in one lot keeps
+    ''' Processes each selected lot or country in Liste_Années on its own, updating every stamp then
+    ''' shown in Liste_Timbres. Each lot gets its own transaction, so a failure in one lot keeps
     ''' the lots already committed.
     ''' </summary>
     Private Sub ColleLotsComplets()
 
-        LabelEtat.Text = ""
+        Label_ListeTimbresInfoOrigine.Text = ""
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim Nbre As Object = ListeChoix.SelectedItems.Count - 1
+        Dim Nbre As Object = Liste_Années.SelectedItems.Count - 1
 
         Dim TableauItems(Nbre) As Object
 
         Dim TableauIndices(Nbre) As Object
 
         ' The selection is copied first because ClearSelected below empties SelectedIndices.
-        ListeChoix.SelectedItems.CopyTo(TableauItems, 0)
+        Liste_Années.SelectedItems.CopyTo(TableauItems, 0)
 
-        ListeChoix.SelectedIndices.CopyTo(TableauIndices, 0)
+        Liste_Années.SelectedIndices.CopyTo(TableauIndices, 0)
 
         For A As Integer = 0 To Nbre
 
-            ' EffaceSelection is True only around the clearing call.
-            EffaceSelection = True
+            ' Cliquer_Case_à_Cocher is True only around the clearing call.
+            Cliquer_Case_à_Cocher = True
 
-            ListeChoix.ClearSelected()
+            Liste_Années.ClearSelected()
 
-            EffaceSelection = False
+            Cliquer_Case_à_Cocher = False
 
-            ' After this single selection, ListeCatalogue is read again. Its contents at this
+            ' After this single selection, Liste_Timbres is read again. Its contents at this
             ' point decide which stamps this pass updates.
-            ListeChoix.SelectedIndex = TableauIndices(A)
+            Liste_Années.SelectedIndex = TableauIndices(A)
 
-            Dim NbreCatalogue As Object = ListeCatalogue.Items.Count - 1
+            Dim NbreCatalogue As Object = Liste_Timbres.Items.Count - 1
 
             Dim TableauCatalogue(NbreCatalogue) As Object
 
@@ -678,7 +648,7 @@ Partial Public Class Collector
 
             Dim TableauIndex(NbreCatalogue) As Integer
 
-            ListeCatalogue.Items.CopyTo(TableauListe, 0)
+            Liste_Timbres.Items.CopyTo(TableauListe, 0)
 
             For B As Integer = 0 To NbreCatalogue
 
@@ -688,9 +658,9 @@ Partial Public Class Collector
 
             For C As Integer = 0 To NbreCatalogue
 
-                ' Position C in ListeCatalogue is taken to be item C of ListeErgoCollection, so
+                ' Position C in Liste_Timbres is taken to be item C of ListBox_Clés_Timbres, so
                 ' the two lists must match in count and order.
-                TableauCatalogue(C) = ListeErgoCollection.Items(TableauIndex(C))
+                TableauCatalogue(C) = ListBox_Clés_Timbres.Items(TableauIndex(C))
 
             Next
 
@@ -785,19 +755,19 @@ Partial Public Class Collector
 
         Next
 
-        ' The original ListeChoix selection is restored from the saved indexes, with ColleLot set
-        ' while it is rebuilt.
-        ListeChoix.ClearSelected()
+        ' The original Liste_Années selection is restored from the saved indexes, with
+        ' Cliquer_RadioButton set while it is rebuilt.
+        Liste_Années.ClearSelected()
 
-        ColleLot = True
+        Cliquer_RadioButton = True
 
         For F As Integer = Nbre To 0 Step -1
 
-            ListeChoix.SelectedIndex = TableauIndices(F)
+            Liste_Années.SelectedIndex = TableauIndices(F)
 
         Next
 
-        ColleLot = False
+        Cliquer_RadioButton = False
 
         Me.Cursor = Cursors.Default
 
@@ -809,31 +779,31 @@ Partial Public Class Collector
     ''' </summary>
     Private Sub ColleLotsCompletsDetruit()
 
-        LabelEtat.Text = ""
+        Label_ListeTimbresInfoOrigine.Text = ""
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim Nbre As Object = ListeChoix.SelectedItems.Count - 1
+        Dim Nbre As Object = Liste_Années.SelectedItems.Count - 1
 
         Dim TableauItems(Nbre) As Object
 
         Dim TableauIndices(Nbre) As Object
 
-        ListeChoix.SelectedItems.CopyTo(TableauItems, 0)
+        Liste_Années.SelectedItems.CopyTo(TableauItems, 0)
 
-        ListeChoix.SelectedIndices.CopyTo(TableauIndices, 0)
+        Liste_Années.SelectedIndices.CopyTo(TableauIndices, 0)
 
         For A As Integer = 0 To Nbre
 
-            EffaceSelection = True
+            Cliquer_Case_à_Cocher = True
 
-            ListeChoix.ClearSelected()
+            Liste_Années.ClearSelected()
 
-            EffaceSelection = False
+            Cliquer_Case_à_Cocher = False
 
-            ListeChoix.SelectedIndex = TableauIndices(A)
+            Liste_Années.SelectedIndex = TableauIndices(A)
 
-            Dim NbreCatalogue As Object = ListeCatalogue.Items.Count - 1
+            Dim NbreCatalogue As Object = Liste_Timbres.Items.Count - 1
 
             Dim TableauCatalogue(NbreCatalogue) As Object
 
@@ -841,7 +811,7 @@ Partial Public Class Collector
 
             Dim TableauIndex(NbreCatalogue) As Integer
 
-            ListeCatalogue.Items.CopyTo(TableauListe, 0)
+            Liste_Timbres.Items.CopyTo(TableauListe, 0)
 
             For B As Integer = 0 To NbreCatalogue
 
@@ -851,7 +821,7 @@ Partial Public Class Collector
 
             For C As Integer = 0 To NbreCatalogue
 
-                TableauCatalogue(C) = ListeErgoCollection.Items(TableauIndex(C))
+                TableauCatalogue(C) = ListBox_Clés_Timbres.Items(TableauIndex(C))
 
             Next
 
@@ -943,17 +913,17 @@ Partial Public Class Collector
 
         Next
 
-        ListeChoix.ClearSelected()
+        Liste_Années.ClearSelected()
 
-        ColleLot = True
+        Cliquer_RadioButton = True
 
         For F As Integer = Nbre To 0 Step -1
 
-            ListeChoix.SelectedIndex = TableauIndices(F)
+            Liste_Années.SelectedIndex = TableauIndices(F)
 
         Next
 
-        ColleLot = False
+        Cliquer_RadioButton = False
 
         Me.Cursor = Cursors.Default
 

@@ -19,18 +19,17 @@ Partial Public Class Collector
     Dim Ri, Rj As Object
     Dim NewRec As RectangleF
     Dim DeplacerPhoto As Object
-    Private ReadOnly LightYellow As Color
     Dim NewWindow As Boolean
     Dim Large(,) As String
 
     ''' <summary>
     ''' Shows a zoomed crop of the photo under the cursor and its pixel colour. Nothing happens
-    ''' until a photo file is set and PhotosMT is checked. Any exception, such as a crop reaching
+    ''' until a photo file is set and CheckBox_Loupe is checked. Any exception, such as a crop reaching
     ''' past the bitmap edge, is swallowed so mouse movement never raises.
     ''' </summary>
-    Private Sub PictureEnvelopes_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PictureEnvelopes_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureEnvelopes.MouseMove
         If FilePh <> ChaineVide Then
-            If PhotosMT.Checked = True Then
+            If CheckBox_Loupe.Checked = True Then
                 Try
                     Icrop = e.X
                     Jcrop = e.Y
@@ -49,7 +48,7 @@ Partial Public Class Collector
                         X2 = (Icrop - Ri) / Ecrop
                         Y2 = (Jcrop - Rj) / Fcrop
                         NewRec = New RectangleF(X2, Y2, Wcrop, Hcrop)
-                        PictPhotos.BackgroundImage = bmapp.Clone(NewRec, bmapp.PixelFormat)
+                        PictureBox_Zoom.BackgroundImage = bmapp.Clone(NewRec, bmapp.PixelFormat)
                     End If
                     ' Skips the readout outside the photo; the top-left pixel itself, where both
                     ' are 0, is skipped too.
@@ -68,14 +67,14 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub PictPhotos_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PictPhotos_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureEnvelopes.MouseLeave, PictureBox_Zoom.MouseLeave
         DeplacerPhoto = False
-        If PhotosMT.Checked = True Then
+        If CheckBox_Loupe.Checked = True Then
             PictEtape6.Visible = False
             PictSurImage.Visible = True
             PictureEnvelopes.BackColor = Color.Black
-            PictPhotos.BackgroundImage = Nothing
-            PictPhotos.BackColor = Color.White
+            PictureBox_Zoom.BackgroundImage = Nothing
+            PictureBox_Zoom.BackColor = Color.White
             PictureEnvelopes.Cursor = Cursors.Hand
         End If
         LogoSlide.Image = My.Resources.logo_slide_min
@@ -92,7 +91,7 @@ Partial Public Class Collector
             LblCombo2.Text = ChaineVide
         End If
         If FormatEnvComboBox.SelectedIndex = -1 Then
-            FormatEnvComboBox.BackColor = LightYellow
+            FormatEnvComboBox.BackColor = CouleurJaune
         End If
         Label97.Text = ChaineVide
         Reference.Text = TexteParDefaut
@@ -105,8 +104,8 @@ Partial Public Class Collector
         TextNbPho.Text = TexteParDefaut
         TextSalcode.Text = TexteParDefaut
         SiteEbay.Text = NumCptEbay
-        DateDe.Text = ChaineVide
-        DateA.Text = ChaineVide
+        TextBox_DateEmission.Text = ChaineVide
+        TextBox_DateRetrait.Text = ChaineVide
         tbPrixBox1.Text = ChaineVide
         LotBox.Text = ChaineVide
         ListCdProduto.Text = ChaineVide
@@ -119,10 +118,10 @@ Partial Public Class Collector
         TextNumero.Text = ChaineVide
         TextPoids.Text = ChaineVide
         TextDimensions.Text = ChaineVide
-        TextObservations.Text = ChaineVide
+        RichTextBox_Observation.Text = ChaineVide
         TextEtat.Text = ChaineVide
-        TextTirage.Text = ChaineVide
-        TextDentelure.Text = ChaineVide
+        TextBox_Tirage.Text = ChaineVide
+        ComboBox_Dentelure.Text = ChaineVide
         TextFiligrane.Text = ChaineVide
         TextCouleur.Text = ChaineVide
         CheckROK.Checked = False
@@ -155,28 +154,28 @@ Partial Public Class Collector
         NewWindow = False
     End Sub
 
-    Private Sub DateDe_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DateDe_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox_DateEmission.LostFocus
         ' IsDate follows the current culture; text it rejects is cleared and the message shown.
-        If Not IsDate(DateDe.Text) Then
-            DateDe.Text = ChaineVide
+        If Not IsDate(TextBox_DateEmission.Text) Then
+            TextBox_DateEmission.Text = ChaineVide
             LabelPicture.Text = Msg170
             NewWindow = False
         End If
     End Sub
 
-    Private Sub DateA_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-        If Not IsDate(DateA.Text) Then
-            DateA.Text = ChaineVide
+    Private Sub DateA_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox_DateRetrait.LostFocus
+        If Not IsDate(TextBox_DateRetrait.Text) Then
+            TextBox_DateRetrait.Text = ChaineVide
             LabelPicture.Text = Msg170
             NewWindow = False
         End If
     End Sub
 
-    Private Sub DateA_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub DateA_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox_DateRetrait.MouseEnter
         LabelPicture.Text = Msg172
     End Sub
 
-    Private Sub SelectionSurOngletPays(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SelectionSurOngletPays(ByVal sender As Object, ByVal e As System.EventArgs) Handles LotComboBox.DropDown
         LabelPicture.Text = Msg173
         If Choix_Pays <> ChaineVide Or Choix_Lot <> ChaineVide Then
             Dim SimpleCommand As OleDbCommand = BddTimbres.CreateCommand()
@@ -205,7 +204,7 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub FormatPieceComboBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FormatPieceComboBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles FormatPieceComboBox.LostFocus
         If FormatPieceComboBox.Text <> ChaineVide Then
             FormatPieceComboBox.Text = FormatPieceComboBox.Text.Replace(xEspace, ChaineVide).Replace(SeparateurFormat, ChaineVide).ToLower
             ' InStr with a binary compare is case-sensitive, so it runs after lowercasing. Only
@@ -230,9 +229,9 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub LotComboBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub LotComboBox_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles LotComboBox.LostFocus
         If LotComboBox.Text <> ChaineVide Then
-            LblLotCombo.Text = ChaineVide
+            Label_Alerte_Pochette.Text = ChaineVide
             LotComboBox.Text = LotComboBox.Text.Replace(xEspace, ChaineVide).Replace(SeparateurFormat, ChaineVide).ToLower
             Dim i As Object = InStr(1, LotComboBox.Text, xFude, CompareMethod.Binary)
             Dim largeur As String = CodeVide, hauteur As String = CodeVide
@@ -244,7 +243,7 @@ Partial Public Class Collector
             ' lot text when there is one.
             If Val(largeur) <= 0 Or Val(hauteur) <= 0 Or Val(largeur) > 300 _
                 Or Val(hauteur) > 300 Then
-                LblLotCombo.Text = Msg140
+                Label_Alerte_Pochette.Text = Msg140
                 LabelPicture.Text = Msg138
                 If LastLotComboBox.Text <> ChaineVide Then
                     LotComboBox.Text = LastLotComboBox.Text
@@ -260,7 +259,7 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub PrixBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub PrixBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbPrixBox1.LostFocus
         ' 2147483647 is Int32.MaxValue; larger prices are replaced by the message text.
         If GetDoubleSQL(tbPrixBox1.Text) > 2147483647 Then
             tbPrixBox1.Text = Msg139
@@ -288,7 +287,8 @@ Partial Public Class Collector
     ''' <summary>
     ''' Returns the absolute value as text, or the Integer 0 when the input is not numeric in either
     ''' form, so a minus sign is lost: "-5" gives "5". The two passes try each decimal separator in
-    ''' turn because IsNumeric and CDbl follow the current culture.
+    ''' turn because IsNumeric and CDbl follow the current culture. Either pass returns the number
+    ''' with VirgulePoint as its decimal separator, the form SQL needs.
     ''' </summary>
     Public Function GetDoubleSQL(ByVal sTmp As String)
         Dim ResultatD As Object
@@ -304,7 +304,7 @@ Partial Public Class Collector
         Else
             sTmp = Replace(sTmp, xFudeVirgule, VirgulePoint)
             If IsNumeric(sTmp) Then
-                ResultatD = Replace(CStr(Math.Abs(CDbl(sTmp))), VirgulePoint, xFudeVirgule)
+                ResultatD = Replace(CStr(Math.Abs(CDbl(sTmp))), xFudeVirgule, VirgulePoint)
             End If
         End If
         Return ResultatD
@@ -396,50 +396,57 @@ Partial Public Class Collector
     End Sub
 
     Sub AfficheHTML()
-        ' The Racine_Carree value is scaled down tenfold: 15 is passed as 1.5.
-        Dim DirFic As Object = GenerateHtmlPage(Trim(Trad_Titre.Text), Trad_Acq.Text, Generation_Fax.Checked, Gen_Cod_Per.Checked, Traiter_Images.Checked, Faire_Apercu_Images.Checked, Racine_Carree.Value / 10, List_Gen_Start_Desc.Checked, haut_ok.Checked, mid_ok.Checked, bas_ok.Checked, Troden.Checked, Weiden.Checked, Streichen.Checked, Schimmel.Checked, ScanHTML.Checked)
+        ' The TrackBar1 value is scaled down tenfold: 15 is passed as 1.5.
+        Dim DirFic As Object = GenerateHtmlPage(Trim(ListBox_PagesAlbum.Text), ListBox_PaysAlbum.Text, cbNumerotation.Checked, cbEncadrement.Checked, cbFondNoir.Checked, cbPhotos.Checked, TrackBar1.Value / 10, cbCadre.Checked, cbGrille.Checked, cbTextes.Checked, cbZoom.Checked, cbCadreExt.Checked, cbTitre.Checked, cbPage.Checked, cbPhiligrane.Checked, cB_Valeur_Couleur.Checked)
         ' An empty result means no page was produced, so nothing is navigated.
         If Len(DirFic) > 0 Then
             ' When DeplacerWeb is True, GifComplement is appended to the page path.
             If DeplacerWeb = True Then
-                WebPage.Refresh()
-                WebPage.Navigate(New Uri(DirFic + GifComplement))
+                WebBrowser_Pages.Refresh()
+                WebBrowser_Pages.Navigate(New Uri(DirFic + GifComplement))
             Else
-                WebPage.Navigate(New Uri(DirFic))
+                WebBrowser_Pages.Navigate(New Uri(DirFic))
             End If
         End If
     End Sub
 
     Private Sub AfficheHTMLdePhotos()
-        If Trad_Acq.Items.Count = 0 Then Exit Sub
+        If ListBox_PaysAlbum.Items.Count = 0 Then Exit Sub
         ' CInt below needs a selected entry; without a selection nothing is generated.
-        If List_Gen_Start_Desc2.SelectedIndex = -1 Then Exit Sub
+        If ListBox_AnnéesAlbum.SelectedIndex = -1 Then Exit Sub
         Dim DirFic As String
         ' Resets Large to 3 by 1 before each generation so nothing from a previous run remains.
         ReDim Large(2, 0)
-        DirFic = GenerateHtmlPhotos(CInt(List_Gen_Start_Desc2.Text), Trad_Acq.Text, Generation_Fax.Checked, _
-                                    Gen_Cod_Per.Checked, Traiter_Images.Checked, Faire_Apercu_Images.Checked, _
-                                    Racine_Carree.Value / 10, List_Gen_Start_Desc.Checked, Traiter_Toutes_Photos.Checked, _
-                                    Bord_Blanc_Alentour.Checked)
+        DirFic = GenerateHtmlPhotos(CInt(ListBox_AnnéesAlbum.Text), ListBox_PaysAlbum.Text, cbNumerotation.Checked, _
+                                    cbEncadrement.Checked, cbFondNoir.Checked, cbPhotos.Checked, _
+                                    TrackBar1.Value / 10, cbCadre.Checked, cbZoom.Checked, _
+                                    cbEnCollection.Checked)
         If Len(DirFic) > 0 Then
             ' Navigate returns before the page loads, so the wait cursor only covers starting the
             ' navigation.
             Me.Cursor = Cursors.WaitCursor
-            WebBrowserPhoto.Navigate(New Uri(DirFic))
+            WebBrowser_Photos.Navigate(New Uri(DirFic))
             Me.Cursor = Cursors.Default
         End If
     End Sub
     Private Sub ScannerVignettesPhotos()
-        If Trad_Acq.Items.Count = 0 Then Exit Sub
+        If ListBox_PaysAlbum.Items.Count = 0 Then Exit Sub
         Dim DirFic As Object
-        DirFic = GenerateHtmlApercu(CInt(List_Gen_Start_Desc2.Text), Trad_Acq.Text, _
-                                    Generation_Fax.Checked, List_Gen_Start_Desc.Checked, _
-                                    Bord_Blanc_Alentour.Checked)
+        DirFic = GenerateHtmlApercu(CInt(ListBox_AnnéesAlbum.Text), ListBox_PaysAlbum.Text, _
+                                    cbNumerotation.Checked, cbCadre.Checked, _
+                                    cbEnCollection.Checked)
         If Len(DirFic) > 0 Then
             Me.Cursor = Cursors.WaitCursor
-            WebBrowserApercu.Navigate(New Uri(DirFic))
+            WebBrowser_Aperçu.Navigate(New Uri(DirFic))
             Me.Cursor = Cursors.Default
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Reporte la taille de pochette choisie (largeur x hauteur, en mm) sous l'image.
+    ''' </summary>
+    Private Sub PaysComboBox_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles PaysComboBox.MouseLeave
+        If LotComboBox.Text <> ChaineVide Then LabelPicture.Text = LotComboBox.Text & SeparateurFormat
     End Sub
 
 End Class

@@ -8,7 +8,7 @@ Partial Public Class Collector
 #Region "Création d'une page Html"
     ''' <summary>
     ''' Builds the album page for one country and page. It returns empty text when the page number
-    ''' is empty or TaillePage is 0. Otherwise it overwrites the page file and returns its path.
+    ''' is empty or zd is 0. Otherwise it overwrites the page file and returns its path.
     ''' </summary>
     Public Function GenerateHtmlPage(ByVal sPageNumber As String, ByVal sPays As String, ByVal bNumerotation As Boolean, ByVal bEncadrement As Boolean, ByVal bFondNoir As Boolean, ByVal bPhotos As Boolean, ByVal dCoeff As Double, ByVal bClasses As Boolean, ByVal bGrille As Boolean, ByVal bTextes As Boolean, ByVal bZoom As Boolean, ByVal bCadreExt As Boolean, ByVal bCTitre As Boolean, ByVal bCPage As Boolean, ByVal bPhiligrane As Boolean, ByVal bValeurCouleur As Boolean) As Object
 
@@ -27,7 +27,7 @@ Partial Public Class Collector
         Dim HauteurCadre As Object
 
         If Len(sPageNumber) = 0 Then Return Constantes.TexteVide
-        If TaillePage = 0 Then Return Constantes.TexteVide
+        If zd = 0 Then Return Constantes.TexteVide
 
         ' Stamp holds 101 rows by 12 columns: 0 reference, 1 and 2 colours, 3 to 6 the two split
         ' position pairs, 7 frame, 8 image, 9 and 10 detail values, 11 type.
@@ -36,10 +36,10 @@ Partial Public Class Collector
 
         Using BddTimbres
             Try
-                If ComboPays.Items.IndexOf(sPays) <> -1 Then
+                If Liste_Pays.Items.IndexOf(sPays) <> -1 Then
                     ' Single quotes in the page number are doubled so it stays inside the SQL
                     ' string literal. The query is chosen by whether sPays is one of the countries
-                    ' in ComboPays.
+                    ' in Liste_Pays.
                     SelectCommand = New OleDbCommand(Tbf_Product_Select_FromPage & sPageNumber.Replace("'", "''") & Tbf_Product_Select_FromPage2 & GetStringSQL(sPays) & Tbf_Product_Select_EndSQL, BddTimbres)
                 Else
                     SelectCommand = New OleDbCommand(Tbf_Product_Select_FromPage_NoCountry & sPageNumber.Replace("'", "''") & Tbf_Product_Select_EndSQL_NoCountry & GetStringSQL(sPays), BddTimbres)
@@ -126,8 +126,8 @@ Partial Public Class Collector
             End Try
 
             ' The shared BddTimbres variable is given a new connection built from
-            ' ChaineConnexionMdb and opened before the method goes on.
-            BddTimbres = New OleDbConnection(Constantes.ChaineConnexionMdb)
+            ' Connexion_Timbres and opened before the method goes on.
+            BddTimbres = New OleDbConnection(Constantes.Connexion_Timbres)
             BddTimbres.Open()
         End Using
 
@@ -162,10 +162,10 @@ Partial Public Class Collector
             HtmlCode = HtmlCode + Constantes.html_Script_Zoom9
             HtmlCode = HtmlCode + Constantes.html_Script_Zoom10
             HtmlCode = HtmlCode + Constantes.html_Script_Zoom11
-            ' The zoom factor is 10 divided by Coefficient.Value, not dCoeff. For example, 4 gives
+            ' The zoom factor is 10 divided by TrackBar1.Value, not dCoeff. For example, 4 gives
             ' 2.5. The local decimal separator is swapped so the script reads the number
             ' correctly. The same fragment is repeated further down.
-            HtmlCode = HtmlCode + (Constantes.html_Script_Zoom13 & CStr(10 / Coefficient.Value).Replace(Constantes.SeparateurDecimalLocal, Constantes.SeparateurDecimalHtml) & Constantes.html_Script_Zoom14)
+            HtmlCode = HtmlCode + (Constantes.html_Script_Zoom13 & CStr(10 / TrackBar1.Value).Replace(Constantes.SeparateurDecimalLocal, Constantes.SeparateurDecimalHtml) & Constantes.html_Script_Zoom14)
 
             HtmlCode = HtmlCode + Constantes.html_Script_Zoom15
             HtmlCode = HtmlCode + Constantes.html_Script_Zoom16
@@ -183,7 +183,7 @@ Partial Public Class Collector
             HtmlCode = HtmlCode + Constantes.html_Script_Zoom27
             HtmlCode = HtmlCode + Constantes.html_Script_Zoom28
             HtmlCode = HtmlCode + Constantes.html_Script_Zoom11
-            HtmlCode = HtmlCode + (Constantes.html_Script_Zoom13 & CStr(10 / Coefficient.Value).Replace(Constantes.SeparateurDecimalLocal, Constantes.SeparateurDecimalHtml) & Constantes.html_Script_Zoom14)
+            HtmlCode = HtmlCode + (Constantes.html_Script_Zoom13 & CStr(10 / TrackBar1.Value).Replace(Constantes.SeparateurDecimalLocal, Constantes.SeparateurDecimalHtml) & Constantes.html_Script_Zoom14)
             HtmlCode = HtmlCode + Constantes.html_Script_Zoom30
             HtmlCode = HtmlCode + Constantes.html_Script_Zoom16
             HtmlCode = HtmlCode + Constantes.html_Script_Zoom17
@@ -304,10 +304,10 @@ Partial Public Class Collector
         HtmlCode = HtmlCode + Constantes.Html_HBAL_DIV_BBAL
 
         'Définition des bibliothèques de timbres
-        If bCPage = True Then HtmlCode = HtmlCode & Constantes.Accoladeouverte & (CInt((LMargeGauche + LargeurCadre) * dCoeff) - 100) & Constantes.DivPositionLeft & (CInt(HMargeHaute * dCoeff) + CInt(HauteurCadre * dCoeff) + 2) & Constantes.html_Bib_Timbre_Page1 & PoliceTexte & """"c & Constantes.html_Bib_Timbre_Page2 & """"c & Constantes.html_Bib_Timbre_Page3 & CStr(CInt(3 * dCoeff)) & Constantes.html_Bib_Timbre_Page4 & """"c & Constantes.html_Bib_Timbre_Page5 & sPageNumber & Constantes.html_Bib_Timbre_Page6
+        If bCPage = True Then HtmlCode = HtmlCode & Constantes.Accoladeouverte & (CInt((LMargeGauche + LargeurCadre) * dCoeff) - 100) & Constantes.DivPositionLeft & (CInt(HMargeHaute * dCoeff) + CInt(HauteurCadre * dCoeff) + 2) & Constantes.html_Bib_Timbre_Page1 & FontSelection & """"c & Constantes.html_Bib_Timbre_Page2 & """"c & Constantes.html_Bib_Timbre_Page3 & CStr(CInt(3 * dCoeff)) & Constantes.html_Bib_Timbre_Page4 & """"c & Constantes.html_Bib_Timbre_Page5 & sPageNumber & Constantes.html_Bib_Timbre_Page6
         'Valeurs
 
-        If bCPage = True Then HtmlCode = HtmlCode & Constantes.Accoladeouverte2 & CInt(LMargeGauche * dCoeff) & Constantes.DivPositionLeft & (CInt(HMargeHaute * dCoeff) + CInt(HauteurCadre * dCoeff) + 2) & Constantes.html_Bib_Timbre_Page7 & PoliceTexte & """"c & Constantes.html_Bib_Timbre_Page2 & """"c & Constantes.html_Bib_Timbre_Page3 & CStr(CInt(3 * dCoeff)) & Constantes.html_Bib_Timbre_Page4 & """"c & Constantes.html_Bib_Timbre_Page5 & Constantes.html_Bib_Timbre_Page8 & Constantes.html_Bib_Timbre_Page9
+        If bCPage = True Then HtmlCode = HtmlCode & Constantes.Accoladeouverte2 & CInt(LMargeGauche * dCoeff) & Constantes.DivPositionLeft & (CInt(HMargeHaute * dCoeff) + CInt(HauteurCadre * dCoeff) + 2) & Constantes.html_Bib_Timbre_Page7 & FontSelection & """"c & Constantes.html_Bib_Timbre_Page2 & """"c & Constantes.html_Bib_Timbre_Page3 & CStr(CInt(3 * dCoeff)) & Constantes.html_Bib_Timbre_Page4 & """"c & Constantes.html_Bib_Timbre_Page5 & Constantes.html_Bib_Timbre_Page8 & Constantes.html_Bib_Timbre_Page9
 
         ' The footer blocks sit 2 below the frame's bottom edge, and this one sits 24 above it.
         ' With left margin 10, frame width 190 and dCoeff 4, the page number block's left is
@@ -326,7 +326,7 @@ Partial Public Class Collector
         'Titre
         If bCTitre = True Then HtmlCode = HtmlCode & Constantes.html_Bord_Page2 & CInt((LMargeGauche + LargeurCadre / 2) * dCoeff - Len(sPays) * CInt(2 * dCoeff)) & Constantes.DivPositionLeft & (CInt(HMargeHaute * dCoeff) - CInt(3 * dCoeff)) & Constantes.DivPositionTop & (Len(sPays) * CInt(4 * dCoeff) + 50) & Constantes.html_Titre1 & (Len(sPays) * CInt(4.25 * dCoeff)) & Constantes.html_Titre2 & CInt(5 * dCoeff) & Constantes.html_Titre3
         'Valeurs
-        If bCTitre = True Then HtmlCode = HtmlCode & Constantes.html_Bord_Page2 & CInt(LMargeGauche * dCoeff) & Constantes.DivPositionLeft & (CInt(HMargeHaute * dCoeff) - CInt(5 * dCoeff)) & Constantes.html_TitreMD1 & CInt(LargeurCadre * dCoeff) & Constantes.html_TitreMD2 & PoliceTexte & """"c & Constantes.html_Bib_Timbre_Page2 & """"c & Constantes.html_Bib_Timbre_Page3 & CStr(CInt(6 * dCoeff)) & Constantes.html_Bib_Timbre_Page4 & """"c & Constantes.html_TitreMD4 & UCase(sPays) & Constantes.html_TitreMD5
+        If bCTitre = True Then HtmlCode = HtmlCode & Constantes.html_Bord_Page2 & CInt(LMargeGauche * dCoeff) & Constantes.DivPositionLeft & (CInt(HMargeHaute * dCoeff) - CInt(5 * dCoeff)) & Constantes.html_TitreMD1 & CInt(LargeurCadre * dCoeff) & Constantes.html_TitreMD2 & FontSelection & """"c & Constantes.html_Bib_Timbre_Page2 & """"c & Constantes.html_Bib_Timbre_Page3 & CStr(CInt(6 * dCoeff)) & Constantes.html_Bib_Timbre_Page4 & """"c & Constantes.html_TitreMD4 & UCase(sPays) & Constantes.html_TitreMD5
 
         ' The whole head, body opening, borders and title are written in a single line before any
         ' stamp.

@@ -7,8 +7,10 @@ Imports System.Runtime.InteropServices
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Zero while loading; the album redraw handlers refresh nothing until it is nonzero.
+    ''' </summary>
     Dim zd As Integer
-    Dim 꿍끄 As Object
 
 #Region "Génération site Web"
 
@@ -49,7 +51,7 @@ Partial Public Class Collector
 
                 ' A name found in the French country list is matched on the French column, and any
                 ' other name on the English column.
-                If Me.ComboBox_Pays_MC.Items.IndexOf(sPays) <> -1 Then
+                If Me.Liste_Pays.Items.IndexOf(sPays) <> -1 Then
                     If bEnCollection = False Then
                         cMaCommandeTimbre = New OleDb.OleDbCommand("SELECT * FROM CatalogueEmissionTimbres WHERE ANNEE = " & sAnneeNumber & " AND PAYS_LANGUE_FR = " + GetStringSQL(sPays) + " ORDER BY CD1_PAYS_CODE, CD5_TIMBRE_NO", BddTimbres)
                     Else
@@ -193,7 +195,7 @@ Partial Public Class Collector
             ' The field must point at a fresh open connection before End Using disposes the old
             ' object held in BddTimbres_Avant. Without this line, later callers would get a
             ' disposed connection.
-            BddTimbres = New OleDb.OleDbConnection(StrConnec)
+            BddTimbres = New OleDb.OleDbConnection(ConnexionBddTimbres)
             BddTimbres.Open()
         End Using
 
@@ -252,13 +254,13 @@ Partial Public Class Collector
 
                     ' The zone suffix is added only for collection listings, and not for the two
                     ' listed zone items.
-                    If (bEnCollection = True) And (Me.ComboBox_Zones.SelectedItem <> "Zone indéfinie") And (Me.ComboBox_Zones.SelectedItem <> "Satinovo") Then
+                    If (bEnCollection = True) And (Me.ListBox_PaysAlbum.SelectedItem <> "Zone indéfinie") And (Me.ListBox_PaysAlbum.SelectedItem <> "Satinovo") Then
                         sPays = sPays + " - Zone : "
                     End If
                 Else
                     sPays = sPays.ToUpper + " - " + sAnneeNumber.ToString + " - " + i.ToString + " timbres"
 
-                    If (bEnCollection = True) And (Me.ComboBox_Zones.SelectedItem <> "Zone indéfinie") And (Me.ComboBox_Zones.SelectedItem <> "Satinovo") Then
+                    If (bEnCollection = True) And (Me.ListBox_PaysAlbum.SelectedItem <> "Zone indéfinie") And (Me.ListBox_PaysAlbum.SelectedItem <> "Satinovo") Then
                         sPays = sPays + " - Zone : "
                     End If
                 End If
@@ -274,10 +276,10 @@ Partial Public Class Collector
 
             ' Sizes scale with dCoeff1. For dCoeff1 = 2, height is CInt(26 - 8) = 18 and
             ' padding-top is CInt(20) - CInt(12) = 8.
-            LigneCSS += "<div id=""gallery""><table class=""tab""><tr><td style=""height:" + CStr(CInt(ChL * dCoeff1 - 8)) + "px; padding-top:" + CStr(CInt(ChC * dCoeff1) - CInt(6 * dCoeff1)) + "px;"">" + 꿍끄 + Chr(34) + "Pays_Annee_Titre" + Chr(34) + " width=""" + CStr(CInt(5 * dCoeff1)) + """ align=" + Chr(34) + "center"">" + sPays
+            LigneCSS += "<div id=""gallery""><table class=""tab""><tr><td style=""height:" + CStr(CInt(ChL * dCoeff1 - 8)) + "px; padding-top:" + CStr(CInt(ChC * dCoeff1) - CInt(6 * dCoeff1)) + "px;"">" + FontSelection + Chr(34) + "Pays_Annee_Titre" + Chr(34) + " width=""" + CStr(CInt(5 * dCoeff1)) + """ align=" + Chr(34) + "center"">" + sPays
 
             If nbL <> 0 Then
-                LigneCSS += "</td></tr></table></div><div id=""preview_images""><table class=""tab""><tr>" + 꿍끄 + Chr(34) + "Pays_Annee_Titre" + Chr(34)
+                LigneCSS += "</td></tr></table></div><div id=""preview_images""><table class=""tab""><tr>" + FontSelection + Chr(34) + "Pays_Annee_Titre" + Chr(34)
                 LigneCSS = LigneCSS + " width=""" + CStr(CInt(4 * dCoeff1)) + """ rowspan=""" + CStr(nbL) + """ align=""center"">"
             Else
                 LigneCSS += "<tr>"
@@ -296,7 +298,7 @@ Partial Public Class Collector
                     If i > 6 * ch2 Then
                         ' The vertical offset grows by 295.35 per page before scaling. For dCoeff1
                         ' = 1 and ch2 = 1, padding-top is CInt(305.35) - 6 = 299.
-                        LigneCSS += "<div id=""gallery""><table class=""tab""><tr><td style=""height:" + CStr(CInt(ChL * dCoeff1 - 8)) + "px; padding-top:" + CStr(CInt((ChC + 295.35 * ch2) * dCoeff1) - CInt(6 * dCoeff1)) + "px;"">" + 꿍끄 + Chr(34) + "Pays_Annee_Titre" + Chr(34) + " width=""" + CStr(CInt(5 * dCoeff1)) + """ align=" + Chr(34) + "center"">" + sPays + "</td><td " + Chr(34) + 꿍끄 + Chr(34) + "Pays_Annee_Titre" + Chr(34) + " width=""" + CStr(CInt(4 * dCoeff1)) + """ align=" + Chr(34) + "center"">Page " + CStr(ch2 + 1) + " / " + CStr(nbL) + "</td></tr></table></div>"
+                        LigneCSS += "<div id=""gallery""><table class=""tab""><tr><td style=""height:" + CStr(CInt(ChL * dCoeff1 - 8)) + "px; padding-top:" + CStr(CInt((ChC + 295.35 * ch2) * dCoeff1) - CInt(6 * dCoeff1)) + "px;"">" + FontSelection + Chr(34) + "Pays_Annee_Titre" + Chr(34) + " width=""" + CStr(CInt(5 * dCoeff1)) + """ align=" + Chr(34) + "center"">" + sPays + "</td><td " + Chr(34) + FontSelection + Chr(34) + "Pays_Annee_Titre" + Chr(34) + " width=""" + CStr(CInt(4 * dCoeff1)) + """ align=" + Chr(34) + "center"">Page " + CStr(ch2 + 1) + " / " + CStr(nbL) + "</td></tr></table></div>"
                         MonFichier.WriteLine(LigneCSS)
                         LigneCSS = ""
                     End If

@@ -4,8 +4,6 @@ Imports System.IO
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
-    Dim 꿍꿥 As Bitmap
-
     ''' <summary>
     ''' Builds the preview page and returns its file path; either early check returns a.f.뀫()
     ''' instead of a path.
@@ -27,7 +25,7 @@ Partial Public Class Collector
             Dim newCommand As OleDbCommand
 
             Try
-                If 꿒().Items.IndexOf(sPays) <> -1 Then
+                If Liste_Pays.Items.IndexOf(sPays) <> -1 Then
                     If Not bEnCollection = True Then
                         newCommand = New OleDbCommand((a.f.뀃끄() & sAnneeNumber & a.f.뀃뀞()) + GetStringSQL(sPays) + a.f.꿐뀷(), BddTimbres)
                     Else
@@ -43,7 +41,7 @@ Partial Public Class Collector
                 Dim newReader As OleDbDataReader = newCommand.ExecuteReader()
                 ' Same list test that chose the query, computed once so each row reads its folder
                 ' and title columns the same way.
-                Dim bEnCollectionChoisie As Boolean = 꿒().Items.IndexOf(sPays) <> -1
+                Dim bEnCollectionChoisie As Boolean = Liste_Pays.Items.IndexOf(sPays) <> -1
 
                 While newReader.Read()
 
@@ -79,19 +77,19 @@ Partial Public Class Collector
                     Dim fs = New FileStream(NomFicOr, FileMode.Open)
                     Try
 
-                        Me.꿍꿥 = Bitmap.FromStream(fs)
+                        Me.IMAGETIMBRE = Bitmap.FromStream(fs)
                         ' Pictures over 64 KiB are shown through a 240x240 JPEG copy, made once
                         ' per folder and reused after that.
                         If fs.Length > 65536 Then
                             If File.Exists(sDossier & a.f.꿢꿠() & sMiniFile) = False Then
-                                꿍꿥 = RedimImage(꿍꿥, 240, 240)
-                                꿍꿥.Save(sDossier & a.f.꿢꿠() & sMiniFile, System.Drawing.Imaging.ImageFormat.Jpeg)
+                                IMAGETIMBRE = RedimImage(IMAGETIMBRE, 240, 240)
+                                IMAGETIMBRE.Save(sDossier & a.f.꿢꿠() & sMiniFile, System.Drawing.Imaging.ImageFormat.Jpeg)
                             End If
                             sFichier = a.f.뀃꿩() & sPays & a.f.꿢꿠() & sMiniFile
                         End If
-                        w = 꿍꿥.Width
-                        h = 꿍꿥.Height
-                        꿍꿥.Dispose()
+                        w = IMAGETIMBRE.Width
+                        h = IMAGETIMBRE.Height
+                        IMAGETIMBRE.Dispose()
 
                     Catch ex As Exception
                         ' Fallback size for an unreadable picture; its ratio of about 1.53 gives
@@ -180,8 +178,8 @@ Partial Public Class Collector
         sw.WriteLine(a.f.뀃뀽())
         sHtml += a.f.뀃꿸()
 
-        If 뀕().SelectedItem = a.f.꿐꿝() Or 뀕().SelectedItem = a.f.꿐꿮() Then
-            sPaysNumero = 뀕().SelectedItem
+        If ListBox_PaysAlbum.SelectedItem = a.f.꿐꿝() Or ListBox_PaysAlbum.SelectedItem = a.f.꿐꿮() Then
+            sPaysNumero = ListBox_PaysAlbum.SelectedItem
         End If
 
         ' Titre à afficher
@@ -194,7 +192,7 @@ Partial Public Class Collector
         Else
             sPaysNumero = sPaysNumero & a.f.꿅뀬() & po.ToString & a.f.꿅뀐()
         End If
-        If bEnCollection = True And 뀕().SelectedItem <> a.f.꿐꿝() And 뀕().SelectedItem <> a.f.꿐꿮() Then
+        If bEnCollection = True And ListBox_PaysAlbum.SelectedItem <> a.f.꿐꿝() And ListBox_PaysAlbum.SelectedItem <> a.f.꿐꿮() Then
             sPaysNumero = sPaysNumero & a.f.꿐꿟()
         End If
 
@@ -223,10 +221,10 @@ Partial Public Class Collector
             For xzz = 0 To sngHauteur - 1
                 ' En-tête de la page (1 feuille)
                 sHtml += a.f.뀃뀣() & 15 & a.f.뀃꿜() & (10 + (xzz * xZIndex)) & a.f.뀃뀢()
-                sHtml += 꿍끄 & """"
+                sHtml += FontSelection & """"
                 sHtml += a.f.뀃뀰() & Chr(34) & a.f.뀃뀻() & 20
                 sHtml += a.f.뀃뀘() & Chr(34) & a.f.뀃뀖() & sPaysNumero & a.f.뀃꿫() & Chr(34)
-                sHtml += 꿍끄 & Chr(34)
+                sHtml += FontSelection & Chr(34)
                 sHtml += a.f.뀃뀰() & Chr(34) & a.f.뀃뀻() & 16
                 sHtml += a.f.뀃뀘() & Chr(34) & a.f.뀃꿖() & xzz + 1 & a.f.꿢끃() & sngHauteur & a.f.뀃꿔()
 
@@ -258,7 +256,7 @@ Partial Public Class Collector
                                 sHtml += a.f.뀃꿧()
                                 sHtml += a.f.뀃뀏() & xnTotalCount + 20 & a.f.뀃뀶()
                                 sHtml += a.f.뀃꿳() & Port_top + wsplidewidth - 50 + (XN5 - 1) * wsplideheight + xzz * xZIndex & a.f.뀃꿽()
-                                sHtml += a.f.뀃꿘() & 꿍끄 & Chr(34) & a.f.뀃꿕() & Chr(34) & a.f.뀃뀋()
+                                sHtml += a.f.뀃꿘() & FontSelection & Chr(34) & a.f.뀃꿕() & Chr(34) & a.f.뀃뀋()
 
                                 sHtml += a.f.뀃뀻() & 11 & a.f.뀃뀉()
                                 sHtml += Tableau_images(0, Variable_N) & a.f.뀃뀲() & Tableau_images(7, Variable_N)
@@ -288,7 +286,7 @@ Partial Public Class Collector
         Else
             ' With no records, only the title and empty row strips are written, at page 0.
             sHtml += a.f.뀃뀣() & 15 & a.f.뀃꿜() & (10 + (xzz * xZIndex)) & a.f.뀃뀢()
-            sHtml += 꿍끄 & """"
+            sHtml += FontSelection & """"
             sHtml += a.f.뀃뀰() & Chr(34) & a.f.뀃뀻() & 20
             sHtml += a.f.뀃뀘() & Chr(34) & a.f.뀃뀖() & sPaysNumero & a.f.꿹꿬()
 

@@ -89,7 +89,7 @@ Partial Public Class Collector
                 sHtml = sHtml + a.f.꿹꿮()
             End If
             If bNumerotation Then
-                sHtml = sHtml + (a.f.꿹꿜() + 꿍끄 + Chr(34) + a.f.뀃꿕() + Chr(34) + a.f.뀃뀋())
+                sHtml = sHtml + (a.f.꿹꿜() + FontSelection + Chr(34) + a.f.뀃꿕() + Chr(34) + a.f.뀃뀋())
                 ' Width 30, a five-character number and dCoeff 2 give (15.6 − 5) × 2 = 21.2, which
                 ' becomes 21.
                 sHtml = sHtml + (a.f.뀃뀏() & CStr(CInt((0.52 * sWidth - sNumero.Length) * dCoeff)) & a.f.뀃뀶())
@@ -103,7 +103,7 @@ Partial Public Class Collector
                 ' below the stamp.
                 If 뀭뀝 = 0 Then
                     Dim oTaille As Object = MesurerTexte(dCoeff, sCouleur)
-                    sHtml = sHtml + (a.f.꿹꿜() + 꿍끄 + Chr(34) + a.f.뀃꿕() + Chr(34) + a.f.뀃뀋())
+                    sHtml = sHtml + (a.f.꿹꿜() + FontSelection + Chr(34) + a.f.뀃꿕() + Chr(34) + a.f.뀃뀋())
                     sHtml = sHtml + (a.f.뀃뀏() & CStr(CInt(sWidth * dCoeff / 2 - CallByName(oTaille, a.f.꿹뀰(), CallType.Get))) & a.f.뀃뀶())
                     sHtml = sHtml + (a.f.꿹뀻() & CStr(CInt(5.5 * dCoeff)) & a.f.뀃뀶())
                     sHtml = sHtml + (a.f.뀃뀻() & CStr(CInt(3 * dCoeff)) & a.f.뀃뀉())
@@ -111,7 +111,7 @@ Partial Public Class Collector
                     sHtml = sHtml + a.f.꿹꿭()
                 Else
                     Dim oTaille As Object = MesurerTexte(dCoeff, sCouleur)
-                    sHtml = sHtml + (a.f.꿹꿜() + 꿍끄 + Chr(34) + a.f.뀃꿕() + Chr(34) + a.f.뀃뀋())
+                    sHtml = sHtml + (a.f.꿹꿜() + FontSelection + Chr(34) + a.f.뀃꿕() + Chr(34) + a.f.뀃뀋())
                     sHtml = sHtml + (a.f.뀃뀏() & CStr(CInt(sWidth * dCoeff / 2 - CallByName(oTaille, a.f.꿹뀰(), CallType.Get))) & a.f.뀃뀶())
                     ' CInt(True) is −1, so with numbering on, height 25 at dCoeff 2 gives (25 +
                     ' 1.5 + 3) × 2 = 59, and with it off gives 53.
@@ -156,7 +156,7 @@ Partial Public Class Collector
             sHtml = sHtml + (a.f.꿹뀳() & sIdentifiant & a.f.꿹꿗())
             sHtml = sHtml + a.f.꿹꿣()
             sHtml = sHtml + a.f.꿹뀚()
-            sHtml = sHtml + (a.f.꿹꿑() + 꿍끄 + Chr(34) + a.f.꿹뀪() + Chr(34) + 꿍뀺 + Chr(34) + a.f.뀃꿕() + Chr(34))
+            sHtml = sHtml + (a.f.꿹꿑() + FontSelection + Chr(34) + a.f.꿹뀪() + Chr(34) + 꿍뀺 + Chr(34) + a.f.뀃꿕() + Chr(34))
             sHtml = sHtml + (a.f.뀃뀻() & CStr(CInt(dTaillePolice * dCoeff)) & a.f.꿹꿺())
             ' Flags found anywhere in sCouleur choose each style alternative.
             If InStr(1, sCouleur, a.f.꿹뀮(), CompareMethod.Binary) <> 0 Then
@@ -187,7 +187,7 @@ Partial Public Class Collector
     ''' </summary>
     Private Function MesurerTexte(ByVal dTaille As Double, ByVal sTexte As String) As SizeF
         Dim oTaille As SizeF
-        Dim oPolice As New Font(CStr(꿍끄), CInt(dTaille), FontStyle.Regular)
+        Dim oPolice As New Font(CStr(FontSelection), CInt(dTaille), FontStyle.Regular)
         Dim oImage As New Bitmap(1, 1, PixelFormat.Format32bppArgb)
         Dim oGraphics As Graphics = Graphics.FromImage(oImage)
         oTaille = oGraphics.MeasureString(sTexte, oPolice)

@@ -3,11 +3,10 @@ Partial Class Collector
 
     Dim IMAGETIMBRE As Bitmap
     Dim sTypeSort As Object
-    Dim m_Cle(,) As String
 
     ''' <summary>
     ''' Returns the HTML for one stamp on an album page. When bTexte is set, it also records the key
-    ''' and counts in m_Cle.
+    ''' and counts in Large.
     ''' </summary>
     Public Function GenerateHtmlTimbreAnnee(ByVal nNbTbrTotal As Integer, ByVal nNbOblitere As Integer, ByVal sDescription As String, ByVal sCouleur As String, ByVal dCoeff As Double,
                                             ByVal sNumero As String, ByVal sAnnee As String, ByVal sPays As String,
@@ -92,7 +91,7 @@ Partial Class Collector
             HautPhoto = 201
             sNomFichierGrand = modlang.Def_NomFichier_Inconnu
             bOKImage = False
-            navigateur.Navigate(New Uri(modlang.Def_Collector_Site))
+            WebCDCollector.Navigate(New Uri(modlang.Def_Collector_Site))
             MsgBox(modlang.Def_Collector_Rename, MsgBoxStyle.Information, modlang.Def_Collector_Site_Info_Fermer)
         End Try
         FekImage.Close()
@@ -184,7 +183,8 @@ Partial Class Collector
                 sHTML = sHTML & (CInt(sY * dCoeff) + CInt(HautPhoto * dCoeff) + 2) & modlang.Def_Div_TailleFont8Pts
             End If
 
-            sHTML = sHTML & CStr(modlang.Def_Div_Texte_Point) & sTypeSort & modlang.Def_Div_Font & CInt(DitanceFeuillePays * dCoeff) & modlang.Def_Div_TexteImage_Debut & sNumero & modlang.Def_Div_Fin
+            ' The size goes in the style part, as in the text panel below (Def_Div_TexteImage).
+            sHTML = sHTML & CStr(modlang.Def_Div_Texte_Point) & sTypeSort & modlang.Def_Div_TexteImage & CInt(DitanceFeuillePays * dCoeff) & modlang.Def_Div_TexteImage_Debut & sNumero & modlang.Def_Div_Fin
 
         End If
 
@@ -328,7 +328,9 @@ Partial Class Collector
             sHTML = sHTML & modlang.Def_Div_Position_Centre & CInt((70 + sX) * dCoeff) & modlang.Def_Separateur_Width & CInt((sY - 1) * dCoeff) & modlang.Def_Div_Width_Hauteur_Debut & CInt(120 * dCoeff) & modlang.Def_Div_TailleFont4
             sHTML = sHTML & modlang.Def_Div_Texte_Point & sTypeSort & modlang.Def_Div_TexteImage & CInt(DitanceFeuillePays * dCoeff) & modlang.Def_Div_TexteImage_Debut
 
-            sHTML = sHTML & modlang.Def_Pays & sPays & modlang.Def_Annee & sAnnee & modlang.Def_Numero & sNumero & modlang.Def_Couronne & sDescription.Replace(modlang.Def_Separateur_guillemet(0), modlang.Def_Separateur_Dossier(2)) & modlang.Def_Couronne & sCouleur & modlang.Def_Couronne & modlang.Def_Balise_Fin_FontSize
+            ' Def_Pays is indexed everywhere else (folder prefix and separator); its third item is
+            ' the country label.
+            sHTML = sHTML & modlang.Def_Pays(2) & sPays & modlang.Def_Annee & sAnnee & modlang.Def_Numero & sNumero & modlang.Def_Couronne & sDescription.Replace(modlang.Def_Separateur_guillemet(0), modlang.Def_Separateur_Dossier(2)) & modlang.Def_Couronne & sCouleur & modlang.Def_Couronne & modlang.Def_Balise_Fin_FontSize
             sHTML = sHTML & FormatCurrency(sCoteNeuf, 2, , TriState.True, TriState.True) & "€" & FormatCurrency(sCoteOblit, 2, , TriState.True, TriState.True) & modlang.Def_Valeur & sFin & modlang.Def_Separateur_guillemet(0) & sValeur & modlang.Def_Couronne
 
             ' The mint and used breakdown is only written when the counters above were not drawn.
@@ -340,16 +342,16 @@ Partial Class Collector
             sHTML = sHTML & modlang.Def_Pays_Cote_Dentelure & sDentelure & modlang.Def_Pays_Cote_Observation & sObservation.Replace(modlang.Def_Separateur_guillemet(0), modlang.Def_Separateur_guillemet(1)) & modlang.Def_Couronne
             sHTML = sHTML & modlang.Def_Div_Fin
 
-            ' m_Cle grows by one column per call and its last column is always the empty slot
+            ' Large grows by one column per call and its last column is always the empty slot
             ' filled here. It must already be sized as (2, n) before the first call. For example,
             ' with size (2,0) and Length 3, j is 0, column 0 is filled, and the array becomes
             ' (2,1). Counts are stored as strings, and this only happens when bTexte is set.
             Dim j As Object
-            j = m_Cle.Length / 3 - 1
-            m_Cle(0, j) = sClé
-            m_Cle(1, j) = nNbTbrTotal
-            m_Cle(2, j) = nNbOblitere
-            ReDim Preserve m_Cle(2, j + 1)
+            j = Large.Length / 3 - 1
+            Large(0, j) = sClé
+            Large(1, j) = nNbTbrTotal
+            Large(2, j) = nNbOblitere
+            ReDim Preserve Large(2, j + 1)
 
         End If
         Return sHTML

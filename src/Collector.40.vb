@@ -4,18 +4,10 @@ Imports VB = Microsoft.VisualBasic
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Zero while loading; the change handlers refresh nothing until it is nonzero.
-    ''' </summary>
-    Private EtatChargement As Integer
-
     Private MarqueLeft As Double
     Private MarqueRight As Double
     Private MarqueWidth As Double
     Private MarqueHeight As Double
-
-    Private ReadOnly CleRegistreCadre As Object
-    Private ReadOnly CleRegistreImpression As Object
 
     Public Function GenerateHtmlActivites(ByVal dgv As DataGridView) As Object
 
@@ -171,32 +163,32 @@ Partial Public Class Collector
 
     End Function
 
-    Private Sub ComboBoxTypeObjet_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub ComboBoxTypeObjet_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs) Handles TabControl_Albums.SelectedIndexChanged
 
-        ' EtatChargement is 0 while the form loads, so control changes made during loading do not
+        ' zd is 0 while the form loads, so control changes made during loading do not
         ' trigger a refresh.
-        If EtatChargement <> 0 Then
+        If zd <> 0 Then
 
             Me.Cursor = Cursors.WaitCursor
             ' DeplacerWeb is cleared before each refresh.
             DeplacerWeb = False
 
-            ' Index 0 shows the HTML page, 1 the stamps, 2 the activities.
-            If ComboBoxTypeObjet.SelectedIndex = 0 Then
+            ' Index 0 shows the album page, 1 the year listing, 2 the preview gallery.
+            If TabControl_Albums.SelectedIndex = 0 Then
 
                 AfficheHTML()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 1 Then
+            If TabControl_Albums.SelectedIndex = 1 Then
 
-                AfficheTimbres()
+                AfficheHTMLdePhotos()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 2 Then
+            If TabControl_Albums.SelectedIndex = 2 Then
 
-                AfficheActivites()
+                ScannerVignettesPhotos()
 
             End If
 
@@ -206,28 +198,28 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub KeWeb_CheckBoxInsertQuestionnaires_CheckedChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub KeWeb_CheckBoxInsertQuestionnaires_CheckedChanged(ByVal e As Object, ByVal o As EventArgs) Handles cbNumerotation.CheckedChanged, cbCadre.CheckedChanged
 
-        If EtatChargement <> 0 Then
+        If zd <> 0 Then
 
             Me.Cursor = Cursors.WaitCursor
             DeplacerWeb = False
 
-            If ComboBoxTypeObjet.SelectedIndex = 0 Then
+            If TabControl_Albums.SelectedIndex = 0 Then
 
                 AfficheHTML()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 1 Then
+            If TabControl_Albums.SelectedIndex = 1 Then
 
-                AfficheTimbres()
+                AfficheHTMLdePhotos()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 2 Then
+            If TabControl_Albums.SelectedIndex = 2 Then
 
-                AfficheActivites()
+                ScannerVignettesPhotos()
 
             End If
 
@@ -237,28 +229,28 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub KeWeb_CheckBoxRetourAlbums_CheckedChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub KeWeb_CheckBoxRetourAlbums_CheckedChanged(ByVal e As Object, ByVal o As EventArgs) Handles cbEnCollection.CheckedChanged
 
-        If EtatChargement <> 0 Then
+        If zd <> 0 Then
 
             Me.Cursor = Cursors.WaitCursor
             DeplacerWeb = False
 
-            If ComboBoxTypeObjet.SelectedIndex = 0 Then
+            If TabControl_Albums.SelectedIndex = 0 Then
 
                 AfficheHTML()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 1 Then
+            If TabControl_Albums.SelectedIndex = 1 Then
 
-                AfficheTimbres()
+                AfficheHTMLdePhotos()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 2 Then
+            If TabControl_Albums.SelectedIndex = 2 Then
 
-                AfficheActivites()
+                ScannerVignettesPhotos()
 
             End If
 
@@ -268,24 +260,24 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub ComboBoxPolices_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub ComboBoxPolices_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox_Polices.SelectedIndexChanged
 
-        If EtatChargement <> 0 Then
+        If zd <> 0 Then
 
             Me.Cursor = Cursors.WaitCursor
             DeplacerWeb = False
 
             ' Font, colour, stamp size, font size and search changes refresh only views 0 and 1;
             ' the activities view is left as is.
-            If ComboBoxTypeObjet.SelectedIndex = 0 Then
+            If TabControl_Albums.SelectedIndex = 0 Then
 
                 AfficheHTML()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 1 Then
+            If TabControl_Albums.SelectedIndex = 1 Then
 
-                AfficheTimbres()
+                AfficheHTMLdePhotos()
 
             End If
 
@@ -295,21 +287,21 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub ComboBoxCouleurs_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub ComboBoxCouleurs_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs) Handles cbFondNoir.CheckedChanged, cbEncadrement.CheckedChanged, cB_Valeur_Couleur.CheckedChanged
 
-        If EtatChargement <> 0 Then
+        If zd <> 0 Then
 
             Me.Cursor = Cursors.WaitCursor
             DeplacerWeb = False
-            If ComboBoxTypeObjet.SelectedIndex = 0 Then
+            If TabControl_Albums.SelectedIndex = 0 Then
 
                 AfficheHTML()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 1 Then
+            If TabControl_Albums.SelectedIndex = 1 Then
 
-                AfficheTimbres()
+                AfficheHTMLdePhotos()
 
             End If
 
@@ -319,20 +311,20 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub TextBoxRechercher_TextChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub TextBoxRechercher_TextChanged(ByVal e As Object, ByVal o As EventArgs) Handles CheckBox_ToutVoir.CheckedChanged
 
-        If EtatChargement <> 0 Then
+        If zd <> 0 Then
 
             Me.Cursor = Cursors.WaitCursor
             DeplacerWeb = False
 
-            If ComboBoxTypeObjet.SelectedIndex = 0 Then
+            If TabControl_Albums.SelectedIndex = 0 Then
 
-                If KeWeb_CheckBoxRecherchePage1.Checked Then
+                If CheckBox_ToutVoir.Checked Then
 
-                    ' With KeWeb_CheckBoxRecherchePage1 checked, the page counter jumps to its
+                    ' With CheckBox_ToutVoir checked, the zoom (TrackBar1) jumps to its
                     ' maximum before the page is redrawn.
-                    KeWebNumericUpDownPagesTextes.Value = KeWebNumericUpDownPagesTextes.Maximum
+                    TrackBar1.Value = TrackBar1.Maximum
 
                 End If
 
@@ -340,9 +332,9 @@ Partial Public Class Collector
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 1 Then
+            If TabControl_Albums.SelectedIndex = 1 Then
 
-                AfficheTimbres()
+                AfficheHTMLdePhotos()
 
             End If
 
@@ -351,41 +343,41 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub TimbresAlbum_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub TimbresAlbum_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs) Handles cbGrille.CheckedChanged
 
-        ' The wait cursor is set before the EtatChargement test, but it is only reset inside it.
+        ' The wait cursor is set before the zd test, but it is only reset inside it.
         Me.Cursor = Cursors.WaitCursor
         DeplacerWeb = False
 
-        ' Timbres_Entree is always set to the opposite of KeWeb_CheckBoxViderLot1, even while
+        ' cbPhiligrane is always set to the opposite of cbGrille, even while
         ' loading.
-        If KeWeb_CheckBoxViderLot1.CheckState = CheckState.Checked Then
+        If cbGrille.CheckState = CheckState.Checked Then
 
-            Timbres_Entree.CheckState = CheckState.Unchecked
+            cbPhiligrane.CheckState = CheckState.Unchecked
 
         Else
 
-            Timbres_Entree.CheckState = CheckState.Checked
+            cbPhiligrane.CheckState = CheckState.Checked
 
         End If
 
-        If EtatChargement <> 0 Then
+        If zd <> 0 Then
 
-            If ComboBoxTypeObjet.SelectedIndex = 0 Then
+            If TabControl_Albums.SelectedIndex = 0 Then
 
                 AfficheHTML()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 1 Then
+            If TabControl_Albums.SelectedIndex = 1 Then
 
-                AfficheTimbres()
+                AfficheHTMLdePhotos()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 2 Then
+            If TabControl_Albums.SelectedIndex = 2 Then
 
-                AfficheActivites()
+                ScannerVignettesPhotos()
 
             End If
 
@@ -395,28 +387,28 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub NumericUpDownHauteurTexte_ValueChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub NumericUpDownHauteurTexte_ValueChanged(ByVal e As Object, ByVal o As EventArgs) Handles TrackBar1.ValueChanged
 
-        If EtatChargement <> 0 Then
+        If zd <> 0 Then
 
             Me.Cursor = Cursors.WaitCursor
             DeplacerWeb = False
 
-            If ComboBoxTypeObjet.SelectedIndex = 0 Then
+            If TabControl_Albums.SelectedIndex = 0 Then
 
                 AfficheHTML()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 1 Then
+            If TabControl_Albums.SelectedIndex = 1 Then
 
-                AfficheTimbres()
+                AfficheHTMLdePhotos()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 2 Then
+            If TabControl_Albums.SelectedIndex = 2 Then
 
-                AfficheActivites()
+                ScannerVignettesPhotos()
 
             End If
 
@@ -426,27 +418,27 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub NumericUpDownHauteurPointAlbum_ValueChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub NumericUpDownHauteurPointAlbum_ValueChanged(ByVal e As Object, ByVal o As EventArgs) Handles cbCadreExt.CheckedChanged, cbPhiligrane.CheckedChanged
 
-        If EtatChargement <> 0 Then
+        If zd <> 0 Then
             Me.Cursor = Cursors.WaitCursor
             DeplacerWeb = False
 
-            If ComboBoxTypeObjet.SelectedIndex = 0 Then
+            If TabControl_Albums.SelectedIndex = 0 Then
 
                 AfficheHTML()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 1 Then
+            If TabControl_Albums.SelectedIndex = 1 Then
 
-                AfficheTimbres()
+                AfficheHTMLdePhotos()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 2 Then
+            If TabControl_Albums.SelectedIndex = 2 Then
 
-                AfficheActivites()
+                ScannerVignettesPhotos()
 
             End If
 
@@ -456,48 +448,48 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub TimbresTailleTimbre_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub TimbresTailleTimbre_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs) Handles cbPhotos.CheckedChanged, cbZoom.CheckedChanged
 
-        If EtatChargement <> 0 Then
-
-            Me.Cursor = Cursors.WaitCursor
-            DeplacerWeb = False
-
-            If ComboBoxTypeObjet.SelectedIndex = 0 Then
-
-                AfficheHTML()
-
-            End If
-
-            If ComboBoxTypeObjet.SelectedIndex = 1 Then
-
-                AfficheTimbres()
-
-            End If
-
-            Me.Cursor = Cursors.Default
-
-        End If
-
-
-    End Sub
-
-    Private Sub NumericUpDownFontSize_ValueChanged(ByVal e As Object, ByVal o As EventArgs)
-
-        If EtatChargement <> 0 Then
+        If zd <> 0 Then
 
             Me.Cursor = Cursors.WaitCursor
             DeplacerWeb = False
 
-            If ComboBoxTypeObjet.SelectedIndex = 0 Then
+            If TabControl_Albums.SelectedIndex = 0 Then
 
                 AfficheHTML()
 
             End If
 
-            If ComboBoxTypeObjet.SelectedIndex = 1 Then
+            If TabControl_Albums.SelectedIndex = 1 Then
 
-                AfficheTimbres()
+                AfficheHTMLdePhotos()
+
+            End If
+
+            Me.Cursor = Cursors.Default
+
+        End If
+
+
+    End Sub
+
+    Private Sub NumericUpDownFontSize_ValueChanged(ByVal e As Object, ByVal o As EventArgs) Handles cbTextes.CheckedChanged, cbTitre.CheckedChanged, cbPage.CheckedChanged
+
+        If zd <> 0 Then
+
+            Me.Cursor = Cursors.WaitCursor
+            DeplacerWeb = False
+
+            If TabControl_Albums.SelectedIndex = 0 Then
+
+                AfficheHTML()
+
+            End If
+
+            If TabControl_Albums.SelectedIndex = 1 Then
+
+                AfficheHTMLdePhotos()
 
             End If
 
@@ -507,114 +499,114 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub Button2_Click(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub Button2_Click(ByVal e As Object, ByVal o As EventArgs) Handles Bouton_ImpPage.Click
 
         ' Margins are written before the preview opens because the preview is shown with whatever
         ' is stored at that moment.
-        My.Computer.Registry.SetValue(CleRegistreImpression, "margin_top", "0.5")
-        My.Computer.Registry.SetValue(CleRegistreImpression, "margin_bottom", "0.5")
-        My.Computer.Registry.SetValue(CleRegistreImpression, "margin_left", "0.5")
-        My.Computer.Registry.SetValue(CleRegistreImpression, "margin_right", "0.5")
+        My.Computer.Registry.SetValue(Cle_Application, "margin_top", "0.5")
+        My.Computer.Registry.SetValue(Cle_Application, "margin_bottom", "0.5")
+        My.Computer.Registry.SetValue(Cle_Application, "margin_left", "0.5")
+        My.Computer.Registry.SetValue(Cle_Application, "margin_right", "0.5")
 
-        My.Computer.Registry.SetValue(CleRegistreImpression, "header", "")
-        My.Computer.Registry.SetValue(CleRegistreImpression, "footer", "")
+        My.Computer.Registry.SetValue(Cle_Application, "header", "")
+        My.Computer.Registry.SetValue(Cle_Application, "footer", "")
 
-        If ComboBoxTypeObjet.SelectedIndex = 0 Then
+        If TabControl_Albums.SelectedIndex = 0 Then
 
-            PrintDocument1.ShowPrintPreviewDialog()
-
-        End If
-
-        If ComboBoxTypeObjet.SelectedIndex = 1 Then
-
-            PrintDocument2.ShowPrintPreviewDialog()
+            WebBrowser_Pages.ShowPrintPreviewDialog()
 
         End If
 
-        If ComboBoxTypeObjet.SelectedIndex = 2 Then
+        If TabControl_Albums.SelectedIndex = 1 Then
 
-            PrintDocument4.ShowPrintPreviewDialog()
+            WebBrowser_Photos.ShowPrintPreviewDialog()
 
         End If
 
-        If ComboBoxTypeObjet.SelectedIndex = 3 Then
+        If TabControl_Albums.SelectedIndex = 2 Then
+
+            WebBrowser_Aperçu.ShowPrintPreviewDialog()
+
+        End If
+
+        If TabControl_Albums.SelectedIndex = 3 Then
 
             ' Runs after the 0.5 defaults above, so only this preview gets zero margins.
-            My.Computer.Registry.SetValue(CleRegistreImpression, "margin_top", "0")
-            My.Computer.Registry.SetValue(CleRegistreImpression, "margin_bottom", "0")
-            My.Computer.Registry.SetValue(CleRegistreImpression, "margin_left", "0")
-            My.Computer.Registry.SetValue(CleRegistreImpression, "margin_right", "0")
+            My.Computer.Registry.SetValue(Cle_Application, "margin_top", "0")
+            My.Computer.Registry.SetValue(Cle_Application, "margin_bottom", "0")
+            My.Computer.Registry.SetValue(Cle_Application, "margin_left", "0")
+            My.Computer.Registry.SetValue(Cle_Application, "margin_right", "0")
 
-            PrintDocument3.ShowPrintPreviewDialog()
+            WebBrowser_Diaporama.ShowPrintPreviewDialog()
 
         End If
 
     End Sub
 
-    Private Sub ComboBoxPagesEtapes_KeyPress(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ComboBoxPagesEtapes_KeyPress(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs) Handles ListBox_PagesAlbum.KeyPress
 
         ' Déclenche la recherche lorsqu'on presse Entrée
-        If o.KeyChar = Chr(13) AndAlso ComboBoxPagesEtapes.Text <> "" Then
+        If o.KeyChar = Chr(13) AndAlso ListBox_PagesAlbum.Text <> "" Then
 
             ' Called with Nothing arguments, so that handler must not read its sender or event
             ' data.
-            NumericUpDownPagesEVENT_ValueChanged(Nothing, Nothing)
+            ListBox_PagesAlbum_SelectedIndexChanged(Nothing, Nothing)
 
             Me.Cursor = Cursors.Default
 
-            ComboBoxPagesEtapes.Focus()
+            ListBox_PagesAlbum.Focus()
 
         End If
 
     End Sub
 
-    Private Sub TextBoxCoordonnees_KeyDown(ByVal e As Object, ByVal o As System.Windows.Forms.KeyEventArgs)
+    Private Sub TextBoxCoordonnees_KeyDown(ByVal e As Object, ByVal o As System.Windows.Forms.KeyEventArgs) Handles ComboBox_Cadre.KeyDown
 
         ' Every key event rewrites the text from LCadre and HCadre, so typed input never stays;
         ' the size only changes through the list selection.
-        TextBoxCoordonnees.Text = LCadre & " x " & HCadre
+        ComboBox_Cadre.Text = LCadre & " x " & HCadre
 
     End Sub
 
-    Private Sub TextBoxCoordonnees_KeyPress(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBoxCoordonnees_KeyPress(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox_Cadre.KeyPress
 
-        TextBoxCoordonnees.Text = LCadre & " x " & HCadre
-
-    End Sub
-
-    Private Sub TextBoxCoordonnees_KeyUp(ByVal e As Object, ByVal o As System.Windows.Forms.KeyEventArgs)
-
-        TextBoxCoordonnees.Text = LCadre & " x " & HCadre
+        ComboBox_Cadre.Text = LCadre & " x " & HCadre
 
     End Sub
 
-    Private Sub TextBoxCoordonnees_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub TextBoxCoordonnees_KeyUp(ByVal e As Object, ByVal o As System.Windows.Forms.KeyEventArgs) Handles ComboBox_Cadre.KeyUp
 
-        If TextBoxCoordonnees.SelectedIndex = 10 Then
+        ComboBox_Cadre.Text = LCadre & " x " & HCadre
 
-            ComboBoxCoordonnees.Checked = False
+    End Sub
+
+    Private Sub TextBoxCoordonnees_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox_Cadre.SelectedIndexChanged
+
+        If ComboBox_Cadre.SelectedIndex = 10 Then
+
+            cbCadreExt.Checked = False
 
         Else
 
-            ComboBoxCoordonnees.Checked = True
+            cbCadreExt.Checked = True
 
-            Dim SplitX As Object = InStr(1, TextBoxCoordonnees.Text, " x ")
+            Dim SplitX As Object = InStr(1, ComboBox_Cadre.Text, " x ")
 
             DeplacerWeb = False
             ' Expects "width x height". For "800 x 600", SplitX is 4, LCadre gets "800" and HCadre
             ' the three characters after the separator, "600". Without " x ", Mid gets a length of
             ' -1 and throws; non-numeric parts throw on the Integer conversion.
-            LCadre = Mid(TextBoxCoordonnees.Text, 1, SplitX - 1)
-            HCadre = Mid(TextBoxCoordonnees.Text, SplitX + 3, 3)
+            LCadre = Mid(ComboBox_Cadre.Text, 1, SplitX - 1)
+            HCadre = Mid(ComboBox_Cadre.Text, SplitX + 3, 3)
 
             ' Values are saved only after both parsed, so a bad entry leaves the stored frame size
-            ' unchanged.
-            My.Computer.Registry.SetValue(CleRegistreCadre, "LargeurCadre", LCadre)
-            My.Computer.Registry.SetValue(CleRegistreCadre, "HauteurCadre", HCadre)
+            ' unchanged. They go under the names Collector.10 reads back at start.
+            My.Computer.Registry.SetValue(Cle_Application, "Width_Cadre", LCadre)
+            My.Computer.Registry.SetValue(Cle_Application, "Height_Cadre", HCadre)
 
         End If
 
-        If ComboBoxTypeObjet.SelectedIndex = 0 Then
+        If TabControl_Albums.SelectedIndex = 0 Then
 
             AfficheHTML()
 
@@ -623,14 +615,14 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub CollerTexte_Click(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub CollerTexte_Click(ByVal e As Object, ByVal o As EventArgs) Handles Bouton_Texte.Click
 
         ' Setting this may fire ComboBoxTypeObjet_SelectedIndexChanged, which refreshes the HTML
         ' view before anything else here runs.
-        ComboBoxTypeObjet.SelectedIndex = 0
+        TabControl_Albums.SelectedIndex = 0
 
 
-        ' CptTextes alternates 0 and 1. The first click loads and shows Rédaction; the next stores
+        ' CptTextes alternates 0 and 1. The first click loads and shows MiseEnPage; the next stores
         ' the chosen text and hides it.
         CptTextes += 1
 
@@ -642,11 +634,11 @@ Partial Public Class Collector
 
         If (CptTextes = 0) Then
 
-            TEXTE_Album = Rédaction.KeWebComboBoxTextesImages.SelectedItem
+            TEXTE_Album = My.Forms.MiseEnPage.Liste_Textes.SelectedItem
 
-            Rédaction.KeWeb_ComboBoxRecherche.Text = ""
+            My.Forms.MiseEnPage.Label_ErreurTexte.Text = ""
 
-            Rédaction.Hide()
+            My.Forms.MiseEnPage.Hide()
 
         Else
 
@@ -654,7 +646,7 @@ Partial Public Class Collector
             ' loading. The test sees the previous value, which is replaced on the next line.
             If (SauvePaysLotAlbum <> Nothing) Then
 
-                SauvePaysLotAlbum = TimbresPaysIndex.SelectedItem
+                SauvePaysLotAlbum = ListBox_PaysAlbum.SelectedItem
 
                 Dim F4 As System.Data.OleDb.OleDbCommand
                 Dim dr As System.Data.OleDb.OleDbDataReader
@@ -663,32 +655,32 @@ Partial Public Class Collector
 
                 F4 = BddTimbres.CreateCommand
 
-                If (PaysIndex.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
+                If (Liste_Pays.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
 
-                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RecherchePays='" + GetStringSQL(TimbresPaysIndex.Text) + "' OR Pays='" + GetStringSQL(Trim(TextBoxRecherchePays.Text)) + "');"
+                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RecherchePays=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR Pays=" + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
 
                 End If
 
-                If (LotAlbumIndex.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
+                If (Liste_Lots_Thèmes.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
 
-                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RechercheLot='" + GetStringSQL(TimbresPaysIndex.Text) + "' OR lotalbum='" _
-                    + GetStringSQL(Trim(TextBoxRecherchePays.Text)) + "');"
+                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR lotalbum=" _
+                    + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
 
                 End If
 
                 ' This test runs last, so for these two entries it overrides whichever query was
                 ' chosen above. If none of the three tests match, CommandText stays empty.
-                If (TimbresPaysIndex.SelectedItem = "Albums & autres" Or TimbresPaysIndex.SelectedItem = "Hab & textes") Then
+                If (ListBox_PaysAlbum.SelectedItem = "Albums & autres" Or ListBox_PaysAlbum.SelectedItem = "Hab & textes") Then
 
-                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RechercheLot='" + GetStringSQL(TimbresPaysIndex.Text) + "' OR lotalbum='" _
-                    + GetStringSQL(Trim(TextBoxRecherchePays.Text)) + "');"
+                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR lotalbum=" _
+                    + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
 
 
                 End If
 
                 dr = F4.ExecuteReader()
 
-                Rédaction.KeWebComboBoxTextesImages.Items.Clear()
+                My.Forms.MiseEnPage.Liste_Textes.Items.Clear()
 
                 Do While dr.Read()
 
@@ -696,7 +688,7 @@ Partial Public Class Collector
                     ' for every row the query returns. m_Texte below relies on this offset.
                     i_texte += 1
 
-                    Rédaction.KeWebComboBoxTextesImages.Items.Add(dr.GetString(1))
+                    My.Forms.MiseEnPage.Liste_Textes.Items.Add(dr.GetString(1))
 
                     Textes(i_texte, 0) = dr.GetValue(0)
                     Textes(i_texte, 1) = dr.GetString(1)
@@ -737,36 +729,36 @@ Partial Public Class Collector
 
                 Dim F0 As System.Data.OleDb.OleDbCommand = BddTimbres.CreateCommand
 
-                If (PaysIndex.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
+                If (Liste_Pays.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
 
-                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RecherchePays='" + GetStringSQL(TimbresPaysIndex.Text) + "' OR Pays='" + GetStringSQL(Trim(TextBoxRecherchePays.Text)) + "');"
-
-                End If
-
-                If (LotAlbumIndex.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
-
-                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RechercheLot='" + GetStringSQL(TimbresPaysIndex.Text) + "' OR lotalbum='" _
-                    + GetStringSQL(Trim(TextBoxRecherchePays.Text)) + "');"
+                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RecherchePays=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR Pays=" + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
 
                 End If
 
-                If (TimbresPaysIndex.SelectedItem = "Albums & autres" Or TimbresPaysIndex.SelectedItem = "Hab & textes") Then
+                If (Liste_Lots_Thèmes.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
 
-                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RechercheLot='" + GetStringSQL(TimbresPaysIndex.Text) + "' OR lotalbum='" _
-                    + GetStringSQL(Trim(TextBoxRecherchePays.Text)) + "');"
+                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR lotalbum=" _
+                    + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
+
+                End If
+
+                If (ListBox_PaysAlbum.SelectedItem = "Albums & autres" Or ListBox_PaysAlbum.SelectedItem = "Hab & textes") Then
+
+                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR lotalbum=" _
+                    + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
 
 
                 End If
 
                 Dim Rsd0 As System.Data.OleDb.OleDbDataReader = F0.ExecuteReader()
 
-                Rédaction.ListeTimbres.Items.Clear()
+                My.Forms.MiseEnPage.Liste_Timbres_Page.Items.Clear()
 
                 Dim i_timbre As Object = 1
 
                 Do While Rsd0.Read()
 
-                    Rédaction.ListeTimbres.Items.Add(Rsd0.GetString(0))
+                    My.Forms.MiseEnPage.Liste_Timbres_Page.Items.Add(Rsd0.GetString(0))
 
                     Clef_Timbre(i_timbre, 0) = Rsd0.GetValue(1)
                     Clef_Timbre(i_timbre, 1) = Rsd0.GetValue(2)
@@ -782,50 +774,50 @@ Partial Public Class Collector
 
                 Rsd0.Close()
 
-                If (Rédaction.KeWebComboBoxTextesImages.Items.Count <> 0) Then
+                If (My.Forms.MiseEnPage.Liste_Textes.Items.Count <> 0) Then
 
                     ' Takes the last two characters of the last text name as a number and adds
                     ' one, so a last item ending in "07" gives "Copie #8". Anything that is not
                     ' numeric there throws InvalidCastException.
-                    Rédaction.KeWeb_CheckBoxCopieAlbum.Text = "Copie #" & Format(CInt(VB.Right(Rédaction.KeWebComboBoxTextesImages.Items(Rédaction.KeWebComboBoxTextesImages.Items.Count - 1), 2)) + 1, "0")
+                    My.Forms.MiseEnPage.TextBox_Prochain.Text = "Copie #" & Format(CInt(VB.Right(My.Forms.MiseEnPage.Liste_Textes.Items(My.Forms.MiseEnPage.Liste_Textes.Items.Count - 1), 2)) + 1, "0")
 
                 Else
 
-                    Rédaction.KeWeb_CheckBoxCopieAlbum.Text = "Copie #0"
+                    My.Forms.MiseEnPage.TextBox_Prochain.Text = "Copie #0"
 
                 End If
 
-                Rédaction.ComboBoxCadres.Text = ""
-                Rédaction.TextBoxCommentaires.Text = ""
+                My.Forms.MiseEnPage.TextBox_XYTexte.Text = ""
+                My.Forms.MiseEnPage.TextBox_Texte.Text = ""
 
                 Dim m_Texte As Integer = 0
 
                 ' Items.Clear above resets SelectedIndex to -1, so this branch is taken whenever
                 ' any text was loaded.
-                If ((Rédaction.KeWebComboBoxTextesImages.SelectedIndex = -1) And (Rédaction.KeWebComboBoxTextesImages.Items.Count > 0)) Then
+                If ((My.Forms.MiseEnPage.Liste_Textes.SelectedIndex = -1) And (My.Forms.MiseEnPage.Liste_Textes.Items.Count > 0)) Then
 
                     If (TEXTE_Album <> "") Then
 
-                        Rédaction.KeWebComboBoxTextesImages.SelectedItem = TEXTE_Album
+                        My.Forms.MiseEnPage.Liste_Textes.SelectedItem = TEXTE_Album
                         ' Textes row = combo index + 1 because of the 1-based filling above. If
                         ' TEXTE_Album is no longer in the list, SelectedIndex stays -1 and m_Texte
                         ' becomes 0.
-                        m_Texte = Rédaction.KeWebComboBoxTextesImages.SelectedIndex + 1
+                        m_Texte = My.Forms.MiseEnPage.Liste_Textes.SelectedIndex + 1
 
                     Else
 
-                        Rédaction.KeWebComboBoxTextesImages.SelectedIndex = 0
+                        My.Forms.MiseEnPage.Liste_Textes.SelectedIndex = 0
                         m_Texte = 1
 
                     End If
 
                 Else
 
-                    If (Rédaction.ListeTimbres.SelectedIndex = -1) Then
+                    If (My.Forms.MiseEnPage.Liste_Timbres_Page.SelectedIndex = -1) Then
 
-                        If (Rédaction.ListeTimbres.Items.Count <> 0) Then
+                        If (My.Forms.MiseEnPage.Liste_Timbres_Page.Items.Count <> 0) Then
 
-                            Rédaction.ListeTimbres.SelectedIndex = 0
+                            My.Forms.MiseEnPage.Liste_Timbres_Page.SelectedIndex = 0
 
                         End If
 
@@ -836,41 +828,43 @@ Partial Public Class Collector
                 If (StatusMEP <> "") Then
 
                     ' StatusMEP must hold " - " separators. Without one, InStr returns 0, Left
-                    ' gets a length of -1 and throws.
-                    Rédaction.StatusIndex.SelectedItem = VB.Left(StatusMEP, InStr(StatusMEP, " - ") - 1)
-                    Rédaction.StatusPrioritéIndex.SelectedItem = VB.Right(StatusMEP, StatusMEP.Length - InStrRev(StatusMEP, " - "))
-                    Rédaction.StatusVérificationIndex.SelectedItem = Mid(StatusMEP, InStr(StatusMEP, " - ") + 1, StatusMEP.Length - Rédaction.StatusPrioritéIndex.Text.Length - Rédaction.StatusIndex.Text.Length - 2)
+                    ' gets a length of -1 and throws. The separator is 3 characters long, so the
+                    ' last and middle parts start 3 characters after its position.
+                    My.Forms.MiseEnPage.ComboBox_Pas.SelectedItem = VB.Left(StatusMEP, InStr(StatusMEP, " - ") - 1)
+                    My.Forms.MiseEnPage.ListBox_Couleur.SelectedItem = VB.Right(StatusMEP, StatusMEP.Length - InStrRev(StatusMEP, " - ") - 2)
+                    My.Forms.MiseEnPage.ComboBox_Taille.SelectedItem = Mid(StatusMEP, InStr(StatusMEP, " - ") + 3, StatusMEP.Length - My.Forms.MiseEnPage.ListBox_Couleur.Text.Length - My.Forms.MiseEnPage.ComboBox_Pas.Text.Length - 6)
 
                 End If
 
                 If (m_Texte <> 0) Then
 
                     ' These flags are only ever set to True here, so boxes checked for an earlier
-                    ' text stay checked.
-                    If (InStr(Textes(m_Texte, 3), "Mis en page automatique") <> 0) Then
+                    ' text stay checked. They are the bold, underline and italic marks of the
+                    ' style column, as MiseEnPage.3 reads them.
+                    If (InStr(Textes(m_Texte, 3), "Gras") <> 0) Then
 
-                        Rédaction.CheckBoxMisEnPageAuto.Checked = True
-
-                    End If
-
-                    If (InStr(Textes(m_Texte, 3), "Vérifié") <> 0) Then
-
-                        Rédaction.CheckBoxVérifié.Checked = True
+                        My.Forms.MiseEnPage.cbGras.Checked = True
 
                     End If
 
-                    If (InStr(Textes(m_Texte, 3), "Révision Mis en page") <> 0) Then
+                    If (InStr(Textes(m_Texte, 3), "Souligné") <> 0) Then
 
-                        Rédaction.CheckBoxRévision.Checked = True
+                        My.Forms.MiseEnPage.cbSouligné.Checked = True
+
+                    End If
+
+                    If (InStr(Textes(m_Texte, 3), "Italique") <> 0) Then
+
+                        My.Forms.MiseEnPage.cbItalique.Checked = True
 
                     End If
 
                 End If
 
                 ' The location is set before Show so the window opens at PointAlbum.
-                Rédaction.Location = PointAlbum
+                My.Forms.MiseEnPage.Location = PointAlbum
 
-                Rédaction.Show()
+                My.Forms.MiseEnPage.Show()
 
             End If
 

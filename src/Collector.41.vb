@@ -20,78 +20,78 @@ Partial Public Class Collector
 
     ' Exporte vers code couleur
     Public Function WriteCouleur(ByVal Texte As String) As Object
-        WriteCouleur = "Black"
+        WriteCouleur = "#000000"
         If Texte = GlobalForm Then
-            WriteCouleur = "Black"
+            WriteCouleur = "#000000"
         ElseIf Texte = bleu_clair Then
-            WriteCouleur = "DeepSkyBlue"
+            WriteCouleur = "#00BFFF"
         ElseIf Texte = GrisCase Then
-            WriteCouleur = "DarkRed"
+            WriteCouleur = "#8B0000"
         ElseIf Texte = vertSave Then
-            WriteCouleur = "Green"
+            WriteCouleur = "#008000"
         ElseIf Texte = jauneSave Then
-            WriteCouleur = "Goldenrod"
+            WriteCouleur = "#DAA520"
         ElseIf Texte = Orange1 Then
-            WriteCouleur = "DarkOrange"
+            WriteCouleur = "#FF8C00"
         ElseIf Texte = Orange2 Then
-            WriteCouleur = "Firebrick"
+            WriteCouleur = "#B22222"
         ElseIf Texte = Rose1 Then
-            WriteCouleur = "MediumVioletRed"
+            WriteCouleur = "#C71585"
         ElseIf Texte = Rose2 Then
-            WriteCouleur = "Purple"
+            WriteCouleur = "#800080"
         ElseIf Texte = Bleu3 Then
-            WriteCouleur = "DarkViolet"
+            WriteCouleur = "#9400D3"
         ElseIf Texte = Bleu4 Then
-            WriteCouleur = "DodgerBlue"
+            WriteCouleur = "#1E90FF"
         ElseIf Texte = Bleu5 Then
-            WriteCouleur = "Aqua"
+            WriteCouleur = "#00FFFF"
         ElseIf Texte = Vert1 Then
-            WriteCouleur = "DarkBlue"
+            WriteCouleur = "#00008B"
         ElseIf Texte = Vert2 Then
-            WriteCouleur = "SlateBlue"
+            WriteCouleur = "#6A5ACD"
         ElseIf Texte = Jaune1 Then
-            WriteCouleur = "SpringGreen"
+            WriteCouleur = "#00FF7F"
         End If
     End Function
 
     ' Exporte vers code couleur
     Public Function GetCouleur(ByVal Texte As String) As Object
         GetCouleur = GlobalForm
-        If Texte = "Black" Then
+        If Texte = "#000000" Then
             GetCouleur = GlobalForm
-        ElseIf Texte = "DeepSkyBlue" Then
+        ElseIf Texte = "#00BFFF" Then
             GetCouleur = bleu_clair
-        ElseIf Texte = "DarkRed" Then
+        ElseIf Texte = "#8B0000" Then
             GetCouleur = GrisCase
-        ElseIf Texte = "Green" Then
+        ElseIf Texte = "#008000" Then
             GetCouleur = vertSave
-        ElseIf Texte = "Goldenrod" Then
+        ElseIf Texte = "#DAA520" Then
             GetCouleur = jauneSave
-        ElseIf Texte = "DarkOrange" Then
+        ElseIf Texte = "#FF8C00" Then
             GetCouleur = Orange1
-        ElseIf Texte = "Firebrick" Then
+        ElseIf Texte = "#B22222" Then
             GetCouleur = Orange2
-        ElseIf Texte = "MediumVioletRed" Then
+        ElseIf Texte = "#C71585" Then
             GetCouleur = Rose1
-        ElseIf Texte = "Purple" Then
+        ElseIf Texte = "#800080" Then
             GetCouleur = Rose2
-        ElseIf Texte = "DarkViolet" Then
+        ElseIf Texte = "#9400D3" Then
             GetCouleur = Bleu3
-        ElseIf Texte = "DodgerBlue" Then
+        ElseIf Texte = "#1E90FF" Then
             GetCouleur = Bleu4
-        ElseIf Texte = "Aqua" Then
+        ElseIf Texte = "#00FFFF" Then
             GetCouleur = Bleu5
-        ElseIf Texte = "DarkBlue" Then
+        ElseIf Texte = "#00008B" Then
             GetCouleur = Vert1
-        ElseIf Texte = "SlateBlue" Then
+        ElseIf Texte = "#6A5ACD" Then
             GetCouleur = Vert2
-        ElseIf Texte = "SpringGreen" Then
+        ElseIf Texte = "#00FF7F" Then
             GetCouleur = Jaune1
         End If
     End Function
 
     ' Rempli la liste déroulante des lots
-    Private Sub ChargeComboLot(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ChargeComboLot(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboLot.DropDown
         ' On efface la liste si elle n'est pas vide
         If Choix_Pays = Empty And Choix_Lot = Empty Then Exit Sub
         If Not (ComboLot.Items.IndexOf(ComboLot.Text) = -1 And Not ComboLot.Text = Empty) Then Exit Sub
@@ -115,17 +115,17 @@ Partial Public Class Collector
     End Sub
 
     ' Rempli la liste déroulante des pays
-    Private Sub ChargeComboPays(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ChargeComboPays(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_Activités.DropDown
         ' On cherche les données
         Dim MachinBddTimbres As OleDbCommand = BddTimbres.CreateCommand
         MachinBddTimbres.CommandText = CommandePays
         Dim UnMachinBddTimbres As OleDbDataReader = MachinBddTimbres.ExecuteReader()
 
         ' On rempli la liste déroulante
-        If ComboPays.Items.IndexOf(ComboPays.Text) = -1 And Not ComboPays.Text = Empty Then ComboPays.Items.Add(ComboPays.Text)
+        If ComboBox_Activités.Items.IndexOf(ComboBox_Activités.Text) = -1 And Not ComboBox_Activités.Text = Empty Then ComboBox_Activités.Items.Add(ComboBox_Activités.Text)
 
         Do While UnMachinBddTimbres.Read()
-            If Not IsDBNull(UnMachinBddTimbres.GetValue(0)) And ComboPays.Items.IndexOf(UnMachinBddTimbres.GetValue(0)) = -1 Then ComboPays.Items.Add(UnMachinBddTimbres.GetValue(0))
+            If Not IsDBNull(UnMachinBddTimbres.GetValue(0)) And ComboBox_Activités.Items.IndexOf(UnMachinBddTimbres.GetValue(0)) = -1 Then ComboBox_Activités.Items.Add(UnMachinBddTimbres.GetValue(0))
         Loop
 
         UnMachinBddTimbres.Close()
@@ -133,17 +133,17 @@ Partial Public Class Collector
     End Sub
 
     ' Rempli la liste déroulante des langues
-    Private Sub ChargeComboLangue(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ChargeComboLangue(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_Produits.DropDown
         ' On cherche les données
         Dim MachinBddTimbres As OleDbCommand = BddTimbres.CreateCommand
         MachinBddTimbres.CommandText = CommandeLangue
         Dim UnMachinBddTimbres As OleDbDataReader = MachinBddTimbres.ExecuteReader()
 
         ' On rempli la liste déroulante
-        If ComboLangue.Items.IndexOf(ComboLangue.Text) = -1 And Not ComboLangue.Text = Empty Then ComboLangue.Items.Add(ComboLangue.Text)
+        If ComboBox_Produits.Items.IndexOf(ComboBox_Produits.Text) = -1 And Not ComboBox_Produits.Text = Empty Then ComboBox_Produits.Items.Add(ComboBox_Produits.Text)
 
         Do While UnMachinBddTimbres.Read()
-            If Not IsDBNull(UnMachinBddTimbres.GetValue(0)) And ComboLangue.Items.IndexOf(UnMachinBddTimbres.GetValue(0)) = -1 Then ComboLangue.Items.Add(UnMachinBddTimbres.GetValue(0))
+            If Not IsDBNull(UnMachinBddTimbres.GetValue(0)) And ComboBox_Produits.Items.IndexOf(UnMachinBddTimbres.GetValue(0)) = -1 Then ComboBox_Produits.Items.Add(UnMachinBddTimbres.GetValue(0))
         Loop
 
         UnMachinBddTimbres.Close()
@@ -151,18 +151,18 @@ Partial Public Class Collector
     End Sub
 
     ' Valide le nouveau pays saisi
-    Private Sub TransmettreNouveauPays(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TransmettreNouveauPays(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bouton_AjoutActivité.Click
         ' Ajout d'un nouveau pays dans la base
         '-------------------------------------
         Champ(1) = ""            ' Blocage du champ "Type"
-        Champ(2) = "R"           ' Statut 
-        Champ(3) = GetStringSQL(ComboPays.Text)
-        Champ(4) = GetStringSQL(ComboLangue.Text)
-        Champ(5) = GetDoubleSQL(TextSomExpert.Text)
-        Champ(6) = GetDoubleSQL(TextSomWebmestre.Text)
-        Champ(10) = GetStringSQL(ComboExpert.Text)
+        Champ(2) = GetStringSQL("R") ' Statut 
+        Champ(3) = GetStringSQL(ComboBox_Activités.Text)
+        Champ(4) = GetStringSQL(ComboBox_Produits.Text)
+        Champ(5) = GetDoubleSQL(TextBox_CoteActivité.Text)
+        Champ(6) = GetDoubleSQL(TextBox_Prix.Text)
+        Champ(10) = GetStringSQL(TextBox_ObsActivité.Text)
         Champ(11) = GetStringPays("A")
-        Champ(12) = GetStringSQL(CStr(CalendrierSomPaiement.SelectionRange.Start))
+        Champ(12) = GetStringSQL(CStr(Calendrier.SelectionRange.Start))
 
         Dim Machin2BddTimbres As OleDbCommand = BddTimbres.CreateCommand
         Machin2BddTimbres.CommandText = ClefMax
@@ -200,12 +200,12 @@ Partial Public Class Collector
 
         ' On lit les données dans la base
         AfficherListePays()
-        AfficherListeLots()
+        ChargeComboLot(Nothing, Nothing)
         AfficherBilan()
     End Sub
 
     ' Rempli la liste déroulante des franchises postales
-    Private Sub ChargeComboFranchise(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ChargeComboFranchise(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboFranchisePostale.DropDown
         ' On cherche les données
         Dim MachinBddTimbres As OleDbCommand = BddTimbres.CreateCommand
         MachinBddTimbres.CommandText = CommandeFranchise
@@ -227,7 +227,7 @@ Partial Public Class Collector
         MachinBddTimbres.CommandText = CommandePaysGestion
         Dim UnMachinBddTimbres As OleDbDataReader = MachinBddTimbres.ExecuteReader()
         Dim i As Integer ' Compteur
-        GrilleGestionPays.Rows.Clear() ' On efface les données précédentes
+        DataGrid_Activités.Rows.Clear() ' On efface les données précédentes
 
         i = 0
         importfaciale = 0 ' Re-initialisation des sommes pour grille de gestion des lots
@@ -238,7 +238,7 @@ Partial Public Class Collector
         importcatalogueneuf = 0
         importcataloguedivers = 0
 
-        With GrilleGestionPays
+        With DataGrid_Activités
             .ColumnCount = 7
 
             Do While UnMachinBddTimbres.Read()
@@ -279,17 +279,29 @@ Partial Public Class Collector
     End Sub
 
     ' Début de la modification d'une cellule
-    Private Sub DebutModifCellule(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs)
-        If IsDBNull(GrilleGestionPays.CurrentCell.Value) Then GrilleGestionPays.CurrentCell.Value = Empty
-        Champ(1) = GrilleGestionPays.CurrentCell.Value
-        Clef_Lue = GrilleGestionPays.Item(0, GrilleGestionPays.CurrentCell.RowIndex).Value
-        CptChamp = GrilleGestionPays.CurrentCell.ColumnIndex
-        IndexCell = GrilleGestionPays.CurrentCell.ColumnIndex
+    Private Sub DebutModifCellule(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles DataGrid_Activités.CellBeginEdit
+        If IsDBNull(DataGrid_Activités.CurrentCell.Value) Then DataGrid_Activités.CurrentCell.Value = Empty
+        Champ(1) = DataGrid_Activités.CurrentCell.Value
+        Clef_Lue = DataGrid_Activités.Item(0, DataGrid_Activités.CurrentCell.RowIndex).Value
+        CptChamp = DataGrid_Activités.CurrentCell.ColumnIndex
+        IndexCell = DataGrid_Activités.CurrentCell.ColumnIndex
     End Sub
     ' Modifie l'aspect de la cellule en cours
-    Private Sub ModifCelluleActive(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
-        If GrilleGestionPays.Rows.Count = 0 Then Exit Sub
-        GrilleGestionPays.CurrentRow.DefaultCellStyle.Font = New Font(GrilleGestionPays.Font, FontStyle.Bold)
-        CptChamp = GrilleGestionPays.CurrentCell.ColumnIndex
+    Private Sub ModifCelluleActive(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGrid_Activités.CellEnter
+        If DataGrid_Activités.Rows.Count = 0 Then Exit Sub
+        DataGrid_Activités.CurrentRow.DefaultCellStyle.Font = New Font(DataGrid_Activités.Font, FontStyle.Bold)
+        CptChamp = DataGrid_Activités.CurrentCell.ColumnIndex
     End Sub
+
+    ''' <summary>
+    ''' Montre les totaux que AfficherListePays a comptés, par les totaux de la grille (Collector.43).
+    ''' </summary>
+    Private Sub AfficherBilan()
+        Total_Avant_Modification = importneuf
+        Total_Après_Modification = importdivers
+        Total_Différence = importcatalogueneuf
+        Total_Avant_DGV_Modif = importcataloguedivers
+        Affiche_Totaux()
+    End Sub
+
 End Class

@@ -13,7 +13,7 @@ Partial Public Class Collector
     Private A_Ajouter As Boolean
     Private NB_Colonne As Integer
 
-    Private Sub Clien_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub Clien_CellValueChanged(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGrid_Activités.CellEndEdit
         Dim MajBddTimbres As OleDbCommand
 
         ' Mise à jour(MAJ) de la cellule
@@ -21,8 +21,8 @@ Partial Public Class Collector
 
         Dim Choix_Ligne As Object
         Dim Choix_Colonne As Object
-        Choix_Ligne = Clien.CurrentCell.RowIndex
-        Choix_Colonne = Clien.CurrentCell.ColumnIndex
+        Choix_Ligne = DataGrid_Activités.CurrentCell.RowIndex
+        Choix_Colonne = DataGrid_Activités.CurrentCell.ColumnIndex
 
         Using BddTimbres
             ConnectBddTimbres = BddTimbres.BeginTransaction
@@ -30,32 +30,32 @@ Partial Public Class Collector
             MajBddTimbres.Transaction = ConnectBddTimbres
             Try
                 If CptChamp = 1 Then
-                    Champ(2) = GetStringSQL(Clien.CurrentCell.Value)
-                    If IsDate(Champ(2)) Then
+                    Champ(2) = GetStringSQL(DataGrid_Activités.CurrentCell.Value)
+                    If IsDate(DataGrid_Activités.CurrentCell.Value) Then
                     Else
-                        Champ(2) = GetStringSQL(Espace_Texte.SelectionRange.Start)
+                        Champ(2) = GetStringSQL(Calendrier.SelectionRange.Start)
                     End If
                     MajBddTimbres.CommandText = RETOUR_FACT_SQL + Champ(2) + RETOUR_FACT_WHERE + Str(Clef_Lue)
                 End If
 
                 If CptChamp = 2 Then
-                    Champ(2) = GetStringSQL(Clien.CurrentCell.Value)
+                    Champ(2) = GetStringSQL(DataGrid_Activités.CurrentCell.Value)
                     MajBddTimbres.CommandText = NUMERO_PIECE_SQL + Champ(2) + RETOUR_FACT_WHERE + Str(Clef_Lue)
                 End If
 
                 If CptChamp = 3 Then
-                    Champ(2) = GetStringSQL(Clien.CurrentCell.Value)
+                    Champ(2) = GetStringSQL(DataGrid_Activités.CurrentCell.Value)
                     MajBddTimbres.CommandText = ID_TIERS_SQL + Champ(2) + RETOUR_FACT_WHERE + Str(Clef_Lue)
                 End If
 
                 If CptChamp = 4 Then
-                    Champ(2) = GetStringSQL(Clien.CurrentCell.Value)
+                    Champ(2) = GetStringSQL(DataGrid_Activités.CurrentCell.Value)
                     MajBddTimbres.CommandText = ID_MODELE_COMPTE_SQL + Champ(2) + RETOUR_FACT_WHERE + Str(Clef_Lue)
                 End If
 
                 If CptChamp = 5 Then
                     Dim ChampNUM As Object
-                    ChampNUM = Clien.CurrentCell.Value
+                    ChampNUM = DataGrid_Activités.CurrentCell.Value
                     ChampNUM = ChampNUM.ToString.Replace(",", ".")     'Corriger avec virgule en point (,->.)
 
                     If IsNumeric(ChampNUM) Then
@@ -67,25 +67,25 @@ Partial Public Class Collector
 
                     Champ(2) = GetDoubleSQL(ChampNUM)
 
-                    Clien.CurrentCell.Value = StrConvert(ChampNUM)
+                    DataGrid_Activités.CurrentCell.Value = GetStringMonnaie(ChampNUM)
                     MajBddTimbres.CommandText = MONTANT_DEBIT_SQL + Champ(2) + RETOUR_FACT_WHERE + Str(Clef_Lue)
                     Dim Col_Avant As Object
-                    Col_Avant = Clien.CurrentCell.ColumnIndex - 3
+                    Col_Avant = DataGrid_Activités.CurrentCell.ColumnIndex - 3
                     Dim Ligne_Avant As Object
-                    Ligne_Avant = Clien.CurrentCell.RowIndex
+                    Ligne_Avant = DataGrid_Activités.CurrentCell.RowIndex
 
-                    If InStr(Clien.Item(Col_Avant, Ligne_Avant).Value, DISPARAIS_SANS_LETTER) Or InStr(Clien.Item(Col_Avant, Ligne_Avant).Value, TRAITE_PAR_LETTER) Then
-                        Total_COMPTE_DEBIT = Total_COMPTE_DEBIT + StrConvert(Champ(2)) - StrConvert(Champ(1))
+                    If InStr(DataGrid_Activités.Item(Col_Avant, Ligne_Avant).Value, DISPARAIS_SANS_LETTER) Or InStr(DataGrid_Activités.Item(Col_Avant, Ligne_Avant).Value, TRAITE_PAR_LETTER) Then
+                        Total_COMPTE_DEBIT = Total_COMPTE_DEBIT + GetStringMonnaie(Champ(2)) - GetStringMonnaie(Champ(1))
                     End If
 
-                    If InStr(Clien.Item(Col_Avant, Ligne_Avant).Value, A_PAYER_LETTER) Then
-                        Total_COMPTE_CREDIT = Total_COMPTE_CREDIT + StrConvert(Champ(2)) - StrConvert(Champ(1))
+                    If InStr(DataGrid_Activités.Item(Col_Avant, Ligne_Avant).Value, A_PAYER_LETTER) Then
+                        Total_COMPTE_CREDIT = Total_COMPTE_CREDIT + GetStringMonnaie(Champ(2)) - GetStringMonnaie(Champ(1))
                     End If
                 End If
 
                 If CptChamp = 6 Then
                     Dim ChampNUM As Object
-                    ChampNUM = Clien.CurrentCell.Value
+                    ChampNUM = DataGrid_Activités.CurrentCell.Value
                     ChampNUM = ChampNUM.ToString.Replace(",", ".")     'Corriger avec virgule en point (,->.)
 
                     If IsNumeric(ChampNUM) Then
@@ -96,19 +96,19 @@ Partial Public Class Collector
                     End If
 
                     Champ(2) = GetDoubleSQL(ChampNUM)
-                    Clien.CurrentCell.Value = StrConvert(ChampNUM)
+                    DataGrid_Activités.CurrentCell.Value = GetStringMonnaie(ChampNUM)
                     MajBddTimbres.CommandText = MONTANT_CREDIT_SQL + Champ(2) + RETOUR_FACT_WHERE + Str(Clef_Lue)
                     Dim Col_Avant As Object
-                    Col_Avant = Clien.CurrentCell.ColumnIndex - 4
+                    Col_Avant = DataGrid_Activités.CurrentCell.ColumnIndex - 4
                     Dim Ligne_Avant As Object
-                    Ligne_Avant = Clien.CurrentCell.RowIndex
+                    Ligne_Avant = DataGrid_Activités.CurrentCell.RowIndex
 
-                    If InStr(Clien.Item(Col_Avant, Ligne_Avant).Value, DISPARAIS_SANS_LETTER) Or InStr(Clien.Item(Col_Avant, Ligne_Avant).Value, TRAITE_PAR_LETTER) Then
-                        Total_CREDIT_Piece = Total_CREDIT_Piece + StrConvert(Champ(2)) - StrConvert(Champ(1))
+                    If InStr(DataGrid_Activités.Item(Col_Avant, Ligne_Avant).Value, DISPARAIS_SANS_LETTER) Or InStr(DataGrid_Activités.Item(Col_Avant, Ligne_Avant).Value, TRAITE_PAR_LETTER) Then
+                        Total_CREDIT_Piece = Total_CREDIT_Piece + GetStringMonnaie(Champ(2)) - GetStringMonnaie(Champ(1))
                     End If
 
-                    If InStr(Clien.Item(Col_Avant, Ligne_Avant).Value, A_PAYER_LETTER) Then
-                        Total_CREDIT_A_PAYER = Total_CREDIT_A_PAYER + StrConvert(Champ(2)) - StrConvert(Champ(1))
+                    If InStr(DataGrid_Activités.Item(Col_Avant, Ligne_Avant).Value, A_PAYER_LETTER) Then
+                        Total_CREDIT_A_PAYER = Total_CREDIT_A_PAYER + GetStringMonnaie(Champ(2)) - GetStringMonnaie(Champ(1))
                     End If
 
                 End If
@@ -130,10 +130,10 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub SupprimeEnregistrement()
+    Private Sub SupprimeEnregistrement(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bouton_SupprActivité.Click
 
-        If Clien.RowCount Then
-            Clef_Lue = CDbl(Clien.Item(0, Clien.CurrentCell.RowIndex).Value)
+        If DataGrid_Activités.RowCount Then
+            Clef_Lue = CDbl(DataGrid_Activités.Item(0, DataGrid_Activités.CurrentCell.RowIndex).Value)
 
             'Code qui supprime cet enregistrement et son code est Clef_Lue
 
@@ -141,32 +141,32 @@ Partial Public Class Collector
             SelectBddTimbres = BddTimbres.CreateCommand
             SelectBddTimbres.CommandText = DELETE_TIMBRES_SQL + Str(Clef_Lue)
             SelectBddTimbres.ExecuteNonQuery()
-            Lister_case()
+            AFFICHAGE(Nothing, Nothing)
 
             Veriffie_Debit_Credit()
             Afficher_Entete()
         End If
     End Sub
 
-    Private Sub Changer_Entete(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Changer_Entete(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bouton_ModActivité.Click
 
-        If Clien.Rows.Count Then
+        If DataGrid_Activités.Rows.Count Then
             Dim Ligne_Trie As Object
 
-            Ligne_Trie = Clien.CurrentCell.RowIndex
+            Ligne_Trie = DataGrid_Activités.CurrentCell.RowIndex
             Champ(1) = RETOUR_FACT
 
             Champ(2) = NUMERO_PIECE
-            Champ(3) = GetStringSQL(Client.Text)
-            Champ(4) = GetStringSQL(Compte.Text)
-            Champ(5) = GetDoubleSQL(MONTANT_DEBIT.Text)
-            Champ(6) = GetDoubleSQL(MONTANT_CREDIT.Text)
-            Champ(10) = GetStringSQL(LIBELLER_PIECE.Text)
+            Champ(3) = GetStringSQL(ComboBox_Activités.Text)
+            Champ(4) = GetStringSQL(ComboBox_Produits.Text)
+            Champ(5) = GetDoubleSQL(TextBox_CoteActivité.Text)
+            Champ(6) = GetDoubleSQL(TextBox_Prix.Text)
+            Champ(10) = GetStringSQL(TextBox_ObsActivité.Text)
 
-            Champ(11) = GetStringPays(PAYS)
-            Champ(12) = GetStringSQL(Espace_Texte.SelectionRange.Start)
+            Champ(11) = GetStringPays(Module1.PAYS)
+            Champ(12) = GetStringSQL(Calendrier.SelectionRange.Start)
 
-            Clef_Lue = CDbl(Clien.Item(0, Clien.CurrentCell.RowIndex).Value)
+            Clef_Lue = CDbl(DataGrid_Activités.Item(0, DataGrid_Activités.CurrentCell.RowIndex).Value)
 
             Using BddTimbres  'BddTimbres assure qu'une fois utilisée, la connexion sera
                 'automatiquement fermée
@@ -190,34 +190,34 @@ Partial Public Class Collector
             BddTimbres = New OleDbConnection(APPPATH)
             BddTimbres.Open()
             '#########AFFICHAGE#######
-            Clien.Item(2, Clien.CurrentCell.RowIndex).Value = Client.Text
-            Clien.Item(3, Clien.CurrentCell.RowIndex).Value = Compte.Text
-            Clien.Item(4, Clien.CurrentCell.RowIndex).Value = LIBELLER_PIECE.Text
-            If IsNumeric(MONTANT_DEBIT.Text) Then
-                Clien.Item(5, Clien.CurrentCell.RowIndex).Value = StrConvert(MONTANT_DEBIT.Text)
-            Else : Clien.Item(5, Clien.CurrentCell.RowIndex).Value = MONTANT_VIRGULE
+            DataGrid_Activités.Item(2, DataGrid_Activités.CurrentCell.RowIndex).Value = ComboBox_Activités.Text
+            DataGrid_Activités.Item(3, DataGrid_Activités.CurrentCell.RowIndex).Value = ComboBox_Produits.Text
+            DataGrid_Activités.Item(4, DataGrid_Activités.CurrentCell.RowIndex).Value = TextBox_ObsActivité.Text
+            If IsNumeric(TextBox_CoteActivité.Text) Then
+                DataGrid_Activités.Item(5, DataGrid_Activités.CurrentCell.RowIndex).Value = GetStringMonnaie(TextBox_CoteActivité.Text)
+            Else : DataGrid_Activités.Item(5, DataGrid_Activités.CurrentCell.RowIndex).Value = MONTANT_VIRGULE
             End If
-            If IsNumeric(MONTANT_CREDIT.Text) Then
-                Clien.Item(6, Clien.CurrentCell.RowIndex).Value = StrConvert(MONTANT_CREDIT.Text)
-            Else : Clien.Item(6, Clien.CurrentCell.RowIndex).Value = MONTANT_VIRGULE
+            If IsNumeric(TextBox_Prix.Text) Then
+                DataGrid_Activités.Item(6, DataGrid_Activités.CurrentCell.RowIndex).Value = GetStringMonnaie(TextBox_Prix.Text)
+            Else : DataGrid_Activités.Item(6, DataGrid_Activités.CurrentCell.RowIndex).Value = MONTANT_VIRGULE
             End If
 
-            Clien.Item(1, Clien.CurrentCell.RowIndex).Value = Microsoft.VisualBasic.Left(Espace_Texte.SelectionRange.Start, 10)
+            DataGrid_Activités.Item(1, DataGrid_Activités.CurrentCell.RowIndex).Value = Microsoft.VisualBasic.Left(Calendrier.SelectionRange.Start, 10)
 
-            Lister_case()
-            Clien.Item(1, CInt(Ligne_Trie)).Selected = True
+            AFFICHAGE(Nothing, Nothing)
+            DataGrid_Activités.Item(1, CInt(Ligne_Trie)).Selected = True
             Afficher_Entete()
             Veriffie_Debit_Credit()
         End If
     End Sub
 
-    Private Sub TRIE_PAR_DATE(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub TRIE_PAR_DATE(ByVal sender As Object, ByVal e As EventArgs) Handles DataGrid_Activités.Sorted
         If A_Ajouter Then
 
             Dim Ligne_Trie, Colonne_Trie As Object
 
-            Ligne_Trie = Clien.CurrentCell.RowIndex
-            Colonne_Trie = Clien.CurrentCell.ColumnIndex
+            Ligne_Trie = DataGrid_Activités.CurrentCell.RowIndex
+            Colonne_Trie = DataGrid_Activités.CurrentCell.ColumnIndex
 
             If Colonne_Trie <> NB_Colonne And Ligne_Trie <> 0 Then
                 Ligne_Trie = Ligne_Trie + 1
@@ -227,7 +227,7 @@ Partial Public Class Collector
                 Ligne_Trie = 0
             End If
 
-            Clien.CurrentCell = Clien.Rows.Item(CInt(Ligne_Trie)).Cells.Item(Colonne_Trie)
+            DataGrid_Activités.CurrentCell = DataGrid_Activités.Rows.Item(CInt(Ligne_Trie)).Cells.Item(Colonne_Trie)
 
             A_Ajouter = False
 
@@ -238,7 +238,7 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub AFFICHAGE(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub AFFICHAGE(ByVal sender As Object, ByVal e As EventArgs) Handles Bouton_ToutVoir.Click
 
         Dim SelectBddTimbres As OleDbCommand
         SelectBddTimbres = BddTimbres.CreateCommand
@@ -251,7 +251,7 @@ Partial Public Class Collector
 
         TimbresDonneesLu = SelectBddTimbres.ExecuteReader
 
-        Clien.Rows.Clear()
+        DataGrid_Activités.Rows.Clear()
         Dim NoRow As Integer       'Compteur de ligne 0
 
         'Pour le total pour chaque compte
@@ -261,49 +261,50 @@ Partial Public Class Collector
         Total_COMPTE_CREDIT = 0
         Total_COMPTE_DEBIT = 0
         Total_CREDIT_Piece = 0
+        Total_CREDIT_A_PAYER = 0
 
-        Clien.ColumnCount = 7
+        DataGrid_Activités.ColumnCount = 7
 
         Do While TimbresDonneesLu.Read = True
 
-            Clien.RowCount = NoRow + 1
+            DataGrid_Activités.RowCount = NoRow + 1
 
-            Clien.Item(0, NoRow).Value = TimbresDonneesLu.GetValue(0)
-            Clien.Item(1, NoRow).Value = Microsoft.VisualBasic.Left(TimbresDonneesLu.GetValue(8), 10)
-            Clien.Item(1, NoRow).ReadOnly = False
+            DataGrid_Activités.Item(0, NoRow).Value = TimbresDonneesLu.GetValue(0)
+            DataGrid_Activités.Item(1, NoRow).Value = Microsoft.VisualBasic.Left(TimbresDonneesLu.GetValue(8), 10)
+            DataGrid_Activités.Item(1, NoRow).ReadOnly = False
 
-            Clien.Item(2, NoRow).Value = TimbresDonneesLu.GetValue(3)
-            If IsDBNull(Clien.Item(2, NoRow).Value) Then Clien.Item(2, NoRow).Value = MONTANT_VIRGULE
-            Clien.Item(2, NoRow).ReadOnly = False
+            DataGrid_Activités.Item(2, NoRow).Value = TimbresDonneesLu.GetValue(3)
+            If IsDBNull(DataGrid_Activités.Item(2, NoRow).Value) Then DataGrid_Activités.Item(2, NoRow).Value = MONTANT_VIRGULE
+            DataGrid_Activités.Item(2, NoRow).ReadOnly = False
 
-            Clien.Item(3, NoRow).Value = TimbresDonneesLu.GetValue(4)
-            If IsDBNull(Clien.Item(3, NoRow).Value) Then Clien.Item(3, NoRow).Value = MONTANT_VIRGULE
-            Clien.Item(3, NoRow).ReadOnly = False
+            DataGrid_Activités.Item(3, NoRow).Value = TimbresDonneesLu.GetValue(4)
+            If IsDBNull(DataGrid_Activités.Item(3, NoRow).Value) Then DataGrid_Activités.Item(3, NoRow).Value = MONTANT_VIRGULE
+            DataGrid_Activités.Item(3, NoRow).ReadOnly = False
 
-            Clien.Item(4, NoRow).Value = TimbresDonneesLu.GetValue(7)
-            If IsDBNull(Clien.Item(4, NoRow).Value) Then Clien.Item(4, NoRow).Value = MONTANT_VIRGULE
-            Clien.Item(4, NoRow).ReadOnly = False
+            DataGrid_Activités.Item(4, NoRow).Value = TimbresDonneesLu.GetValue(7)
+            If IsDBNull(DataGrid_Activités.Item(4, NoRow).Value) Then DataGrid_Activités.Item(4, NoRow).Value = MONTANT_VIRGULE
+            DataGrid_Activités.Item(4, NoRow).ReadOnly = False
 
-            Clien.Item(5, NoRow).Value = FormatCurrency(TimbresDonneesLu.GetValue(5), 2, TriState.UseDefault, TriState.True, TriState.True)
-            Clien.Item(5, NoRow).ReadOnly = False
+            DataGrid_Activités.Item(5, NoRow).Value = FormatCurrency(TimbresDonneesLu.GetValue(5), 2, TriState.UseDefault, TriState.True, TriState.True)
+            DataGrid_Activités.Item(5, NoRow).ReadOnly = False
 
-            If InStr(Clien.Item(2, NoRow).Value, A_PAYER_LETTER) Then
-                Total_COMPTE_CREDIT = (Total_COMPTE_CREDIT + Clien.Item(5, NoRow).Value)
+            If InStr(DataGrid_Activités.Item(2, NoRow).Value, A_PAYER_LETTER) Then
+                Total_COMPTE_CREDIT = (Total_COMPTE_CREDIT + DataGrid_Activités.Item(5, NoRow).Value)
             End If
 
-            If InStr(Clien.Item(2, NoRow).Value, DISPARAIS_SANS_LETTER) Then
-                Total_COMPTE_DEBIT = (Total_COMPTE_DEBIT + Clien.Item(5, NoRow).Value)
+            If InStr(DataGrid_Activités.Item(2, NoRow).Value, DISPARAIS_SANS_LETTER) Or InStr(DataGrid_Activités.Item(2, NoRow).Value, TRAITE_PAR_LETTER) Then
+                Total_COMPTE_DEBIT = (Total_COMPTE_DEBIT + DataGrid_Activités.Item(5, NoRow).Value)
             End If
 
-            Clien.Item(6, NoRow).Value = FormatCurrency(TimbresDonneesLu.GetValue(6), 2, TriState.UseDefault, TriState.True, TriState.True)
-            Clien.Item(6, NoRow).ReadOnly = False
+            DataGrid_Activités.Item(6, NoRow).Value = FormatCurrency(TimbresDonneesLu.GetValue(6), 2, TriState.UseDefault, TriState.True, TriState.True)
+            DataGrid_Activités.Item(6, NoRow).ReadOnly = False
 
-            If InStr(Clien.Item(2, NoRow).Value, DISPARAIS_SANS_LETTER) Then
-                Total_CREDIT_Piece = (Total_CREDIT_Piece + Clien.Item(6, NoRow).Value)
+            If InStr(DataGrid_Activités.Item(2, NoRow).Value, DISPARAIS_SANS_LETTER) Or InStr(DataGrid_Activités.Item(2, NoRow).Value, TRAITE_PAR_LETTER) Then
+                Total_CREDIT_Piece = (Total_CREDIT_Piece + DataGrid_Activités.Item(6, NoRow).Value)
             End If
 
-            If InStr(Clien.Item(2, NoRow).Value, A_PAYER_LETTER) Then
-                Total_CREDIT_A_PAYER = (Total_CREDIT_A_PAYER + Clien.Item(6, NoRow).Value)
+            If InStr(DataGrid_Activités.Item(2, NoRow).Value, A_PAYER_LETTER) Then
+                Total_CREDIT_A_PAYER = (Total_CREDIT_A_PAYER + DataGrid_Activités.Item(6, NoRow).Value)
             End If
 
             NoRow = NoRow + 1
@@ -313,13 +314,13 @@ Partial Public Class Collector
         TimbresDonneesLu.Close()
 
         'Libérer l'état du clavier
-        Clien.Focus()
+        DataGrid_Activités.Focus()
         Afficher_Entete()
         Veriffie_Debit_Credit()
 
     End Sub
 
-    Private Sub PASSER_FACTURE_CLICK(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub PASSER_FACTURE_CLICK(ByVal sender As Object, ByVal e As EventArgs) Handles Bouton_Dépenses.Click
 
         Dim SelectBddTimbres As OleDbCommand
         SelectBddTimbres = BddTimbres.CreateCommand
@@ -331,59 +332,60 @@ Partial Public Class Collector
         Dim TimbresDonneesLu As OleDbDataReader
 
         TimbresDonneesLu = SelectBddTimbres.ExecuteReader
-        Clien.Rows.Clear()
+        DataGrid_Activités.Rows.Clear()
 
         Dim NoRow As Integer       'Compteur de ligne 0
         'Pour le total pour chaque compte
         Total_COMPTE_CREDIT = 0
         Total_COMPTE_DEBIT = 0
         Total_CREDIT_Piece = 0
+        Total_CREDIT_A_PAYER = 0
 
         NoRow = 0 'C'est le chiffre de la ligne du datagrid
         Total_CREDIT = 0 'Pour le total (Crédit ou Débit)
         Total_DEBIT = 0 '((Crédit ou Débit))
         Total_DEBIT_Piece = 0
-        Clien.ColumnCount = 7
+        DataGrid_Activités.ColumnCount = 7
 
         Do While TimbresDonneesLu.Read = True
 
-            Clien.RowCount = NoRow + 1
+            DataGrid_Activités.RowCount = NoRow + 1
 
-            Clien.Item(0, NoRow).Value = TimbresDonneesLu.GetValue(0)
-            Clien.Item(1, NoRow).Value = Microsoft.VisualBasic.Left(TimbresDonneesLu.GetValue(8), 10)
-            Clien.Item(1, NoRow).ReadOnly = False
+            DataGrid_Activités.Item(0, NoRow).Value = TimbresDonneesLu.GetValue(0)
+            DataGrid_Activités.Item(1, NoRow).Value = Microsoft.VisualBasic.Left(TimbresDonneesLu.GetValue(8), 10)
+            DataGrid_Activités.Item(1, NoRow).ReadOnly = False
 
-            Clien.Item(2, NoRow).Value = TimbresDonneesLu.GetValue(3)
-            If IsDBNull(Clien.Item(2, NoRow).Value) Then Clien.Item(2, NoRow).Value = MONTANT_VIRGULE
-            Clien.Item(2, NoRow).ReadOnly = False
+            DataGrid_Activités.Item(2, NoRow).Value = TimbresDonneesLu.GetValue(3)
+            If IsDBNull(DataGrid_Activités.Item(2, NoRow).Value) Then DataGrid_Activités.Item(2, NoRow).Value = MONTANT_VIRGULE
+            DataGrid_Activités.Item(2, NoRow).ReadOnly = False
 
-            Clien.Item(3, NoRow).Value = TimbresDonneesLu.GetValue(4)
-            If IsDBNull(Clien.Item(3, NoRow).Value) Then Clien.Item(3, NoRow).Value = MONTANT_VIRGULE
-            Clien.Item(3, NoRow).ReadOnly = False
+            DataGrid_Activités.Item(3, NoRow).Value = TimbresDonneesLu.GetValue(4)
+            If IsDBNull(DataGrid_Activités.Item(3, NoRow).Value) Then DataGrid_Activités.Item(3, NoRow).Value = MONTANT_VIRGULE
+            DataGrid_Activités.Item(3, NoRow).ReadOnly = False
 
-            Clien.Item(4, NoRow).Value = TimbresDonneesLu.GetValue(7)
-            If IsDBNull(Clien.Item(4, NoRow).Value) Then Clien.Item(4, NoRow).Value = MONTANT_VIRGULE
-            Clien.Item(4, NoRow).ReadOnly = False
+            DataGrid_Activités.Item(4, NoRow).Value = TimbresDonneesLu.GetValue(7)
+            If IsDBNull(DataGrid_Activités.Item(4, NoRow).Value) Then DataGrid_Activités.Item(4, NoRow).Value = MONTANT_VIRGULE
+            DataGrid_Activités.Item(4, NoRow).ReadOnly = False
 
-            Clien.Item(5, NoRow).Value = FormatCurrency(TimbresDonneesLu.GetValue(5), 2, TriState.UseDefault, TriState.True, TriState.True)
-            Clien.Item(5, NoRow).ReadOnly = False
-            If InStr(Clien.Item(2, NoRow).Value, A_PAYER_LETTER) Then
-                Total_COMPTE_CREDIT = (Total_COMPTE_CREDIT + Clien.Item(5, NoRow).Value)
+            DataGrid_Activités.Item(5, NoRow).Value = FormatCurrency(TimbresDonneesLu.GetValue(5), 2, TriState.UseDefault, TriState.True, TriState.True)
+            DataGrid_Activités.Item(5, NoRow).ReadOnly = False
+            If InStr(DataGrid_Activités.Item(2, NoRow).Value, A_PAYER_LETTER) Then
+                Total_COMPTE_CREDIT = (Total_COMPTE_CREDIT + DataGrid_Activités.Item(5, NoRow).Value)
             End If
 
-            If InStr(Clien.Item(2, NoRow).Value, DISPARAIS_SANS_LETTER) Then
-                Total_COMPTE_DEBIT = (Total_COMPTE_DEBIT + Clien.Item(5, NoRow).Value)
+            If InStr(DataGrid_Activités.Item(2, NoRow).Value, DISPARAIS_SANS_LETTER) Or InStr(DataGrid_Activités.Item(2, NoRow).Value, TRAITE_PAR_LETTER) Then
+                Total_COMPTE_DEBIT = (Total_COMPTE_DEBIT + DataGrid_Activités.Item(5, NoRow).Value)
             End If
 
-            Clien.Item(6, NoRow).Value = FormatCurrency(TimbresDonneesLu.GetValue(6), 2, TriState.UseDefault, TriState.True, TriState.True)
-            Clien.Item(6, NoRow).ReadOnly = False
+            DataGrid_Activités.Item(6, NoRow).Value = FormatCurrency(TimbresDonneesLu.GetValue(6), 2, TriState.UseDefault, TriState.True, TriState.True)
+            DataGrid_Activités.Item(6, NoRow).ReadOnly = False
 
-            If InStr(Clien.Item(2, NoRow).Value, DISPARAIS_SANS_LETTER) Then
-                Total_CREDIT_Piece = (Total_CREDIT_Piece + Clien.Item(6, NoRow).Value)
+            If InStr(DataGrid_Activités.Item(2, NoRow).Value, DISPARAIS_SANS_LETTER) Or InStr(DataGrid_Activités.Item(2, NoRow).Value, TRAITE_PAR_LETTER) Then
+                Total_CREDIT_Piece = (Total_CREDIT_Piece + DataGrid_Activités.Item(6, NoRow).Value)
             End If
 
-            If InStr(Clien.Item(2, NoRow).Value, A_PAYER_LETTER) Then
-                Total_CREDIT_A_PAYER = (Total_CREDIT_A_PAYER + Clien.Item(6, NoRow).Value)
+            If InStr(DataGrid_Activités.Item(2, NoRow).Value, A_PAYER_LETTER) Then
+                Total_CREDIT_A_PAYER = (Total_CREDIT_A_PAYER + DataGrid_Activités.Item(6, NoRow).Value)
             End If
 
             NoRow = NoRow + 1
@@ -392,14 +394,32 @@ Partial Public Class Collector
         TimbresDonneesLu.Close()
 
         'Libérer l'état du clavier
-        Clien.Focus()
+        DataGrid_Activités.Focus()
         Afficher_Entete()
         Veriffie_Debit_Credit()
 
     End Sub
 
+    ' Affiche les totaux des lignes listées dans la zone des totaux
+    Private Sub Afficher_Entete()
+        Total_Avant_Modification = Total_COMPTE_DEBIT
+        Total_Après_Modification = Total_COMPTE_CREDIT
+        Total_Différence = Total_CREDIT_Piece
+        Total_Avant_DGV_Modif = Total_CREDIT_A_PAYER
+        Affiche_Totaux()
+    End Sub
+
+    ' Un écart négatif (débit supérieur au crédit) s'affiche en rouge dans la zone des totaux
+    Private Sub Veriffie_Debit_Credit()
+        If Total_COMPTE_CREDIT - Total_COMPTE_DEBIT < 0 Then
+            TexteTotaux.ForeColor = Color.Red
+        Else
+            TexteTotaux.ForeColor = SystemColors.WindowText
+        End If
+    End Sub
+
     Private Sub TRIE_CLASSIFIE_DATE(ByVal sender As Object, ByVal e As EventArgs)
-        Lister_case()
+        AFFICHAGE(Nothing, Nothing)
         Afficher_Entete()
         Veriffie_Debit_Credit()
     End Sub

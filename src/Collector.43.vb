@@ -19,45 +19,45 @@ Partial Public Class Collector
 
 
 #Region "STYLE DES MENUS - 1"
-    Private ReadOnly CouleurOrigineODDLignes As Color
-    Private ReadOnly CouleurOrigineEVENLignes As Color
-    Private ReadOnly CouleurOrigineEnTeteColonnes As Color
+    Private ReadOnly CouleurOrigineODDLignes As Color = SystemColors.Window
+    Private ReadOnly CouleurOrigineEVENLignes As Color = SystemColors.Window
+    Private ReadOnly CouleurOrigineEnTeteColonnes As Color = SystemColors.Window
 #End Region
 
 
-    Private Sub Remplit_Champs_Depuis_Grille()
-        If Not (GrilleAchats.RowCount < 1 Or GrilleAchats.CurrentCellAddress.X = -1) Then
-            Achat_Libellé.Text = GrilleAchats(2, GrilleAchats.CurrentCell.RowIndex).Value
-            Achat_Vendeur.Text = GrilleAchats(3, GrilleAchats.CurrentCell.RowIndex).Value
-            Achat_Référence.Text = GrilleAchats(4, GrilleAchats.CurrentCell.RowIndex).Value
-            Choix_Pays_Lot_Refs.Text = Trim(GrilleAchats(5, GrilleAchats.CurrentCell.RowIndex).Value)
+    Private Sub Remplit_Champs_Depuis_Grille(sender As Object, e As DataGridViewCellEventArgs) Handles DataGrid_Activités.CellClick
+        If Not (DataGrid_Activités.RowCount < 1 Or DataGrid_Activités.CurrentCellAddress.X = -1) Then
+            ComboBox_Activités.Text = DataGrid_Activités(2, DataGrid_Activités.CurrentCell.RowIndex).Value
+            ComboBox_Produits.Text = DataGrid_Activités(3, DataGrid_Activités.CurrentCell.RowIndex).Value
+            TextBox_ObsActivité.Text = DataGrid_Activités(4, DataGrid_Activités.CurrentCell.RowIndex).Value
+            TextBox_CoteActivité.Text = Trim(DataGrid_Activités(5, DataGrid_Activités.CurrentCell.RowIndex).Value)
             Choix_Pays_Lot_Refs_Leave(Nothing, Nothing)
-            Prix_Réel.Text = Trim(GrilleAchats(6, GrilleAchats.CurrentCell.RowIndex).Value)
+            TextBox_Prix.Text = Trim(DataGrid_Activités(6, DataGrid_Activités.CurrentCell.RowIndex).Value)
             Prix_Réel_Leave(Nothing, Nothing)
-            If Not IsDate(GrilleAchats(1, GrilleAchats.CurrentCell.RowIndex).Value) Then
-                GrilleAchats(1, GrilleAchats.CurrentCell.RowIndex).Value = Today.ToString(Textes.Format_Date())
+            If Not IsDate(DataGrid_Activités(1, DataGrid_Activités.CurrentCell.RowIndex).Value) Then
+                DataGrid_Activités(1, DataGrid_Activités.CurrentCell.RowIndex).Value = Today.ToString(Textes_Achats.Format_Date())
             End If
-            CalendrierAchat.SetDate(GrilleAchats(1, GrilleAchats.CurrentCell.RowIndex).Value)
+            Calendrier.SetDate(DataGrid_Activités(1, DataGrid_Activités.CurrentCell.RowIndex).Value)
         End If
     End Sub
 
     Private Sub Affiche_Totaux()
-        TexteTotaux.Text = Textes.Libellé_Écart() + FormatCurrency(Total_Après_Modification - Total_Avant_Modification, 2, TriState.UseDefault, TriState.True, TriState.True) + Textes.Fin_Ligne()
-        TexteTotaux.Text &= Textes.Libellé_Avant() + FormatCurrency(Total_Avant_Modification, 2, TriState.UseDefault, TriState.True, TriState.True) + Textes.Fin_Ligne()
-        TexteTotaux.Text &= Textes.Libellé_Après() + FormatCurrency(Total_Après_Modification, 2, TriState.UseDefault, TriState.True, TriState.True) + Textes.Fin_Ligne()
-        TexteTotaux.Text &= Textes.Libellé_Différence() + FormatCurrency(Total_Différence, 2, TriState.UseDefault, TriState.True, TriState.True) + Textes.Fin_Ligne()
-        TexteTotaux.Text &= Textes.Libellé_Avant_Grille() + FormatCurrency(Total_Avant_DGV_Modif, 2, TriState.UseDefault, TriState.True, TriState.True)
+        TexteTotaux.Text = Textes_Achats.Libellé_Écart() + FormatCurrency(Total_Après_Modification - Total_Avant_Modification, 2, TriState.UseDefault, TriState.True, TriState.True) + Textes_Achats.Fin_Ligne()
+        TexteTotaux.Text &= Textes_Achats.Libellé_Avant() + FormatCurrency(Total_Avant_Modification, 2, TriState.UseDefault, TriState.True, TriState.True) + Textes_Achats.Fin_Ligne()
+        TexteTotaux.Text &= Textes_Achats.Libellé_Après() + FormatCurrency(Total_Après_Modification, 2, TriState.UseDefault, TriState.True, TriState.True) + Textes_Achats.Fin_Ligne()
+        TexteTotaux.Text &= Textes_Achats.Libellé_Différence() + FormatCurrency(Total_Différence, 2, TriState.UseDefault, TriState.True, TriState.True) + Textes_Achats.Fin_Ligne()
+        TexteTotaux.Text &= Textes_Achats.Libellé_Avant_Grille() + FormatCurrency(Total_Avant_DGV_Modif, 2, TriState.UseDefault, TriState.True, TriState.True)
         Texte_Temp6 = TexteTotaux.Text
     End Sub
 
 
 #Region "Evènements"
 
-    Private Sub TabsElements_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub TabsElements_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl_Albums.SelectedIndexChanged
         Try
-            If TabsElements.SelectedIndex = 2 Then
+            If TabControl_Albums.SelectedIndex = 2 Then
 
-                Ancien_Index_TabPageAlbums = TabsElements.SelectedIndex
+                Ancien_Index_TabPageAlbums = TabControl_Albums.SelectedIndex
 
                 TabPageAlbums.Enabled = False
                 RechercheAlbums.Enabled = False
@@ -79,8 +79,8 @@ Partial Public Class Collector
                 Bouton_Afficher_Masquer_Toutes_Opt_Affichage.Enabled = False
 
                 If Ancien_Index_Classeur_Album = -1 Then
-                    If ComboChoixAlbumClasseur.SelectedIndex <> -1 Then
-                        Ancien_Index_Classeur_Album = ComboChoixAlbumClasseur.SelectedIndex
+                    If ListBox_AnnéesAlbum.SelectedIndex <> -1 Then
+                        Ancien_Index_Classeur_Album = ListBox_AnnéesAlbum.SelectedIndex
                     Else
                         If Ancien_Index_Année_Album <> -1 Then
                             Ancien_Index_Classeur_Album = Ancien_Index_Année_Album
@@ -88,32 +88,32 @@ Partial Public Class Collector
                             Ancien_Index_Classeur_Album = 0
                         End If
                     End If
-                    ComboChoixAlbumClasseur.ClearSelected()
+                    ListBox_AnnéesAlbum.ClearSelected()
                     Me.Modif_Cote_Enchainées = False
-                    ComboChoixAlbumClasseur.SelectedIndex = Ancien_Index_Classeur_Album
-                    ComboChoixAlbumClasseur.Focus()
+                    ListBox_AnnéesAlbum.SelectedIndex = Ancien_Index_Classeur_Album
+                    ListBox_AnnéesAlbum.Focus()
                     Exit Sub
                 Else
-                    If ComboChoixAlbumClasseur.SelectedIndex <> Ancien_Index_Classeur_Album Then
-                        If ComboChoixAlbumClasseur.SelectedIndex <> -1 Then
-                            Ancien_Index_Classeur_Album = ComboChoixAlbumClasseur.SelectedIndex
+                    If ListBox_AnnéesAlbum.SelectedIndex <> Ancien_Index_Classeur_Album Then
+                        If ListBox_AnnéesAlbum.SelectedIndex <> -1 Then
+                            Ancien_Index_Classeur_Album = ListBox_AnnéesAlbum.SelectedIndex
                         End If
                     Else
-                        ComboChoixAlbumClasseur.Focus()
+                        ListBox_AnnéesAlbum.Focus()
                         Exit Sub
                     End If
-                    ComboChoixAlbumClasseur.ClearSelected()
+                    ListBox_AnnéesAlbum.ClearSelected()
                     Me.Modif_Cote_Enchainées = False
-                    ComboChoixAlbumClasseur.SelectedIndex = Ancien_Index_Classeur_Album
-                    ComboChoixAlbumClasseur.Focus()
+                    ListBox_AnnéesAlbum.SelectedIndex = Ancien_Index_Classeur_Album
+                    ListBox_AnnéesAlbum.Focus()
                 End If
 
             End If
 
 
-            If TabsElements.SelectedIndex = 1 Then
+            If TabControl_Albums.SelectedIndex = 1 Then
 
-                Ancien_Index_TabPageAlbums = TabsElements.SelectedIndex
+                Ancien_Index_TabPageAlbums = TabControl_Albums.SelectedIndex
 
                 TabPageAlbums.Enabled = False
                 RechercheAlbums.Enabled = False
@@ -135,33 +135,33 @@ Partial Public Class Collector
                 Bouton_Afficher_Masquer_Toutes_Opt_Affichage.Enabled = False
 
                 If Ancien_Index_Année_Album = -1 Then
-                    If ComboChoixAlbumClasseur.SelectedIndex <> -1 Then
-                        Ancien_Index_Année_Album = ComboChoixAlbumClasseur.SelectedIndex
+                    If ListBox_AnnéesAlbum.SelectedIndex <> -1 Then
+                        Ancien_Index_Année_Album = ListBox_AnnéesAlbum.SelectedIndex
                     Else
                         Ancien_Index_Année_Album = 0
                     End If
-                    ComboChoixAlbumClasseur.ClearSelected()
+                    ListBox_AnnéesAlbum.ClearSelected()
                     Me.Modif_Cote_Enchainées = False
-                    ComboChoixAlbumClasseur.SelectedIndex = Ancien_Index_Année_Album
-                    ComboChoixAlbumClasseur.Focus()
+                    ListBox_AnnéesAlbum.SelectedIndex = Ancien_Index_Année_Album
+                    ListBox_AnnéesAlbum.Focus()
                     Exit Sub
                 Else
-                    If ComboChoixAlbumClasseur.SelectedIndex <> Ancien_Index_Année_Album Then
-                        If ComboChoixAlbumClasseur.SelectedIndex <> -1 Then
-                            Ancien_Index_Année_Album = ComboChoixAlbumClasseur.SelectedIndex
+                    If ListBox_AnnéesAlbum.SelectedIndex <> Ancien_Index_Année_Album Then
+                        If ListBox_AnnéesAlbum.SelectedIndex <> -1 Then
+                            Ancien_Index_Année_Album = ListBox_AnnéesAlbum.SelectedIndex
                         End If
                     Else
-                        ComboChoixAlbumClasseur.Focus()
+                        ListBox_AnnéesAlbum.Focus()
                         Exit Sub
                     End If
-                    ComboChoixAlbumClasseur.ClearSelected()
+                    ListBox_AnnéesAlbum.ClearSelected()
                     Me.Modif_Cote_Enchainées = False
-                    ComboChoixAlbumClasseur.SelectedIndex = Ancien_Index_Année_Album
-                    ComboChoixAlbumClasseur.Focus()
+                    ListBox_AnnéesAlbum.SelectedIndex = Ancien_Index_Année_Album
+                    ListBox_AnnéesAlbum.Focus()
                 End If
             End If
 
-            If TabsElements.SelectedIndex = 0 Then
+            If TabControl_Albums.SelectedIndex = 0 Then
 
                 TabPageAlbums.Enabled = True
                 RechercheAlbums.Enabled = True
@@ -180,10 +180,10 @@ Partial Public Class Collector
                 CochesOngletsPays.Enabled = True
                 Bouton_Liste_Pays.Enabled = True
 
-                If ListBoxFiltresAffichage.Items.Count <> 0 And Filtres.Items.IndexOf(Textes.Élément_Filtre_Exclu()) = -1 Then
+                If ListBoxFiltresAffichage.Items.Count <> 0 And ListBox_PagesAlbum.Items.IndexOf(Textes_Achats.Élément_Filtre_Exclu()) = -1 Then
                     FiltresListeTimbresAffichés_Disposition_Globale_Modèles.Enabled = True
                 End If
-                If Filtres.Items.Count > 0 Then
+                If ListBox_PagesAlbum.Items.Count > 0 Then
                     Bouton_Afficher_Masquer_Tous_Descriptions_Timbres.Enabled = True
                     Bouton_Afficher_Masquer_Toutes_Opt_Affichage.Enabled = True
                 Else
@@ -194,23 +194,23 @@ Partial Public Class Collector
 
                 If Ancien_Index_Page_Album = -1 Then
 
-                    If Filtres.SelectedIndex <> -1 Then
-                        Ancien_Index_Page_Album = Filtres.SelectedIndex
+                    If ListBox_PagesAlbum.SelectedIndex <> -1 Then
+                        Ancien_Index_Page_Album = ListBox_PagesAlbum.SelectedIndex
                     Else
                         Ancien_Index_Page_Album = 0
                     End If
-                    Filtres.ClearSelected()
-                    Filtres.SelectedIndex = Ancien_Index_Page_Album
-                    Filtres.Focus()
+                    ListBox_PagesAlbum.ClearSelected()
+                    ListBox_PagesAlbum.SelectedIndex = Ancien_Index_Page_Album
+                    ListBox_PagesAlbum.Focus()
 
                 Else
 
-                    If Filtres.SelectedIndex <> -1 Then
-                        Ancien_Index_Page_Album = Filtres.SelectedIndex
+                    If ListBox_PagesAlbum.SelectedIndex <> -1 Then
+                        Ancien_Index_Page_Album = ListBox_PagesAlbum.SelectedIndex
                     End If
-                    Filtres.ClearSelected()
-                    Filtres.SelectedIndex = Ancien_Index_Page_Album
-                    Filtres.Focus()
+                    ListBox_PagesAlbum.ClearSelected()
+                    ListBox_PagesAlbum.SelectedIndex = Ancien_Index_Page_Album
+                    ListBox_PagesAlbum.Focus()
 
                 End If
             End If
@@ -223,63 +223,63 @@ Partial Public Class Collector
 #Region "ONGLET Lot / Pays / Référence"
 
 
-    Private Sub Choix_Pays_Lot_Refs_Leave(sender As Object, e As EventArgs)
+    Private Sub Choix_Pays_Lot_Refs_Leave(sender As Object, e As EventArgs) Handles TextBox_CoteActivité.Leave
 
-        Choix_Pays_Lot_Refs.Text = GetDoubleSQL(Choix_Pays_Lot_Refs.Text)
+        TextBox_CoteActivité.Text = GetDoubleSQL(TextBox_CoteActivité.Text)
 
-        If Choix_Pays_Lot_Refs.Text = Textes.Texte_Défaut() Then
-            Choix_Pays_Lot_Refs.Text = Textes.Texte_Défaut()
+        If TextBox_CoteActivité.Text = Textes_Achats.Texte_Défaut() Then
+            TextBox_CoteActivité.Text = Textes_Achats.Texte_Défaut()
         Else
-            Choix_Pays_Lot_Refs.Text = FormatCurrency(ConvertitEnMontant(Choix_Pays_Lot_Refs.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
+            TextBox_CoteActivité.Text = FormatCurrency(GetStringMonnaie(TextBox_CoteActivité.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
         End If
 
     End Sub
 
-    Private Sub Prix_Réel_Leave(sender As Object, e As EventArgs)
+    Private Sub Prix_Réel_Leave(sender As Object, e As EventArgs) Handles TextBox_Prix.Leave
 
-        Prix_Réel.Text = GetDoubleSQL(Prix_Réel.Text)
+        TextBox_Prix.Text = GetDoubleSQL(TextBox_Prix.Text)
 
-        If Prix_Réel.Text = Textes.Texte_Défaut() Then
-            Prix_Réel.Text = Textes.Texte_Défaut()
+        If TextBox_Prix.Text = Textes_Achats.Texte_Défaut() Then
+            TextBox_Prix.Text = Textes_Achats.Texte_Défaut()
         Else
-            Prix_Réel.Text = FormatCurrency(ConvertitEnMontant(Prix_Réel.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
+            TextBox_Prix.Text = FormatCurrency(GetStringMonnaie(TextBox_Prix.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
         End If
 
     End Sub
 
-    Private Sub Affiche_Info_Référence(sender As Object, e As EventArgs)
-        If ComboTypeRecherche.Text = Textes.Texte_Défaut() And Choix_Référence <> Textes.Texte_Défaut() Then
-            LabelInfoRecherche.Text = Textes.Message_Référence_Début() + Choix_Référence + Textes.Message_Référence_Fin()
+    Private Sub Affiche_Info_Référence(sender As Object, e As EventArgs) Handles ComboTypeRecherche.TextChanged
+        If ComboTypeRecherche.Text = Textes_Achats.Texte_Défaut() And Choix_Référence <> Textes_Achats.Texte_Défaut() Then
+            LabelInfoRecherche.Text = Textes_Achats.Message_Référence_Début() + Choix_Référence + Textes_Achats.Message_Référence_Fin()
         End If
-        If ComboTypeRecherche.Text = Textes.Type_Recherche_Référence() And Choix_Référence <> Textes.Texte_Défaut() Then
-            LabelInfoRecherche.Text = Textes.Message_Référence_Début() + Choix_Référence + Textes.Message_Référence_Fin()
+        If ComboTypeRecherche.Text = Textes_Achats.Type_Recherche_Référence() And Choix_Référence <> Textes_Achats.Texte_Défaut() Then
+            LabelInfoRecherche.Text = Textes_Achats.Message_Référence_Début() + Choix_Référence + Textes_Achats.Message_Référence_Fin()
         End If
     End Sub
 
-    Private Sub Vérifie_Nom_Lot(sender As Object, e As EventArgs)
-        If TexteNomLot.Text = Textes.Texte_Défaut() Then
-            LabelInfoRecherche.Text = Textes.Message_Nom_Manquant()
+    Private Sub Vérifie_Nom_Lot(sender As Object, e As EventArgs) Handles TexteNomLot.Leave
+        If TexteNomLot.Text = Textes_Achats.Texte_Défaut() Then
+            LabelInfoRecherche.Text = Textes_Achats.Message_Nom_Manquant()
         End If
     End Sub
 
 #End Region
 
 
-    Private Sub Efface_Notes(sender As Object, e As EventArgs)
-        NotesRTF.BringToFront()
-        NotesRTF.Clear()
-        NotesRTF.Focus()
-        NotesRTF.Text = Textes.Texte_Défaut()
+    Private Sub Efface_Notes(sender As Object, e As EventArgs) Handles Bouton_Effacer.Click
+        RichTextBox.BringToFront()
+        RichTextBox.Clear()
+        RichTextBox.Focus()
+        RichTextBox.Text = Textes_Achats.Texte_Défaut()
     End Sub
 
-    Private Sub Enregistre_Notes(sender As Object, e As EventArgs)
-        NotesRTF.BringToFront()
-        NotesRTF.SaveFile(Dossier_Appli + Textes.Fichier_Notes(), RichTextBoxStreamType.RichText)
-        NotesRTF.Focus()
-        NotesRTF.Text = If(NotesRTF.Text, Textes.Texte_Défaut())
+    Private Sub Enregistre_Notes(sender As Object, e As EventArgs) Handles Bouton_Enregistrer.Click
+        RichTextBox.BringToFront()
+        RichTextBox.SaveFile(Dossier_Appli + Textes_Achats.Fichier_Notes(), RichTextBoxStreamType.RichText)
+        RichTextBox.Focus()
+        RichTextBox.Text = If(RichTextBox.Text, Textes_Achats.Texte_Défaut())
     End Sub
 
-    Private Sub MenuLots_Opening(sender As Object, e As EventArgs) Handles Me.FormClosed, FtpClient.DownloadFileCompleted
+    Private Sub MenuLots_Opening(sender As Object, e As EventArgs) Handles MenuLots.Opening
         Dim Autorisé As Boolean = True
         If ListeLots.SelectedItems.Count <> 0 Then
             If ListeCatégories.SelectedItems.Count = 0 Then
@@ -287,7 +287,7 @@ Partial Public Class Collector
             End If
             MenuLots_Sélection.Enabled = True
             MenuLots_Modifier.Enabled = True
-            MenuLots_OuvrirFichier.Enabled = Autorisé And (File.Exists(TextBoxCherchéAvant) Or File.Exists(TextBoxCherchéAvant.ToLower().Replace(Textes.Extension_Ancienne(), Textes.Extension_Nouvelle())))
+            MenuLots_OuvrirFichier.Enabled = Autorisé And (File.Exists(TextBoxCherchéAvant) Or File.Exists(TextBoxCherchéAvant.ToLower().Replace(Textes_Achats.Extension_Ancienne(), Textes_Achats.Extension_Nouvelle())))
             If MenuLots_OuvrirFichier.Enabled Then
                 MenuLots_FichierOption1.Enabled = True
                 MenuLots_FichierOption2.Enabled = True
@@ -309,7 +309,7 @@ Partial Public Class Collector
         Else
             MenuLots_Sélection.Enabled = False
         End If
-        If ListeCatégories.SelectedItem = Textes.Catégorie_Particulière_1() Then
+        If ListeCatégories.SelectedItem = Textes_Achats.Catégorie_Particulière_1() Then
             MenuLots_Catégorie.Enabled = True
             MenuLots_Modifier.Enabled = False
             MenuLots_Option01.Enabled = False
@@ -324,7 +324,7 @@ Partial Public Class Collector
             MenuLots_Option10.Enabled = True
             MenuLots_Option11.Enabled = True
         End If
-        If ListeCatégories.SelectedItem = Textes.Catégorie_Particulière_2() Then
+        If ListeCatégories.SelectedItem = Textes_Achats.Catégorie_Particulière_2() Then
             MenuLots_Catégorie.Enabled = True
             MenuLots_Modifier.Enabled = False
             MenuLots_Option01.Enabled = False
@@ -339,7 +339,7 @@ Partial Public Class Collector
             MenuLots_Option10.Enabled = False
             MenuLots_Option11.Enabled = False
         End If
-        If ListeCatégories.SelectedItems.Count > 0 And ListeCatégories.SelectedItem <> Textes.Catégorie_Particulière_2() And ListeCatégories.SelectedItem <> Textes.Catégorie_Particulière_1() Then
+        If ListeCatégories.SelectedItems.Count > 0 And ListeCatégories.SelectedItem <> Textes_Achats.Catégorie_Particulière_2() And ListeCatégories.SelectedItem <> Textes_Achats.Catégorie_Particulière_1() Then
             MenuLots_Catégorie.Enabled = True
             MenuLots_Modifier.Enabled = True
             MenuLots_Option01.Enabled = True
@@ -356,7 +356,7 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub MenuChoix_Opening(sender As Object, e As CancelEventArgs) Handles FtpClientUpload.UploadFileCompleted
+    Private Sub MenuChoix_Opening(sender As Object, e As CancelEventArgs) Handles MenuChoix.Opening
         If ListeChoixPays.BackColor = CouleurOrigineODDLignes And ListeChoixPays.SelectedItems.Count <> 0 Then
             MenuChoix_Option1.Enabled = True
             MenuChoix_Option2.Enabled = True
@@ -389,15 +389,15 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub Menu_Catalogue_Ouverture(sender As Object, e As EventArgs)
-        If ListeCatégories.SelectedItem = Textes.Catégorie_Particulière_1() Or ListeCatégories.SelectedItem = Textes.Catégorie_Particulière_2() Then
+    Private Sub Menu_Catalogue_Ouverture(sender As Object, e As EventArgs) Handles Menu_Catalogue.Opening
+        If ListeCatégories.SelectedItem = Textes_Achats.Catégorie_Particulière_1() Or ListeCatégories.SelectedItem = Textes_Achats.Catégorie_Particulière_2() Then
             Menu_Ajouter_Catalogue.Enabled = False
         ElseIf Catal_Collec = 0 Then
             Menu_Ajouter_Catalogue.Enabled = True
         Else
             Menu_Ajouter_Catalogue.Enabled = False
         End If
-        If Choix_Lot = Textes.Catégorie_Particulière_1() Then
+        If Choix_Lot = Textes_Achats.Catégorie_Particulière_1() Then
             Menu_Option_Lot.Enabled = False
         End If
     End Sub
@@ -420,11 +420,11 @@ Partial Public Class Collector
                     ConnectBddTimbres = BddTimbres.BeginTransaction()
                     RequeteBddTimbres.Connection = BddTimbres
                     RequeteBddTimbres.Transaction = ConnectBddTimbres
-                    If Choix_Pays <> Textes.Texte_Défaut() Then
-                        RequeteBddTimbres.CommandText = Textes.SQL_Update_Début() + Champ(11) + Textes.SQL_Where_Pays() + GetStringSQL(Choix_Pays) + Textes.SQL_And() + TextBoxRechAvant + Textes.SQL_Fin_Pays()
+                    If Choix_Pays <> Textes_Achats.Texte_Défaut() Then
+                        RequeteBddTimbres.CommandText = Textes_Achats.SQL_Update_Début() + Champ(11) + Textes_Achats.SQL_Where_Pays() + GetStringSQL(Choix_Pays) + Textes_Achats.SQL_And() + TextBoxRechAvant + Textes_Achats.SQL_Fin_Pays()
                     End If
-                    If Choix_Lot <> Textes.Texte_Défaut() Then
-                        RequeteBddTimbres.CommandText = Textes.SQL_Update_Début() + Champ(11) + Textes.SQL_Where_Lot() + GetStringSQL(Choix_Lot) + Textes.SQL_And() + TextBoxRechAvant + Textes.SQL_Fin_Lot()
+                    If Choix_Lot <> Textes_Achats.Texte_Défaut() Then
+                        RequeteBddTimbres.CommandText = Textes_Achats.SQL_Update_Début() + Champ(11) + Textes_Achats.SQL_Where_Lot() + GetStringSQL(Choix_Lot) + Textes_Achats.SQL_And() + TextBoxRechAvant + Textes_Achats.SQL_Fin_Lot()
                     End If
                     RequeteBddTimbres.ExecuteNonQuery()
                     ConnectBddTimbres.Commit()
@@ -433,16 +433,16 @@ Partial Public Class Collector
                     BddTimbres.Close()
                 End Try
             End Using
-            BddTimbres = New OleDbConnection(Textes.Chaîne_Connexion())
+            BddTimbres = New OleDbConnection(Textes_Achats.Chaîne_Connexion())
             BddTimbres.Open()
         Next
     End Sub
 
-    Private Sub Bouton_Modifier_Click(sender As Object, e As EventArgs)
+    Private Sub Bouton_Modifier_Click(sender As Object, e As EventArgs) Handles Bouton_Modifier.Click
         Modifie_Champ_Sélection()
     End Sub
 
-    Private Sub MenuTimbres_Opening(sender As Object, e As CancelEventArgs)
+    Private Sub MenuTimbres_Opening(sender As Object, e As CancelEventArgs) Handles MenuTimbres.Opening
         If Not ListeTimbres.SelectedIndex = -1 And ListeLots.SelectedIndex = -1 Then
             MenuTimbres_Principal.Enabled = True
             MenuTimbres_Option01.Enabled = True
@@ -464,7 +464,7 @@ Partial Public Class Collector
         Else
             MenuTimbres_Principal.Enabled = False
         End If
-        If ListeCatégories.SelectedItem = Textes.Catégorie_Particulière_1() Then
+        If ListeCatégories.SelectedItem = Textes_Achats.Catégorie_Particulière_1() Then
             MenuTimbres_Option01.Enabled = False
             MenuTimbres_Option02.Enabled = False
             MenuTimbres_Option03.Enabled = False
@@ -482,7 +482,7 @@ Partial Public Class Collector
             MenuTimbres_Option14.Enabled = True
             MenuTimbres_Option15.Enabled = True
         End If
-        If ListeCatégories.SelectedItem = Textes.Catégorie_Particulière_2() Then
+        If ListeCatégories.SelectedItem = Textes_Achats.Catégorie_Particulière_2() Then
             MenuTimbres_Option01.Enabled = False
             MenuTimbres_Option02.Enabled = False
             MenuTimbres_Option03.Enabled = False
@@ -500,7 +500,7 @@ Partial Public Class Collector
             MenuTimbres_Option14.Enabled = False
             MenuTimbres_Option15.Enabled = False
         End If
-        If ListeCatégories.SelectedItems.Count > 0 And ListeCatégories.SelectedItem <> Textes.Catégorie_Particulière_2() And ListeCatégories.SelectedItem <> Textes.Catégorie_Particulière_1() Then
+        If ListeCatégories.SelectedItems.Count > 0 And ListeCatégories.SelectedItem <> Textes_Achats.Catégorie_Particulière_2() And ListeCatégories.SelectedItem <> Textes_Achats.Catégorie_Particulière_1() Then
             MenuTimbres_Option01.Enabled = True
             MenuTimbres_Option02.Enabled = True
             MenuTimbres_Option03.Enabled = True
@@ -521,8 +521,8 @@ Partial Public Class Collector
         If ListeTimbres.Items.Count = 0 Then
             MenuTimbres_Principal.Enabled = False
         End If
-        If TexteNomLot.Text = Textes.Texte_Défaut() Then
-            TexteNomLot.Text = Textes.Nom_Par_Défaut()
+        If TexteNomLot.Text = Textes_Achats.Texte_Défaut() Then
+            TexteNomLot.Text = Textes_Achats.Nom_Par_Défaut()
         End If
     End Sub
 

@@ -14,126 +14,126 @@ Partial Public Class Collector
 
     Private Sub Choix_Pays_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Texte_Temp2 = Label_Infos_Lot.Text
-        If Choix_Pays_Lots_Item1.SelectedIndex = -1 Then
+        Texte_Temp2 = TextBox_Résultat.Text
+        If ListBox_Recherches.SelectedIndex = -1 Then
             Bouton_Suivant.Enabled = False
             Exit Sub
         End If
-        If Liste_Ajouts.Rows.Count = 0 Then
+        If DataGrid_Listes.Rows.Count = 0 Then
             Bouton_Suivant.Enabled = False
         End If
 
         If Not Choix_Pays_Lots2 = Chaines.Textes.Texte_01() Then
 
-            Dim Choix_Version As Object = CStr(Choix_Version_Lot.SelectedItem)
+            Dim Choix_Version As Object = CStr(ListBox_Années.SelectedItem)
 
             Dim Version_Sup As String
 
-            If Not (Choix_Version_Lot.SelectedItems.Count = 1 Or Choix_Version_Lot.SelectedIndex = 0) Then
+            If Not (ListBox_Années.SelectedItems.Count = 1 Or ListBox_Années.SelectedIndex = 0) Then
                 Dim Version As String
                 Version = Chaines.Textes.Texte_02()
                 Dim Version_Suivante As String
-                For Each Version_Suivante In Choix_Version_Lot.SelectedItems
+                For Each Version_Suivante In ListBox_Années.SelectedItems
                     If Version_Suivante > Version Then
                         Version = Version_Suivante
                     End If
                 Next
-                Choix_Version = CStr(Choix_Version_Lot.SelectedItem) & Chaines.Textes.Texte_03() & Version
+                Choix_Version = CStr(ListBox_Années.SelectedItem) & Chaines.Textes.Texte_03() & Version
             End If
 
-            Version_Sup = Choix_Lot_Avancement.Text
+            Version_Sup = ComboBox_Texte_Saisi.Text
 
-            If Choix_Pays_Lots_Item1.SelectedIndex = 15 Then
+            If ListBox_Recherches.SelectedIndex = 15 Then
 
-                Label_Infos_Lot.Text = CStr(Chaines.Textes.Texte_04() + Version_Sup + Chaines.Textes.Texte_05() + Choix_Version + Chaines.Textes.Texte_05() + Strings.Right(CStr(Choix_Pays_Lots_Item1.SelectedItem), Choix_Pays_Lots_Item1.SelectedItem.ToString.Length - 5) + Chaines.Textes.Texte_06() + Chaines.Textes.Texte_07() + Chaines.Textes.Texte_08() + Dossier_Appli & Chaines.Textes.Texte_09())
+                TextBox_Résultat.Text = CStr(Chaines.Textes.Texte_04() + Version_Sup + Chaines.Textes.Texte_05() + Choix_Version + Chaines.Textes.Texte_05() + Strings.Right(CStr(ListBox_Recherches.SelectedItem), ListBox_Recherches.SelectedItem.ToString.Length - 5) + Chaines.Textes.Texte_06() + Chaines.Textes.Texte_07() + Chaines.Textes.Texte_08() + Dossier_Appli & Chaines.Textes.Texte_09())
                 Exit Sub
             End If
 
-            If Choix_Pays_Lots_Item2.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
-                Label_Infos_Lot.Text = CStr(Chaines.Textes.Texte_04() + CStr(Choix_Pays_Lots_Item3.SelectedItem) + Chaines.Textes.Texte_05() + Choix_Version + Chaines.Textes.Texte_05() + Strings.Right(CStr(Choix_Pays_Lots_Item1.SelectedItem), Choix_Pays_Lots_Item1.SelectedItem.ToString.Length - 5) + Chaines.Textes.Texte_06() + Chaines.Textes.Texte_07() + Chaines.Textes.Texte_08() + Dossier_Appli & Chaines.Textes.Texte_09())
+            If Liste_Pays.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
+                TextBox_Résultat.Text = CStr(Chaines.Textes.Texte_04() + CStr(ListBox_Pays_Lots.SelectedItem) + Chaines.Textes.Texte_05() + Choix_Version + Chaines.Textes.Texte_05() + Strings.Right(CStr(ListBox_Recherches.SelectedItem), ListBox_Recherches.SelectedItem.ToString.Length - 5) + Chaines.Textes.Texte_06() + Chaines.Textes.Texte_07() + Chaines.Textes.Texte_08() + Dossier_Appli & Chaines.Textes.Texte_09())
             End If
 
-            If Choix_Pays_Lots_Item4.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
-                Label_Infos_Lot.Text = CStr(Chaines.Textes.Texte_04() + CStr(Choix_Pays_Lots_Item3.SelectedItem) + Chaines.Textes.Texte_05() + Choix_Version + Chaines.Textes.Texte_05() + Strings.Right(CStr(Choix_Pays_Lots_Item1.SelectedItem), Choix_Pays_Lots_Item1.SelectedItem.ToString.Length - 5) + Chaines.Textes.Texte_06() + Chaines.Textes.Texte_07() + Chaines.Textes.Texte_08() + Dossier_Appli & Chaines.Textes.Texte_09())
+            If Liste_Lots_Thèmes.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
+                TextBox_Résultat.Text = CStr(Chaines.Textes.Texte_04() + CStr(ListBox_Pays_Lots.SelectedItem) + Chaines.Textes.Texte_05() + Choix_Version + Chaines.Textes.Texte_05() + Strings.Right(CStr(ListBox_Recherches.SelectedItem), ListBox_Recherches.SelectedItem.ToString.Length - 5) + Chaines.Textes.Texte_06() + Chaines.Textes.Texte_07() + Chaines.Textes.Texte_08() + Dossier_Appli & Chaines.Textes.Texte_09())
             End If
 
         End If
     End Sub
 
     Private Sub Choix_Pays_MouseClick(ByVal sender As Object, ByVal e As System.EventArgs)
-        Label_Infos_Lot.Text = Texte_Temp2
+        TextBox_Résultat.Text = Texte_Temp2
 
     End Sub
 
-    Private Sub Bouton_Install_Pays_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Bouton_Install_Pays_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bouton_Install_Pays.Click
 
         Try
 
-            If CoupeVR_Item1.Checked = True Then
+            If CheckBox_Hors_Connexion.Checked = True Then
 
-                Grille_Lots.Rows.Clear()
-                Grille_Lots.Refresh()
+                DataGridView_BddImages.Rows.Clear()
+                DataGridView_BddImages.Refresh()
                 MsgBox(Chaines.Textes.Texte_10(), vbExclamation, Chaines.Textes.Texte_11())
                 Exit Sub
             End If
 
             Erreur = 0
 
-            Label_Statut_Transfert.Text = Chaines.Textes.Texte_12()
+            DLEncours.Text = Chaines.Textes.Texte_12()
 
-            If Grille_Lots.Rows.Count = 0 Then
+            If DataGridView_BddImages.Rows.Count = 0 Then
                 Exit Sub
             End If
-            Grille_Lots.Visible = False
+            DataGridView_BddImages.Visible = False
             Onglets.Enabled = False
-            deja_traite = Grille_Lots.Item(9, Grille_Lots.CurrentCell.RowIndex).Value.ToString.ToUpper
+            deja_traite = DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value.ToString.ToUpper
 
-            Dim lot As Object = Grille_Lots.Item(9, Grille_Lots.CurrentCell.RowIndex).Value
+            Dim lot As Object = DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value
 
-            Dim version As Object = Grille_Lots.Item(2, Grille_Lots.CurrentCell.RowIndex).Value
+            Dim version As Object = DataGridView_BddImages.Item(2, DataGridView_BddImages.CurrentCell.RowIndex).Value
 
-            Dim Num_ligne_Lot As Object = Grille_Lots.CurrentCell.RowIndex
+            Dim Num_ligne_Lot As Object = DataGridView_BddImages.CurrentCell.RowIndex
 
             Dim i1 As Object = 0
             Dim String_Dossiers_MM() As String = {Chaines.Textes.Texte_01()}
 
-            Equipe_Avancement.Text = Chaines.Textes.Texte_13()
+            Label_Téléchargement.Text = Chaines.Textes.Texte_13()
 
-            Grille_Lots.Visible = False
+            DataGridView_BddImages.Visible = False
 
-            Dim size_Mo As Double = CDbl(Split(CStr(Grille_Lots.Item(11, Grille_Lots.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_14(), -1, CompareMethod.Binary)(0)) / (1024 * 1024)
+            Dim size_Mo As Double = CDbl(Split(CStr(DataGridView_BddImages.Item(11, DataGridView_BddImages.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_14(), -1, CompareMethod.Binary)(0)) / (1024 * 1024)
 
-            barre_ProgressBar1.Maximum = Int((size_Mo * 10)) + 1
+            ProgressBar_Partage.Maximum = Int((size_Mo * 10)) + 1
 
             Install_corrigerUrls()
 
-            Equipe_Avancement.Text = Chaines.Textes.Texte_15()
+            Label_Téléchargement.Text = Chaines.Textes.Texte_15()
 
             If Erreur = 1 Then
                 Onglets.Enabled = True
-                Grille_Lots.Visible = True
+                DataGridView_BddImages.Visible = True
                 Exit Sub
             End If
 
             If InStr(URL_A_Afficher, Chaines.Textes.Texte_16()) And InStr(URL_A_Afficher, Chaines.Textes.Texte_17()) = 0 Then
 
                 Me.Refresh()
-                Grille_Lots.Refresh()
+                DataGridView_BddImages.Refresh()
                 Liste_Avancement.Refresh()
 
-                Panel_Informations.Refresh()
+                TabPagePartager.Refresh()
                 My.Application.DoEvents()
                 Me.Cursor = Cursors.WaitCursor
 
                 CreerDossiers_Items(Nothing, Nothing)
                 Texte_Temp3 = Chaines.Textes.Texte_01()
-                If Not Label_Statut_Transfert.Text = Chaines.Textes.Texte_18() Then
+                If Not DLEncours.Text = Chaines.Textes.Texte_18() Then
 
-                    Label_Etats.Text = Chaines.Textes.Texte_19()
+                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_19()
 
-                    Label_Statut_Transfert.Text = Chaines.Textes.Texte_01()
+                    DLEncours.Text = Chaines.Textes.Texte_01()
 
-                    Dim CheminMDP As Object = Dossier_Appli & Chaines.Textes.Texte_20() & Choix_Version_Lot2.SelectedIndex & Chaines.Textes.Texte_21()
+                    Dim CheminMDP As Object = Dossier_Appli & Chaines.Textes.Texte_20() & CheckedList_Collections.SelectedIndex & Chaines.Textes.Texte_21()
 
                     Dim xx(,) As Object = New Object(1, 0) {}
 
@@ -143,7 +143,7 @@ Partial Public Class Collector
 
                         Dim Fichier_Lots As StreamWriter = New StreamWriter(CStr(CheminMDP), True, System.Text.Encoding.UTF8)
 
-                        Dim Nb_lots1 As Object = CInt(Nb_Ajouts_Lot1.Text)
+                        Dim Nb_lots1 As Object = CInt(TextBox_Nb_Pays.Text)
 
                         Dim xtext As Object
 
@@ -151,31 +151,42 @@ Partial Public Class Collector
 
                             For l As Integer = 0 To Nb_lots1 - 1
 
-                                xtext = Choix_Pays_Lots_Item2.Items(l).ToString.ToUpper & Chaines.Textes.Texte_22()
+                                xtext = Liste_Pays.Items(l).ToString.ToUpper & Chaines.Textes.Texte_22()
 
                                 Fichier_Lots.WriteLine(xtext)
+
+                                ' The new journal's lines are kept in xx as they are written, the
+                                ' countries first and the lots after them, so xx holds
+                                ' Nb_lots1 + Nb_lots2 entries like the file.
+                                Dim TabValeurs1() As Object = Strings.Split(CStr(xtext), Chaines.Textes.Texte_14(), -1, CompareMethod.Binary)
+
+                                xx(0, l) = TabValeurs1(0)
+
+                                xx(1, l) = TabValeurs1(1)
+
+                                ReDim Preserve xx(1, l + 1)
 
                             Next
 
                         End If
 
-                        Dim Nb_lots2 As Object = CInt(Nb_Ajouts_Lot2.Text)
+                        Dim Nb_lots2 As Object = CInt(TextBox_Nb_Lots.Text)
 
                         If Nb_lots2 > 0 Then
 
                             For i As Integer = 0 To Nb_lots2 - 1
 
-                                Dim xtext2 As String = Choix_Pays_Lots_Item4.Items(i).ToString.ToUpper & Chaines.Textes.Texte_22()
+                                Dim xtext2 As String = Liste_Lots_Thèmes.Items(i).ToString.ToUpper & Chaines.Textes.Texte_22()
 
                                 Fichier_Lots.WriteLine(xtext2)
 
                                 Dim TabValeurs() As Object = Strings.Split(xtext2, Chaines.Textes.Texte_14(), -1, CompareMethod.Binary)
 
-                                xx(0, i) = TabValeurs(0)
+                                xx(0, Nb_lots1 + i) = TabValeurs(0)
 
-                                xx(1, i) = TabValeurs(1)
+                                xx(1, Nb_lots1 + i) = TabValeurs(1)
 
-                                ReDim Preserve xx(1, i + 1)
+                                ReDim Preserve xx(1, Nb_lots1 + i + 1)
 
                             Next
 
@@ -259,27 +270,27 @@ Partial Public Class Collector
                     TextWriter.Close()
 
                 Else
-                    Label_Etats.Text = Chaines.Textes.Texte_26()
+                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_26()
                     GoTo 4
 
                 End If
 
-                Texte_Temp3 = Label_Etats.Text
-                Grille_Lots.Item(10, CInt(Num_ligne_Lot)).Value = Chaines.Textes.Texte_27()
+                Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
+                DataGridView_BddImages.Item(10, CInt(Num_ligne_Lot)).Value = Chaines.Textes.Texte_27()
                 Nb_ImagesTotal_Corrigees = Nb_ImagesTotal_Corrigees - String_Dossiers_MM.Length + i1
                 If Not (Nb_ImagesTotal_Corrigees = 0) Then
-                    Optimiser_Images_RW_Item2.ForeColor = System.Drawing.Color.OrangeRed
+                    뀩뀘.ForeColor = System.Drawing.Color.OrangeRed
 
                     If Nb_ImagesTotal_Corrigees = 1 Then
-                        Optimiser_Images_RW_Item2.Text = Chaines.Textes.Texte_28()
+                        뀩뀘.Text = Chaines.Textes.Texte_28()
                     End If
                     If Nb_ImagesTotal_Corrigees > 1 Then
-                        Optimiser_Images_RW_Item2.Text = Nb_ImagesTotal_Corrigees & Chaines.Textes.Texte_29()
+                        뀩뀘.Text = Nb_ImagesTotal_Corrigees & Chaines.Textes.Texte_29()
                     End If
 
                 Else
-                    Optimiser_Images_RW_Item2.ForeColor = Drawing.Color.FromArgb(80, 80, 80)
-                    Optimiser_Images_RW_Item2.Text = Chaines.Textes.Texte_30()
+                    뀩뀘.ForeColor = Drawing.Color.FromArgb(80, 80, 80)
+                    뀩뀘.Text = Chaines.Textes.Texte_30()
                 End If
 
                 Liste_Avancement.Items(5) = Liste_Avancement.Items(5).ToString.Replace(CStr(URLs_Corrigees), CStr(URLs_Corrigees - 1))
@@ -290,8 +301,8 @@ Partial Public Class Collector
 
                 Choix_Lot = CStr(Document_texte)
 
-                Grille_Lots.Visible = True
-                Grille_Lots.Refresh()
+                DataGridView_BddImages.Visible = True
+                DataGridView_BddImages.Refresh()
                 Me.Cursor = Cursors.Default
                 URL_A_Afficher = Chaines.Textes.Texte_01()
                 Finished = True
@@ -301,23 +312,23 @@ Partial Public Class Collector
                 CreerDossiers_Items(Nothing, Nothing)
                 Texte_Temp3 = Chaines.Textes.Texte_01()
 
-                If Not Label_Statut_Transfert.Text = Chaines.Textes.Texte_18() Then
+                If Not DLEncours.Text = Chaines.Textes.Texte_18() Then
 
-                    Label_Etats.Text = Chaines.Textes.Texte_31()
+                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_31()
 
-                    Label_Statut_Transfert.Text = Chaines.Textes.Texte_01()
+                    DLEncours.Text = Chaines.Textes.Texte_01()
                 Else
-                    Label_Etats.Text = Chaines.Textes.Texte_26()
+                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_26()
 
                     GoTo 4
                 End If
-                Texte_Temp3 = Label_Etats.Text
+                Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
 
                 EnregistrerModif()
-                TestReseau()
+                Verifications()
 
-                Grille_Lots.Visible = True
-                Grille_Lots.Refresh()
+                DataGridView_BddImages.Visible = True
+                DataGridView_BddImages.Refresh()
                 Me.Cursor = Cursors.Default
                 URL_A_Afficher = Chaines.Textes.Texte_01()
 
@@ -327,24 +338,24 @@ Partial Public Class Collector
             If InStr(URL_A_Afficher, Chaines.Textes.Texte_32()) <> 0 Then
                 Nb_Images = 0
                 Nb_ImagesTotal = 0
-                Pays_Images = CStr(Grille_Lots.Item(9, Grille_Lots.CurrentCell.RowIndex).Value)
+                Pays_Images = CStr(DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value)
 
-                DezipImages(CStr((Dossier_Appli & Chaines.Textes.Texte_09()) + Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value), Dossier_Appli & Chaines.Textes.Texte_33() & Pays_Images & Chaines.Textes.Texte_34())
+                DezipImages(CStr((Dossier_Appli & Chaines.Textes.Texte_09()) + DataGridView_BddImages.Item(7, DataGridView_BddImages.CurrentCell.RowIndex).Value), Dossier_Appli & Chaines.Textes.Texte_33() & Pays_Images & Chaines.Textes.Texte_34())
                 Texte_Temp3 = Chaines.Textes.Texte_01()
                 If Nb_Images > 0 Then
 
-                    Label_Etats.Text = Trim(Str(Nb_Images)) & Chaines.Textes.Texte_35() & Trim(Str(Nb_ImagesTotal)) & Chaines.Textes.Texte_36() & Dossier_Appli & Chaines.Textes.Texte_37()
+                    Label_ListeTimbresInfoOrigine.Text = Trim(Str(Nb_Images)) & Chaines.Textes.Texte_35() & Trim(Str(Nb_ImagesTotal)) & Chaines.Textes.Texte_36() & Dossier_Appli & Chaines.Textes.Texte_37()
 
                 Else
-                    Label_Etats.Text = Chaines.Textes.Texte_38() & Dossier_Appli & Chaines.Textes.Texte_39()
+                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_38() & Dossier_Appli & Chaines.Textes.Texte_39()
                 End If
 
                 deja_traite = Pays_Images
                 Choix_Pays = Pays_Images
                 Choix_Lot = Chaines.Textes.Texte_01()
-                Grille_Lots.Refresh()
+                DataGridView_BddImages.Refresh()
 
-                Texte_Temp3 = Label_Etats.Text
+                Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
 
                 Onglets.Enabled = True
                 Finished = True
@@ -358,24 +369,26 @@ Partial Public Class Collector
                 Ne_Pas_Archiver = True
 
                 Texte_Temp3 = Chaines.Textes.Texte_01()
-                If Label_Statut_Transfert.Text = Chaines.Textes.Texte_18() Then
-                    Label_Etats.Text = Chaines.Textes.Texte_26()
+                If DLEncours.Text = Chaines.Textes.Texte_18() Then
+                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_26()
                     MsgBox(Chaines.Textes.Texte_26(), MsgBoxStyle.Information, Chaines.Textes.Texte_41())
-                    Label_Statut_Transfert.Text = Chaines.Textes.Texte_01()
+                    DLEncours.Text = Chaines.Textes.Texte_01()
                     Me.Cursor = Cursors.Default
                     GoTo 4
                 End If
 
-                Texte_Temp3 = Label_Etats.Text
+                Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
                 Me.Cursor = Cursors.Default
 
-                If Not InStr(CStr(Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_42()) = 0 Then
+                If Not InStr(CStr(DataGridView_BddImages.Item(7, DataGridView_BddImages.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_42()) = 0 Then
 
                     Dim Nom_Fichier As Object
 
-                    Nom_Fichier = (Dossier_Appli & Chaines.Textes.Texte_09()) + Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value
+                    Nom_Fichier = (Dossier_Appli & Chaines.Textes.Texte_09()) + DataGridView_BddImages.Item(7, DataGridView_BddImages.CurrentCell.RowIndex).Value
 
-                    If Not System.IO.File.Exists(CStr(Nom_Fichier)) Then Exit Sub
+                    ' A missing file leaves through the common exit, which enables the tabs
+                    ' and shows the grid again.
+                    If Not System.IO.File.Exists(CStr(Nom_Fichier)) Then GoTo 4
                     Onglets.Enabled = True
                     System.Windows.Forms.Application.DoEvents()
 
@@ -388,42 +401,43 @@ Partial Public Class Collector
             End If
 
             If InStr(URL_A_Afficher, Chaines.Textes.Texte_43()) <> 0 Then
-                WebBrowser_Rapport_Suivi.BringToFront()
-                WebBrowser_Rapport_Suivi.Navigate(New System.Uri(Chaines.Textes.Texte_44()))
+                WebBrowser_PHILAWEB.BringToFront()
+                WebBrowser_PHILAWEB.Navigate(New System.Uri(Chaines.Textes.Texte_44()))
                 Texte_Temp3 = Chaines.Textes.Texte_01()
-                If Label_Statut_Transfert.Text = Chaines.Textes.Texte_18() Then
-                    Label_Etats.Text = Chaines.Textes.Texte_26()
+                If DLEncours.Text = Chaines.Textes.Texte_18() Then
+                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_26()
                     MsgBox(Chaines.Textes.Texte_26(), MsgBoxStyle.Information, Chaines.Textes.Texte_41())
-                    Label_Statut_Transfert.Text = Chaines.Textes.Texte_01()
+                    DLEncours.Text = Chaines.Textes.Texte_01()
 
                     Me.Cursor = Cursors.Default
                 Else
 
-                    If Not InStr(CStr(Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_45()) = 0 Then
-                        Label_Etats.Text = Chaines.Textes.Texte_46() & Dossier_Appli & Chaines.Textes.Texte_47()
-                        Texte_Temp3 = Label_Etats.Text
+                    If Not InStr(CStr(DataGridView_BddImages.Item(7, DataGridView_BddImages.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_45()) = 0 Then
+                        Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_46() & Dossier_Appli & Chaines.Textes.Texte_47()
+                        Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
                     End If
 
                     If MsgBox(Chaines.Textes.Texte_48(), vbYesNo, Chaines.Textes.Texte_49()) = MsgBoxResult.Yes Then
 
                         Dim Nom_Fichier As Object
 
-                        Nom_Fichier = (Dossier_Appli & Chaines.Textes.Texte_09()) + Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value
+                        Nom_Fichier = (Dossier_Appli & Chaines.Textes.Texte_09()) + DataGridView_BddImages.Item(7, DataGridView_BddImages.CurrentCell.RowIndex).Value
 
                         If Not System.IO.File.Exists(CStr(Nom_Fichier)) Then
 
                             GoTo 4
                         End If
 
-                        Onglets.SelectedIndex = 5
-                        WebBrowser_Rapport_Suivi.BringToFront()
-                        WebBrowser_Rapport_Suivi.Navigate(New System.Uri(CStr(Chaines.Textes.Texte_50() + Nom_Fichier)))
+                        ' The document shows in the web view of the sharing tab (7).
+                        Onglets.SelectedIndex = 7
+                        WebBrowser_PHILAWEB.BringToFront()
+                        WebBrowser_PHILAWEB.Navigate(New System.Uri(CStr(Chaines.Textes.Texte_50() + Nom_Fichier)))
                         Me.Cursor = Cursors.Default
 
                     Else
-                        WebBrowser_Rapport_Suivi.BringToFront()
+                        WebBrowser_PHILAWEB.BringToFront()
 
-                        WebBrowser_Rapport_Suivi.Navigate(New System.Uri(Derniere_url))
+                        WebBrowser_PHILAWEB.Navigate(New System.Uri(Derniere_url))
 
                     End If
                     URL_A_Afficher = Chaines.Textes.Texte_01()
@@ -431,16 +445,16 @@ Partial Public Class Collector
             End If
 4:
             Onglets.Enabled = True
-            Grille_Lots.Visible = True
+            DataGridView_BddImages.Visible = True
             Label_ExportMC.Visible = False
-            Texte_Temp3 = Label_Etats.Text
+            Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
 
             Me.Cursor = Cursors.Default
             URL_A_Afficher = Chaines.Textes.Texte_01()
 
         Catch ex As Exception
             Onglets.Enabled = True
-            Grille_Lots.Visible = True
+            DataGridView_BddImages.Visible = True
             Label_ExportMC.Visible = False
             URL_A_Afficher = Chaines.Textes.Texte_01()
         End Try
@@ -458,24 +472,24 @@ Partial Public Class Collector
             COMLocation = Dossier_Appli & Chaines.Textes.Texte_09()
             MMLocation = Chaines.Textes.Texte_01()
             NomDoc = Chaines.Textes.Texte_01()
-            urls_livrees.Text = Chaines.Textes.Texte_01()
+            lblProgInfo.Text = Chaines.Textes.Texte_01()
 
             Dim ftp As Object = New PPWebFunction(Site_ftp, CStr(Dossier_ftp), stringUserMdp(0), stringUserMdp(1))
 
             Dim size_rows As Object = 0
-            If Grille_Lots.Rows.Count > size_rows Then
-                If Not Grille_Lots.SelectedCells.Count = 0 Then
-                    MMLocation = Grille_Lots.Item(0, Grille_Lots.CurrentCell.RowIndex).Value
+            If DataGridView_BddImages.Rows.Count > size_rows Then
+                If Not DataGridView_BddImages.SelectedCells.Count = 0 Then
+                    MMLocation = DataGridView_BddImages.Item(0, DataGridView_BddImages.CurrentCell.RowIndex).Value
                 End If
-                If Not Grille_Lots.SelectedCells.Count = 0 Then
+                If Not DataGridView_BddImages.SelectedCells.Count = 0 Then
 
-                    NomDoc = Grille_Lots.Item(7, Grille_Lots.CurrentCell.RowIndex).Value
+                    NomDoc = DataGridView_BddImages.Item(7, DataGridView_BddImages.CurrentCell.RowIndex).Value
                 End If
-                ftp.getFile(MMLocation, COMLocation + NomDoc, True, FtpClient)
+                ftp.Download(MMLocation, COMLocation + NomDoc, True, FtpClient)
 
-                If Not Label_Statut_Transfert.Text = Chaines.Textes.Texte_18() Then
+                If Not DLEncours.Text = Chaines.Textes.Texte_18() Then
 
-                    Do Until urls_livrees.Text = Chaines.Textes.Texte_15()
+                    Do Until lblProgInfo.Text = Chaines.Textes.Texte_15()
 
                         System.Windows.Forms.Application.DoEvents()
                         Me.Cursor = Cursors.WaitCursor
@@ -497,28 +511,49 @@ Partial Public Class Collector
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
-            Label_Etats.Text = Chaines.Textes.Texte_52()
+            Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_52()
             Erreur = 1
         End Try
 
     End Sub
 
-    Private Sub ToolTip_Show(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ToolTip_Show(ByVal sender As Object, ByVal e As System.EventArgs) Handles Bouton_Install_Pays.MouseEnter, DataGridView_BddImages.MouseEnter, Liste_Avancement.MouseEnter, btnEnvoiFTP.MouseEnter, Bouton_Recevoir.MouseEnter, TextBox_Compte_Utilisateur.MouseEnter
 
-        If Not InStr(Menu_lot_entree_unique.Text, Chaines.Textes.Texte_53()) <> 0 Then
+        If Not InStr(Lab_Statut.Text, Chaines.Textes.Texte_53()) <> 0 Then
 
-            Label_Etats.Text = Chaines.Textes.Texte_54()
+            Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_54()
 
-            Bouton_Disque_Pays_L.Enabled = False
+            Btn_Aide.Enabled = False
             Exit Sub
 
         End If
 
-        Texte_Temp3 = Label_Etats.Text
-        Label_Etats.Font = New System.Drawing.Font(Texte_Temp4.Font, System.Drawing.FontStyle.Regular)
+        Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
+        Label_ListeTimbresInfoOrigine.Font = New System.Drawing.Font(Lab_Titre.Font, System.Drawing.FontStyle.Regular)
 
-        Label_Etats.ForeColor = Color.Black
-        Label_Etats.Text = FullCommandButtonToolTip_1.GetToolTip(CType(sender, Control)).Replace(Chaines.Textes.Texte_55(), Chaines.Textes.Texte_01())
+        Label_ListeTimbresInfoOrigine.ForeColor = Color.Black
+        Label_ListeTimbresInfoOrigine.Text = ToolTip_Aide.GetToolTip(CType(sender, Control)).Replace(Chaines.Textes.Texte_55(), Chaines.Textes.Texte_01())
+    End Sub
+
+    ''' <summary>
+    ''' Creates, under the images folder, the folder of each country or lot that the current row
+    ''' of the update grid lists in column 9; existing folders are kept.
+    ''' </summary>
+    Private Sub CreerDossiers_Items(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim Items() As String = Split(CStr(DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value).Replace(Chaines.Textes.Texte_23(), Chaines.Textes.Texte_24()), Chaines.Textes.Texte_25(), -1, CompareMethod.Binary)
+        For Each Item As String In Items
+            If Item <> Chaines.Textes.Texte_01() AndAlso Not Directory.Exists(Dossier_Appli & Chaines.Textes.Texte_33() & Item & Chaines.Textes.Texte_34()) Then
+                Directory.CreateDirectory(Dossier_Appli & Chaines.Textes.Texte_33() & Item & Chaines.Textes.Texte_34())
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' After an installation: the catalogue lists are read again, so the countries and lots just
+    ''' installed appear in them.
+    ''' </summary>
+    Private Sub EnregistrerModif()
+        Chargement_Choix()
     End Sub
 
 End Class

@@ -22,41 +22,41 @@ Partial Public Class Collector
     Private Sub Aide_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If InStr(Lab_Statut.Text, "") = 0 Then
-            Lab_Aide.Font = New Font(Lab_Titre.Font, FontStyle.Bold)
-            Lab_Aide.ForeColor = Color.Red
+            Label_ListeTimbresInfoOrigine.Font = New Font(Lab_Titre.Font, FontStyle.Bold)
+            Label_ListeTimbresInfoOrigine.ForeColor = Color.Red
             Texte_Temp3 = ""
             Btn_Aide.Enabled = False
             Exit Sub
         End If
 
-        Texte_Temp3 = Lab_Aide.Text
-        Lab_Aide.Font = New Font(Lab_Titre.Font, FontStyle.Regular)
-        Lab_Aide.ForeColor = Color.Black
-        Lab_Aide.Text = ToolTip1.GetToolTip(sender).Replace("", "")
+        Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
+        Label_ListeTimbresInfoOrigine.Font = New Font(Lab_Titre.Font, FontStyle.Regular)
+        Label_ListeTimbresInfoOrigine.ForeColor = Color.Black
+        Label_ListeTimbresInfoOrigine.Text = ToolTip_Aide.GetToolTip(sender).Replace("", "")
 
-        If List_Selection.RowCount <> 0 Then
-            If InStr(List_Selection.Item(1, List_Selection.CurrentCell.RowIndex).Value, "") <> 0 Then
-                Lab_Aide.Text = "" + List_Selection.Item(1, List_Selection.CurrentCell.RowIndex).Value + "" + Dossier_Appli + ""
+        If DataGridView_BddImages.RowCount <> 0 Then
+            If InStr(DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value, "") <> 0 Then
+                Label_ListeTimbresInfoOrigine.Text = "" + DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value + "" + Dossier_Appli + ""
                 Exit Sub
             End If
 
-            If InStr(List_Selection.Item(1, List_Selection.CurrentCell.RowIndex).Value, "") <> 0 Then
-                Lab_Aide.Text = "" + List_Selection.Item(7, List_Selection.CurrentCell.RowIndex).Value + "" + Dossier_Appli + ""
+            If InStr(DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value, "") <> 0 Then
+                Label_ListeTimbresInfoOrigine.Text = "" + DataGridView_BddImages.Item(7, DataGridView_BddImages.CurrentCell.RowIndex).Value + "" + Dossier_Appli + ""
                 Exit Sub
             End If
 
-            If InStr(List_Selection.Item(1, List_Selection.CurrentCell.RowIndex).Value, "") <> 0 Then
-                Lab_Aide.Text = "" + List_Selection.Item(9, List_Selection.CurrentCell.RowIndex).Value + Chr(13)
+            If InStr(DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value, "") <> 0 Then
+                Label_ListeTimbresInfoOrigine.Text = "" + DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value + Chr(13)
                 Exit Sub
             End If
 
-            If InStr(List_Selection.Item(1, List_Selection.CurrentCell.RowIndex).Value, "") <> 0 Then
-                Lab_Aide.Text = "" + List_Selection.Item(9, List_Selection.CurrentCell.RowIndex).Value + ""
+            If InStr(DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value, "") <> 0 Then
+                Label_ListeTimbresInfoOrigine.Text = "" + DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value + ""
                 Exit Sub
             End If
 
-            If InStr(List_Selection.Item(1, List_Selection.CurrentCell.RowIndex).Value, "") <> 0 Then
-                Lab_Aide.Text = "" + List_Selection.Item(9, List_Selection.CurrentCell.RowIndex).Value + ""
+            If InStr(DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value, "") <> 0 Then
+                Label_ListeTimbresInfoOrigine.Text = "" + DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value + ""
             End If
         End If
 
@@ -91,10 +91,10 @@ Partial Public Class Collector
             str.Close()
 
 
-            Me.Lab_Fichier_Decom.Text = ") Dézippage en cours... "
-            Me.Bar_Decom.Maximum = Nb_ImagesTotal
-            Me.Bar_Decom.Step = 1
-            Me.Bar_Decom.Value = 0
+            Me.TextBox_InfoPartage.Text = ") Dézippage en cours... "
+            Me.ProgressBar_Partage.Maximum = Nb_ImagesTotal
+            Me.ProgressBar_Partage.Step = 1
+            Me.ProgressBar_Partage.Value = 0
 
             Dim Texte_Temp2 As String
 
@@ -123,12 +123,12 @@ Partial Public Class Collector
                 ' counted, so the bar can reach the total from the first pass.
                 If CheminDansDossier(ExtractDir, entry2.Name) = False Then
                     If entry2.IsDirectory = False Then
-                        Me.Bar_Decom.PerformStep()
+                        Me.ProgressBar_Partage.PerformStep()
                     End If
                 ElseIf entry2.IsDirectory = True Then
                     Directory.CreateDirectory(ExtractDir & "\" & entry2.Name)
                 Else
-                    Me.Bar_Decom.PerformStep()
+                    Me.ProgressBar_Partage.PerformStep()
 
                     If Directory.Exists(ExtractDir & "\" & Path.GetDirectoryName(entry2.Name)) = False Then
                         Directory.CreateDirectory(ExtractDir & "\" & Path.GetDirectoryName(entry2.Name))
@@ -190,16 +190,16 @@ Partial Public Class Collector
 
             Cursor = Cursors.Default
 
-            Me.Bar_Decom.Value = 0
-            Me.Lab_Fichier_Decom.Text = ""
+            Me.ProgressBar_Partage.Value = 0
+            Me.TextBox_InfoPartage.Text = ""
             Me.Lab_Decom_Nb.Visible = False
         End Try
         ' The progress UI is reset whether or not extraction failed.
         Cursor = Cursors.Default
 
 
-        Me.Bar_Decom.Value = 0
-        Me.Lab_Fichier_Decom.Text = ""
+        Me.ProgressBar_Partage.Value = 0
+        Me.TextBox_InfoPartage.Text = ""
         Me.Lab_Decom_Nb.Visible = False
 
     End Sub
@@ -217,9 +217,9 @@ Partial Public Class Collector
 
 
     Public Sub CompressionFichier(ByVal DirectoryToZip As String, ByVal TheZipFile As String)
-        ' The output name is the input name with ".Tmp" swapped for ".Jpg". This match is
-        ' case-sensitive.
-        Dim ZipFile As ZipOutputStream = New ZipOutputStream(File.Create(TheZipFile.Replace(".Tmp", ".Jpg")))
+        ' The output name is the input name with ".csv" swapped for ".xlm" (the listing of
+        ' Collector.65 and the archive it uploads). This match is case-sensitive.
+        Dim ZipFile As ZipOutputStream = New ZipOutputStream(File.Create(TheZipFile.Replace(".csv", ".xlm")))
         Dim ZipFile_Image As FileStream = File.OpenRead(TheZipFile)
         ' CInt limits the file to the Integer range. The whole file is held in memory.
         Dim BytesToRead As Integer = CInt(ZipFile_Image.Length)
@@ -233,11 +233,11 @@ Partial Public Class Collector
         ZipFile.Write(Buffer, 0, BytesToRead)
         ZipFile.Finish()
         ZipFile.Close()
-        ' The source file is removed after zipping, so only the ".Jpg" archive remains.
+        ' The source file is removed after zipping, so only the ".xlm" archive remains.
         File.Delete(TheZipFile)
     End Sub
 
-    Private Sub ChkList_Toutes_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ChkList_Toutes_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChkList_Toutes.SelectedIndexChanged
 
         ' Selection changes are ignored while ChargementOK is 0.
         If ChargementOK = 0 Then Exit Sub
@@ -247,7 +247,7 @@ Partial Public Class Collector
 
         Dim CmdBDD01 As OleDbCommand = BddTimbres.CreateCommand()
 
-        CmdBDD01.CommandText = "select DISTINCT SELECTCAPITAL_CATEGORIEFIELD FROM MainCapitaux where SELECTCAPITAL_YEARFIELD " + GetStringSQL(ANNEE) + " ORDER BY SELECTCAPITAL_CATEGORIEFIELD"
+        CmdBDD01.CommandText = "select DISTINCT SELECTCAPITAL_CATEGORIEFIELD FROM MainCapitaux where SELECTCAPITAL_YEARFIELD = " + GetStringSQL(ANNEE) + " ORDER BY SELECTCAPITAL_CATEGORIEFIELD"
         Dim MyDr As OleDbDataReader = CmdBDD01.ExecuteReader
         ChkList_Categories.Items.Clear()
         ' Index 0 is a blank entry, so the real category count is Items.Count - 1. For example, a
@@ -275,11 +275,11 @@ Partial Public Class Collector
     End Sub
 
 
-    Private Sub List_Images_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub List_Images_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles List_images.SelectionChanged
         Var_Img.Visible = False
     End Sub
 
-    Private Sub List_images_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub List_images_MouseUp(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles List_images.MouseUp
         Try
             Var_Img.Visible = False
 
@@ -384,7 +384,7 @@ Partial Public Class Collector
     End Sub
 
 
-    Private Sub RichTextBox_ARTICLES_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub RichTextBox_ARTICLES_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles RichTextBox_ARTICLES.KeyPress
 
         ' Enter runs the lot search and then returns focus to the search box.
         If e.KeyChar = Chr(13) Then
@@ -410,7 +410,7 @@ Partial Public Class Collector
 
         Dim MyDr_DRO As OleDbDataReader = CmdBDD01.ExecuteReader
 
-        Vente.Rows.Clear()
+        Grille_Vente.Rows.Clear()
         Dim Compte As Integer = 0
         ' The running totals are cleared before the grid is refilled.
         TotalTTC = 0
@@ -419,66 +419,67 @@ Partial Public Class Collector
         TotalHT = 0
         TotalTVA = 0
         Drouot_TVA = 0
-        Vente.ColumnCount = 7
+        Drouot_TTC = 0
+        Grille_Vente.ColumnCount = 7
 
         While MyDr_DRO.Read
 
-            Vente.RowCount = Compte + 1
+            Grille_Vente.RowCount = Compte + 1
 
-            Vente.Item(0, Compte).Value = MyDr_DRO.GetValue(0)
+            Grille_Vente.Item(0, Compte).Value = MyDr_DRO.GetValue(0)
 
             ' Column 1 shows the first 10 characters of Lot_CatalogueField, which is reader index
             ' 8.
-            Vente.Item(1, Compte).Value = Microsoft.VisualBasic.Left(MyDr_DRO.GetValue(8), 10)
-            Vente.Item(1, Compte).ReadOnly = False
+            Grille_Vente.Item(1, Compte).Value = Microsoft.VisualBasic.Left(MyDr_DRO.GetValue(8), 10)
+            Grille_Vente.Item(1, Compte).ReadOnly = False
 
 
-            Vente.Item(2, Compte).Value = MyDr_DRO.GetValue(3)
+            Grille_Vente.Item(2, Compte).Value = MyDr_DRO.GetValue(3)
             ' DBNull is replaced by an empty string so the InStr tests below compare text.
-            If IsDBNull(Vente.Item(2, Compte).Value) = True Then
-                Vente.Item(2, Compte).Value = ""
+            If IsDBNull(Grille_Vente.Item(2, Compte).Value) = True Then
+                Grille_Vente.Item(2, Compte).Value = ""
             End If
-            Vente.Item(2, Compte).ReadOnly = False
+            Grille_Vente.Item(2, Compte).ReadOnly = False
 
 
-            Vente.Item(3, Compte).Value = MyDr_DRO.GetValue(4)
-            If IsDBNull(Vente.Item(3, Compte).Value) = True Then
-                Vente.Item(3, Compte).Value = ""
+            Grille_Vente.Item(3, Compte).Value = MyDr_DRO.GetValue(4)
+            If IsDBNull(Grille_Vente.Item(3, Compte).Value) = True Then
+                Grille_Vente.Item(3, Compte).Value = ""
             End If
-            Vente.Item(3, Compte).ReadOnly = False
+            Grille_Vente.Item(3, Compte).ReadOnly = False
 
 
-            Vente.Item(4, Compte).Value = MyDr_DRO.GetValue(7)
-            If IsDBNull(Vente.Item(4, Compte).Value) = True Then
-                Vente.Item(4, Compte).Value = ""
+            Grille_Vente.Item(4, Compte).Value = MyDr_DRO.GetValue(7)
+            If IsDBNull(Grille_Vente.Item(4, Compte).Value) = True Then
+                Grille_Vente.Item(4, Compte).Value = ""
             End If
-            Vente.Item(4, Compte).ReadOnly = False
+            Grille_Vente.Item(4, Compte).ReadOnly = False
 
 
             ' The currency string is converted back to Double under the current culture when it is
             ' added to the totals. In fr-FR, 12.5 is shown as "12,50 €".
-            Vente.Item(5, Compte).Value = FormatCurrency(MyDr_DRO.GetValue(5), 2, , TriState.True, TriState.True)
-            Vente.Item(5, Compte).ReadOnly = False
+            Grille_Vente.Item(5, Compte).Value = FormatCurrency(MyDr_DRO.GetValue(5), 2, , TriState.True, TriState.True)
+            Grille_Vente.Item(5, Compte).ReadOnly = False
 
             ' In "Entrée" rows, the sale price is added to TotalHT and the purchase price to
             ' Drouot_TTC. In "Sortie" rows, they are added to TotalTVA and Drouot_TVA.
-            If InStr(Vente.Item(2, Compte).Value, "Entrée") <> 0 Then
-                TotalHT += Vente.Item(5, Compte).Value
+            If InStr(Grille_Vente.Item(2, Compte).Value, "Entrée") <> 0 Then
+                TotalHT += Grille_Vente.Item(5, Compte).Value
             End If
 
-            If InStr(Vente.Item(2, Compte).Value, "Sortie") <> 0 Then
-                TotalTVA += Vente.Item(5, Compte).Value
+            If InStr(Grille_Vente.Item(2, Compte).Value, "Sortie") <> 0 Then
+                TotalTVA += Grille_Vente.Item(5, Compte).Value
             End If
 
-            Vente.Item(6, Compte).Value = FormatCurrency(MyDr_DRO.GetValue(6), 2, , TriState.True, TriState.True)
-            Vente.Item(6, Compte).ReadOnly = False
+            Grille_Vente.Item(6, Compte).Value = FormatCurrency(MyDr_DRO.GetValue(6), 2, , TriState.True, TriState.True)
+            Grille_Vente.Item(6, Compte).ReadOnly = False
 
-            If InStr(Vente.Item(2, Compte).Value, "Sortie") <> 0 Then
-                Drouot_TVA += Vente.Item(6, Compte).Value
+            If InStr(Grille_Vente.Item(2, Compte).Value, "Sortie") <> 0 Then
+                Drouot_TVA += Grille_Vente.Item(6, Compte).Value
             End If
 
-            If InStr(Vente.Item(2, Compte).Value, "Entrée") <> 0 Then
-                Drouot_TTC += Vente.Item(6, Compte).Value
+            If InStr(Grille_Vente.Item(2, Compte).Value, "Entrée") <> 0 Then
+                Drouot_TTC += Grille_Vente.Item(6, Compte).Value
             End If
 
             Compte += 1
@@ -486,11 +487,27 @@ Partial Public Class Collector
 
 
         MyDr_DRO.Close()
-        Vente.Focus()
+        Grille_Vente.Focus()
 
         ' The balances are computed only after every row has been added to the totals.
         SOLDE_TTC_CLIENT()
         SOLDE_TTC_COMMISSIONNAIRE()
 
+    End Sub
+
+    ''' <summary>
+    ''' Client balance: the sale prices of the "Entrée" rows less those of the "Sortie" rows.
+    ''' </summary>
+    Private Sub SOLDE_TTC_CLIENT()
+        TotalTTC = TotalHT - TotalTVA
+    End Sub
+
+    ''' <summary>
+    ''' Agent balance: the purchase prices of the "Entrée" rows less those of the "Sortie" rows;
+    ''' TotalDIVERS is what remains of the client balance after it.
+    ''' </summary>
+    Private Sub SOLDE_TTC_COMMISSIONNAIRE()
+        TotalFrais = Drouot_TTC - Drouot_TVA
+        TotalDIVERS = TotalTTC - TotalFrais
     End Sub
 End Class

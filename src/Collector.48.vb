@@ -9,8 +9,9 @@ Imports System.Drawing.Imaging
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
-    Dim NbcptDos As Integer
-    Dim Class_Chem As String
+    ' 1: each binder or user choice rewrites the settings file (Creer_Xml_Lots). Nothing ever
+    ' set it, so a switch was never saved and the next start reopened the previous binder.
+    Dim NbcptDos As Integer = 1
     Dim Fichier_Image_1 As String
     Dim Fichier_Image_2 As String
     Dim Echelle_image_zoom As Double
@@ -25,10 +26,9 @@ Partial Public Class Collector
     Dim global_ressource_img_dest As Drawing.Bitmap
     Dim Nom_Classeur As Object
     Dim Nom_Lot As Object
-    Dim Index_Classeur_Courant As Integer
     Dim global_ressource_img_source_sizex As Integer
     Dim global_ressource_img_source_sizey As Integer
-    Private ReadOnly CouleurVioletClair As Color
+    Private ReadOnly CouleurVioletClair As Color = Color.FromArgb(235, 225, 255)
     Dim Choix_Annee1 As String
     Dim ImageLocation_key_interro As String
     Dim TimbresCAD_Chem As String
@@ -37,29 +37,29 @@ Partial Public Class Collector
     ''' Makes the five lot entries behave like radio buttons: all are unchecked, then only the
     ''' clicked one is checked. It assumes exactly five items.
     ''' </summary>
-    Private Sub Classeur_Choix_Lot_Ind(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Classeur_Choix_Lot_Ind(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckedList_Utilisateurs.Click
         Dim flotlot As Object
-        Dim cpt As Object = Classeur_Choix_Lot_Ind1.SelectedIndex
+        Dim cpt As Object = CheckedList_Utilisateurs.SelectedIndex
         ' SelectedIndex is -1 when the click lands on no item. Without this exit,
         ' SetItemChecked(-1) would throw.
         If cpt = -1 Then
             Exit Sub
         End If
         For flotlot = 1 To 5
-            Classeur_Choix_Lot_Ind1.SetItemChecked(flotlot - 1, False)
+            CheckedList_Utilisateurs.SetItemChecked(flotlot - 1, False)
         Next
-        Classeur_Choix_Lot_Ind1.SetItemChecked(cpt, True)
-        Choix_Lot_Encart.Text = Classeur_Choix_Lot_Ind1.Items(cpt)
+        CheckedList_Utilisateurs.SetItemChecked(cpt, True)
+        TextBox_Utilisateur.Text = CheckedList_Utilisateurs.Items(cpt)
 
         ' The lot choice is saved to the settings file only when NbcptDos is 1.
         If NbcptDos = 1 Then Creer_Xml_Lots()
-        Me.Text = LABEL_FILE_2 & Classeur.Text & LABEL_FILE_3 & Choix_Lot_Encart.Text
-        Choix_Lot_Encart.Focus()
-        Ligne_Lot.Text = Choix_Lot_Encart.Text
+        Me.Text = LABEL_FILE_2 & TextBox_Bdd.Text & LABEL_FILE_3 & TextBox_Utilisateur.Text
+        TextBox_Utilisateur.Focus()
+        Ligne_Lot.Text = TextBox_Utilisateur.Text
     End Sub
-    Private Sub Classeur_Choix_Pays_Ind(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim fpays As Integer = Classeur_Choix_Pays_Ind1.SelectedIndex
-        Classeur_Choix_Pays_Ind1.SetItemChecked(fpays, True)
+    Private Sub Classeur_Choix_Pays_Ind(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckedList_Collections.Click
+        Dim fpays As Integer = CheckedList_Collections.SelectedIndex
+        CheckedList_Collections.SetItemChecked(fpays, True)
     End Sub
     ''' <summary>
     ''' Swaps the live database file for the chosen binder's copy, then reloads every list from it.
@@ -67,29 +67,29 @@ Partial Public Class Collector
     ''' writes BDD_BAK &amp; "3" &amp; BDD_EXT. Str adds a leading space for positive numbers, which
     ''' is why Trim is used.
     ''' </summary>
-    Private Sub Classeur_Choix_Pays_Change(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Classeur_Choix_Pays_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckedList_Collections.SelectedIndexChanged
         Dim cpt As Integer
-        Dim Classeur_Choix_Pays_New As Integer = Classeur_Choix_Pays_Ind1.SelectedIndex
+        Dim Classeur_Choix_Pays_New As Integer = CheckedList_Collections.SelectedIndex
         ' Choosing the binder already loaded only re-checks it. Without this exit, the live file
         ' would be copied over itself and every list reloaded for nothing.
         If Classeur_Choix_Pays_New = Index_Classeur_Courant Then
-            Classeur_Choix_Pays_Ind1.SetItemChecked(Classeur_Choix_Pays_New, True)
-            Classeur.Focus()
+            CheckedList_Collections.SetItemChecked(Classeur_Choix_Pays_New, True)
+            TextBox_Bdd.Focus()
             Exit Sub
         End If
         If Classeur_Choix_Pays_New <> -1 Then
-            Label_Chargement.Visible = True
+            Label_Patienter2.Visible = True
             ' The selector stays disabled while loading, so a second click cannot start a swap in
             ' the middle of one. Every exit path enables it again.
-            Classeur_Choix_Pays_Ind1.Enabled = False
-            ListePays.SelectedIndex = -1
-            Classeur_Choix_Lot_Ind0.SelectedIndex = -1
+            CheckedList_Collections.Enabled = False
+            ListBox_PaysAlbum.SelectedIndex = -1
+            ListBox_AnnéesAlbum.SelectedIndex = -1
             Ancien_Index_Page_Album = -1
             Ancien_Index_Année_Album = -1
             Ancien_Index_Classeur_Album = -1
-            Pays_Image_Intro.Image = My.Resources.Image_intro_vide
-            Pays_Image_Intro.ImageLocation = FIELD_EMPTY
-            Pays_Image_Intro.Refresh()
+            pbImage.Image = My.Resources.Image_intro_vide
+            pbImage.ImageLocation = FIELD_EMPTY
+            pbImage.Refresh()
             Classeur_Choix_Annee_Charge()
             Classeur_Choix_Parfait.Items.Clear()
             Classeur_Choix_Phila.Items.Clear()
@@ -98,15 +98,15 @@ Partial Public Class Collector
             Classeur_Choix_Divers.Items.Clear()
             Choix_Thematique1.Items.Clear()
             Try
-                If System.IO.File.Exists(Class_Chem) Then
+                If System.IO.File.Exists(zf) Then
                     ' The connection is closed before the live file is copied and then overwritten
                     ' below.
                     BddTimbres.Close()
-                    Delay(0.2)
+                    MajProgBar(0.2)
                     System.IO.File.Copy(Dossier_Appli & BDD_FILE, Dossier_Appli & BDD_BAK & Trim(Str(Index_Classeur_Courant)) & BDD_EXT, True)
                 Else
-                    Label_Chargement.Visible = False
-                    Classeur_Choix_Pays_Ind1.Enabled = True
+                    Label_Patienter2.Visible = False
+                    CheckedList_Collections.Enabled = True
                     Exit Sub
                 End If
                 ' Source order is the binder's own saved copy first, then the initial-state file.
@@ -114,10 +114,10 @@ Partial Public Class Collector
                 ' previous binder's data.
                 If System.IO.File.Exists(Dossier_Appli & BDD_BAK & Trim(Str(Classeur_Choix_Pays_New)) & BDD_EXT) Then
                     System.IO.File.Copy(Dossier_Appli & BDD_BAK & Trim(Str(Classeur_Choix_Pays_New)) & BDD_EXT, Dossier_Appli & BDD_FILE, True)
-                ElseIf System.IO.File.Exists(Dossier_Appli & "Etat initial BDD.rt2") Then
-                    System.IO.File.Copy(Dossier_Appli & "Etat initial BDD.rt2", Dossier_Appli & BDD_FILE, True)
+                ElseIf System.IO.File.Exists(Dossier_Appli & "\Etat initial BDD.rt2") Then
+                    System.IO.File.Copy(Dossier_Appli & "\Etat initial BDD.rt2", Dossier_Appli & BDD_FILE, True)
                 Else
-                    Ligne_Classeur_fic.Text = MSG_ERROR_26
+                    Titre_Base.Text = MSG_ERROR_26
                 End If
                 Dim NewBDD As New DAO.DBEngine
                 ' DAO opens the file directly, before the OLE DB connection is reopened, so the
@@ -127,9 +127,10 @@ Partial Public Class Collector
                     ' The per-file lock limit is raised before the update statements run over the
                     ' whole table.
                     NewBDD.SetOption(DAO.SetOptionEnum.dbMaxLocksPerFile, 50000)
-                    ' The three statements run only while the code field size differs from 16.
-                    ' After that, later switches to the same file skip them.
-                    If NewDB.TableDefs(TBL_TIMBRES).Fields(FLD_CODE_NUM).Size <> 16 Then
+                    ' The three statements run only while the code field is still a 16-byte GUID
+                    ' (as at start-up, Collector.10). After that, later switches to the same file
+                    ' skip them.
+                    If NewDB.TableDefs(TBL_TIMBRES).Fields(FLD_CODE_NUM).Size = 16 Then
                         NewDB.Execute(UPD_TBL_TIMBRES1)
                         NewDB.Execute(UPD_TBL_TIMBRES2)
                         NewDB.Execute(UPD_TBL_TIMBRES3)
@@ -142,9 +143,9 @@ Partial Public Class Collector
                 End Try
                 BddTimbres = New OleDbConnection(ConnectMDB)
                 BddTimbres.Open()
-                Grille_Classeur.Rows.Clear()
-                ListePays.Items.Clear()
-                Classeur_Choix_Lot_Ind0.Items.Clear()
+                DataGrid_Listes.Rows.Clear()
+                ListBox_PaysAlbum.Items.Clear()
+                ListBox_AnnéesAlbum.Items.Clear()
                 Classeur_Choix_Annee_Ind.Text = FIELD_EMPTY
                 Classeur_Choix_Lot_Type.SelectedIndex = 0
                 Classeur_Choix_Lot_Type.Enabled = False
@@ -153,67 +154,67 @@ Partial Public Class Collector
                 ecart_souris_x = 0
                 TaillePolice = 0
                 Classeur_Choix_Annee_Ind.Text = FIELD_EMPTY
-                Classeur_Choix_Pays_Charge()
+                Chargement_Choix()
                 Classeur_Choix_Ville_Charge()
                 Classeur_Choix_Annee_Charge()
                 Classeur_Choix_Thematique_Classeur_Charge()
                 ' With no countries, the country panel is hidden and Choix_Pays is cleared so no
                 ' stale country stays selected.
-                If Classeur_Choix_Pays.Items.Count <> 0 Then
-                    Classeur_Choix_Pays.SelectedIndex = 0
+                If Liste_Lots_Thèmes.Items.Count <> 0 Then
+                    Liste_Lots_Thèmes.SelectedIndex = 0
                 Else
-                    Classeur_Choix_Pays.SelectedIndex = -1
+                    Liste_Lots_Thèmes.SelectedIndex = -1
                     Choix_Pays = FIELD_EMPTY
                     Panel_ListePays.Visible = False
                 End If
                 ' A lot is preselected only when the country list is empty. Otherwise no lot is
                 ' selected.
-                If Classeur_Choix_Pays.Items.Count = 0 And Classeur_Choix_Lot.Items.Count <> 0 Then
-                    Classeur_Choix_Lot.SelectedIndex = 0
+                If Liste_Lots_Thèmes.Items.Count = 0 And Liste_Pays.Items.Count <> 0 Then
+                    Liste_Pays.SelectedIndex = 0
                 Else
-                    Classeur_Choix_Lot.SelectedIndex = -1
+                    Liste_Pays.SelectedIndex = -1
                     Choix_Lot = FIELD_EMPTY
                 End If
-                If Classeur_Choix_Ville.Items.Count <> 0 Then
-                    Classeur_Choix_Ville.SelectedIndex = 0
+                If Liste_Années.Items.Count <> 0 Then
+                    Liste_Années.SelectedIndex = 0
                 Else
-                    Classeur_Choix_Ville.SelectedIndex = -1
+                    Liste_Années.SelectedIndex = -1
                 End If
                 If Classeur_Choix_Thematique.Items.Count <> 0 Then
                     Classeur_Choix_Thematique.SelectedIndex = 0
-                ElseIf Classeur_Choix_Annee.Items.Count <> 0 Then
+                ElseIf Liste_Timbres.Items.Count <> 0 Then
                     Choix_Annee1 = ANNEES_RECENTES
-                    Classeur_Choix_Annee.SelectedIndex = 0
-                    Classeur_Choix_Annee1_SelectedIndexChanged(LOCKING_STRING)
-                    Classeur_Choix_Annee.BackColor = CouleurVioletClair
+                    Liste_Timbres.SelectedIndex = 0
+                    Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
+                    Liste_Timbres.BackColor = CouleurVioletClair
                 End If
                 Creer_Xml_Theme()
                 ' Assumes exactly ten binder entries. Unchecking all of them and checking only the
                 ' new one keeps a single binder checked.
                 For cpt = 1 To 10
-                    Classeur_Choix_Pays_Ind1.SetItemChecked(cpt - 1, False)
+                    CheckedList_Collections.SetItemChecked(cpt - 1, False)
                 Next
-                Classeur_Choix_Pays_Ind1.SetItemChecked(Classeur_Choix_Pays_New, True)
-                Ligne_Classeur_fic.Text = Classeur_Choix_Pays_Ind1.SelectedItem + ENC + Chr(13) + Chr(10) + Class_Chem
+                CheckedList_Collections.SetItemChecked(Classeur_Choix_Pays_New, True)
+                Titre_Base.Text = CheckedList_Collections.SelectedItem + ENC + Chr(13) + Chr(10) + zf
                 If NbcptDos = 1 Then Creer_Xml_Lots()
-                Classeur.Text = Classeur_Choix_Pays_Ind1.SelectedItem
-                Me.Text = LABEL_FILE_2 & Classeur.Text & LABEL_FILE_3 & Choix_Lot_Encart.Text
+                TextBox_Bdd.Text = CheckedList_Collections.SelectedItem
+                Me.Text = LABEL_FILE_2 & TextBox_Bdd.Text & LABEL_FILE_3 & TextBox_Utilisateur.Text
                 ' The current index changes only after a full reload. If anything above throws, it
                 ' keeps the old value, so the next switch saves the live file under the old index.
                 Index_Classeur_Courant = Classeur_Choix_Pays_New
-                Classeur.Focus()
+                TextBox_Bdd.Focus()
                 If System.IO.File.Exists(Dossier_Appli & BDD_INDEX_PREFIX & Trim(Str(Index_Classeur_Courant)) & BDD_EXT) Then
-                    Classeur_Date_maj_fic.Text = FILE & Trim(Str(Index_Classeur_Courant)) & DB_OBSOLETE & FormatDateTime(System.IO.File.GetLastWriteTime(Dossier_Appli & BDD_INDEX_PREFIX & Trim(Str(Index_Classeur_Courant)) & BDD_EXT), DateFormat.LongDate) & DB_OBSOLETE_DATE & FormatDateTime(System.IO.File.GetLastWriteTime(Dossier_Appli & BDD_INDEX_PREFIX & Trim(Str(Index_Classeur_Courant)) & BDD_EXT), DateFormat.ShortTime)
+                    TextBox_Sauve.Text = FILE_SAUVEGARDE & Trim(Str(Index_Classeur_Courant)) & DB_OBSOLETE & FormatDateTime(System.IO.File.GetLastWriteTime(Dossier_Appli & BDD_INDEX_PREFIX & Trim(Str(Index_Classeur_Courant)) & BDD_EXT), DateFormat.LongDate) & DB_OBSOLETE_DATE & FormatDateTime(System.IO.File.GetLastWriteTime(Dossier_Appli & BDD_INDEX_PREFIX & Trim(Str(Index_Classeur_Courant)) & BDD_EXT), DateFormat.ShortTime)
                 Else
-                    Classeur_Date_maj_fic.Text = DB_OBSOLETE_UNKNOWN
+                    TextBox_Sauve.Text = DB_OBSOLETE_UNKNOWN
                 End If
-                Classeur_tmp_fic.Text = CLASS_INDEX_BDD & Trim(Str(Index_Classeur_Courant)) & BDD_EXT
+                TitreClient.Text = CLASS_INDEX_BDD & Trim(Str(Index_Classeur_Courant)) & BDD_EXT
                 Choix_Thematique_Lot.Rows.Clear()
             Catch ex As Exception
-                Classeur_Choix_Pays_Ind1.Enabled = True
+                CheckedList_Collections.Enabled = True
             End Try
-            Label_Chargement.Visible = False
-            Classeur_Choix_Pays_Ind1.Enabled = True
+            Label_Patienter2.Visible = False
+            CheckedList_Collections.Enabled = True
             Me.Refresh()
             Me.Cursor = Cursors.Default
             etat_modif_image = True
@@ -226,61 +227,61 @@ Partial Public Class Collector
     ''' equal, ignoring case, to one of the ten entries. A change of case only matches the entry's
     ''' own name, so it is refused too.
     ''' </summary>
-    Private Sub Classeur_Choix_Pays_Editpays(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim cpt2 As Integer = Classeur_Choix_Pays_Ind1.SelectedIndex
-        Dim flot As String = Trim(Classeur.Text)
+    Private Sub Classeur_Choix_Pays_Editpays(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bouton_Renommer_Bdd.Click
+        Dim cpt2 As Integer = CheckedList_Collections.SelectedIndex
+        Dim flot As String = Trim(TextBox_Bdd.Text)
         Dim mimeval As Boolean
-        If Not flot = Classeur_Choix_Pays_Ind1.Items(cpt2) Then
+        If Not flot = CheckedList_Collections.Items(cpt2) Then
             For cpt As Integer = 0 To 9
-                If Classeur_Choix_Pays_Ind1.Items(cpt).ToString.ToLower = flot.ToLower Then
+                If CheckedList_Collections.Items(cpt).ToString.ToLower = flot.ToLower Then
                     mimeval = True
                 End If
             Next
             If Not mimeval And flot <> FIELD_EMPTY Then
-                Classeur_Choix_Pays_Ind1.Items(cpt2) = flot
+                CheckedList_Collections.Items(cpt2) = flot
                 Creer_Xml_Lots()
-                Nom_Classeur = Classeur.Text
+                Nom_Classeur = TextBox_Bdd.Text
                 Me.Text = LABEL_FILE_2 + Nom_Classeur + LABEL_FILE_3 + Nom_Lot
-                Ligne_Classeur_fic.Text = Classeur_Choix_Pays_Ind1.SelectedItem + ENC + Chr(13) + Chr(10) + Class_Chem
+                Titre_Base.Text = CheckedList_Collections.SelectedItem + ENC + Chr(13) + Chr(10) + zf
             Else
                 If flot = FIELD_EMPTY Then flot = MSG_11
 
                 MsgBox(MSG_ERROR_18 & flot & MSG_ERROR_19, MsgBoxStyle.Exclamation, MSG_ERROR_20)
                 ' On refusal, the text box gets back the stored name.
-                Classeur.Text = Classeur_Choix_Pays_Ind1.Items(cpt2)
+                TextBox_Bdd.Text = CheckedList_Collections.Items(cpt2)
             End If
         End If
-        Classeur.Focus()
-        Classeur.Refresh()
-        Classeur.SelectAll()
+        TextBox_Bdd.Focus()
+        TextBox_Bdd.Refresh()
+        TextBox_Bdd.SelectAll()
     End Sub
     ''' <summary>
     ''' Same rules as the binder rename, applied to the five lot names.
     ''' </summary>
-    Private Sub Classeur_Choix_Lot_Editlot(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim cpt2 As Integer = Classeur_Choix_Lot_Ind1.SelectedIndex
-        Nom_Lot = Trim(Choix_Lot_Encart.Text)
+    Private Sub Classeur_Choix_Lot_Editlot(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bouton_Renommer_Utilisateur.Click
+        Dim cpt2 As Integer = CheckedList_Utilisateurs.SelectedIndex
+        Nom_Lot = Trim(TextBox_Utilisateur.Text)
         Dim mimeval As Boolean
-        If Not Nom_Lot = Classeur_Choix_Lot_Ind1.Items(cpt2) Then
+        If Not Nom_Lot = CheckedList_Utilisateurs.Items(cpt2) Then
             For cpt As Integer = 0 To 4
-                If Classeur_Choix_Lot_Ind1.Items(cpt).ToString.ToLower = Nom_Lot.ToLower Then
+                If CheckedList_Utilisateurs.Items(cpt).ToString.ToLower = Nom_Lot.ToLower Then
                     mimeval = True
                 End If
             Next
             If Not mimeval And Nom_Lot <> FIELD_EMPTY Then
-                Classeur_Choix_Lot_Ind1.Items(cpt2) = Nom_Lot
+                CheckedList_Utilisateurs.Items(cpt2) = Nom_Lot
                 Me.Text = LABEL_FILE_2 + Nom_Classeur + LABEL_FILE_3 + Nom_Lot
 
                 Creer_Xml_Lots()
             Else
                 If Nom_Lot = FIELD_EMPTY Then Nom_Lot = ENTER_A_TITLE_MSG
                 MsgBox(MSG_ERROR_16 + Nom_Lot + MSG_ERROR_17 + Chr(10) + MSG_ERROR_17_SUITE, MsgBoxStyle.Exclamation, MSG_ARE_YOU_SURE)
-                Choix_Lot_Encart.Text = Classeur_Choix_Lot_Ind1.Items(cpt2)
+                TextBox_Utilisateur.Text = CheckedList_Utilisateurs.Items(cpt2)
             End If
         End If
-        Choix_Lot_Encart.Focus()
-        Choix_Lot_Encart.Refresh()
-        Choix_Lot_Encart.SelectAll()
+        TextBox_Utilisateur.Focus()
+        TextBox_Utilisateur.Refresh()
+        TextBox_Utilisateur.SelectAll()
     End Sub
     ''' <summary>
     ''' Rewrites the settings line only if the file already exists. It never creates the file. Any
@@ -302,24 +303,24 @@ Partial Public Class Collector
             ' An index is -1 when nothing is selected.
             Dim ligne As Object = FIELD_EMPTY
             Dim cpt As Integer = 0
-            ligne = ligne + Classeur_Choix_Pays_Ind1.SelectedItem + SEPARATEURfull
+            ligne = ligne + CheckedList_Collections.SelectedItem + SEPARATEURfull
             For cpt = 0 To 9
-                ligne = ligne + Classeur_Choix_Pays_Ind1.Items(cpt) + SEPARATEURfull
+                ligne = ligne + CheckedList_Collections.Items(cpt) + SEPARATEURfull
             Next
-            ligne = ligne + Classeur_Choix_Lot_Ind1.SelectedItem + SEPARATEURfull
+            ligne = ligne + CheckedList_Utilisateurs.SelectedItem + SEPARATEURfull
             For cpt = 0 To 4
-                ligne = ligne + Classeur_Choix_Lot_Ind1.Items(cpt) + SEPARATEURfull
+                ligne = ligne + CheckedList_Utilisateurs.Items(cpt) + SEPARATEURfull
             Next
-            ligne = ligne + Trim(Str(Classeur_Choix_Pays.SelectedIndex)) + SEPARATEURfull
-            ligne = ligne + Trim(Str(Classeur_Choix_Lot.SelectedIndex)) + SEPARATEURfull
-            ligne = ligne + Trim(Str(Classeur_Choix_Ville.SelectedIndex)) + SEPARATEURfull
+            ligne = ligne + Trim(Str(Liste_Lots_Thèmes.SelectedIndex)) + SEPARATEURfull
+            ligne = ligne + Trim(Str(Liste_Pays.SelectedIndex)) + SEPARATEURfull
+            ligne = ligne + Trim(Str(Liste_Années.SelectedIndex)) + SEPARATEURfull
             ligne = ligne + Trim(Str(Classeur_Choix_Thematique.SelectedIndex)) + SEPARATEURfull
             ' The country, lot and town indices are written a second time here. Removing them
             ' would shift the year index and every later field.
-            ligne = ligne + Trim(Str(Classeur_Choix_Pays.SelectedIndex)) + SEPARATEURfull
-            ligne = ligne + Trim(Str(Classeur_Choix_Lot.SelectedIndex)) + SEPARATEURfull
-            ligne = ligne + Trim(Str(Classeur_Choix_Ville.SelectedIndex)) + SEPARATEURfull
-            ligne = ligne + Trim(Str(Classeur_Choix_Annee.SelectedIndex)) + SEPARATEURfull
+            ligne = ligne + Trim(Str(Liste_Lots_Thèmes.SelectedIndex)) + SEPARATEURfull
+            ligne = ligne + Trim(Str(Liste_Pays.SelectedIndex)) + SEPARATEURfull
+            ligne = ligne + Trim(Str(Liste_Années.SelectedIndex)) + SEPARATEURfull
+            ligne = ligne + Trim(Str(Liste_Timbres.SelectedIndex)) + SEPARATEURfull
 
             ecrit.WriteLine(ligne)
             ecrit.Close()
@@ -332,20 +333,20 @@ Partial Public Class Collector
         End Try
     End Sub
 
-    Private Sub f_cpdossier_amont(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub f_cpdossier_amont(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Image_Classeur_Timbre_MC.MouseLeave
         Image_Classeur_Timbre_MC.Image = Nothing
     End Sub
-    Private Sub f_cpdossier_aval(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub f_cpdossier_aval(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Image_Classeur_Timbre_MC.MouseEnter
         Image_Classeur_Timbre_MC.Image = My.Resources.Image_Million
         Image_Classeur_Timbre_Phila.Image = Nothing
         Image_Classeur_Timbre_Artiste.Image = Nothing
     End Sub
-    Private Sub f_cpdossier_amont_phila(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub f_cpdossier_amont_phila(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Image_Classeur_Timbre_Phila.MouseEnter
         Image_Classeur_Timbre_Phila.Image = My.Resources.Image_Million
         Image_Classeur_Timbre_MC.Image = Nothing
         Image_Classeur_Timbre_Artiste.Image = Nothing
     End Sub
-    Private Sub f_cpdossier_aval_phila(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub f_cpdossier_aval_phila(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Image_Classeur_Timbre_Phila.MouseLeave
         Image_Classeur_Timbre_Phila.Image = Nothing
     End Sub
 
@@ -357,42 +358,42 @@ Partial Public Class Collector
             Catalogue_Load(Nothing, Nothing)
         End If
     End Sub
-    Private Sub Album_Dossier_Amont_Artiste(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Album_Dossier_Amont_Artiste(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Image_Classeur_Timbre_Artiste.MouseEnter
         Image_Classeur_Timbre_Artiste.Image = My.Resources.Image_Million
         Image_Classeur_Timbre_Phila.Image = Nothing
         Image_Classeur_Timbre_MC.Image = Nothing
 
     End Sub
-    Private Sub Album_Dossier_Aval_Artiste(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Album_Dossier_Aval_Artiste(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Image_Classeur_Timbre_Artiste.MouseLeave
         Image_Classeur_Timbre_Artiste.Image = Nothing
     End Sub
 
     Private Sub Afficher_Pays_Timbres_Classeur(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Afficher_Album_Type.Visible = True
     End Sub
-    Private Sub Classeur_Choix_Pays_Afficher_Cp1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Classeur_Choix_Pays_Afficher_Cp1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_InfoBulles.CheckedChanged
         ' Only Checked and Unchecked write the registry value. The indeterminate state leaves
         ' start at login as it is.
-        If CheckBox_Cp_autostart.CheckState = CheckState.Checked Then
-            My.Computer.Registry.SetValue(REGISTRY_MANUAL, COLLECTOR_PROG, CP_AUTOSTART)
-            CheckBox_Cp_autostart.CheckState = CheckState.Checked
-            Lock_Album_Type.Active = True
-        ElseIf CheckBox_Cp_autostart.CheckState = CheckState.Unchecked Then
-            My.Computer.Registry.SetValue(REGISTRY_MANUAL, COLLECTOR_PROG, CP_HIDE_AUTOSTART)
-            Lock_Album_Type.Active = False
+        If CheckBox_InfoBulles.CheckState = CheckState.Checked Then
+            My.Computer.Registry.SetValue(Cle_Application, COLLECTOR_PROG, CP_AUTOSTART)
+            CheckBox_InfoBulles.CheckState = CheckState.Checked
+            ToolTip_Aide.Active = True
+        ElseIf CheckBox_InfoBulles.CheckState = CheckState.Unchecked Then
+            My.Computer.Registry.SetValue(Cle_Application, COLLECTOR_PROG, CP_HIDE_AUTOSTART)
+            ToolTip_Aide.Active = False
         End If
     End Sub
 
-    Private Sub Album_Dossier_Album_Amont1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Album_Dossier_Album_Amont1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bouton_Image1.Click
         CptDos = 0
-        Label_Album_Dossier.BackColor = Color.Lavender
-        Album_Dossier_Pays.BackColor = Color.White
+        Bouton_Image1.BackColor = Color.Lavender
+        Bouton_Image2.BackColor = Color.White
         Recup_CP_sep_image(TimbresCAD_Chem)
     End Sub
-    Private Sub Album_Dossier_Album_Aval1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Album_Dossier_Album_Aval1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bouton_Image2.Click
         CptDos = 1
-        Label_Album_Dossier.BackColor = Color.White
-        Album_Dossier_Pays.BackColor = Color.Lavender
+        Bouton_Image1.BackColor = Color.White
+        Bouton_Image2.BackColor = Color.Lavender
         Recup_CP_sep_image(TimbresCAD_Chem)
     End Sub
     ''' <summary>
@@ -405,40 +406,40 @@ Partial Public Class Collector
         Dim fich_size As Int64
         Try
             If System.IO.File.Exists(Fichier_Image_1) Then
-                Label_Album_Dossier.BackgroundImage = My.Resources.Image_CP01
+                Bouton_Image1.BackgroundImage = My.Resources.Image_CP01
                 image_Etat1 = True
             Else
-                Label_Album_Dossier.BackgroundImage = My.Resources.Image_CP02
+                Bouton_Image1.BackgroundImage = My.Resources.Image_CP02
             End If
             If System.IO.File.Exists(Fichier_Image_2) Then
-                Album_Dossier_Pays.BackgroundImage = My.Resources.Image_P01
+                Bouton_Image2.BackgroundImage = My.Resources.Image_P01
                 image_Etat2 = True
             Else
-                Album_Dossier_Pays.BackgroundImage = My.Resources.Image_P02
+                Bouton_Image2.BackgroundImage = My.Resources.Image_P02
             End If
             If CptDos = 0 Then
                 If image_Etat1 Then
                     Fichier_Image_1_fich = Fichier_Image_1
-                    If Fichier_Image_1 <> FIELD_EMPTY Then Bloc_Commentaires_encart.Text = Fichier_Image_1
+                    If Fichier_Image_1 <> FIELD_EMPTY Then lbFileName.Text = Fichier_Image_1
                 Else
                     Fichier_Image_1_fich = Dossier_Appli & EMPTY_SMALL_PICTURE_FILE
-                    If Fichier_Image_1 <> FIELD_EMPTY Then Bloc_Commentaires_encart.Text = Fichier_Image_1 & NA1
+                    If Fichier_Image_1 <> FIELD_EMPTY Then lbFileName.Text = Fichier_Image_1 & NA1
                 End If
             Else
                 If image_Etat2 Then
                     Fichier_Image_1_fich = Fichier_Image_2
-                    Bloc_Commentaires_encart.Text = Fichier_Image_2
+                    lbFileName.Text = Fichier_Image_2
                 Else
                     Fichier_Image_1_fich = Dossier_Appli & EMPTY_BIG_PICTURE_FILE
-                    If Fichier_Image_1 <> FIELD_EMPTY Then Bloc_Commentaires_encart.Text = Fichier_Image_2 & NA1
+                    If Fichier_Image_2 <> FIELD_EMPTY Then lbFileName.Text = Fichier_Image_2 & NA1
                 End If
             End If
             ' If neither scan path is set, the intro picture is blanked and nothing else is
             ' updated.
             If Fichier_Image_1 = FIELD_EMPTY And Fichier_Image_2 = FIELD_EMPTY Then
-                Pays_Image_Intro.Image = My.Resources.Image_intro_vide
-                Pays_Image_Intro.ImageLocation = FIELD_EMPTY
-                Pays_Image_Intro.Refresh()
+                pbImage.Image = My.Resources.Image_intro_vide
+                pbImage.ImageLocation = FIELD_EMPTY
+                pbImage.Refresh()
                 Exit Sub
             End If
             If Fichier_Image_1_fich = FIELD_EMPTY Then Exit Sub
@@ -461,18 +462,18 @@ Partial Public Class Collector
                     System.IO.File.Delete(Fichier_Image_2)
                 End If
             End Try
-            Pays_Image_Intro.Image = global_ressource_img_source
-            Pays_Image_Intro.ImageLocation = Fichier_Image_1_fich
-            Album_Dossier_mc_Pays.Image = global_ressource_img_source
+            pbImage.Image = global_ressource_img_source
+            pbImage.ImageLocation = Fichier_Image_1_fich
+            pbNewImage.Image = global_ressource_img_source
             Album_Dossier_mc.Image = global_ressource_img_source
             global_ressource_img_source_sizex = global_ressource_img_source.Width
             global_ressource_img_source_sizey = global_ressource_img_source.Height
-            Dim global_ressource_img_source_sizex_img As Integer = Pays_Image_Intro.Image.Width
-            Dim global_ressource_img_source_sizey_img As Integer = Pays_Image_Intro.Image.Height
+            Dim global_ressource_img_source_sizex_img As Integer = pbImage.Image.Width
+            Dim global_ressource_img_source_sizey_img As Integer = pbImage.Image.Height
             ' HorizontalResolution is converted to Integer here. It is used for both width and
             ' height, so a scan with a different vertical resolution gets a height computed from
             ' the horizontal one.
-            Dim nbpix As Integer = Pays_Image_Intro.Image.HorizontalResolution
+            Dim nbpix As Integer = pbImage.Image.HorizontalResolution
             ' The size in millimetres is pixels × 25.4 / dpi, truncated, then 4 is added. For
             ' example, 600 px at 300 dpi gives 50.8, which becomes 50, which becomes 54.
             Dim global_ressource_img_source_sizex_mm As Double = 4 + Int(global_ressource_img_source_sizex_img * 25.4 / nbpix)
@@ -481,23 +482,23 @@ Partial Public Class Collector
             ' CP_BIG_PICTURE_RATIO. Otherwise the format label is cleared and the millimetre text
             ' is left unchanged.
             If InStr(Fichier_Image_1_fich.ToLower, CP_BIG_PICTURE_RATIO) = 0 Then
-                Classeur_Choix_Pays_Click.Text = FORMAT_MEDIUM_PORTRAIT & Math.Ceiling(Album_Dossier_mc_Pays.Image.HorizontalResolution) & PPP
-                Classeur_Pays_Type.Text = global_ressource_img_source_sizex_mm & OOO_FORMAT & global_ressource_img_source_sizey_mm
+                Label_Résolution.Text = FORMAT_MEDIUM_PORTRAIT & Math.Ceiling(pbNewImage.Image.HorizontalResolution) & PPP
+                TextBox_DimensionsProposées.Text = global_ressource_img_source_sizex_mm & OOO_FORMAT & global_ressource_img_source_sizey_mm
             Else
-                Classeur_Choix_Pays_Click.Text = FIELD_EMPTY
+                Label_Résolution.Text = FIELD_EMPTY
             End If
 
             If ImageLocation_recup <> FIELD_EMPTY Then
                 ' This size is not truncated and has no 4 added, so it can differ from the
                 ' millimetre text above. The file length is shown in kilobytes: 204800 bytes gives
                 ' 200.
-                Bloc_Commentaires.Text = PRINTFULLPAGE & global_ressource_img_source_sizex_img & LARGEUR & global_ressource_img_source_sizey_img & HAUTEUR & nbpix & PPP_DIM & (25.4 * global_ressource_img_source_sizex_img / nbpix).ToString(PRECISION_CENTIMETRE) & LARGEUR & (25.4 * global_ressource_img_source_sizey_img / nbpix).ToString(PRECISION_CENTIMETRE) & MM & Format((fich_size / 1024), BITMAP_SIZE_FORMAT) & K_PRINT
+                Label_DimScan.Text = PRINTFULLPAGE & global_ressource_img_source_sizex_img & LARGEUR & global_ressource_img_source_sizey_img & HAUTEUR & nbpix & PPP_DIM & (25.4 * global_ressource_img_source_sizex_img / nbpix).ToString(PRECISION_CENTIMETRE) & LARGEUR & (25.4 * global_ressource_img_source_sizey_img / nbpix).ToString(PRECISION_CENTIMETRE) & MM & Format((fich_size / 1024), BITMAP_SIZE_FORMAT) & K_PRINT
             Else
-                Bloc_Commentaires.Text = PRINTPARTIAL & global_ressource_img_source_sizex_img & LARGEUR & global_ressource_img_source_sizey_img & HAUTEUR & nbpix & PPP_DIM & (25.4 * global_ressource_img_source_sizex_img / nbpix).ToString(PRECISION_CENTIMETRE) & LARGEUR & (25.4 * global_ressource_img_source_sizey_img / nbpix).ToString(PRECISION_CENTIMETRE) & MM & Format((fich_size / 1024), BITMAP_SIZE_FORMAT) & K_PRINT
+                Label_DimScan.Text = PRINTPARTIAL & global_ressource_img_source_sizex_img & LARGEUR & global_ressource_img_source_sizey_img & HAUTEUR & nbpix & PPP_DIM & (25.4 * global_ressource_img_source_sizex_img / nbpix).ToString(PRECISION_CENTIMETRE) & LARGEUR & (25.4 * global_ressource_img_source_sizey_img / nbpix).ToString(PRECISION_CENTIMETRE) & MM & Format((fich_size / 1024), BITMAP_SIZE_FORMAT) & K_PRINT
 
             End If
             Affichage_Maj.Text = FIELD_EMPTY
-            ImageLocation_key_interro = Pays_Image_Intro.ImageLocation
+            ImageLocation_key_interro = pbImage.ImageLocation
         Catch Ex As Exception
             ' On any other failure, the shared bitmaps are disposed and every preview is reset to
             ' the empty picture.
@@ -510,14 +511,60 @@ Partial Public Class Collector
             If Not IsNothing(global_ressource_img_source) Then global_ressource_img_source.Dispose()
             If Not IsNothing(global_img) Then global_img.Dispose()
             If Not IsNothing(global_ressource_img_dest) Then global_ressource_img_dest.Dispose()
-            Pays_Image_Intro.Image = My.Resources.Image_Vide
+            pbImage.Image = My.Resources.Image_Vide
             Album_Dossier_mc.Image = My.Resources.Image_Vide
-            Album_Dossier_mc_Pays.Image = My.Resources.Image_Vide
+            pbNewImage.Image = My.Resources.Image_Vide
             Image_Classeur_Timbre_Pays.Image = My.Resources.Image_Vide
-            Classeur_Choix_Annee.ClearSelected()
+            Liste_Timbres.ClearSelected()
             Album_pays_parfait_phillatex.Navigate(New System.Uri(DEFAULT_IMAGE_URL))
             Album_dossier_demosaic.Navigate(New System.Uri(DEFAULT_IMAGE_URL))
         End Try
     End Sub
+
+#Region "Rechargement des listes du classeur"
+
+    ''' <summary>
+    ''' Après un changement de classeur, les listes qui dépendent d'un pays ou d'un lot choisi repartent
+    ''' vides ; la liste des thèmes est relue de la table LOTS.
+    ''' </summary>
+    Private Sub Classeur_Choix_Ville_Charge()
+        Liste_Années.Items.Clear()
+    End Sub
+
+    Private Sub Classeur_Choix_Annee_Charge()
+        Liste_Timbres.Items.Clear()
+        ListBox_Clés_Timbres.Items.Clear()
+    End Sub
+
+    Private Sub Classeur_Choix_Thematique_Classeur_Charge()
+        Classeur_Choix_Thematique.Items.Clear()
+        Dim Commande As OleDb.OleDbCommand = BddTimbres.CreateCommand()
+        Commande.CommandText = "SELECT DISTINCT [Lot/Annee- jour] FROM LOTS WHERE Pays IS NULL ORDER BY [Lot/Annee- jour]"
+        Dim Lecteur As OleDb.OleDbDataReader = Commande.ExecuteReader()
+        While Lecteur.Read()
+            Classeur_Choix_Thematique.Items.Add(Lecteur.GetValue(0))
+        End While
+        Lecteur.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Écrit la liste des thèmes du classeur, un par ligne, à côté du fichier des classeurs.
+    ''' </summary>
+    Private Sub Creer_Xml_Theme()
+        Dim Lignes As New List(Of String)
+        For Each Theme As Object In Classeur_Choix_Thematique.Items
+            Lignes.Add(CStr(Theme))
+        Next
+        System.IO.File.WriteAllLines(Dossier_Appli & "\Themes.xml", Lignes)
+    End Sub
+
+    ''' <summary>
+    ''' Montre ou cache l'indicateur d'attente pendant le rechargement du classeur.
+    ''' </summary>
+    Private Sub CPDosier_Demosaic(ByVal Etat As Boolean)
+        Label_Patienter2.Visible = Etat
+    End Sub
+
+#End Region
 
 End Class

@@ -11,126 +11,132 @@ Partial Public Class Collector
     Dim ImageSansYeuxRouges As Bitmap 'image mémorisée pour le retour arrière
     Dim ImageImport As Bitmap 'image importée pour retouches personnelles
     Dim zoom As Double 'mémorise la valeur de zoom afin de l'appliquer aux coordonnées du rond des yeux rouges
-    Private ReadOnly CouleurZoneYeuxRouges As Color 'couleur choisie pour les yeux rouges
+    Private ReadOnly CouleurZoneYeuxRouges As Color = Color.Black 'couleur choisie pour les yeux rouges
     Dim DPI As Double 'résolution de l'image importée
-    Private ReadOnly CouleurFond As Color
-    Private ReadOnly CouleurBordSelection As Color
-    Private ReadOnly CouleurCaseC As Color
-    Private ReadOnly CouleurAlerte As Color
+    ' Background of the stamp list when its stamp is in the active list.
+    Private ReadOnly CouleurFond As Color = Color.LightCyan
+    ' Marks of the active list and of its button: Collection (C), Mancoliste (M), Dispoliste (D).
+    ' Each one is compared with the button's BackColor to tell the active mode (Collector.15).
+    Private ReadOnly CouleurBordSelection As Color = Color.LightSkyBlue
+    Private ReadOnly CouleurCaseC As Color = Color.MistyRose
+    Private ReadOnly CouleurAlerte As Color = Color.PaleGreen
 
     Private Sub Changer_Type_Affichage(ByVal e1 As String)
+        ' The mode values are the ones Collector.16 passes (Orientation_30): "Standard" for the
+        ' Collection, "Special_TP" for the Mancoliste (lot T.P), "Special_TN" for the Dispoliste
+        ' (lot T.N). "temp" is the neutral mode: the stamp list itself.
         Select Case e1
-            Case "LV_Images"
+            Case "Standard"
                 Catal_Collec = 1
-                LV_Images_Dossier.BackColor = CouleurBordSelection   'mémorise la sélection de ListView images du dossier
-                LV_Images.BackColor = Color.White
-                LV_Collections.BackColor = Color.White
-                LV_Images_Dossier_Selectif.BackColor = CouleurBordSelection
-                LV_Images_Selectif.BackColor = Color.White
-                LV_Collections_Selectif.BackColor = Color.White
-                Label_Compte_Collec.Text = LV_Images_Dossier.Items.Count & " photos triées."
-                Label_Compte_Collec.ForeColor = Color.DodgerBlue
-                Label_Images_Selectif.Text = "Photos sélectionnées"
-                LV_Images_Dossier.BringToFront()
+                Liste_Timbres2.BackColor = CouleurBordSelection   'mémorise la sélection de ListView images du dossier
+                ListBox_Mancoliste.BackColor = Color.White
+                ListBox_Dispoliste.BackColor = Color.White
+                Bouton_C.BackColor = CouleurBordSelection
+                Bouton_M.BackColor = Color.White
+                Bouton_D.BackColor = Color.White
+                Total_Timbre.Text = Liste_Timbres2.Items.Count & " photos triées."
+                Total_Timbre.ForeColor = Color.DodgerBlue
+                Label_Collec_Manco_Dispo.Text = "Photos sélectionnées"
+                Liste_Timbres2.BringToFront()
                 ' Only this branch sets the marker colour when nothing is selected. The other
                 ' branches leave it as it was.
-                If LV_Images_Dossier.SelectedIndex = -1 Then
-                    DesSelect_LV()
-                    PB_Image.BackColor = CouleurTexte
+                If Liste_Timbres2.SelectedIndex = -1 Then
+                    Initialise_Controles()
+                    Liste_Timbres.BackColor = CouleurTexte
                 Else
-                    PB_Image.BackColor = CouleurFond
+                    Liste_Timbres.BackColor = CouleurFond
                 End If
-                TV_Image_Grande.Enabled = True
-                PV_Image_Grande.BackColor = Color.Ivory
+                Bouton_Modifier.Enabled = True
+                Descriptif_tsr_num_Tb.BackColor = Color.Ivory
                 PB_Image_FocusLeave(Nothing, Nothing)
 
-                Enabl_Cocas(True, True, True)
-                If PB_Image.SelectedItems.Count <> 0 Or LV_Images_Dossier.SelectedItems.Count <> 0 Then
-                    TV_Image_Avant_Apres.Enabled = True
+                ActiverPagesEtapes(True, True, True)
+                If Liste_Timbres.SelectedItems.Count <> 0 Or Liste_Timbres2.SelectedItems.Count <> 0 Then
+                    Bouton_Supprimer.Enabled = True
                 End If
-            Case "LV_Collections"
+            Case "Special_TP"
                 Catal_Collec = 1
-                LV_Images.BackColor = CouleurCaseC    'mémorise la sélection de ListView images de la collection
-                LV_Images_Dossier.BackColor = Color.White
-                LV_Collections.BackColor = Color.White
-                LV_Images_Dossier_Selectif.BackColor = Color.White
-                LV_Images_Selectif.BackColor = CouleurCaseC
-                LV_Collections_Selectif.BackColor = Color.White
-                Label_Compte_Collec.Text = LV_Images.Items.Count & " photos dans la collection."
-                Label_Compte_Collec.ForeColor = Color.Crimson
-                Label_Images_Selectif.Text = "Photos sélectionnées"
-                LV_Images.BringToFront()
-                If LV_Images.SelectedIndex = -1 Then
-                    DesSelect_LV()
+                ListBox_Mancoliste.BackColor = CouleurCaseC    'mémorise la sélection de ListView images de la collection
+                Liste_Timbres2.BackColor = Color.White
+                ListBox_Dispoliste.BackColor = Color.White
+                Bouton_C.BackColor = Color.White
+                Bouton_M.BackColor = CouleurCaseC
+                Bouton_D.BackColor = Color.White
+                Total_Timbre.Text = ListBox_Mancoliste.Items.Count & " photos dans la collection."
+                Total_Timbre.ForeColor = Color.Crimson
+                Label_Collec_Manco_Dispo.Text = "Photos sélectionnées"
+                ListBox_Mancoliste.BringToFront()
+                If ListBox_Mancoliste.SelectedIndex = -1 Then
+                    Initialise_Controles()
                 Else
-                    PB_Image.BackColor = CouleurFond
+                    Liste_Timbres.BackColor = CouleurFond
                 End If
-                TV_Image_Grande.Enabled = True
-                PV_Image_Grande.BackColor = Color.Ivory
+                Bouton_Modifier.Enabled = True
+                Descriptif_tsr_num_Tb.BackColor = Color.Ivory
                 PB_Image_FocusLeave(Nothing, Nothing)
 
-                Enabl_Cocas(True, False, True)
-                If PB_Image.SelectedItems.Count <> 0 Or LV_Images.SelectedItems.Count <> 0 Then
-                    TV_Image_Avant_Apres.Enabled = True
+                ActiverPagesEtapes(True, False, True)
+                If Liste_Timbres.SelectedItems.Count <> 0 Or ListBox_Mancoliste.SelectedItems.Count <> 0 Then
+                    Bouton_Supprimer.Enabled = True
                 End If
-            Case "LV_Collections_Selectif"
+            Case "Special_TN"
                 Catal_Collec = 1
-                LV_Collections.BackColor = CouleurAlerte   'mémorise la sélection de ListView des collections
-                LV_Images_Dossier.BackColor = Color.White
-                LV_Images.BackColor = Color.White
-                LV_Images_Dossier_Selectif.BackColor = Color.White
-                LV_Images_Selectif.BackColor = Color.White
-                LV_Collections_Selectif.BackColor = CouleurAlerte
-                Label_Compte_Collec.Text = LV_Collections.Items.Count & " photos dans la diapo."
-                Label_Compte_Collec.ForeColor = Color.DarkGreen
-                Label_Images_Selectif.Text = "Photos sélectionnées"
-                LV_Collections.BringToFront()
-                If LV_Collections.SelectedIndex = -1 Then
-                    DesSelect_LV()
+                ListBox_Dispoliste.BackColor = CouleurAlerte   'mémorise la sélection de ListView des collections
+                Liste_Timbres2.BackColor = Color.White
+                ListBox_Mancoliste.BackColor = Color.White
+                Bouton_C.BackColor = Color.White
+                Bouton_M.BackColor = Color.White
+                Bouton_D.BackColor = CouleurAlerte
+                Total_Timbre.Text = ListBox_Dispoliste.Items.Count & " photos dans la diapo."
+                Total_Timbre.ForeColor = Color.DarkGreen
+                Label_Collec_Manco_Dispo.Text = "Photos sélectionnées"
+                ListBox_Dispoliste.BringToFront()
+                If ListBox_Dispoliste.SelectedIndex = -1 Then
+                    Initialise_Controles()
                 Else
-                    PB_Image.BackColor = CouleurFond
+                    Liste_Timbres.BackColor = CouleurFond
                 End If
-                TV_Image_Grande.Enabled = True
-                PV_Image_Grande.BackColor = Color.Ivory
+                Bouton_Modifier.Enabled = True
+                Descriptif_tsr_num_Tb.BackColor = Color.Ivory
                 PB_Image_FocusLeave(Nothing, Nothing)
 
-                Enabl_Cocas(True, False, True)
-                If PB_Image.SelectedItems.Count <> 0 Or LV_Collections.SelectedItems.Count <> 0 Then
-                    TV_Image_Avant_Apres.Enabled = True
+                ActiverPagesEtapes(True, False, True)
+                If Liste_Timbres.SelectedItems.Count <> 0 Or ListBox_Dispoliste.SelectedItems.Count <> 0 Then
+                    Bouton_Supprimer.Enabled = True
                 End If
             Case "temp"
                 ' Runs only when the list is empty, so the counter shows "0".
-                If Val(Me.PB_Image.Items.Count) = 0 Then Me.PB_Compte.Text = Me.PB_Image.Items.Count.ToString.Replace("1", "")
+                If Val(Me.Liste_Timbres.Items.Count) = 0 Then Me.TextBox_Nb_Timbres.Text = Me.Liste_Timbres.Items.Count.ToString.Replace("1", "")
                 ' Catal_Collec is 1 for the three list views and 0 for "temp".
                 Catal_Collec = 0
-                If Me.PB_Image.SelectedItem <> Nothing Then
-                    ' LV_Images_Principale_Boxsizer holds, at the same index as PB_Image, the key
-                    ' looked up in LV_Indicateurs_LVBS. Finding the key means the photo belongs to
+                If Me.Liste_Timbres.SelectedItem <> Nothing Then
+                    ' ListBox_Clés_Timbres holds, at the same index as Liste_Timbres, the key
+                    ' looked up in ListBox_Clés_Collection. Finding the key means the photo belongs to
                     ' the collection.
-                    Dim index As Integer = CInt(LV_Images_Principale_Boxsizer.Items(PB_Image.SelectedIndex))
-                    If LV_Indicateurs_LVBS.Items.IndexOf(index) <> -1 Then
-                        LbDescr.ForeColor = Color.DodgerBlue
-                        LbDescr.Text = "Photo dans la collection"
-                        PB_Image.BackColor = CouleurFond
+                    Dim index As Integer = CInt(ListBox_Clés_Timbres.Items(Liste_Timbres.SelectedIndex))
+                    If ListBox_Clés_Collection.Items.IndexOf(index) <> -1 Then
+                        Label_Catal_Collec.ForeColor = Color.DodgerBlue
+                        Label_Catal_Collec.Text = "Photo dans la collection"
+                        Liste_Timbres.BackColor = CouleurFond
                     Else
-                        LbDescr.ForeColor = Color.Maroon
-                        LbDescr.Text = "Photo unique"
-                        PB_Image.BackColor = CouleurTexte
+                        Label_Catal_Collec.ForeColor = Color.Maroon
+                        Label_Catal_Collec.Text = "Photo unique"
+                        Liste_Timbres.BackColor = CouleurTexte
                     End If
-                    TV_Image_Grande.Enabled = True
-                    PV_Image_Grande.BackColor = Color.Ivory
+                    Bouton_Modifier.Enabled = True
+                    Descriptif_tsr_num_Tb.BackColor = Color.Ivory
                 End If
-                Label_Images_Selectif.Text = "Photos sélectionnées"
-                Btn_OuvrirDossier.Visible = True
-                Btn_MiseAJour.Visible = False
-                Btn_Ajouter.Visible = False
-                Enabl_Cocas(True, True, True)
-                If PB_Image.SelectedItems.Count <> 0 Then
-                    TV_Image_Avant_Apres.Enabled = True
+                Label_Collec_Manco_Dispo.Text = "Photos sélectionnées"
+                Panel_Collection.Visible = True
+                Panel_Mancoliste.Visible = False
+                Panel_Dispoliste.Visible = False
+                ActiverPagesEtapes(True, True, True)
+                If Liste_Timbres.SelectedItems.Count <> 0 Then
+                    Bouton_Supprimer.Enabled = True
                 End If
         End Select
         ' Raised last so it stays above the list view just brought to front.
-        Tabl_Script.BringToFront()
+        Panel_CMD.BringToFront()
     End Sub
 
     Private Sub co_menu_triross_DropDownItemClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -207,28 +213,28 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub Case_Apercu_Loupe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Case_Apercu_Loupe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBlocage.Click
         ' CptLoupe toggles between 0 (off) and 1 (on, cross cursor).
         If CptLoupe = 0 Then
-            PB_Apercu.BackColor = Color.Lavender
-            CaseCocheLoupe.Checked = True
-            PB_MiseAJour.BringToFront()
-            PB_MiseAJour.Visible = True
-            PB_Ajouter.Visible = False
+            Bloquer.BackColor = Color.Lavender
+            CheckBlocage.Checked = True
+            Panel_Zoom.BringToFront()
+            Panel_Zoom.Visible = True
+            PictureBox_Pochette.Visible = False
             CptLoupe = 1
-            PB_Loupe.Cursor = Cursors.Cross
+            PictureBox_Timbre.Cursor = Cursors.Cross
         Else
-            PB_Apercu.BackColor = Color.White
-            CaseCocheLoupe.Checked = False
+            Bloquer.BackColor = Color.White
+            CheckBlocage.Checked = False
             CptLoupe = 0
-            PB_Loupe.Cursor = Cursors.Hand
-            PB_MiseAJour.SendToBack()
-            PB_MiseAJour.Visible = False
-            PB_Ajouter.Visible = True
+            PictureBox_Timbre.Cursor = Cursors.Hand
+            Panel_Zoom.SendToBack()
+            Panel_Zoom.Visible = False
+            PictureBox_Pochette.Visible = True
         End If
     End Sub
 
-    Private Sub Picture_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub Picture_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbNewImage.MouseDown
         StartX = e.X
         StartY = e.Y
         Mydrag = True
@@ -285,29 +291,29 @@ Partial Public Class Collector
         Return DirectCast(bitm, Image)
     End Function
 
-    Private Sub Picture_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub Picture_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles pbNewImage.MouseUp
         Mydrag = False
         ImagePrise = True
         ' Resets the rotation slider after each drag.
-        choix_pinceau.Value = 0
+        tbRotation.Value = 0
         ' ImageImport takes the current image so that MouseLeave can restore it.
-        ImageImport = CType(PB_Change_Image.Image, Bitmap)
-        If Case_pinceaux.Checked Then
-            Grand(Brushes.Black)
-            Grand(Color.Black, Brushes.Black)
-            Grand(Brushes.Black)
+        ImageImport = CType(pbNewImage.Image, Bitmap)
+        If CheckBox_RetAuto.Checked Then
+            AjouterCadre(Brushes.Black)
+            RemoveBck(Color.Black, Brushes.Black)
+            AjouterCadre(Brushes.Black)
         End If
         ImageBouge()
     End Sub
 
-    Private Sub ActiveYeuxRouges(ByVal sender As Object, ByVal e As MouseEventArgs)
-        If Not IsNothing(PB_Change_Image.Image) Then
+    Private Sub ActiveYeuxRouges(ByVal sender As Object, ByVal e As MouseEventArgs) Handles pbNewImage.MouseClick
+        If Not IsNothing(pbNewImage.Image) Then
             Try
-                Dim InImage As Bitmap = DirectCast(PB_Change_Image.Image.Clone, Bitmap) 'mémoriser l'image à modifier
+                Dim InImage As Bitmap = DirectCast(pbNewImage.Image.Clone, Bitmap) 'mémoriser l'image à modifier
                 Dim H As Object = InImage.Height 'obtenir hauteur d'image
                 Dim W As Object = InImage.Width 'obtenir largeur d'image
-                Dim PbH As Object = PB_Change_Image.Height 'obtenir hauteur de picturebox
-                Dim PbW As Object = PB_Change_Image.Width 'obtenir largeur de picturebox
+                Dim PbH As Object = pbNewImage.Height 'obtenir hauteur de picturebox
+                Dim PbW As Object = pbNewImage.Width 'obtenir largeur de picturebox
                 Dim ImgAndressentRatioH As Object = PbH / H 'rapport entre la hauteur du picturebox et celle de l'image
                 Dim ImgAndressentRatioW As Object = PbW / W 'rapport entre la largeur du picturebox et celle de l'image
                 zoom = ImgAndressentRatioH
@@ -333,66 +339,68 @@ Partial Public Class Collector
                 Dim Y As Integer = CInt(Zoom_Y) 'nouvelle coordonnée y
                 ' The patch is drawn on the displayed image itself. InImage only supplies the
                 ' dimensions and is disposed afterwards.
-                Dim GrImage As Graphics = Graphics.FromImage(PB_Change_Image.Image) 'mémoriser l'image du picturebox
+                Dim GrImage As Graphics = Graphics.FromImage(pbNewImage.Image) 'mémoriser l'image du picturebox
                 Dim BrushR As SolidBrush = New SolidBrush(CouleurZoneYeuxRouges) 'appliquer une couleur au brush
                 ' Sizes are the on-screen preview sizes divided by the zoom, so the painted patch
-                ' covers the same area as the blue circle. Example: SB_ModifGros 12 at zoom 0.5
+                ' covers the same area as the blue circle. Example: TrackBar_Pinceau 12 at zoom 0.5
                 ' gives a diameter of 40 pixels, an X offset of 20 and a Y offset of 40.
-                Dim Circle2 As Integer = CInt((8 + SB_ModifGros.Value) / zoom) 'taille du cercle
-                Dim CircleX2 As Integer = CInt(((SB_ModifGros.Value * 0.5) + 4) / zoom) 'décalage du cercle en X : 1/2 de la grosseur
-                Dim CircleY2 As Integer = CInt((8 + SB_ModifGros.Value) / zoom) 'décalage du cercle en Y
+                Dim Circle2 As Integer = CInt((8 + TrackBar_Pinceau.Value) / zoom) 'taille du cercle
+                Dim CircleX2 As Integer = CInt(((TrackBar_Pinceau.Value * 0.5) + 4) / zoom) 'décalage du cercle en X : 1/2 de la grosseur
+                Dim CircleY2 As Integer = CInt((8 + TrackBar_Pinceau.Value) / zoom) 'décalage du cercle en Y
                 GrImage.FillEllipse(BrushR, X - CircleX2, Y - CircleY2, Circle2, Circle2) 'dessiner un rond
                 GrImage.Dispose() 'permettre la prise par le picturebox
                 InImage.Dispose()
                 ' The snapshot is taken after painting, so a later brush-size change restores the
                 ' image with this patch kept.
-                ImageSansYeuxRouges = DirectCast(PB_Change_Image.Image.Clone, Bitmap) 'préparer le retour arrière
+                ImageSansYeuxRouges = DirectCast(pbNewImage.Image.Clone, Bitmap) 'préparer le retour arrière
             Catch ex As Exception
             End Try
         End If
     End Sub
 
-    Private Sub PB_Change_Image_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub PB_Change_Image_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbNewImage.MouseMove
         ' Refresh erases the previous preview circle. The circle is only painted on screen and
         ' never enters the image.
-        PB_Change_Image.Refresh() 'rafraîchir le picturebox 
-        Dim GrImage As Graphics = sender.Graphics 'obtenir l'objet graphique du picturebox
-        Dim circleG As Integer = 8 + SB_ModifGros.Value
+        pbNewImage.Refresh() 'rafraîchir le picturebox 
+        Dim GrImage As Graphics = sender.CreateGraphics() 'obtenir l'objet graphique du picturebox
+        Dim circleG As Integer = 8 + TrackBar_Pinceau.Value
         ' circleY is half of circleG, so the circle is centred horizontally on the pointer.
         ' circleP equals circleG, so the circle sits just above the pointer. Example: value 12
         ' gives a diameter of 20 and offsets of 10 and 20.
-        Dim circleY As Integer = SB_ModifGros.Value * 0.5 + 4
-        Dim circleP As Integer = SB_ModifGros.Value + 8
+        Dim circleY As Integer = TrackBar_Pinceau.Value * 0.5 + 4
+        Dim circleP As Integer = TrackBar_Pinceau.Value + 8
         GrImage.DrawEllipse(System.Drawing.Pens.Blue, e.X - circleY, e.Y - circleP, circleG, circleG) 'dessiner le cercle (rond bleu)
         GrImage.Dispose() 'permettre la prise par le picturebox
     End Sub
 
-    Private Sub SB_ModifGros_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SB_ModifGros_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TrackBar_Pinceau.ValueChanged, tbRotation.ValueChanged
+        ' Both sliders come here: a brush-size or a rotation change restores the image and turns
+        ' it again by the rotation slider's angle.
         'mettre à jour image
-        PB_Change_Image.Image = ImageSansYeuxRouges
+        pbNewImage.Image = ImageSansYeuxRouges
         ' The slider value is divided by ten to give the angle in degrees: 25 gives 2.5°.
-        Grand(choix_pinceau.Value / 10)
+        Grand(tbRotation.Value / 10)
     End Sub
 
-    Private Sub PB_Change_Image_MouseLeave(sender As Object, e As MouseEventArgs)
-        PB_Change_Image.Image = ImageImport 'ramener l'image importée au picturebox 
-        PB_Change_Image.Refresh() 'rafraîchir le picturebox 
+    Private Sub PB_Change_Image_MouseLeave(sender As Object, e As EventArgs) Handles pbNewImage.MouseLeave
+        pbNewImage.Image = ImageImport 'ramener l'image importée au picturebox 
+        pbNewImage.Refresh() 'rafraîchir le picturebox 
     End Sub
 
     'tourner l'image et dessiner une grille
     Private Sub Grand(ByVal rot As Double)
-        If Not IsNothing(PB_Change_Image.Image) Then
+        If Not IsNothing(pbNewImage.Image) Then
             ' Grid spacing in image pixels is one tenth of the box size divided by the zoom.
             ' Example: box height 300 at zoom 0.5 gives lines every 60 pixels. zoom is set by a
             ' red-eye click.
-            Dim RectX As Object = 0.1 * PB_Change_Image.Height / zoom
-            Dim RectY As Object = 0.1 * PB_Change_Image.Width / zoom
+            Dim RectX As Object = 0.1 * pbNewImage.Height / zoom
+            Dim RectY As Object = 0.1 * pbNewImage.Width / zoom
             ' These reads sit outside the Try, so ImageSansYeuxRouges must already hold an image.
             ' hh holds the width and ww the height.
             Dim hh As Object = ImageSansYeuxRouges.Width
             Dim ww As Object = ImageSansYeuxRouges.Height
             Try
-                Dim OutImage As Bitmap = New Bitmap(PB_Change_Image.Image)
+                Dim OutImage As Bitmap = New Bitmap(pbNewImage.Image)
                 Dim Mybitmap2 As Bitmap = New Bitmap(CType(OutImage, Image))
                 Dim Imm As Graphics = Graphics.FromImage(Mybitmap2)
 
@@ -405,23 +413,24 @@ Partial Public Class Collector
                 Imm.TranslateTransform(-OutImage.Width / 2, -OutImage.Height / 2)
                 Imm.DrawImage(OutImage, 0, 0)
 
-                PB_Change_Image.Image = CType(Mybitmap2, Image)
+                pbNewImage.Image = CType(Mybitmap2, Image)
                 ' Keeps the image as it was before this rotation.
                 ImageSansYeuxRouges = DirectCast(OutImage.Clone, Bitmap)
                 ' Keeps the rotated image without the grid; MouseLeave puts it back in the box.
                 ImageImport = DirectCast(Mybitmap2.Clone, Bitmap)
-                ' The grid is drawn only on the displayed copy.
-                Dim GrImage As Graphics = Graphics.FromImage(PB_Change_Image.Image)
+                ' The grid is drawn only on the displayed copy: horizontal lines at each j, vertical
+                ' lines at each i.
+                Dim GrImage As Graphics = Graphics.FromImage(pbNewImage.Image)
 
                 Dim PenCoul As Pen = New Pen(Color.Orange, 1)
 
                 For j As Integer = 40 To ww Step RectX
-                    GrImage.DrawLine(PenCoul, 0, j, hh, 1)
+                    GrImage.DrawLine(PenCoul, 0, j, hh, j)
                 Next j
                 For i As Integer = 40 To hh Step RectY
-                    GrImage.DrawLine(PenCoul, i, 0, 1, ww)
+                    GrImage.DrawLine(PenCoul, i, 0, i, ww)
                 Next i
-                PB_Change_Image.Refresh() 'rafraîchir le picturebox 
+                pbNewImage.Refresh() 'rafraîchir le picturebox 
 
             Catch ex As Exception
             End Try
@@ -430,64 +439,78 @@ Partial Public Class Collector
     End Sub
 
     'bouton d'importation de photo
-    Private Sub Btn_Importer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        OpenFileDialog_Retoucher.Filter = "JPG Files (*.jpeg;*.jpg)|*.jpg;*.jpeg|GIF Files (*.gif)|*.gif|PNG Files (*.png)|*.png|PSD Files (*.psd)|*.psd|BMP Files (*.bmp)|*.bmp|TIF Files (*.tif)|*.tif"   'types de fichiers à afficher
-        OpenFileDialog_Retoucher.FileName = "" 'rien dans le champ nom de fichier
-        If CStr(OpenFileDialog_Retoucher.InitialDirectory) <> CStr(Dossier_Import_Retoucher) Then OpenFileDialog_Retoucher.InitialDirectory = Dossier_Import_Retoucher 'mettre le dossier initial au dernier dossier d'import
-        If OpenFileDialog_Retoucher.ShowDialog = Windows.Forms.DialogResult.OK Then     'résultat ok de l'ouverture de fenêtre 
-            ImageImportFichierSource = OpenFileDialog_Retoucher.FileName 'on prend le fichier image sélectionné pour import
-            TextBox_retoucher.Text = ImageImportFichierSource 'afficher le chemin d'accès de l'image originale dans une textbox
+    Private Sub Btn_Importer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bSelectImage.Click
+        OpenFileDialog1.Filter = "JPG Files (*.jpeg;*.jpg)|*.jpg;*.jpeg|GIF Files (*.gif)|*.gif|PNG Files (*.png)|*.png|PSD Files (*.psd)|*.psd|BMP Files (*.bmp)|*.bmp|TIF Files (*.tif)|*.tif"   'types de fichiers à afficher
+        OpenFileDialog1.FileName = "" 'rien dans le champ nom de fichier
+        If CStr(OpenFileDialog1.InitialDirectory) <> CStr(Dossier_Import_Retoucher) Then OpenFileDialog1.InitialDirectory = Dossier_Import_Retoucher 'mettre le dossier initial au dernier dossier d'import
+        If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then     'résultat ok de l'ouverture de fenêtre 
+            ImageImportFichierSource = OpenFileDialog1.FileName 'on prend le fichier image sélectionné pour import
+            lbFileName.Text = ImageImportFichierSource 'afficher le chemin d'accès de l'image originale dans une textbox
             ' Keeps everything before the last backslash as the next start folder:
             ' "C:\Photos\a.jpg" gives "C:\Photos".
-            If TextBox_retoucher.Text.Length > 3 Then Dossier_Import_Retoucher = Mid(TextBox_retoucher.Text, 1, InStrRev(TextBox_retoucher.Text, "\") - 1)
+            If lbFileName.Text.Length > 3 Then Dossier_Import_Retoucher = Mid(lbFileName.Text, 1, InStrRev(lbFileName.Text, "\") - 1)
 
             Dim fs As New FileStream(ImageImportFichierSource, FileMode.Open)  'ouvrir le fichier image
             Dim sizeFile As Long
 
-            PB_Image_principale.Image = System.Drawing.Image.FromStream(fs)
+            pbImage.Image = System.Drawing.Image.FromStream(fs)
             ' The length is read while the stream is still open.
             sizeFile = fs.Length
-            PB_Image_principale.ImageLocation = ImageImportFichierSource 'on prend le fichier image sélectionné pour import
+            pbImage.ImageLocation = ImageImportFichierSource 'on prend le fichier image sélectionné pour import
             fs.Close()
             ' The horizontal resolution is rounded up to a whole DPI.
-            DPI = System.Math.Ceiling(PB_Image_principale.Image.HorizontalResolution)
-            Dim aa As New Bitmap(PB_Image_principale.Image)
+            DPI = System.Math.Ceiling(pbImage.Image.HorizontalResolution)
+            Dim aa As New Bitmap(pbImage.Image)
             ' Paths containing "gif" leave the DPI box unchanged.
-            If InStr(TextBox_retoucher.Text, "gif") = 0 Then
-                TextBox_img_4.Text = DPI & " DPI" 'assigner la résolution dans la textbox
+            If InStr(lbFileName.Text, "gif") = 0 Then
+                ComboBox_DPI.Text = DPI & " DPI" 'assigner la résolution dans la textbox
             End If
             ' Example: 3000x2000 pixels at 300 DPI and 2,457,600 bytes show "254.0x169.3mm; 2400
             ' Ko".
-            Label_Descr_Image.Text = aa.Width & "x" & aa.Height & " pixels " & DPI & " DPI " & (25.4 * aa.Width / DPI).ToString("0.0") & "x" & (25.4 * aa.Height / DPI).ToString("0.0") & "mm; " & Format((sizeFile / 1024), "0") & " Ko"
+            Label_DimScan.Text = aa.Width & "x" & aa.Height & " pixels " & DPI & " DPI " & (25.4 * aa.Width / DPI).ToString("0.0") & "x" & (25.4 * aa.Height / DPI).ToString("0.0") & "mm; " & Format((sizeFile / 1024), "0") & " Ko"
             aa.Dispose()
         End If
     End Sub
 
-    Private Sub Img_Impr_Image_Retouche_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Not IsNothing(PB_Change_Image.Image) Then  'si le picturebox contient bien quelque chose
+    Private Sub Img_Impr_Image_Retouche_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b90.Click
+        If Not IsNothing(pbNewImage.Image) Then  'si le picturebox contient bien quelque chose
             Try
                 If ImagePrise Then
                     ' Rotates in place by 270° clockwise, so width and height swap.
-                    PB_Change_Image.Image.RotateFlip(RotateFlipType.Rotate270FlipNone)
-                    PB_Change_Image.Refresh() 'rafraîchir le picturebox 
-                    Dim ImageBitmap_fleches As New Bitmap(PB_Change_Image.Image)
-                    choix_pinceau.Value = 0
+                    pbNewImage.Image.RotateFlip(RotateFlipType.Rotate270FlipNone)
+                    pbNewImage.Refresh() 'rafraîchir le picturebox 
+                    Dim ImageBitmap_fleches As New Bitmap(pbNewImage.Image)
+                    tbRotation.Value = 0
                     ImageSansYeuxRouges = DirectCast(ImageBitmap_fleches.Clone, Bitmap)
                     ' The resolution is read back from the text box after removing " DPI" and
                     ' "Action : ". Non-numeric text throws and the Catch leaves the label
                     ' unchanged, although the rotation has already happened.
-                    DPI = CInt(Trim(TextBox_img_4.Text.Replace(" DPI", "").Replace("Action : ", "")))
+                    DPI = CInt(Trim(ComboBox_DPI.Text.Replace(" DPI", "").Replace("Action : ", "")))
                     ' Print size in mm is 25.4 × pixels / DPI. Example: 3000 pixels at 300 DPI
                     ' gives 254.0 mm.
-                    Label_img_4.Text = "Image modifiée : " & ImageSansYeuxRouges.Width & "x" & ImageSansYeuxRouges.Height & " pixels " & DPI & " DPI " & (25.4 * ImageSansYeuxRouges.Width / DPI).ToString("0.0") & "x" & (25.4 * ImageSansYeuxRouges.Height / DPI).ToString("0.0") & "mm"
+                    Label_ImgRetouchée.Text = "Image modifiée : " & ImageSansYeuxRouges.Width & "x" & ImageSansYeuxRouges.Height & " pixels " & DPI & " DPI " & (25.4 * ImageSansYeuxRouges.Width / DPI).ToString("0.0") & "x" & (25.4 * ImageSansYeuxRouges.Height / DPI).ToString("0.0") & "mm"
                 End If
             Catch ex As Exception
             End Try
         End If
     End Sub
 
-    Private Sub SpeedButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Grand(Color.Black, Brushes.Black)
+    Private Sub SpeedButton4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bRecadrer.Click
+        RemoveBck(Color.Black, Brushes.Black)
+    End Sub
+
+    ''' <summary>
+    ''' La loupe se referme quand la liste active change.
+    ''' </summary>
+    Private Sub PB_Image_FocusLeave(ByVal sender As Object, ByVal e As EventArgs)
+        Panel_Zoom.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Réaffiche l'image retouchée après un réglage.
+    ''' </summary>
+    Private Sub ImageBouge()
+        pbNewImage.Refresh()
     End Sub
 
 End Class

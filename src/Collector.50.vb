@@ -10,8 +10,6 @@ Partial Public Class Collector
     Private LogoMoyen As String
     Private LogoReduit As String
     Private SelectOk As Boolean
-    Private BmpP As Bitmap
-    Private DpiPix As Double
     Private EchelleLogo As Double
     Private PorteTypeImage As String
     Private ValeurPorte As Object
@@ -22,45 +20,45 @@ Partial Public Class Collector
 
     ''' <summary>
     ''' Shared Enter handler for the form's fields. Each branch shows the field's tooltip in
-    ''' InfoBulle with the MenuDeroulant marker removed, then sets focus and selection for that kind
+    ''' Label_ListeTimbresInfoOrigine with the MenuDeroulant marker removed, then sets focus and selection for that kind
     ''' of field.
     ''' </summary>
     Private Sub Composant_Entrer(ByVal sender As Object, ByVal e As System.EventArgs)
         Composant_Actif = Me.ActiveControl.Name
-        If sender.Name = Select_Porte.Name Or sender.Name = operateur.Name Or sender.Name = PorteFortuneCB.Name Then
-            ' Focus moves to the Ajouter button before the list is re-entered and its text
+        If sender.Name = Liste_Timbres.Name Or sender.Name = Liste_Pays.Name Or sender.Name = Liste_Lots_Thèmes.Name Then
+            ' Focus moves to the Bouton_Ajouter button before the list is re-entered and its text
             ' selected.
-            InfoBulle.Text = (InfoBulles.GetToolTip(sender).Replace(MenuDeroulant, "")) : Ajouter.Focus()
+            Label_ListeTimbresInfoOrigine.Text = (ToolTip_Aide.GetToolTip(sender).Replace(MenuDeroulant, "")) : Bouton_Ajouter.Focus()
             sender.Enter() : sender.SelectAll()
-        ElseIf sender.Name = PorteTypeCaisson.Name Or sender.Name = PorteTypeAvionEssaiCB.Name Or sender.Name = "PorteTypeListe" Then
-            InfoBulle.Text = (InfoBulles.GetToolTip(sender).Replace(MenuDeroulant, "")) : Ajouter.Focus()
+        ElseIf sender.Name = ComboBox_Pays.Name Or sender.Name = ComboBox_Lots.Name Or sender.Name = "PorteTypeListe" Then
+            Label_ListeTimbresInfoOrigine.Text = (ToolTip_Aide.GetToolTip(sender).Replace(MenuDeroulant, "")) : Bouton_Ajouter.Focus()
             sender.Enter() : sender.SelectAll()
         ElseIf sender.Name = "CarteEssaiCB" Or sender.Name = "CarteEssaiType" Or sender.Name = "CarteEssaiListe" Then
-            InfoBulle.Text = (InfoBulles.GetToolTip(sender).Replace(MenuDeroulant, "")) : Ajouter.Focus()
+            Label_ListeTimbresInfoOrigine.Text = (ToolTip_Aide.GetToolTip(sender).Replace(MenuDeroulant, "")) : Bouton_Ajouter.Focus()
             sender.SelectAll()
         Else
-            ComboEntrerMemeCliquee = False : InfoBulle.Text = (InfoBulles.GetToolTip(sender).Replace(MenuDeroulant, ""))
-            If sender.Name = NumerodeSerie.Name Then
-                Me.NumerodeSerie.Focus() : Me.NumerodeSerie.SelectAll()
-            ElseIf sender.Name = Réference.Name Then
-                Me.Réference.Focus() : Me.Réference.SelectAll()
-            ElseIf sender.Name = Commentaire.Name Then
-                Me.Commentaire.Focus() : Me.Commentaire.SelectAll()
+            ComboEntrerMemeCliquee = False : Label_ListeTimbresInfoOrigine.Text = (ToolTip_Aide.GetToolTip(sender).Replace(MenuDeroulant, ""))
+            If sender.Name = TextBox_Numero_Timbre.Name Then
+                Me.TextBox_Numero_Timbre.Focus() : Me.TextBox_Numero_Timbre.SelectAll()
+            ElseIf sender.Name = TextBox_Année.Name Then
+                Me.TextBox_Année.Focus() : Me.TextBox_Année.SelectAll()
+            ElseIf sender.Name = TextBox_Description.Name Then
+                Me.TextBox_Description.Focus() : Me.TextBox_Description.SelectAll()
             Else
-                ' The current preview location is saved in Logo_Path before PortePhoto is switched
+                ' The current preview location is saved in Logo_Path before PictureBox_Timbre is switched
                 ' to another image.
-                Logo_Path = PortePhoto.ImageLocation
-                If sender.Name = PortePhoto.Name Then
+                Logo_Path = PictureBox_Timbre.ImageLocation
+                If sender.Name = PictureBox_Timbre.Name Then
                     If File.Exists(LogoReduit) Then
-                        PortePhoto.ImageLocation = LogoReduit
+                        PictureBox_Timbre.ImageLocation = LogoReduit
                     Else
-                        PortePhoto.ImageLocation = Dossier_Appli & "\BouchonImage.jpg"
+                        PictureBox_Timbre.ImageLocation = Dossier_Appli & "\BouchonImage.jpg"
                     End If
-                ElseIf sender.Name = CarteEssai.Name Then
+                ElseIf sender.Name = PictureBox_Zoom.Name Then
                     If File.Exists(LogoMoyen) Then
-                        PortePhoto.ImageLocation = LogoMoyen
+                        PictureBox_Timbre.ImageLocation = LogoMoyen
                     Else
-                        PortePhoto.ImageLocation = Dossier_Appli & "\Image_Porte_essai.jpg"
+                        PictureBox_Timbre.ImageLocation = Dossier_Appli & "\Image_Porte_essai.jpg"
                     End If
                 ElseIf sender.Name = Commentaire2TB.Name Then
                     ' The text grows the box if it has at least one line break or more than 150
@@ -99,10 +97,10 @@ Partial Public Class Collector
         ' Scans inward from each of the four edges, painting dark pixels with ColorR. The first
         ' pixel that is not dark marks that side's bound. The bounded area is then cropped onto a
         ' canvas filled with ColorSup.
-        If Not IsNothing(LogoPhoto.Image) Then
+        If Not IsNothing(pbNewImage.Image) Then
             Try
 
-                Dim Bmp As New System.Drawing.Bitmap(LogoPhoto.Image)
+                Dim Bmp As New System.Drawing.Bitmap(pbNewImage.Image)
                 Dim CurPix As Color
                 Dim xMin As Object
                 Dim xMax As Object
@@ -120,21 +118,21 @@ Partial Public Class Collector
 
                 Me.Cursor = Cursors.WaitCursor
 
-                ' BmpP is an unpainted copy that is only read. The four scans therefore test the
+                ' ImageSansYeuxRouges is an unpainted copy that is only read. The four scans therefore test the
                 ' original colours while their changes go into Bmp.
-                BmpP = CType(Bmp.Clone(), Bitmap)
+                ImageSansYeuxRouges = CType(Bmp.Clone(), Bitmap)
 
                 ' 1000 is a sentinel meaning no bound was found. It is reset to 0 after the scans.
                 xMin = 1000
                 ' A pixel is dark when R²+G²+B² is below the tolerance cubed. With a tolerance of
                 ' 30 the limit is 27000, so grey (90,90,90) gives 24300 and is painted.
-                TmpR = Int(Tolerence.Text) * Int(Tolerence.Text) * Int(Tolerence.Text)
+                TmpR = Int(tbTolerance.Text) * Int(tbTolerance.Text) * Int(tbTolerance.Text)
                 TmpG = Bmp.Height - 1
 
                 ' x walks rows and y walks columns, hence GetPixel(y, x).
                 For x = 1 To Bmp.Height - 1
                     For y = 1 To (Bmp.Width - 1)
-                        CurPix = BmpP.GetPixel(y, x)
+                        CurPix = ImageSansYeuxRouges.GetPixel(y, x)
 
                         R = Int(CurPix.R)
                         G = Int(CurPix.G)
@@ -160,7 +158,7 @@ Partial Public Class Collector
                 xMax = 0
                 For x = 1 To (Bmp.Height - 1)
                     For y = (Bmp.Width - 1) To 1 Step -1
-                        CurPix = BmpP.GetPixel(y, x)
+                        CurPix = ImageSansYeuxRouges.GetPixel(y, x)
 
                         R = Int(CurPix.R)
                         G = Int(CurPix.G)
@@ -184,7 +182,7 @@ Partial Public Class Collector
                 yMin = 1000
                 For y = 1 To (Bmp.Width - 1)
                     For x = 1 To (Bmp.Height - 1)
-                        CurPix = BmpP.GetPixel(y, x)
+                        CurPix = ImageSansYeuxRouges.GetPixel(y, x)
 
                         R = Int(CurPix.R)
                         G = Int(CurPix.G)
@@ -208,7 +206,7 @@ Partial Public Class Collector
                 yMax = 0
                 For y = 1 To (Bmp.Width - 1)
                     For x = (Bmp.Height - 1) To 1 Step -1
-                        CurPix = BmpP.GetPixel(y, x)
+                        CurPix = ImageSansYeuxRouges.GetPixel(y, x)
                         R = Int(CurPix.R)
                         G = Int(CurPix.G)
                         B = Int(CurPix.B)
@@ -228,19 +226,19 @@ Partial Public Class Collector
                     Next
                 Next
 
-                LogoPhoto.Image = Bmp
+                pbNewImage.Image = Bmp
                 ' The crop is taken from the painted image, so removed background inside the
                 ' bounds shows as ColorR.
-                BmpP = CType(Bmp.Clone(), Bitmap)
+                ImageSansYeuxRouges = CType(Bmp.Clone(), Bitmap)
 
                 ' If a scan found no bound, the matching side falls back to the full image edge.
                 If xMin = 1000 Then xMin = 0
                 If yMin = 1000 Then yMin = 0
-                If xMax = 0 Then xMax = BmpP.Width
-                If yMax = 0 Then yMax = BmpP.Height
+                If xMax = 0 Then xMax = ImageSansYeuxRouges.Width
+                If yMax = 0 Then yMax = ImageSansYeuxRouges.Height
                 ' Example: xMin 40 and xMax 560 give a crop width of 520.
                 Dim destRect = New RectangleF(xMin, yMin, xMax - xMin, yMax - yMin)
-                Dim destImage As Bitmap = BmpP.Clone(destRect, Imaging.PixelFormat.Format32bppRgb)
+                Dim destImage As Bitmap = ImageSansYeuxRouges.Clone(destRect, Imaging.PixelFormat.Format32bppRgb)
 
                 Dim FW, FH As Integer
                 FW = xMax - xMin
@@ -255,18 +253,18 @@ Partial Public Class Collector
                     .DrawImage(destImage, 0, 0)
                 End With
 
-                LogoPhoto.Image = bartmp 'resultat
-                LogoPhoto.Refresh()
+                pbNewImage.Image = bartmp 'resultat
+                pbNewImage.Refresh()
 
-                BmpP = CType(bartmp.Clone(), Bitmap)
+                ImageSansYeuxRouges = CType(bartmp.Clone(), Bitmap)
 
-                ' The DPI number is read from Tolerence0 after the two label fragments are
+                ' The DPI number is read from ComboBox_DPI after the two label fragments are
                 ' stripped. Text that is not a number throws, and the empty Catch leaves the image
                 ' and the label as they were at that point.
-                DpiPix = CInt(Trim(Tolerence0.Text.Replace(Globales_Messages(130), "").Replace(Globales_Messages(131), ""))) 'DPI
+                DPI = CInt(Trim(ComboBox_DPI.Text.Replace(Globales_Messages(130), "").Replace(Globales_Messages(131), ""))) 'DPI
                 ' Printed size in mm is 25.4 × pixels / DPI. For example, 600 px at 300 DPI is
                 ' 50.8 mm.
-                logox.Text = Globales_Messages(132) & BmpP.Width & Globales_Messages(133) & BmpP.Height & Globales_Messages(134) & DpiPix & Globales_Messages(135) & (25.4 * LogoPhoto.Image.Width / DpiPix).ToString(Globales_Messages(136)) & Globales_Messages(133) & (25.4 * LogoPhoto.Image.Height / DpiPix).ToString(Globales_Messages(136)) & Globales_Messages(137)
+                Label_ImgRetouchée.Text = Globales_Messages(132) & ImageSansYeuxRouges.Width & Globales_Messages(133) & ImageSansYeuxRouges.Height & Globales_Messages(134) & DPI & Globales_Messages(135) & (25.4 * pbNewImage.Image.Width / DPI).ToString(Globales_Messages(136)) & Globales_Messages(133) & (25.4 * pbNewImage.Image.Height / DPI).ToString(Globales_Messages(136)) & Globales_Messages(137)
             Catch
             End Try
             ' The cursor is reset after the Try block, so it also happens when processing fails.
@@ -280,49 +278,49 @@ Partial Public Class Collector
     ''' wording. Paths are shown with forward slashes.
     ''' </summary>
     Private Sub EntrerTypeImage(ByVal sender As Object, ByVal e As System.EventArgs)
-        InfoBulle.Text = (InfoBulles.GetToolTip(Select_TypeImage).Replace(MenuDeroulant, ""))
-        If Select_Porte.SelectedIndex <> -1 Then
+        Label_ListeTimbresInfoOrigine.Text = (ToolTip_Aide.GetToolTip(Bouton_Chemin_Image).Replace(MenuDeroulant, ""))
+        If Liste_Timbres.SelectedIndex <> -1 Then
             If CptDos = 0 Then
                 If Not File.Exists(LogoMoyen) Then
-                    InfoBulle.Text = Globales_Messages(138) & LogoMoyen.Replace("\", "/") & Globales_Messages(139)
+                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(138) & LogoMoyen.Replace("\", "/") & Globales_Messages(139)
                 Else
-                    InfoBulle.Text = Globales_Messages(140) & LogoMoyen.Replace("\", "/")
+                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(140) & LogoMoyen.Replace("\", "/")
                 End If
             Else
                 If Not File.Exists(LogoReduit) Then
-                    InfoBulle.Text = Globales_Messages(141) & LogoReduit.Replace("\", "/") & Globales_Messages(139)
+                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(141) & LogoReduit.Replace("\", "/") & Globales_Messages(139)
                 Else
-                    InfoBulle.Text = Globales_Messages(142) & LogoReduit.Replace("\", "/")
+                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(142) & LogoReduit.Replace("\", "/")
                 End If
             End If
         End If
     End Sub
     Private Sub Sortie_typephoto(ByVal sender As Object, ByVal e As System.EventArgs)
-        InfoBulleAide.Hide()
+        Label_ListeTimbresInfoOrigine.Hide()
     End Sub
 
-    Private Sub BtnAccepter_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub BtnAccepter_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bNoicir.Click
         AjouterCadre(Brushes.Black)
     End Sub
 
     ''' <summary>
-    ''' SelectOk is raised while Select_Porte's selection is rebuilt and lowered afterwards. The
+    ''' SelectOk is raised while Liste_Timbres's selection is rebuilt and lowered afterwards. The
     ''' whole block is skipped while it is set.
     ''' </summary>
     Private Sub BtnRefuser_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         If Not SelectOk Then
             Dim ValI As Object
-            ' With nothing selected this is -1, so the loop does not run and Select_Porte is left
+            ' With nothing selected this is -1, so the loop does not run and Liste_Timbres is left
             ' cleared.
-            ValI = Select_Porte_Choix.SelectedItems.Count - 1
+            ValI = ListBox_Mancoliste.SelectedItems.Count - 1
             SelectOk = True
-            Select_Porte.ClearSelected()
+            Liste_Timbres.ClearSelected()
             For SelectionPorte As Integer = 0 To ValI
-                Select_Porte.SelectedItem = Select_Porte_Choix.SelectedItems(SelectionPorte)
+                Liste_Timbres.SelectedItem = ListBox_Mancoliste.SelectedItems(SelectionPorte)
             Next
             SelectOk = False
             PorteTypeImage = Parametres_Messages(82)
-            EtatPorteLV(PorteTypeImage)
+            Changer_Type_Affichage(PorteTypeImage)
             AjoutOK = False
         End If
     End Sub
@@ -330,15 +328,15 @@ Partial Public Class Collector
     Private Sub BtnAccepterAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         If Not SelectOk Then
             Dim ValI As Object
-            ValI = Select_Porte_All.SelectedItems.Count - 1
+            ValI = Liste_Timbres2.SelectedItems.Count - 1
             SelectOk = True
-            Select_Porte.ClearSelected()
+            Liste_Timbres.ClearSelected()
             For SelectionPorte As Integer = 0 To ValI
-                Select_Porte.SelectedItem = Select_Porte_All.SelectedItems(SelectionPorte)
+                Liste_Timbres.SelectedItem = Liste_Timbres2.SelectedItems(SelectionPorte)
             Next
             SelectOk = False
             PorteTypeImage = Parametres_Messages(81)
-            EtatPorteLV(PorteTypeImage)
+            Changer_Type_Affichage(PorteTypeImage)
             AjoutOK = False
         End If
     End Sub
@@ -348,33 +346,33 @@ Partial Public Class Collector
     ''' image is centred on a canvas that is 2 × Marge larger in each direction.
     ''' </summary>
     Private Sub AjouterCadre(ByVal ColorSup As Brush)
-        If Not IsNothing(LogoPhoto.Image) Then
+        If Not IsNothing(pbNewImage.Image) Then
             Try
                 Dim xMin As Object
                 Dim xMax As Object
                 Dim yMin As Object
                 Dim yMax As Object
-                Dim Bmp As New System.Drawing.Bitmap(LogoPhoto.Image)
+                Dim Bmp As New System.Drawing.Bitmap(pbNewImage.Image)
 
                 xMin = 1000
                 xMax = 0
                 yMin = 1000
                 yMax = 0
 
-                LogoPhoto.Image = Bmp
-                BmpP = CType(Bmp.Clone(), Bitmap)
+                pbNewImage.Image = Bmp
+                ImageSansYeuxRouges = CType(Bmp.Clone(), Bitmap)
 
                 ' These always apply, because the bounds still hold their sentinels.
                 If xMin = 1000 Then xMin = 0
                 If yMin = 1000 Then yMin = 0
-                If xMax = 0 Then xMax = BmpP.Width
-                If yMax = 0 Then yMax = BmpP.Height
+                If xMax = 0 Then xMax = ImageSansYeuxRouges.Width
+                If yMax = 0 Then yMax = ImageSansYeuxRouges.Height
                 Dim destRect = New RectangleF(xMin, yMin, xMax - xMin, yMax - yMin)
-                Dim destImage As Bitmap = BmpP.Clone(destRect, Imaging.PixelFormat.Format32bppRgb)
+                Dim destImage As Bitmap = ImageSansYeuxRouges.Clone(destRect, Imaging.PixelFormat.Format32bppRgb)
 
-                ' Only the first two characters of Bordure are read. For example, "10 px" gives
+                ' Only the first two characters of tbMarge are read. For example, "10 px" gives
                 ' 10, and a 400×300 image becomes 420×320 with a 10-pixel border.
-                Dim Marge As Integer = Int(Strings.Left(Bordure.Text, 2))
+                Dim Marge As Integer = Int(Strings.Left(tbMarge.Text, 2))
                 Dim FW As Integer = xMax - xMin + 2 * Marge
                 Dim FH As Integer = yMax - yMin + 2 * Marge
 
@@ -385,13 +383,13 @@ Partial Public Class Collector
                     .DrawImage(destImage, Marge, Marge)
                 End With
 
-                LogoPhoto.Image = bartmp 'resultat
-                LogoPhoto.Refresh()
+                pbNewImage.Image = bartmp 'resultat
+                pbNewImage.Refresh()
 
-                BmpP = CType(bartmp.Clone(), Bitmap)
+                ImageSansYeuxRouges = CType(bartmp.Clone(), Bitmap)
 
-                DpiPix = CInt(Trim(Tolerence0.Text.Replace(Globales_Messages(130), "").Replace(Globales_Messages(131), ""))) 'DPI
-                logox.Text = Globales_Messages(132) & BmpP.Width & Globales_Messages(133) & BmpP.Height & Globales_Messages(134) & DpiPix & Globales_Messages(135) & (25.4 * LogoPhoto.Image.Width / DpiPix).ToString(Globales_Messages(136)) & Globales_Messages(133) & (25.4 * LogoPhoto.Image.Height / DpiPix).ToString(Globales_Messages(136)) & Globales_Messages(137)
+                DPI = CInt(Trim(ComboBox_DPI.Text.Replace(Globales_Messages(130), "").Replace(Globales_Messages(131), ""))) 'DPI
+                Label_ImgRetouchée.Text = Globales_Messages(132) & ImageSansYeuxRouges.Width & Globales_Messages(133) & ImageSansYeuxRouges.Height & Globales_Messages(134) & DPI & Globales_Messages(135) & (25.4 * pbNewImage.Image.Width / DPI).ToString(Globales_Messages(136)) & Globales_Messages(133) & (25.4 * pbNewImage.Image.Height / DPI).ToString(Globales_Messages(136)) & Globales_Messages(137)
             Catch
             End Try
         End If

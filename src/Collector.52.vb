@@ -27,15 +27,13 @@ Partial Public Class Collector
     Private Modification_Enregistrement As Boolean
     Private ReadOnly CouleurFondRadioBouton As Color
     Private Nom_Colonne_En_Cours As String
-    Private NSpecimen_Vente As Object
-    Private NSpecimen_Emission As Object
     Private Modification_Specimen As Boolean
 
     Private Sub ComboBox5_SelectedIndexChanged(ByVal e As Object, ByVal o As System.EventArgs)
 
         Dim NTimbre As Integer
 
-        LabelChargementSpecimen.Text = "Modification des lignes"
+        Label_ListeTimbresInfoOrigine.Text = "Modification des lignes"
         Me.Cursor = Cursors.WaitCursor
 
         Modification_Enregistrement = True
@@ -44,33 +42,33 @@ Partial Public Class Collector
 
         Dim IndexPays = Choix_Pays
 
-        Dim NbSelection = ListBoxSpecimen.SelectedItems.Count - 1
+        Dim NbSelection = Liste_Années.SelectedItems.Count - 1
         Dim iReverse(NbSelection) As Integer
         ' The selected indices are copied before ClearSelected below, since clearing empties
         ' SelectedIndices; each specimen is then selected alone so the lot lists reflect it.
-        ListBoxSpecimen.SelectedIndices.CopyTo(iReverse, 0)
+        Liste_Années.SelectedIndices.CopyTo(iReverse, 0)
 
         For j As Integer = 0 To NbSelection
 
             ' The flag is raised only while the selection is cleared, so selection handlers can
             ' tell this clearing apart from a user action.
             BEtape_analyse_liste_chiffres_terminée_par_dernier_trempage = True
-            ListBoxSpecimen.ClearSelected()
+            Liste_Années.ClearSelected()
             BEtape_analyse_liste_chiffres_terminée_par_dernier_trempage = False
-            ListBoxSpecimen.SelectedIndex = iReverse(j)
+            Liste_Années.SelectedIndex = iReverse(j)
 
-            Dim n_NLot = ListeBoxNlot.Items.Count - 1
+            Dim n_NLot = Liste_Timbres.Items.Count - 1
             Dim NLot(n_NLot), tempo_NLot(n_NLot) As Object
             Dim toto(n_NLot) As Integer
 
-            ListeBoxNlot.Items.CopyTo(tempo_NLot, 0)
+            Liste_Timbres.Items.CopyTo(tempo_NLot, 0)
             For i As Integer = 0 To n_NLot
                 toto(i) = i
             Next
             For i As Integer = 0 To n_NLot
-                ' NLot is read from ListeBoxNlot_Temp at the same positions as tempo_NLot from
-                ' ListeBoxNlot, so both lists must be parallel and the temp list at least as long.
-                NLot(i) = ListeBoxNlot_Temp.Items(toto(i))
+                ' NLot is read from ListBox_Clés_Timbres at the same positions as tempo_NLot from
+                ' Liste_Timbres, so both lists must be parallel and the temp list at least as long.
+                NLot(i) = ListBox_Clés_Timbres.Items(toto(i))
             Next
 
             ' Using disposes the shared connection at the end of each pass, so a new open
@@ -108,7 +106,7 @@ Partial Public Class Collector
                         RequeteBddTimbres.Parameters.Clear()
                         RequeteBddTimbres.CommandText = "SELECT * FROM Timbres WHERE N_Pays= ? AND Val = ? AND N_Lot = ?"
                         RequeteBddTimbres.Parameters.AddWithValue("?", IndexPays)
-                        RequeteBddTimbres.Parameters.AddWithValue("?", ListBoxSpecimen.SelectedItem)
+                        RequeteBddTimbres.Parameters.AddWithValue("?", Liste_Années.SelectedItem)
                         RequeteBddTimbres.Parameters.AddWithValue("?", CStr(tempo_NLot(i)))
 
                         Dim lecture01 = RequeteBddTimbres.ExecuteReader
@@ -143,7 +141,7 @@ Partial Public Class Collector
 
                                 If Nominal.Length <= 5 Then
 
-                                    Nominal = "0000"
+                                    Nominal = "0000000000"
                                 End If
 
                                 ' Mid as a statement overwrites the sixth character in place and
@@ -174,7 +172,7 @@ Partial Public Class Collector
 
                                 If Valeur.Length <= 5 Then
 
-                                    Valeur = "0000"
+                                    Valeur = "0000000000"
                                 End If
 
                                 Mid(Valeur, 6, 1) = "0"
@@ -204,58 +202,58 @@ Partial Public Class Collector
 
             End Using
 
-            BddTimbres = New OleDbConnection("<chaîne de connexion>")
+            BddTimbres = New OleDbConnection(Trad.StockCar(37))
             BddTimbres.Open()
 
         Next
 
-        If ComboBox9.Items.IndexOf("0") = -1 Then
-            Module_41()
+        If Liste_Lots_Thèmes.Items.IndexOf("0") = -1 Then
+            Chargement_Choix()
         End If
 
-        ListBoxSpecimen.ClearSelected()
+        Liste_Années.ClearSelected()
         BEtape_Reselection_Specimen = True
 
         ' Reselecting runs in reverse order of the saved indices, with the reselection flag set so
         ' handlers know the selection is being restored.
         For i = NbSelection To 0 Step -1
 
-            ListBoxSpecimen.SelectedIndex = iReverse(i)
+            Liste_Années.SelectedIndex = iReverse(i)
 
         Next
 
         BEtape_Reselection_Specimen = False
 
-        ListBox2_SelectedIndexChanged(Nothing, Nothing)
+        Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
         Me.Cursor = Cursors.Default
 
     End Sub
 
-    Private Sub Button118_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Button118_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_Valider_Collection.Click
 
-        If ListeBoxNlot.SelectedItems.Count = 0 Then Exit Sub
+        If Liste_Timbres.SelectedItems.Count = 0 Then Exit Sub
 
         Modification_Enregistrement = False
         BEtape_Index_Par_Pays = True
 
-        Dim x As String = TextBox41.Text
+        Dim x As String = TextBox_Valeur.Text
         ' Val only reads "." as the decimal separator, hence the replace; assigning to Integer
         ' then rounds. Example: "3" and "2" give EC 3 and EX 5, so EX is the total count including
         ' EC.
-        Dim EC As Integer = Val(TextBox42.Text.Replace(",", "."))
-        Dim EX As Integer = Val(TextBox45.Text.Replace(",", ".")) + EC
-        Dim Nom_dico_val As String = ListBoxDenomination.Text
+        Dim EC As Integer = Val(ComboBox_NbOblitere.Text.Replace(",", "."))
+        Dim EX As Integer = Val(ComboBox_NbNeuf.Text.Replace(",", ".")) + EC
+        Dim Nom_dico_val As String = TextBox_Qualité_Sauve.Text
 
-        ComboBoxVente.Text = x
+        TextBox_Valeur_Sauve.Text = x
 
         If Nom_dico_val.Length <= 5 Then
-            Nom_dico_val = "0000"
+            Nom_dico_val = "0000000000"
         End If
 
         ' Character 6 of Nom_Dico_Val carries the condition index and character 1 carries "C" or
         ' "0" depending on the checkbox.
-        Mid(Nom_dico_val, 6, 1) = ComboBoxEtatVente.SelectedIndex.ToString.Replace("-2", "0")
+        Mid(Nom_dico_val, 6, 1) = ComboBox_Qualité.SelectedIndex.ToString.Replace("-2", "0")
 
         Champ(2) = GetDoubleSQL(x)
 
@@ -265,7 +263,7 @@ Partial Public Class Collector
             Mid(Nom_dico_val, 6, 1) = "0"
         End If
 
-        If Button82.Checked Then
+        If CheckBox_Série.Checked Then
             Mid(Nom_dico_val, 1, 1) = "C"
         Else
             Mid(Nom_dico_val, 1, 1) = "0"
@@ -280,7 +278,7 @@ Partial Public Class Collector
                 RequeteBddTimbres.Connection = BddTimbres
                 RequeteBddTimbres.Transaction = ConnectBddTimbres
 
-                RequeteBddTimbres.CommandText = "UPDATE Specimen SET Emission = " & Champ(2) & ",EX = " & EX & ", EC=" & EC & ",Nom_Dico_Val=" & GetStringSQL(Nom_dico_val) & " WHERE N_Specimen= " & CStr(NSpecimen_Vente)
+                RequeteBddTimbres.CommandText = "UPDATE Specimen SET Emission = " & Champ(2) & ",EX = " & EX & ", EC=" & EC & ",Nom_Dico_Val=" & GetStringSQL(Nom_dico_val) & " WHERE N_Specimen= " & CStr(IdVignette)
 
                 RequeteBddTimbres.ExecuteNonQuery()
 
@@ -296,24 +294,24 @@ Partial Public Class Collector
 
         End Using
 
-        BddTimbres = New OleDbConnection("<chaîne de connexion>")
+        BddTimbres = New OleDbConnection(Trad.StockCar(37))
         BddTimbres.Open()
 
         ' Reloading the specimen resets the lot list, so its selected index is saved first and
         ' restored afterwards.
-        If EX = 0 Or ListeBoxNlot.BackColor = CouleurFondRadioBouton Then
-            Dim y As Integer = ListeBoxNlot.SelectedIndex
+        If EX = 0 Or Liste_Timbres.BackColor = CouleurFondRadioBouton Then
+            Dim y As Integer = Liste_Timbres.SelectedIndex
 
-            ListBoxSpecimen_SelectedIndexChanged(Nothing, Nothing)
+            Reference_SelectedIndexChanged(Nothing, Nothing)
 
-            ListeBoxNlot.SelectedIndex = y
-            Couleur_Fond_TextBox("ListeBoxNlot")
+            Liste_Timbres.SelectedIndex = y
+            Couleur_Fond_TextBox("Liste_Timbres")
 
         End If
 
         ' CommandText is read after execution, so the SQL just run is recorded; e must be a
         ' control with a Name.
-        Save_Etat_Controls(NSpecimen_Vente, RequeteBddTimbres.CommandText, e.Name, 0, 0)
+        Actualise_Grille(IdVignette, RequeteBddTimbres.CommandText, e.Name, 0, 0)
 
         Modification_Specimen = False
 
@@ -343,25 +341,25 @@ Partial Public Class Collector
         Try
 
             ' Or does not short-circuit, so every operand is evaluated even when the grid is
-            ' empty; an exception in any of them only disables Button117.
-            If DataGridView2.Rows.Count = 0 Or IsNothing(DataGridView2.CurrentCell) Or ComboBox8.SelectedIndex = -1 Then
+            ' empty; an exception in any of them only disables Bouton_Valider_Mancoliste.
+            If DataGrid_Listes.Rows.Count = 0 Or IsNothing(DataGrid_Listes.CurrentCell) Or ComboBox_Pays.SelectedIndex = -1 Then
 
-                ' Button118 and Button152 are only touched in the other branch, so here they keep
-                ' whatever state they had.
-                Button117.Enabled = False
+                ' Bouton_Valider_Collection and Bouton_Valider_Dispoliste are only touched in the other
+                ' branch, so here they keep whatever state they had.
+                Bouton_Valider_Mancoliste.Enabled = False
 
             Else
 
-                Button117.Enabled = True
-                Button118.Enabled = True
-                Button152.Enabled = True
+                Bouton_Valider_Mancoliste.Enabled = True
+                Bouton_Valider_Collection.Enabled = True
+                Bouton_Valider_Dispoliste.Enabled = True
 
                 ' InStr returns a position, and any non-zero result counts as True, so an entry
                 ' containing "*" in either combo disables both save actions.
-                If (InStr(ComboBox11.SelectedItem, "*") Or InStr(ComboBox8.SelectedItem, "*")) Then
+                If (InStr(ComboBox_Lots.SelectedItem, "*") Or InStr(ComboBox_Pays.SelectedItem, "*")) Then
 
-                    Button118.Enabled = False
-                    Button152.Enabled = False
+                    Bouton_Valider_Collection.Enabled = False
+                    Bouton_Valider_Dispoliste.Enabled = False
 
                 End If
 
@@ -369,13 +367,13 @@ Partial Public Class Collector
 
         Catch ex As Exception
 
-            Button117.Enabled = False
+            Bouton_Valider_Mancoliste.Enabled = False
 
         End Try
 
     End Sub
 
-    Private Sub TextBox17_TextAlignChanged(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub TextBox17_TextAlignChanged(ByVal e As Object, ByVal o As System.EventArgs) Handles TextBox_Valeur.Leave, TextBox_Valeur1.Leave, TextBox_Valeur2.Leave
         Dim Ex_Texte, Ec_Texte As Object
         Dim Ex_Val, Ec_Val As Double
 
@@ -383,112 +381,113 @@ Partial Public Class Collector
 
             Case "Emission"
 
-                TextBox19.Text = TextBox19.Text.Replace(".", ",")
-                TextBox29.Text = TextBox29.Text.Replace(".", ",")
+                ComboBox_NbNeuf2.Text = ComboBox_NbNeuf2.Text.Replace(".", ",")
+                ComboBox_NbOblitere2.Text = ComboBox_NbOblitere2.Text.Replace(".", ",")
 
-                If CheckBox15.Checked = True Then
-                    TextBox30.Visible = False
+                If CheckBox_TauxDispo.Checked = True Then
+                    Label_Pourcent_Dispoliste.Visible = False
                 End If
 
-                TextBox28.Text = FormatCurrency(Valeur_Double(TextBox28.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
+                TextBox_Valeur2.Text = FormatCurrency(GetDoubleMonnaie(TextBox_Valeur2.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
 
                 ' Val stops at the first comma, so only the whole part of each count is used here.
-                Ex_Texte = Val(TextBox19.Text) + Val(TextBox29.Text)
-                Ec_Texte = Val(TextBox29.Text)
+                Ex_Texte = Val(ComboBox_NbNeuf2.Text) + Val(ComboBox_NbOblitere2.Text)
+                Ec_Texte = Val(ComboBox_NbOblitere2.Text)
                 Ec_Val = 0
                 Ex_Val = 0
 
                 ' "-" means no catalogue value and counts as zero.
-                If TextBox43.Text <> "-" Then Ec_Val = Valeur_Double(TextBox43.Text)
-                If TextBox44.Text <> "-" Then Ex_Val = Valeur_Double(TextBox44.Text)
+                If TextBox_CoteNeuf.Text <> "-" Then Ec_Val = GetDoubleMonnaie(TextBox_CoteNeuf.Text)
+                If TextBox_CoteOblitere.Text <> "-" Then Ex_Val = GetDoubleMonnaie(TextBox_CoteOblitere.Text)
 
                 ' A zero base skips the division; the percentage label then keeps its previous
                 ' text.
                 If Ec_Val * (Ex_Texte - Ec_Texte) + Ex_Val * Ec_Texte <> 0 Then
 
-                    If CheckBox15.Checked = False Then
+                    If CheckBox_TauxDispo.Checked = False Then
 
-                        TextBox30.Visible = True
+                        Label_Pourcent_Dispoliste.Visible = True
 
                     End If
 
-                    Dim Em As Double = TextBox28.Text
+                    Dim Em As Double = TextBox_Valeur2.Text
                     Dim Pour_Emi As Double
 
-                    ' Price as a percentage of catalogue value. Example: TextBox19 "3", TextBox29
-                    ' "2" give Ex_Texte 5 and Ec_Texte 2. With TextBox43 1,50 and TextBox44 4,00
-                    ' the base is 1,5*3 + 4*2 = 12,5, and a price of 25 shows "(200%)".
+                    ' Price as a percentage of catalogue value. Example: ComboBox_NbNeuf2 "3",
+                    ' ComboBox_NbOblitere2 "2" give Ex_Texte 5 and Ec_Texte 2. With TextBox_CoteNeuf
+                    ' 1,50 and TextBox_CoteOblitere 4,00 the base is 1,5*3 + 4*2 = 12,5, and a price of
+                    ' 25 shows "(200%)".
                     Pour_Emi = 100 * Em / (Ec_Val * (Ex_Texte - Ec_Texte) + Ex_Val * Ec_Texte)
-                    TextBox30.Text = "(" & Int(Pour_Emi) & "%)"
+                    Label_Pourcent_Dispoliste.Text = "(" & Int(Pour_Emi) & "%)"
 
                 End If
 
             Case "Valeur"
 
-                TextBox26.Text = TextBox26.Text.Replace(".", ",")
-                TextBox34.Text = TextBox34.Text.Replace(".", ",")
+                ComboBox_NbNeuf1.Text = ComboBox_NbNeuf1.Text.Replace(".", ",")
+                ComboBox_NbOblitere1.Text = ComboBox_NbOblitere1.Text.Replace(".", ",")
 
-                If CheckBox17.Checked = True Then
-                    TextBox33.Visible = False
+                If CheckBox_TauxManco.Checked = True Then
+                    Label_Pourcent_Mancoliste.Visible = False
                 End If
 
-                TextBox25.Text = FormatCurrency(Valeur_Double(TextBox25.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
+                TextBox_Valeur1.Text = FormatCurrency(GetDoubleMonnaie(TextBox_Valeur1.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
 
-                Ex_Texte = Val(TextBox26.Text) + Val(TextBox34.Text)
-                Ec_Texte = Val(TextBox34.Text)
+                Ex_Texte = Val(ComboBox_NbNeuf1.Text) + Val(ComboBox_NbOblitere1.Text)
+                Ec_Texte = Val(ComboBox_NbOblitere1.Text)
                 Ec_Val = 0 : Ex_Val = 0
 
-                If TextBox43.Text <> "-" Then Ec_Val = Valeur_Double(TextBox43.Text)
-                If TextBox44.Text <> "-" Then Ex_Val = Valeur_Double(TextBox44.Text)
+                If TextBox_CoteNeuf.Text <> "-" Then Ec_Val = GetDoubleMonnaie(TextBox_CoteNeuf.Text)
+                If TextBox_CoteOblitere.Text <> "-" Then Ex_Val = GetDoubleMonnaie(TextBox_CoteOblitere.Text)
 
                 If Ec_Val * (Ex_Texte - Ec_Texte) + Ex_Val * Ec_Texte <> 0 Then
 
-                    If CheckBox17.Checked = False Then
-                        TextBox33.Visible = True
+                    If CheckBox_TauxManco.Checked = False Then
+                        Label_Pourcent_Mancoliste.Visible = True
                     End If
 
-                    Dim Va As Double = TextBox25.Text
+                    Dim Va As Double = TextBox_Valeur1.Text
                     Dim Pour_Val As Double
 
                     Pour_Val = 100 * Va / (Ec_Val * (Ex_Texte - Ec_Texte) + Ex_Val * Ec_Texte)
-                    TextBox33.Text = "(" & Int(Pour_Val) & "%)"
+                    Label_Pourcent_Mancoliste.Text = "(" & Int(Pour_Val) & "%)"
 
                 End If
 
             Case Else
 
-                TextBox45.Text = TextBox45.Text.Replace(".", ",")
-                TextBox42.Text = TextBox42.Text.Replace(".", ",")
+                ComboBox_NbNeuf.Text = ComboBox_NbNeuf.Text.Replace(".", ",")
+                ComboBox_NbOblitere.Text = ComboBox_NbOblitere.Text.Replace(".", ",")
 
-                If CheckBox19.Checked = True Then
-                    TextBox36.Visible = False
+                If CheckBox_TauxCollec.Checked = True Then
+                    Label_Pourcent_Collection.Visible = False
 
                 End If
 
-                TextBox41.Text = FormatCurrency(Valeur_Double(TextBox41.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
+                TextBox_Valeur.Text = FormatCurrency(GetDoubleMonnaie(TextBox_Valeur.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
 
-                Ex_Texte = Val(TextBox45.Text) + Val(TextBox42.Text)
-                Ec_Texte = Val(TextBox42.Text)
+                Ex_Texte = Val(ComboBox_NbNeuf.Text) + Val(ComboBox_NbOblitere.Text)
+                Ec_Texte = Val(ComboBox_NbOblitere.Text)
                 Ec_Val = 0 : Ex_Val = 0
 
-                If TextBox43.Text <> "-" Then Ec_Val = Valeur_Double(TextBox43.Text)
-                If TextBox44.Text <> "-" Then Ex_Val = Valeur_Double(TextBox44.Text)
+                If TextBox_CoteNeuf.Text <> "-" Then Ec_Val = GetDoubleMonnaie(TextBox_CoteNeuf.Text)
+                If TextBox_CoteOblitere.Text <> "-" Then Ex_Val = GetDoubleMonnaie(TextBox_CoteOblitere.Text)
 
                 If Ec_Val * (Ex_Texte - Ec_Texte) + Ex_Val * Ec_Texte <> 0 Then
 
-                    If CheckBox19.Checked = False Then
+                    If CheckBox_TauxCollec.Checked = False Then
 
-                        TextBox36.Visible = True
+                        Label_Pourcent_Collection.Visible = True
                     End If
 
-                    Dim Vo As Double = TextBox41.Text
+                    Dim Vo As Double = TextBox_Valeur.Text
                     Dim Pour_Vo As Double
 
                     Pour_Vo = 100 * Vo / (Ec_Val * (Ex_Texte - Ec_Texte) + Ex_Val * Ec_Texte)
 
-                    If Ec_Val + Ex_Val = 0 Then TextBox36.Visible = False
+                    If Ec_Val + Ex_Val = 0 Then Label_Pourcent_Collection.Visible = False
 
-                    TextBox36.Text = "(" & Int(Pour_Vo) & "%)"
+                    Label_Pourcent_Collection.Text = "(" & Int(Pour_Vo) & "%)"
 
                 End If
 
@@ -496,9 +495,9 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub Button152_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Button152_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_Valider_Dispoliste.Click
 
-        If ListeBoxNlot.SelectedItems.Count = 0 Then Exit Sub
+        If Liste_Timbres.SelectedItems.Count = 0 Then Exit Sub
 
         Modification_Enregistrement = False
         BEtape_Index_Par_Pays = True
@@ -510,27 +509,27 @@ Partial Public Class Collector
         Dim Nom_dico_val As String
 
 
-        Dim IndexPays_texte = (ListBoxSpecimen.SelectedIndex - 1).ToString.Replace("-2", 0)
-        Dim Pays As Object = ListBoxSpecimen.SelectedItem
+        Dim IndexPays_texte = (Liste_Années.SelectedIndex - 1).ToString.Replace("-2", 0)
+        Dim Pays As Object = Liste_Années.SelectedItem
         ' The reference to reselect after a deletion is the one just before the current one.
         ' Example: index 3 gives "2"; no selection (-1) gives "-2", which becomes "0".
-        Dim NPays As Object = (ListBoxReference.SelectedIndex - 1).ToString.Replace("-2", 0)
-        Dim IndexPays As Object = ListBoxReference.SelectedIndex
+        Dim NPays As Object = (ListBox_Dispoliste.SelectedIndex - 1).ToString.Replace("-2", 0)
+        Dim IndexPays As Object = ListBox_Dispoliste.SelectedIndex
 
 
-        x = TextBox28.Text
-        EC = Val(TextBox29.Text.Replace(",", "."))
-        EX = Val(TextBox19.Text.Replace(",", ".")) + EC
-        Nom_dico_val = ListBoxDenominationEmission.Text
+        x = TextBox_Valeur2.Text
+        EC = Val(ComboBox_NbOblitere2.Text.Replace(",", "."))
+        EX = Val(ComboBox_NbNeuf2.Text.Replace(",", ".")) + EC
+        Nom_dico_val = TextBox_Qualité_Sauve2.Text
 
 
-        ComboBoxEmission.Text = x
+        TextBox_Valeur_Sauve2.Text = x
 
         If Nom_dico_val.Length <= 5 Then
-            Nom_dico_val = "0000"
+            Nom_dico_val = "0000000000"
         End If
 
-        Mid(Nom_dico_val, 6, 1) = ComboBox5.SelectedIndex.ToString.Replace("-2", "0")
+        Mid(Nom_dico_val, 6, 1) = ComboBox_QualitéDispo.SelectedIndex.ToString.Replace("-2", "0")
 
         Champ(2) = GetDoubleSQL(x)
 
@@ -540,7 +539,7 @@ Partial Public Class Collector
 
         End If
 
-        If Button78.Checked Then
+        If CheckBox_SérieDispo.Checked Then
             Mid(Nom_dico_val, 1, 1) = "C"
         Else
             Mid(Nom_dico_val, 1, 1) = "0"
@@ -557,11 +556,11 @@ Partial Public Class Collector
                 ' A zero total deletes the specimen row instead of saving zero quantities.
                 If EX <> 0 Then
 
-                    RequeteBddTimbres.CommandText = "UPDATE Specimen SET Emission =" & Champ(2) & ",EX = " & EX & ", EC=" & EC & ",Nom_Dico_Val=" & GetStringSQL(Nom_dico_val) & " WHERE N_Specimen= " & CStr(NSpecimen_Emission)
+                    RequeteBddTimbres.CommandText = "UPDATE Specimen SET Emission =" & Champ(2) & ",EX = " & EX & ", EC=" & EC & ",Nom_Dico_Val=" & GetStringSQL(Nom_dico_val) & " WHERE N_Specimen= " & CStr(IdLotEVT)
 
                 Else
 
-                    RequeteBddTimbres.CommandText = "DELETE FROM Specimen WHERE N_Specimen = " & CStr(NSpecimen_Emission)
+                    RequeteBddTimbres.CommandText = "DELETE FROM Specimen WHERE N_Specimen = " & CStr(IdLotEVT)
 
                 End If
 
@@ -579,12 +578,12 @@ Partial Public Class Collector
 
         End Using
 
-        BddTimbres = New OleDbConnection("<chaîne de connexion>")
+        BddTimbres = New OleDbConnection(Trad.StockCar(37))
         BddTimbres.Open()
 
         If EX = 0 Then
 
-            Supprimer_Colonne_Specimen()
+            Initialise_Controles()
 
             ' Clearing the list forces the filters below to rebuild the grid from the database
             ' after the deletion.
@@ -594,11 +593,11 @@ Partial Public Class Collector
             ' falls back to the country filter.
             If (Choix_Lot <> "Tout" And InStr(Choix_Lot, "*")) Then
 
-                Filtrer_Par_Lot_DGV()
+                Choix_Lots_Click(Nothing, Nothing)
 
             Else
 
-                Filtre_Par_Pays()
+                Pays_SelectedIndexChanged(Nothing, Nothing)
 
             End If
 
@@ -606,25 +605,25 @@ Partial Public Class Collector
 
             Recuperée_Spec()
 
-            If ListBoxReference.Items.Count <> 0 Then
+            If ListBox_Dispoliste.Items.Count <> 0 Then
 
                 If EX <> 0 Then
 
-                    Choix_Référence = ListBoxReference.Items.Item(IndexPays)
-                    ListBoxReference.SelectedIndex = IndexPays
+                    Choix_Référence = ListBox_Dispoliste.Items.Item(IndexPays)
+                    ListBox_Dispoliste.SelectedIndex = IndexPays
 
                 Else
 
-                    Choix_Référence = ListBoxReference.Items.Item(NPays)
-                    ListBoxReference.SelectedIndex = NPays
+                    Choix_Référence = ListBox_Dispoliste.Items.Item(NPays)
+                    ListBox_Dispoliste.SelectedIndex = NPays
 
                 End If
 
-                ListBox2_SelectedIndexChanged(Nothing, Nothing)
+                Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
             Else
 
-                Choix_Référence = ListeBoxNlot.Items.Item(NPays)
+                Choix_Référence = Liste_Timbres.Items.Item(NPays)
 
             End If
 
@@ -632,9 +631,28 @@ Partial Public Class Collector
 
         End If
 
-        Save_Etat_Controls(NSpecimen_Emission, RequeteBddTimbres.CommandText, e.Name, 0, 0)
+        Actualise_Grille(IdLotEVT, RequeteBddTimbres.CommandText, e.Name, 0, 0)
         DernierEvenementAction_ListBoxSpecimen()
 
+    End Sub
+
+    ' The routines below are called here and defined in no file; nothing shows what they do, so
+    ' they do nothing.
+
+    ''' <summary>Refresh that follows a saved entry.</summary>
+    Private Sub DernierEvenementAction_ListBoxSpecimen()
+    End Sub
+
+    ''' <summary>Reload after a Dispoliste entry is deleted.</summary>
+    Private Sub Recuperée_Spec()
+    End Sub
+
+    ''' <summary>Display after a Dispoliste entry is deleted and the list reselected.</summary>
+    Private Sub Ecrire_Specimen()
+    End Sub
+
+    ''' <summary>Background colour of the named control after its list is reloaded.</summary>
+    Private Sub Couleur_Fond_TextBox(ByVal Nom_Controle As String)
     End Sub
 
 End Class

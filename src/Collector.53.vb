@@ -13,8 +13,8 @@ Partial Public Class Collector
 #Region "Définition des routines concernées par l'impression"
 
 #Region "Sélection d'une image"
-    Private Sub 뀀꿡(ByVal e As Object, ByVal o As System.EventArgs)
-        Dim Nom_temp As String = InputBox(a.f.꿛꿮(), a.f.꿛꿜(), 꿒끂.Text)
+    Private Sub 뀀꿡(ByVal e As Object, ByVal o As System.EventArgs) Handles Label_Compte.Click
+        Dim Nom_temp As String = InputBox(a.f.꿛꿮(), a.f.꿛꿜(), Label_Compte.Text)
         '   On vérifie si le nom existe déjà
         If Nom_temp = a.f.뀫() Or Nom_temp = a.f.꿯뀱() Then
             Exit Sub
@@ -25,13 +25,18 @@ Partial Public Class Collector
         If Nom_temp.Length > 20 Then
             Nom_temp = Mid(Nom_temp, 1, 20)
         End If
-        꿒끂.Text = Nom_temp
-        뀀꿗.Text = Nom_temp
+        Label_Compte.Text = Nom_temp
+        TextBox_Pseudo.Text = Nom_temp
         뀶(Nothing, Nothing)
+    End Sub
+
+    ' Run after the user's name changes. No file defines it and no twin was found, so it does
+    ' nothing yet.
+    Private Sub 뀶(ByVal e As Object, ByVal o As System.EventArgs)
     End Sub
 #End Region
 #Region "Information Image"
-    Private Sub 뀀뀗(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub 뀀뀗(ByVal e As Object, ByVal o As System.EventArgs) Handles PictureBox_Avatar.Click
         Dim X As String
         Dim Y As String
         Dim Z As String
@@ -39,13 +44,13 @@ Partial Public Class Collector
         Y = Dossier_Appli & a.f.꿛꿭()
         Z = Dossier_Appli & a.f.꿢끂()
         If File.Exists(Y) Then File.Delete(Y)
-        뀪.InitialDirectory = Dossier_Appli & a.f.꿢꿫()
-        뀪.FileName = a.f.뀫()
-        뀪.Filter = a.f.꿛뀰()
-        뀪.Title = a.f.꿛뀻()
-        뀪.FilterIndex = 1
-        뀪.ShowDialog()
-        Y = 뀪.FileName
+        OpenFileDialog1.InitialDirectory = Dossier_Appli & a.f.꿢꿫()
+        OpenFileDialog1.FileName = a.f.뀫()
+        OpenFileDialog1.Filter = a.f.꿛뀰()
+        OpenFileDialog1.Title = a.f.꿛뀻()
+        OpenFileDialog1.FilterIndex = 1
+        OpenFileDialog1.ShowDialog()
+        Y = OpenFileDialog1.FileName
         If Y = a.f.뀫() Or Y = X Or Y = Z Then Exit Sub
         If File.Exists(Z) Then File.Delete(Z)
         If File.Exists(X) Then
@@ -54,8 +59,8 @@ Partial Public Class Collector
         End If
         File.Copy(Y, X)
         If File.Exists(X) = True Then
-            꿒꿖.Image = My.Resources.뀓
-            꿒꿖.BackgroundImageLayout = ImageLayout.Stretch
+            PictureBox_Avatar.Image = My.Resources.Image10
+            PictureBox_Avatar.BackgroundImageLayout = ImageLayout.Stretch
 
             Dim Longueur, LongueurCadre As Integer
             Dim HauteurCadre As Integer = 160
@@ -79,12 +84,12 @@ Partial Public Class Collector
 
             Dim Source As Bitmap = myImage
             Dim ImageResizee As Bitmap = RedimImage(RognerImage(Source, L, Ht, w, h), HauteurCadre, HauteurCadre)
-            Dim Result As Bitmap = Merging_Images(ImageResizee, My.Resources.뀁)
+            Dim Result As Bitmap = Merging_Images(ImageResizee, My.Resources.Image11)
             SaveJPGWithCompressionSetting(Result, X, 90)
 
             Dim fint As New FileStream(X, FileMode.Open)
             Try
-                꿒꿖.BackgroundImage = Image.FromStream(fint)
+                PictureBox_Avatar.BackgroundImage = Image.FromStream(fint)
                 fint.Close()
             Catch Ex As Exception
                 fint.Close()
@@ -94,7 +99,7 @@ Partial Public Class Collector
                 If File.Exists(Z) Then
                     Dim ffe As New FileStream(Z, FileMode.Open)
                     Try
-                        꿒꿖.BackgroundImage = Image.FromStream(ffe)
+                        PictureBox_Avatar.BackgroundImage = Image.FromStream(ffe)
                         ffe.Close()
                     Catch ex As Exception
                         ffe.Close()
@@ -110,9 +115,9 @@ Partial Public Class Collector
             Else
                 Dim fi As New FileStream(X, FileMode.Open)
                 Try
-                    뀩뀭.BackgroundImageLayout = ImageLayout.Zoom
-                    뀩뀭.BackgroundImage = Image.FromStream(fi)
-                    뀩뀭.Image = My.Resources.뀁
+                    PictureBox_Accueil.BackgroundImageLayout = ImageLayout.Zoom
+                    PictureBox_Accueil.BackgroundImage = Image.FromStream(fi)
+                    PictureBox_Accueil.Image = My.Resources.Image11
                     fi.Close()
                 Catch Ex As Exception
                     fi.Close()
@@ -140,31 +145,31 @@ Partial Public Class Collector
 #End Region
 
 #Region "Affichage Editeur sur clic checklist"
-    Private Sub 뀀꿞(ByVal e As Object, ByVal o As System.EventArgs)
-        If 꿒꿽.SelectedIndex = -1 Then Exit Sub
-        If 꿒꿧.Items.Count = 0 Then Exit Sub
-        꿒꿧.SelectedIndex = 꿒꿽.SelectedIndex
+    Private Sub 뀀꿞(ByVal e As Object, ByVal o As System.EventArgs) Handles ListBox_Catalogues.SelectedIndexChanged
+        If ListBox_Catalogues.SelectedIndex = -1 Then Exit Sub
+        If ListBox_Articles_Obs32.Items.Count = 0 Then Exit Sub
+        ListBox_Articles_Obs32.SelectedIndex = ListBox_Catalogues.SelectedIndex
     End Sub
     '   Mise à jour de la liste des éditeurs
     Private Sub 뀀(ByVal BddOuverte As Boolean)
         '   Si pas de lecteur cd, on ne fait rien
         If BddOuverte = True Then Exit Sub
         If zd = 0 Then Exit Sub
-        Dim Ligne As Integer = 뀀꿢.Rows.Count
+        Dim Ligne As Integer = DataGridView_BddImages.Rows.Count
         If Ligne = 0 Then Exit Sub
         '   On affiche la liste des éditeurs
         Dim Boucle As Integer
-        꿒꿽.Items.Clear()
-        꿒꿧.Items.Clear()
-        꿒꿽.Items.Add(a.f.뀁뀮())
-        꿒꿧.Items.Add(a.f.꿌뀍())
+        ListBox_Catalogues.Items.Clear()
+        ListBox_Articles_Obs32.Items.Clear()
+        ListBox_Catalogues.Items.Add(a.f.뀁뀮())
+        ListBox_Articles_Obs32.Items.Add(a.f.꿌뀍())
         For Boucle = Ligne - 1 To 0 Step -1
-            If IsNothing(뀀꿢.Item(11, Boucle).Value) = False Then
-                If InStr(뀀꿢.Item(11, Boucle).Value, a.f.꿢끃()) <> 0 Then
-                    Dim d() As String = Split(뀀꿢.Item(11, Boucle).Value, a.f.꿢끃())
+            If IsNothing(DataGridView_BddImages.Item(11, Boucle).Value) = False Then
+                If InStr(DataGridView_BddImages.Item(11, Boucle).Value, a.f.꿢끃()) <> 0 Then
+                    Dim d() As String = Split(DataGridView_BddImages.Item(11, Boucle).Value, a.f.꿢끃())
                     If d(1) <> a.f.뀫() Then
-                        꿒꿽.Items.Add(d(2))
-                        꿒꿧.Items.Add(d(1))
+                        ListBox_Catalogues.Items.Add(d(2))
+                        ListBox_Articles_Obs32.Items.Add(d(1))
                     End If
                 End If
             End If
@@ -176,39 +181,39 @@ Partial Public Class Collector
 
 #Region " Menu Fichier - Reconnaitre " '----- Reconnaitre
 
-    Private Sub 뀀꿠(ByVal e As Object, ByVal o As System.EventArgs)
-        뀩꿋.Text = a.f.꿎꿔()
+    Private Sub 뀀꿠(ByVal e As Object, ByVal o As System.EventArgs) Handles ToolStripMenu_AnnéeNeuf.Click
+        Label_ListeTimbresInfoOrigine.Text = a.f.꿎꿔()
         Cursor = Cursors.WaitCursor
 
         꿍뀕 = True
         꿍뀷 = True
-        Dim Max = 꿇.SelectedItems.Count - 1
+        Dim Max = Liste_Années.SelectedItems.Count - 1
         Dim SelectedItems(Max) As Integer
-        꿇.SelectedIndices.CopyTo(SelectedItems, 0)
+        Liste_Années.SelectedIndices.CopyTo(SelectedItems, 0)
         For IA As Integer = 0 To Max
             꿍끀 = True
-            꿇.ClearSelected()
+            Liste_Années.ClearSelected()
             꿍끀 = False
-            꿇.SelectedIndex = SelectedItems(IA)
+            Liste_Années.SelectedIndex = SelectedItems(IA)
 
-            Dim BoucleMax = 뀩.Items.Count - 1
+            Dim BoucleMax = Liste_Timbres.Items.Count - 1
             Dim TabMiseAJourPHILA(BoucleMax) As Object
             Dim TabMarcheOriginal(BoucleMax) As Object
             Dim TabPointeur(BoucleMax) As Integer
 
 
             '   Sauvegarde de la marche actuelle
-            Dim Max_Id_Temp = 뀩꿠.Items.Count - 1
+            Dim Max_Id_Temp = ListBox_Mancoliste.Items.Count - 1
             Dim Ad As Integer = 1
             Dim Bd As Integer = 0
-            뀩.Items.CopyTo(TabMarcheOriginal, 0)
+            Liste_Timbres.Items.CopyTo(TabMarcheOriginal, 0)
             Dim Boucle As Integer
 
             For Boucle = 0 To BoucleMax
                 TabPointeur(Boucle) = Boucle
             Next
             For Boucle = 0 To BoucleMax
-                TabMiseAJourPHILA(Boucle) = 뀩꿊.Items(TabPointeur(Boucle))
+                TabMiseAJourPHILA(Boucle) = ListBox_Clés_Timbres.Items(TabPointeur(Boucle))
             Next
 
             Using BddTimbres
@@ -222,7 +227,7 @@ Partial Public Class Collector
 
                     For Boucle = 0 To BoucleMax
                         '   On vérifie que le timbre n'existe pas en base
-                        Dim Id_Collection As Integer = 뀩꿠.Items.IndexOf(TabMarcheOriginal(Boucle))
+                        Dim Id_Collection As Integer = ListBox_Mancoliste.Items.IndexOf(TabMarcheOriginal(Boucle))
                         If Id_Collection = -1 Then
                             RequeteBddTimbres.CommandText = a.f.뀸꿙() & TabMiseAJourPHILA(Boucle)
                             Dim reader As OleDb.OleDbDataReader
@@ -237,9 +242,9 @@ Partial Public Class Collector
                             Compteur += 1
                         Else
                             '   On vérifie si le colonne du timbre à déjà été mis à jour
-                            Dim IdReconnu = 뀩꿠.Items.IndexOf(TabMarcheOriginal(Boucle))
+                            Dim IdReconnu = ListBox_Mancoliste.Items.IndexOf(TabMarcheOriginal(Boucle))
                             If IdReconnu <> -1 Then
-                                Dim Id_Enr = 뀩뀗.Items.Item(IdReconnu)
+                                Dim Id_Enr = ListBox_Clés_Mancoliste.Items.Item(IdReconnu)
                                 RequeteBddTimbres.CommandText = a.f.꿶꿏() & Id_Enr
                                 Dim reader As OleDb.OleDbDataReader
                                 reader = RequeteBddTimbres.ExecuteReader           '    Réalisation de la requete
@@ -267,10 +272,10 @@ Partial Public Class Collector
             BddTimbres = New OleDb.OleDbConnection(a.f.꿢뀑())
             BddTimbres.Open()
         Next
-        꿇.ClearSelected()
+        Liste_Années.ClearSelected()
         꿍뀞 = True
         For Valeur As Integer = Max To 0 Step -1
-            꿇.SelectedIndex = SelectedItems(Valeur)
+            Liste_Années.SelectedIndex = SelectedItems(Valeur)
         Next
         꿍뀞 = False
         뀀뀯(Nothing, Nothing)
@@ -280,9 +285,9 @@ Partial Public Class Collector
 
 #Region " Menu Fichier - rejeter " '----- Rejeter
 
-    Private Sub 뀀꿫(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub 뀀꿫(ByVal e As Object, ByVal o As System.EventArgs) Handles ToolStripMenu_AnnéeOblitéré.Click
 
-        뀩꿋.Text = a.f.꿎꿔()
+        Label_ListeTimbresInfoOrigine.Text = a.f.꿎꿔()
         Cursor = Cursors.WaitCursor
         Dim BoucleMax As Object, Compteur As Integer
         Dim TabMiseAJourPHILA() As Object
@@ -290,30 +295,30 @@ Partial Public Class Collector
         '   On traite l'ensemble des items sélectionnés
         꿍뀕 = True
         꿍뀷 = True
-        Dim Max = 꿇.SelectedItems.Count - 1
+        Dim Max = Liste_Années.SelectedItems.Count - 1
         Dim SelectedItems(Max) As Integer
         '   On fait une sauvegarde des éléments sélectionnés
-        꿇.SelectedIndices.CopyTo(SelectedItems, 0)
+        Liste_Années.SelectedIndices.CopyTo(SelectedItems, 0)
         For ic As Integer = 0 To Max
             꿍끀 = True
-            꿇.ClearSelected()
+            Liste_Années.ClearSelected()
             꿍끀 = False
-            꿇.SelectedIndex = SelectedItems(ic)
-            BoucleMax = 뀩.Items.Count - 1
+            Liste_Années.SelectedIndex = SelectedItems(ic)
+            BoucleMax = Liste_Timbres.Items.Count - 1
             Dim TabMarcheOriginal(BoucleMax) As Object
             Dim TabPointeur(BoucleMax) As Integer
             ReDim TabMiseAJourPHILA(BoucleMax)
             '   Sauvegarde de la marche actuelle
-            Dim Max_Id_Temp = 뀩꿠.Items.Count - 1
+            Dim Max_Id_Temp = ListBox_Mancoliste.Items.Count - 1
             Dim Ad As Integer = 0
             Dim Bd As Integer = 1
-            뀩.Items.CopyTo(TabMarcheOriginal, 0)
+            Liste_Timbres.Items.CopyTo(TabMarcheOriginal, 0)
             Dim Boucle As Integer
             For Boucle = 0 To BoucleMax
                 TabPointeur(Boucle) = Boucle
             Next
             For Boucle = 0 To BoucleMax
-                TabMiseAJourPHILA(Boucle) = 뀩꿊.Items(TabPointeur(Boucle))
+                TabMiseAJourPHILA(Boucle) = ListBox_Clés_Timbres.Items(TabPointeur(Boucle))
             Next
 
             Using BddTimbres
@@ -325,7 +330,7 @@ Partial Public Class Collector
                     Dim Commentaire As String
                     '   On vérifie que le timbre n'existe pas en base
                     For Boucle = 0 To BoucleMax
-                        Dim Id_Collection As Integer = 뀩꿠.Items.IndexOf(TabMarcheOriginal(Boucle))
+                        Dim Id_Collection As Integer = ListBox_Mancoliste.Items.IndexOf(TabMarcheOriginal(Boucle))
                         If Id_Collection = -1 Then
                             RequeteBddTimbres.CommandText = a.f.뀟꿞() & TabMiseAJourPHILA(Boucle)
                             RequeteBddTimbres.ExecuteNonQuery()           '    Réalisation de la requete
@@ -341,9 +346,9 @@ Partial Public Class Collector
                             RequeteBddTimbres.CommandText = a.f.뀌끄() & Ad & a.f.꿐뀖() & Bd & a.f.꿛뀴() & Commentaire & a.f.뀌뀆() & TabMiseAJourPHILA(Boucle)
                             RequeteBddTimbres.ExecuteNonQuery()           '    Réalisation de la requete
                         Else
-                            Dim IdReconnu = 뀩꿠.Items.IndexOf(TabMarcheOriginal(Boucle))
+                            Dim IdReconnu = ListBox_Mancoliste.Items.IndexOf(TabMarcheOriginal(Boucle))
                             If IdReconnu <> -1 Then
-                                Dim Id_Enr = 뀩뀗.Items.Item(IdReconnu)
+                                Dim Id_Enr = ListBox_Clés_Mancoliste.Items.Item(IdReconnu)
                                 RequeteBddTimbres.CommandText = a.f.꿶꿏() & Id_Enr
                                 Dim reader As OleDb.OleDbDataReader
                                 reader = RequeteBddTimbres.ExecuteReader           '    Réalisation de la requete
@@ -369,11 +374,11 @@ Partial Public Class Collector
             BddTimbres = New OleDb.OleDbConnection(a.f.꿢뀑())
             BddTimbres.Open()
         Next
-        꿇.ClearSelected()
+        Liste_Années.ClearSelected()
         Dim Valeur As Integer
         꿍뀞 = True
         For Valeur = Max To 0 Step -1
-            꿇.SelectedIndex = SelectedItems(Valeur)
+            Liste_Années.SelectedIndex = SelectedItems(Valeur)
         Next
         꿍뀞 = False
         뀀뀯(Nothing, Nothing)
@@ -384,63 +389,63 @@ Partial Public Class Collector
 
 #Region " Menu Fichier - Interdire " '----- Interdire
 
-    Private Sub 뀀뀾(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub 뀀뀾(ByVal e As Object, ByVal o As System.EventArgs) Handles TextBox_CoteNeuf.Leave, TextBox_CoteOblitere.Leave
         Dim MonObjet As String = CStr(CallByName(e, a.f.꿐뀼(), CallType.Get))
         Dim Validation_Format As Double
         Dim Nbrechiffre As Integer
         If MonObjet = a.f.꿍꿼() Then
-            Validation_Format = 꿬(꿐.Text)
+            Validation_Format = GetDoubleMonnaie(TextBox_CoteNeuf.Text)
             If Validation_Format >= 100 Then Nbrechiffre = 0 Else Nbrechiffre = 2
-            꿐.Text = FormatCurrency(Validation_Format, Nbrechiffre, TriState.UseDefault, TriState.True, TriState.True)
+            TextBox_CoteNeuf.Text = FormatCurrency(Validation_Format, Nbrechiffre, TriState.UseDefault, TriState.True, TriState.True)
         End If
         If MonObjet = a.f.꿍뀏() Then
-            Validation_Format = 꿬(꿢.Text)
+            Validation_Format = GetDoubleMonnaie(TextBox_CoteOblitere.Text)
             If Validation_Format >= 100 Then Nbrechiffre = 0 Else Nbrechiffre = 2
-            꿢.Text = FormatCurrency(Validation_Format, Nbrechiffre, TriState.UseDefault, TriState.True, TriState.True)
+            TextBox_CoteOblitere.Text = FormatCurrency(Validation_Format, Nbrechiffre, TriState.UseDefault, TriState.True, TriState.True)
         End If
     End Sub
 
-    Private Sub 뀀꿔(ByVal e As Object, ByVal o As System.EventArgs)
-        If InStr(꿤.SelectedItem, a.f.꿐뀇()) <> 0 Then Exit Sub
+    Private Sub 뀀꿔(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_C.Click
+        If InStr(Liste_Lots_Thèmes.SelectedItem, a.f.꿐뀇()) <> 0 Then Exit Sub
         뀭꿿 = a.f.꿒꿋()
-        뀭(뀭꿿)
-        꿐(Nothing, Nothing)
+        Changer_Type_Affichage(뀭꿿)
+        Choix_pays_mat(Nothing, Nothing)
     End Sub
 #End Region
 
 #Region " Menu Fichier - A vendre " '----- A vendre
 
-    Private Sub 뀀뀯(ByVal e As Object, ByVal o As System.EventArgs)
-        If 꿤.SelectedItem = a.f.꿐꿮() Then Exit Sub
-        If 꿤.SelectedItem <> a.f.뀫() And InStr(꿤.SelectedItem, a.f.꿐뀇()) = 0 Then Exit Sub
+    Private Sub 뀀뀯(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_M.Click
+        If Liste_Lots_Thèmes.SelectedItem = a.f.꿐꿮() Then Exit Sub
+        If Liste_Lots_Thèmes.SelectedItem <> a.f.뀫() And InStr(Liste_Lots_Thèmes.SelectedItem, a.f.꿐뀇()) = 0 Then Exit Sub
         뀭꿿 = a.f.꿒뀒()
-        뀭(a.f.꿒뀒())
-        뀀꿢(Nothing, Nothing)
+        Changer_Type_Affichage(a.f.꿒뀒())
+        Click_sur_code_pays(Nothing, Nothing)
     End Sub
 #End Region
 
 #Region " Menu Fichier - A donner " '----- A donner
 
-    Private Sub 뀀꿱(ByVal e As Object, ByVal o As System.EventArgs)
-        If 꿤.SelectedItem = a.f.꿐꿝() Then Exit Sub
-        If 꿤.SelectedItem <> a.f.뀫() And InStr(꿤.SelectedItem, a.f.꿐뀇()) = 0 Then Exit Sub
+    Private Sub 뀀꿱(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_D.Click
+        If Liste_Lots_Thèmes.SelectedItem = a.f.꿐꿝() Then Exit Sub
+        If Liste_Lots_Thèmes.SelectedItem <> a.f.뀫() And InStr(Liste_Lots_Thèmes.SelectedItem, a.f.꿐뀇()) = 0 Then Exit Sub
         뀭꿿 = a.f.뀓()
-        뀭(a.f.뀓())
-        뀀꿐(Nothing, Nothing)
+        Changer_Type_Affichage(a.f.뀓())
+        Click_sur_numéro_de_catalogue(Nothing, Nothing)
     End Sub
 #End Region
 
 #Region "Contrôle Editeur par défaut"
-    Private Sub 뀀꿓(ByVal e As Object, ByVal o As System.EventArgs)
-        If Trim(뀀꿗.Text) = a.f.뀫() Then 뀀꿗.Text = a.f.꿯뀱() Else Exit Sub
+    Private Sub 뀀꿓(ByVal e As Object, ByVal o As System.EventArgs) Handles TextBox_Pseudo.Leave
+        If Trim(TextBox_Pseudo.Text) = a.f.뀫() Then TextBox_Pseudo.Text = a.f.꿯뀱() Else Exit Sub
     End Sub
 #End Region
 
 #Region "Commentaire par Défaut"
-    Private Sub 뀓(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub 뀓(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox_Texte_Saisi.KeyPress
         If o.KeyChar = ControlChars.Cr Then
-            If 꿖.Items.IndexOf(꿖.Text) = -1 Then 꿖.Text = a.f.꿐꿩()
-            꿹(Nothing, Nothing)
+            If ComboBox_Texte_Saisi.Items.IndexOf(ComboBox_Texte_Saisi.Text) = -1 Then ComboBox_Texte_Saisi.Text = a.f.꿐꿩()
+            ProjectTabsCategorySort_SelectedIndexChanged(Nothing, Nothing)
         Else
             If o.KeyChar <> a.f.뀫() Then o.KeyChar = ""
         End If
@@ -450,21 +455,21 @@ Partial Public Class Collector
 #Region "Routines de nombre de timbres (front et back)"
 
 #Region "Back"
-    Private Sub 뀀뀑(ByVal e As Object, ByVal o As System.EventArgs)
-        If 뀩.SelectedIndex <= 0 Then Exit Sub
-        Dim Id_Edit As Integer = 뀩.SelectedIndex
+    Private Sub 뀀뀑(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_Précédent.Click
+        If Liste_Timbres.SelectedIndex <= 0 Then Exit Sub
+        Dim Id_Edit As Integer = Liste_Timbres.SelectedIndex
         꿍뀇 = True
-        뀩.ClearSelected()
-        뀩.SelectedIndex = Id_Edit - 1
-        뀁(Nothing, DirectCast(Nothing, EventArgs))
+        Liste_Timbres.ClearSelected()
+        Liste_Timbres.SelectedIndex = Id_Edit - 1
+        Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
     End Sub
 
-    Private Sub 뀁(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub 뀁(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox_NbTotal.KeyPress, ComboBox_NbTotal1.KeyPress, ComboBox_NbTotal2.KeyPress
         If o.KeyChar <> a.f.뀫() Then o.KeyChar = ""
     End Sub
 
-    Private Sub 뀀끄(ByVal e As Object, ByVal o As System.EventArgs)
-        뀟.Text = 꿬(뀟.Text, 128)
+    Private Sub 뀀끄(ByVal e As Object, ByVal o As System.EventArgs) Handles TextBox_ValeurCouleur.Leave
+        TextBox_ValeurCouleur.Text = Reduit_Texte(TextBox_ValeurCouleur.Text, 128)
     End Sub
 #End Region
 
@@ -473,31 +478,31 @@ Partial Public Class Collector
 #Region "Taille taquets déroulants"
 
 #Region "FrontNC suivant"
-    Private Sub 뀀뀼(ByVal e As Object, ByVal o As System.EventArgs)
-        꿎.Height = 43
-        꿒꿪.Height = 45
+    Private Sub 뀀뀼(ByVal e As Object, ByVal o As System.EventArgs) Handles Commentaire2TB.Leave
+        Commentaire2TB.Height = 43
+        CommentateurTB.Height = 45
     End Sub
 #End Region
 
 #Region "BackNC suivant"
-    Private Sub 뀀뀆(ByVal e As Object, ByVal o As System.EventArgs)
-        꿇뀺.Height = 43
-        꿒뀄.Height = 45
+    Private Sub 뀀뀆(ByVal e As Object, ByVal o As System.EventArgs) Handles Commentaire3TB.Leave
+        Commentaire3TB.Height = 43
+        GroupBox_Appréciateur.Height = 45
     End Sub
 
 #End Region
 
 #Region "FrontNC suivant"
     Private Sub 뀀꿆(ByVal e As Object, ByVal o As System.EventArgs)
-        꿎.Height = 43
-        꿒꿪.Height = 45
+        Commentaire2TB.Height = 43
+        CommentateurTB.Height = 45
     End Sub
 #End Region
 
 #Region "BackNC suivant"
     Private Sub 뀀뀛(ByVal e As Object, ByVal o As System.EventArgs)
-        꿇뀺.Height = 43
-        꿒뀄.Height = 45
+        Commentaire3TB.Height = 43
+        GroupBox_Appréciateur.Height = 45
     End Sub
 #End Region
 
@@ -506,16 +511,16 @@ Partial Public Class Collector
 #Region "Limitation à 120 caractères"
 
 #Region "Recto"
-    Private Sub 꿯(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs)
-        If InStr(꿎.Text, a.f.꿹뀶()) <> 0 Or 꿎.Text.Length > 150 Then
+    Private Sub 꿯(ByVal e As Object, ByVal o As System.Windows.Forms.KeyPressEventArgs) Handles Commentaire2TB.KeyPress
+        If InStr(Commentaire2TB.Text, a.f.꿹뀶()) <> 0 Or Commentaire2TB.Text.Length > 150 Then
             Dim Nblignecommentaire As Object
-            Nblignecommentaire = 꿎.Text.Length - Len(Replace(꿎.Text, a.f.꿹뀶(), a.f.뀫()))
+            Nblignecommentaire = Commentaire2TB.Text.Length - Len(Replace(Commentaire2TB.Text, a.f.꿹뀶(), a.f.뀫()))
             If o.KeyChar = a.f.꿛뀱() Then Nblignecommentaire += -1
             If o.KeyChar = a.f.꿹뀶() Then Nblignecommentaire += 1
-            If Nblignecommentaire > 2 Or 꿎.Text.Length > 150 Then
-                If 꿎.Height < 75 Then 꿎.Height = 118 : 꿒꿪.Height = 120
+            If Nblignecommentaire > 2 Or Commentaire2TB.Text.Length > 150 Then
+                If Commentaire2TB.Height < 75 Then Commentaire2TB.Height = 118 : CommentateurTB.Height = 120
             Else
-                꿎.Height = 43 : 꿒꿪.Height = 45
+                Commentaire2TB.Height = 43 : CommentateurTB.Height = 45
             End If
         End If
     End Sub

@@ -11,22 +11,19 @@ Partial Public Class Collector
     Dim SetSelectionCount As Boolean
     Dim SetTimbresSelectionCount As Boolean
 
-    Dim UnitPriceTimbres() As Object
-    Dim UnitPriceTransport() As Object
-    Dim UnitPriceDatamatrix() As Object
-    Dim AreaTarif As String
+    ' The id arrays of the three lists (뀭꿤, 뀭뀔, 뀭뀄) and the list mode 뀭꿿 are Collector.14's.
     Dim ListSelectedStamp As Boolean
 
     ''' <summary>
-    ''' Runs only in the stamps area. It maps each selected row of LstTimbres to its stamp id
-    ''' through UnitPriceTimbres, which must stay parallel to the list. It then rewrites those rows
+    ''' Runs only in the stamps area. It maps each selected row of Liste_Timbres2 to its stamp id
+    ''' through 뀭꿤, which must stay parallel to the list. It then rewrites those rows
     ''' and restores the detail and selection lists.
     ''' </summary>
-    Private Sub LstTimbresUnitPriceIncrease(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LstTimbresUnitPriceIncrease(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EnleverUnTimbreNeufNToolStripMenuItem.Click
 
         SetTimbresSelectionCount = True
         SetTotalCount = True
-        Dim AreaTarifSelected As String = AreaTarif
+        Dim AreaTarifSelected As String = 뀭꿿
         Select Case AreaTarifSelected
 
             Case Texts.Literals.AreaTimbres
@@ -34,48 +31,48 @@ Partial Public Class Collector
 
                 ' This holds an upper bound, not a count. An empty selection gives -1, so the
                 ' arrays are empty and the loops do nothing.
-                IndicesSelectedCount = LstTimbres.SelectedItems.Count - 1
+                IndicesSelectedCount = Liste_Timbres2.SelectedItems.Count - 1
                 Dim IndicesSelected() As Object
                 ReDim IndicesSelected(IndicesSelectedCount)
 
                 Dim IndicesSelectedTmp(IndicesSelectedCount) As Integer
                 Dim PresentSelected As Integer
 
-                PresentSelected = LstTimbresDetail.SelectedIndex
-                LstTimbresSelection.SelectedIndices.CopyTo(IndicesSelectedTmp, 0)   'Save Selections
+                PresentSelected = Liste_Pays.SelectedIndex
+                Liste_Années.SelectedIndices.CopyTo(IndicesSelectedTmp, 0)   'Save Selections
 
                 For m As Integer = 0 To IndicesSelectedCount
-                    IndicesSelected(m) = UnitPriceTimbres(LstTimbres.SelectedIndices(m))
+                    IndicesSelected(m) = 뀭꿤(Liste_Timbres2.SelectedIndices(m))
                 Next
 
                 RefreshUnitPriceStamp(IndicesSelected, IndicesSelectedCount)
 
-                LstTimbresDetail.ClearSelected()
-                LstTimbresDetail.SelectedIndex = PresentSelected
+                Liste_Pays.ClearSelected()
+                Liste_Pays.SelectedIndex = PresentSelected
                 SetSelectionCount = True
                 ' The saved indices are replayed from last to first while SetSelectionCount is
                 ' held True.
                 For s As Integer = IndicesSelectedCount To 0 Step -1
-                    LstTimbresSelection.SelectedIndex = IndicesSelectedTmp(s)
+                    Liste_Années.SelectedIndex = IndicesSelectedTmp(s)
                 Next
                 SetSelectionCount = False
 
 
-                CheckDiscountPrice(Nothing, Nothing)
-                SelectionUnitPriceDecrease(Nothing, Nothing)
+                뀀꿔(Nothing, Nothing)
+                Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
                 ' If the list is empty after the update, the path goes back to the default, totals
                 ' are recomputed and the selection is replayed again. Otherwise the first row is
                 ' selected.
-                If LstTimbres.Items.Count = 0 Then
+                If Liste_Timbres2.Items.Count = 0 Then
                     BddTimbresPath = Texts.Literals.DefaultTimbresPath
                     TotalCountBis()
                     For s As Integer = IndicesSelectedCount To 0 Step -1
-                        LstTimbresSelection.SelectedIndex = IndicesSelectedTmp(s)
+                        Liste_Années.SelectedIndex = IndicesSelectedTmp(s)
                     Next
                 Else
 
-                    LstTimbres.SelectedIndex = 0
+                    Liste_Timbres2.SelectedIndex = 0
                 End If
 
         End Select
@@ -213,55 +210,55 @@ Partial Public Class Collector
     ''' <summary>
     ''' Same flow as the increase handler, but the rows are rewritten by RefreshUnitPriceStamp2.
     ''' </summary>
-    Private Sub LstTimbresUnitPriceDecrease(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub LstTimbresUnitPriceDecrease(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SoustraireUnTimbreOblitéréOblToolStripMenuItem.Click
 
         SetTimbresSelectionCount = True
         SetTotalCount = True
-        Dim AreaTarifSelected As String = AreaTarif
+        Dim AreaTarifSelected As String = 뀭꿿
         Select Case AreaTarifSelected
 
             Case Texts.Literals.AreaTimbres
 
                 Dim IndicesSelectedCount As Integer
 
-                IndicesSelectedCount = LstTimbres.SelectedItems.Count - 1 ' Selected product in Lst 
+                IndicesSelectedCount = Liste_Timbres2.SelectedItems.Count - 1 ' Selected product in Lst 
                 Dim IndicesSelected() As Object
                 ReDim IndicesSelected(IndicesSelectedCount)
 
                 Dim IndicesSelectedTmp(IndicesSelectedCount) As Integer
                 Dim PresentSelected As Integer
 
-                PresentSelected = LstTimbresDetail.SelectedIndex 'Save Selections
-                LstTimbresSelection.SelectedIndices.CopyTo(IndicesSelectedTmp, 0)   'Save Selections
+                PresentSelected = Liste_Pays.SelectedIndex 'Save Selections
+                Liste_Années.SelectedIndices.CopyTo(IndicesSelectedTmp, 0)   'Save Selections
 
                 For m As Integer = 0 To IndicesSelectedCount
-                    IndicesSelected(m) = UnitPriceTimbres(LstTimbres.SelectedIndices(m))
+                    IndicesSelected(m) = 뀭꿤(Liste_Timbres2.SelectedIndices(m))
                 Next
 
                 RefreshUnitPriceStamp2(IndicesSelected, IndicesSelectedCount)
 
-                LstTimbresDetail.ClearSelected()
-                LstTimbresDetail.SelectedIndex = PresentSelected
+                Liste_Pays.ClearSelected()
+                Liste_Pays.SelectedIndex = PresentSelected
                 SetSelectionCount = True
                 For s As Integer = IndicesSelectedCount To 0 Step -1
-                    LstTimbresSelection.SelectedIndex = IndicesSelectedTmp(s)
+                    Liste_Années.SelectedIndex = IndicesSelectedTmp(s)
                 Next
                 SetSelectionCount = False
 
 
-                CheckDiscountPrice(Nothing, Nothing)
-                SelectionUnitPriceDecrease(Nothing, Nothing)
+                뀀꿔(Nothing, Nothing)
+                Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
-                If LstTimbres.Items.Count = 0 Then
+                If Liste_Timbres2.Items.Count = 0 Then
                     BddTimbresPath = Texts.Literals.DefaultTimbresPath
                     TotalCountBis()
 
                     For s As Integer = IndicesSelectedCount To 0 Step -1
-                        LstTimbresSelection.SelectedIndex = IndicesSelectedTmp(s)
+                        Liste_Années.SelectedIndex = IndicesSelectedTmp(s)
                     Next
                 Else
 
-                    LstTimbres.SelectedIndex = 0
+                    Liste_Timbres2.SelectedIndex = 0
                 End If
 
         End Select
@@ -386,10 +383,10 @@ Partial Public Class Collector
     ''' </summary>
     Private Sub LstTimbresUnitPriceAdd(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim L As ListBox = LstTimbresSelection
+        Dim L As ListBox = Liste_Années
         SelectUnselect(L)
         UpdateSelectionCount(L)
-        CheckDiscountPrice(Nothing, Nothing)
+        뀀꿔(Nothing, Nothing)
 
     End Sub
 
@@ -397,25 +394,25 @@ Partial Public Class Collector
     ''' Inverts the list of the current area, then refreshes its display and raises its selection
     ''' handler. Other areas are ignored.
     ''' </summary>
-    Private Sub ListUpdateSelection(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ListUpdateSelection(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenu_Inverser.Click
 
         Dim lst As ListBox
-        Select Case AreaTarif
+        Select Case 뀭꿿
             Case Texts.Literals.AreaTimbres
-                lst = LstTimbres
+                lst = Liste_Timbres2
                 SelectUnselect(lst)
                 ShowTimbresSelection(lst)
-                TimbresSelectionChanged(Nothing, Nothing)
+                Choix_pays_mat(Nothing, Nothing)
             Case Texts.Literals.AreaTransport
-                lst = LstTransport
+                lst = ListBox_Mancoliste
                 SelectUnselect(lst)
                 ShowTransportSelection(lst)
-                TransportSelectionChanged(Nothing, Nothing)
+                Click_sur_code_pays(Nothing, Nothing)
             Case Texts.Literals.AreaDatamatrix
-                lst = LstDatamatrix
+                lst = ListBox_Dispoliste
                 SelectUnselect(lst)
                 ShowDatamatrixSelection(lst)
-                DatamatrixSelectionChanged(Nothing, Nothing)
+                Click_sur_numéro_de_catalogue(Nothing, Nothing)
         End Select
 
     End Sub
@@ -424,18 +421,18 @@ Partial Public Class Collector
     ''' Recomputes the stored price of each selected row of the current area, from the chosen rate
     ''' or from its description.
     ''' </summary>
-    Private Sub BtnTarif_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnTarif_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AffecterLesPrixÀLaCollectionToolStripMenuItem.Click
 
         ' An empty box is filled with its first entry before the index is read.
-        If CbbUnitPriceCOD.Text = Texts.Literals.EmptyText Then
-            CbbUnitPriceCOD.Text = CbbUnitPriceCOD.Items(0)
+        If ToolStripComboBox1.Text = Texts.Literals.EmptyText Then
+            ToolStripComboBox1.Text = ToolStripComboBox1.Items(0)
         End If
 
         Me.Cursor = Cursors.WaitCursor
         SetTimbresCount = True
         SetTotalCount = True
 
-        Dim W As Integer = CbbUnitPriceCOD.SelectedIndex
+        Dim W As Integer = ToolStripComboBox1.SelectedIndex
         Dim UnitPrice As Double
 
         ' Indexes 0 and 1 share the rate 1, but 0 also switches to reading prices from the
@@ -460,29 +457,29 @@ Partial Public Class Collector
         Dim TmpObj() As Object
         ReDim TmpObj(i)
 
-        Select Case AreaTarif
+        Select Case 뀭꿿
             Case Texts.Literals.AreaTimbres
-                i = (LstTimbres.SelectedItems.Count) - 1
+                i = (Liste_Timbres2.SelectedItems.Count) - 1
 
                 ReDim TmpObj(i)
                 For a As Integer = 0 To i
-                    TmpObj(a) = UnitPriceTimbres(LstTimbres.SelectedIndices(a))
+                    TmpObj(a) = 뀭꿤(Liste_Timbres2.SelectedIndices(a))
                 Next
 
             Case Texts.Literals.AreaTransport
-                i = (LstTransport.SelectedItems.Count) - 1
+                i = (ListBox_Mancoliste.SelectedItems.Count) - 1
 
                 ReDim TmpObj(i)
                 For a As Integer = 0 To i
-                    TmpObj(a) = UnitPriceTransport(LstTransport.SelectedIndices(a))
+                    TmpObj(a) = 뀭뀔(ListBox_Mancoliste.SelectedIndices(a))
                 Next
 
             Case Texts.Literals.AreaDatamatrix
-                i = (LstDatamatrix.SelectedItems.Count) - 1
+                i = (ListBox_Dispoliste.SelectedItems.Count) - 1
 
                 ReDim TmpObj(i)
                 For a As Integer = 0 To i
-                    TmpObj(a) = UnitPriceDatamatrix(LstDatamatrix.SelectedIndices(a))
+                    TmpObj(a) = 뀭뀄(ListBox_Dispoliste.SelectedIndices(a))
                 Next
         End Select
         Using BddTimbres
@@ -601,8 +598,9 @@ Partial Public Class Collector
                 End If
 
 
-                ' ToString follows the current culture, and any point is then replaced by a comma.
-                BddTimbresCommand.CommandText = Texts.Literals.DbUpdateUnitPriceProvision & UnitPriceTimbre.ToString.Replace(Texts.Literals.DecimalPoint, Texts.Literals.DecimalComma) & _
+                ' ToString follows the current culture, and any comma is then replaced by a point,
+                ' the decimal separator SQL reads.
+                BddTimbresCommand.CommandText = Texts.Literals.DbUpdateUnitPriceProvision & UnitPriceTimbre.ToString.Replace(Texts.Literals.DecimalComma, Texts.Literals.DecimalPoint) & _
                                                 Texts.Literals.DbPostalServicesPrice & Str(TmpObjCount)
                 BddTimbresCommand.ExecuteNonQuery()
 
@@ -620,20 +618,20 @@ Partial Public Class Collector
 
         SetSelectionCount = False
 
-        CbbActivatedDiscount(AreaTarif)
+        Changer_Type_Affichage(뀭꿿)
         ListSelectedStamp = False
         Me.Cursor = Cursors.Default
 
 
     End Sub
 
-    Private Sub BtnProduct_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnProduct_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem36.Click
 
         ' Nothing is done without products or grid rows.
-        If LstProducts.Items.Count = 0 Then Exit Sub
-        If GrdProduct.Rows.Count = 0 Then Exit Sub
-        If CbbUnitPriceProduct.Text = Texts.Literals.EmptyText Then
-            CbbUnitPriceProduct.Text = CbbUnitPriceProduct.Items(0)
+        If ListBox_Pays_Lots.Items.Count = 0 Then Exit Sub
+        If DataGrid_Listes.Rows.Count = 0 Then Exit Sub
+        If ToolStripComboBox2.Text = Texts.Literals.EmptyText Then
+            ToolStripComboBox2.Text = ToolStripComboBox2.Items(0)
         End If
 
         Dim MyCommand As OleDbCommand
@@ -642,9 +640,9 @@ Partial Public Class Collector
         MyCommand = BddTimbres.CreateCommand
         SetTimbresCount = True
         SetTotalCount = True
-        Dim W As Integer = CbbUnitPriceProduct.SelectedIndex
+        Dim W As Integer = ToolStripComboBox2.SelectedIndex
 
-        Dim Rowcount As Integer = GrdProduct.Rows.Count
+        Dim Rowcount As Integer = DataGrid_Listes.Rows.Count
         Dim UnitPrice As Double
 
         Select Case W
@@ -673,18 +671,18 @@ Partial Public Class Collector
                 ReDim PriceHT(0)
                 ' Grid columns used: 5 and 6 are rates, 11 and 12 quantities, 0 the id and 3 the
                 ' description. Column 7 receives the result.
-                Dim rv As Double = CDbl(GrdProduct.Rows(m).Cells(5).Value)
-                Dim rvHT As Double = CDbl(GrdProduct.Rows(m).Cells(6).Value)
-                Dim qt As Integer = CInt(GrdProduct.Rows(m).Cells(11).Value)
-                Dim qtHT As Integer = CInt(GrdProduct.Rows(m).Cells(12).Value)
-                Dim n As Integer = CInt(GrdProduct.Rows(m).Cells(0).Value)
+                Dim rv As Double = CDbl(DataGrid_Listes.Rows(m).Cells(5).Value)
+                Dim rvHT As Double = CDbl(DataGrid_Listes.Rows(m).Cells(6).Value)
+                Dim qt As Integer = CInt(DataGrid_Listes.Rows(m).Cells(11).Value)
+                Dim qtHT As Integer = CInt(DataGrid_Listes.Rows(m).Cells(12).Value)
+                Dim n As Integer = CInt(DataGrid_Listes.Rows(m).Cells(0).Value)
                 Dim UnitPriceProduct As Double = rv * qt * UnitPrice + rvHT * qtHT * UnitPrice  'Prend couvert par service postaux
 
                 If W = 0 Then
                     UnitPriceProduct = 0
                     rc = Texts.Literals.DbSearchProduct
 
-                    Dim SupeRegex As String = CStr(GrdProduct.Rows(m).Cells(3).Value)
+                    Dim SupeRegex As String = CStr(DataGrid_Listes.Rows(m).Cells(3).Value)
                     Dim MatchCollection As Object = Regex.Matches(SupeRegex, rc)
                     Dim NoCount As Integer = 0
                     Dim NoCount2 As Integer = 0
@@ -738,9 +736,9 @@ Partial Public Class Collector
                 End If
 
                 ' The grid shows the new total before it is written to the database.
-                GrdProduct.Rows(m).Cells(7).Value = UnitPriceProduct
+                DataGrid_Listes.Rows(m).Cells(7).Value = UnitPriceProduct
 
-                MyCommand.CommandText = Texts.Literals.DbUpdateUnitPriceProvision & UnitPriceProduct.ToString.Replace(Texts.Literals.DecimalPoint, Texts.Literals.DecimalComma) & _
+                MyCommand.CommandText = Texts.Literals.DbUpdateUnitPriceProvision & UnitPriceProduct.ToString.Replace(Texts.Literals.DecimalComma, Texts.Literals.DecimalPoint) & _
                                         Texts.Literals.DbPostalServicesPrice & Str(n)
                 MyCommand.ExecuteNonQuery()
 
@@ -775,6 +773,30 @@ Partial Public Class Collector
         Next
         SetSelectionCount = False
 
+    End Sub
+
+    ' Refreshers this file calls that no file defines and no twin matches; they do nothing yet.
+    ' TotalCountBis: the totals, when the collection list has emptied.
+    Private Sub TotalCountBis()
+    End Sub
+
+    ' UpdateSelectionCount: the count of the selected entries of a list.
+    Private Sub UpdateSelectionCount(ByVal Liste As System.Windows.Forms.ListBox)
+    End Sub
+
+    ' ShowTimbresSelection, ShowTransportSelection, ShowDatamatrixSelection: the display of the
+    ' Collection, Mancoliste or Dispoliste list after its selection was inverted.
+    Private Sub ShowTimbresSelection(ByVal Liste As System.Windows.Forms.ListBox)
+    End Sub
+
+    Private Sub ShowTransportSelection(ByVal Liste As System.Windows.Forms.ListBox)
+    End Sub
+
+    Private Sub ShowDatamatrixSelection(ByVal Liste As System.Windows.Forms.ListBox)
+    End Sub
+
+    ' CostsComBoxActivatedDiscount: the refresh after the prices of the result grid were recomputed.
+    Private Sub CostsComBoxActivatedDiscount()
     End Sub
 
 End Class

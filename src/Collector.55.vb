@@ -2,11 +2,10 @@ Option Explicit On
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
-    Dim zg As String, zi As String, zl As String
     Dim CollecNEW As Boolean, Modifie_Selection As Boolean, Beep_Efface As Boolean
     Dim Btn_Second_Click
 
-    Private Sub Btn_Del_after_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Btn_Del_after_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles ComboBox_ContextMenuStrip6.Click
         Dim Ctrl As Object = Me.ActiveControl
         If Ctrl.Text = "" Then Exit Sub
         Dim Selection As String = Ctrl.SelectedText
@@ -16,7 +15,7 @@ Partial Public Class Collector
         Ctrl.Text = Ctrl.Text.Replace(Selection, Selection.ToUpper)
         Ctrl.Text = Trim(Ctrl.Text)
     End Sub
-    Private Sub Btn_Del_before_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Btn_Del_before_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles ComboBox_ContextMenuStrip7.Click
         Dim Ctrl As Object = Me.ActiveControl
         If Ctrl.Text = "" Then Exit Sub
         Dim Selection As String = Ctrl.SelectedText
@@ -26,7 +25,7 @@ Partial Public Class Collector
         Ctrl.Text = Trim(Ctrl.Text)
     End Sub
     'CHOIX du/des LOT/ 1 seul collec par  fichier
-    Private Sub Btn_NEW_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Btn_NEW_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Btn_NEW_Collec.Click
         ' Acts only while zg holds no tab. Any file error is reported, but the lot set-up below
         ' still runs.
         If InStr(zg, vbTab) = 0 Then ' lot non encore choisi
@@ -44,23 +43,23 @@ Partial Public Class Collector
             Catch ex As Exception
                 MsgBox("Vous ne pouvez pas pas générer de fichier catalogue.", MsgBoxStyle.Exclamation, "Pb Machine")
             End Try
-            zl = Dossier_Appli & "Collecteur_Load.SchNEWLot"
-            Lbl_Titre_Lot.Text = zg & " Pos 1"
+            zl = Dossier_Appli & "\Collecteur_Load.SchNEWLot"
+            Label_ListeTimbresInfoOrigine.Text = zg & " Pos 1"
             CptDos = 0
-            Txt_Clipboard0_GotFocus(Nothing, Nothing)
+            Album_Dossier_Album_Amont1(Nothing, Nothing)
 
             Catal_Collec = 0
-            Liste_Collection_SelectedIndexChanged(Nothing, Nothing)
+            Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
             CollecNEW = True
         End If
     End Sub
-    Private Sub Btn_EDIT_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Btn_EDIT_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Btn_EDIT_Collec.Click
         If InStr(zi, vbTab) = 0 Then ' lot non encore choisi faire cela sur les 2 boutons
             Try
                 If System.IO.File.Exists(zi.ToLower) = True Then
                     System.IO.File.Delete(zi.ToLower)
                 End If
-                If System.IO.File.Exists(zg.ToLower) = False Then 'Vérifie si le modèle existe pas lorsque l'on commence un lot
+                If System.IO.File.Exists(zg.Replace(".DB1", ".txt").ToLower) = False Then 'Vérifie si le modèle existe pas lorsque l'on commence un lot
                     Call Copy_Model_Collec("Modele_Collec")
                 End If
                 ' Efface les fichiers Collecteur
@@ -71,50 +70,50 @@ Partial Public Class Collector
             Catch ex As Exception
                 MsgBox("Vous ne pouvez pas pas générer de fichier catalogue.", MsgBoxStyle.Exclamation, "Pb Machine")
             End Try
-            zl = Dossier_Appli & "Collecteur_Load.SchEDITLot"
+            zl = Dossier_Appli & "\Collecteur_Load.SchEDITLot"
 
-            Lbl_Titre_Lot.Text = zi & " Pos 1"
+            Label_ListeTimbresInfoOrigine.Text = zi & " Pos 1"
             ' CptDos is 1 for edit and 0 for a new lot.
             CptDos = 1
-            Txt_Clipboard0_DoubleClick(Nothing, Nothing)
+            Album_Dossier_Album_Aval1(Nothing, Nothing)
 
             Catal_Collec = 0
-            Liste_Collection_SelectedIndexChanged(Nothing, Nothing)
+            Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
         End If
     End Sub
-    Private Sub Btn_Del_Lot_Click(ByVal e As Object, ByVal o As System.EventArgs)
-        Lbl_Titre_Lot.Text = "Delete Lots"
+    Private Sub Btn_Del_Lot_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Btn_DEL_Collec.Click
+        Label_ListeTimbresInfoOrigine.Text = "Delete Lots"
         Me.Cursor = Cursors.WaitCursor
-        Dim Chemin_Coll0This_Model As String = Dossier_Appli & "Collecteur_Models\" & Choix_Pays & ".dbf\"
+        Dim Chemin_Coll0This_Model As String = Dossier_Appli & "\Collecteur_Models\" & Choix_Pays & ".dbf\"
         Dim x, nb As Object, p, j, N As Integer, indices(), Liste_Item1(), Temp(), Liste_Item2() As Object, indices2() As Integer
-        x = Liste_Collection.SelectedItems.Count - 1
+        x = Liste_Années.SelectedItems.Count - 1
 
         ReDim Liste_Item1(x)
         ' Indices are copied before the loop because reselecting each lot below changes
         ' SelectedIndices.
         ReDim indices(x)
-        Liste_Collection.SelectedItems.CopyTo(Liste_Item1, 0)
-        Liste_Collection.SelectedIndices.CopyTo(indices, 0)
+        Liste_Années.SelectedItems.CopyTo(Liste_Item1, 0)
+        Liste_Années.SelectedIndices.CopyTo(indices, 0)
         For p = 0 To x ' Déselection 1 à 1 des noms des lots à supprimer
             Beep_Efface = True
-            Liste_Collection.ClearSelected()
+            Liste_Années.ClearSelected()
             Beep_Efface = False
             ' Selecting one lot alone makes the list handlers refill the piece and
             ' catalogue-number lists read below.
-            Liste_Collection.SelectedIndex = indices(p)
+            Liste_Années.SelectedIndex = indices(p)
 
-            nb = Liste_Pièces_Collecteur_Catal.Items.Count - 1
+            nb = Liste_Timbres.Items.Count - 1
             ReDim Temp(nb)
             ReDim Liste_Item2(nb)
             ReDim indices2(nb)
-            Liste_Pièces_Collecteur_Catal.Items.CopyTo(Liste_Item2, 0)
+            Liste_Timbres.Items.CopyTo(Liste_Item2, 0)
             For j = 0 To nb ' Declare en tableau (Liste_Item2) tous les items de la liste de pièce
                 indices2(j) = j
             Next
-            ' indices2 only holds 0..nb, so Temp(j) is item j of LP_Coll_Cat. That list needs at
-            ' least as many items as Liste_Pièces_Collecteur_Catal.
+            ' indices2 only holds 0..nb, so Temp(j) is item j of ListBox_Clés_Timbres. That list
+            ' needs at least as many items as Liste_Timbres.
             For j = 0 To nb
-                Temp(j) = LP_Coll_Cat.Items.Item(indices2(j)) ' tableau avec la liste des n° catalogue
+                Temp(j) = ListBox_Clés_Timbres.Items.Item(indices2(j)) ' tableau avec la liste des n° catalogue
             Next
 
             ' Using disposes BddTimbres at the end of each lot, which is why it is recreated and
@@ -167,63 +166,63 @@ Partial Public Class Collector
                     BddTimbres.Close()
                 End Try
             End Using
-            BddTimbres = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=Timbres.mdb")
+            BddTimbres = New System.Data.OleDb.OleDbConnection(Trad.StockCar(37))
             BddTimbres.Open()
 
         Next
-        Liste_Collection.ClearSelected()
+        Liste_Années.ClearSelected()
         Modifie_Selection = True
         ' Setting SelectedIndex on a multi-select list adds to the selection, so this rebuilds the
         ' selection the user had before the loop.
         For p = x To 0 Step -1
-            Liste_Collection.SelectedIndex = indices(p)
+            Liste_Années.SelectedIndex = indices(p)
         Next
         Modifie_Selection = False
         Me.Cursor = Cursors.Default
     End Sub
-    Private Sub Cptr_Dos_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Cptr_Dos_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_Exportcsv.Click
         Dim i, name, petit_nom, dest
         Dim name2 As String, deb As String, fin As String
         Dim Grille_Save As System.Windows.Forms.SaveFileDialog
         Dim Sortie_Fich As System.IO.StreamWriter
-        If Liste_Pays_Collec.Items.Count = 0 Then Exit Sub
-        If Grille_Catalog.Rows.Count = 0 Then
-            Btn_Print.Enabled = False
+        If ListBox_Pays_Lots.Items.Count = 0 Then Exit Sub
+        If DataGrid_Listes.Rows.Count = 0 Then
+            Bouton_Suivant.Enabled = False
             Exit Sub
         End If
-        If CB_Sel_Pays1.Text = "" And CB_Tris.SelectedIndex = 15 Then Exit Sub
-        name = Liste_Pays_Collec.SelectedItem
+        If ComboBox_Texte_Saisi.Text = "" And ListBox_Recherches.SelectedIndex = 15 Then Exit Sub
+        name = ListBox_Pays_Lots.SelectedItem
         If IsNothing(name) = True Then name = "random"
-        If CB_Sel_Pays1.Enabled = True And CB_Sel_Pays1.Text <> "" Then name = CB_Sel_Pays1.Text
-        SaveFichier.InitialDirectory = Dossier_Appli & "Collecteur_Files_Coll"
+        If ComboBox_Texte_Saisi.Enabled = True And ComboBox_Texte_Saisi.Text <> "" Then name = ComboBox_Texte_Saisi.Text
+        SaveFileDialog1.InitialDirectory = Dossier_Appli & "\Collecteur_Files_Coll"
 
-        ' Liste_Coll_Pays must have a selected item, or ToString throws here.
-        petit_nom = Liste_Coll_Pays.SelectedItem.ToString.Replace(" ", "")
+        ' ListBox_Années must have a selected item, or ToString throws here.
+        petit_nom = ListBox_Années.SelectedItem.ToString.Replace(" ", "")
         name2 = Trim(name.ToString.Replace(".DBF", "").Replace(";", " ").Replace("\", "").Replace("_", "") + " " + petit_nom + " " + FormatDateTime(Today, DateFormat.ShortDate).Replace(".dbf\", " ") + ".txt")
         name2 = name2.Replace(" *", " ")
-        SaveFichier.FileName = name2
-        SaveFichier.Filter = "Fichiers texte (*.TXT)|*.TXT"
-        SaveFichier.Title = "Titre à la création du fichier"
-        If SaveFichier.ShowDialog <> Windows.Forms.DialogResult.OK Then
+        SaveFileDialog1.FileName = name2
+        SaveFileDialog1.Filter = "Fichiers texte (*.TXT)|*.TXT"
+        SaveFileDialog1.Title = "Titre à la création du fichier"
+        If SaveFileDialog1.ShowDialog <> Windows.Forms.DialogResult.OK Then
             Me.Refresh()
             Exit Sub
         Else
-            If SaveFichier.FileName = "" Then
+            If SaveFileDialog1.FileName = "" Then
                 Me.Refresh()
                 Exit Sub
             End If
         End If
         ' A name not ending in .TXT loses its dots and gets ".txt" added. Grille_Save is the same
         ' dialog object, not a copy.
-        If Microsoft.VisualBasic.Right(SaveFichier.FileName, 4).ToUpper <> ".TXT" Then
-            SaveFichier.FileName = SaveFichier.FileName.ToString.Replace(".", "")
-            Grille_Save = SaveFichier
-            SaveFichier.FileName = Grille_Save.FileName + ".txt"
+        If Microsoft.VisualBasic.Right(SaveFileDialog1.FileName, 4).ToUpper <> ".TXT" Then
+            SaveFileDialog1.FileName = SaveFileDialog1.FileName.ToString.Replace(".", "")
+            Grille_Save = SaveFileDialog1
+            SaveFileDialog1.FileName = Grille_Save.FileName + ".txt"
         End If
         ' deb keeps the folder with its trailing backslash. For "C:\Exp\Fr-ance;Lot.txt", fin ends
         ' as "France Lot" and the export goes to "C:\Exp\France Lot.txt".
-        deb = Mid(SaveFichier.FileName, 1, InStrRev(SaveFichier.FileName, "\"))
-        fin = Mid(SaveFichier.FileName, InStrRev(SaveFichier.FileName, "\") + 1, Len(SaveFichier.FileName))
+        deb = Mid(SaveFileDialog1.FileName, 1, InStrRev(SaveFileDialog1.FileName, "\"))
+        fin = Mid(SaveFileDialog1.FileName, InStrRev(SaveFileDialog1.FileName, "\") + 1, Len(SaveFileDialog1.FileName))
         fin = fin.Replace(".txt", "")
         fin = fin.Replace(".TXT", "")
         fin = fin.Replace(".", "")
@@ -259,16 +258,16 @@ Partial Public Class Collector
             Sortie_Fich = New System.IO.StreamWriter(deb + dest, False, System.Text.Encoding.UTF8)
             Me.Cursor = Cursors.WaitCursor
             Btn_Second_Click = True
-            Grille_Catalog.Enabled = False
-            Liste_Pays_Collec.Enabled = False
-            Liste_Coll_Pays.Enabled = False
-            CB_Tris.Enabled = False
+            DataGrid_Listes.Enabled = False
+            ListBox_Pays_Lots.Enabled = False
+            ListBox_Années.Enabled = False
+            ListBox_Recherches.Enabled = False
             Btn_NEW_Collec.Enabled = False
             Btn_EDIT_Collec.Enabled = False
-            Btn_Print.Enabled = False
+            Bouton_Suivant.Enabled = False
             Btn_DEL_Collec.Enabled = False
-            Grille_Catalog.Enabled = False
-            Grille_Catalog.Visible = False
+            DataGrid_Listes.Enabled = False
+            DataGrid_Listes.Visible = False
             ' Part 0 of the saved title is skipped and empty parts are not written. There must be
             ' at least one tab, or Split_Titre(1) throws and the access-refused message is shown.
             Dim Split_Titre As String() = Split(Texte_Temp2, vbTab)
@@ -283,24 +282,24 @@ Partial Public Class Collector
             Sortie_Fich.WriteLine("")
             Dim Text_format As String = "<h3>"
             ' The grid needs at least 21 columns, because columns 17, 18 and 20 are read directly.
-            For i = 1 To Grille_Catalog.ColumnCount - 8
-                Text_format = Text_format + CStr(Grille_Catalog.Columns(i).HeaderText) + "</td>"
+            For i = 1 To DataGrid_Listes.ColumnCount - 8
+                Text_format = Text_format + CStr(DataGrid_Listes.Columns(i).HeaderText) + "</td>"
             Next
-            Text_format = Text_format + Grille_Catalog.Columns(18).HeaderText
+            Text_format = Text_format + DataGrid_Listes.Columns(18).HeaderText
             Sortie_Fich.WriteLine(Text_format)
-            For L As Integer = 0 To Grille_Catalog.RowCount - 1
+            For L As Integer = 0 To DataGrid_Listes.RowCount - 1
                 ' Only rows left visible by the current filter are exported. A cell with no value
                 ' throws and ends the export with the error message.
-                If Grille_Catalog.Rows(L).Visible = True Then
+                If DataGrid_Listes.Rows(L).Visible = True Then
                     ' Fields are joined with "</td>", so that marker and tabs inside a cell become
                     ' ";". In VB "\n" is a backslash and an n, not a line break. Data rows start
                     ' with columns 17 and 20, which the header line does not list.
-                    Text_format = Grille_Catalog.Item(17, L).Value.ToString + "</td>" + Grille_Catalog.Item(20, L).Value.ToString + "</td>"
+                    Text_format = DataGrid_Listes.Item(17, L).Value.ToString + "</td>" + DataGrid_Listes.Item(20, L).Value.ToString + "</td>"
 
-                    For i = 1 To Grille_Catalog.ColumnCount - 8
-                        Text_format = Text_format + Grille_Catalog.Item(i, L).Value.ToString.Replace("</td>", ";").Replace(vbTab, ";").Replace("\n", ";") + "</td>"
+                    For i = 1 To DataGrid_Listes.ColumnCount - 8
+                        Text_format = Text_format + DataGrid_Listes.Item(i, L).Value.ToString.Replace("</td>", ";").Replace(vbTab, ";").Replace("\n", ";") + "</td>"
                     Next
-                    Sortie_Fich.WriteLine(Text_format + Grille_Catalog.Item(18, L).Value.ToString.Replace("</td>", ";").Replace(vbTab, ";").Replace("\n", ";"))
+                    Sortie_Fich.WriteLine(Text_format + DataGrid_Listes.Item(18, L).Value.ToString.Replace("</td>", ";").Replace(vbTab, ";").Replace("\n", ";"))
                 End If
             Next
             Sortie_Fich.Flush()
@@ -311,53 +310,63 @@ Partial Public Class Collector
         ' Controls are re-enabled whether or not the export succeeded.
         Me.Cursor = Cursors.Default
         Pnl_Export.Visible = False
-        Liste_Pays_Collec.Enabled = True
-        Liste_Coll_Pays.Enabled = True
-        CB_Tris.Enabled = True
+        ListBox_Pays_Lots.Enabled = True
+        ListBox_Années.Enabled = True
+        ListBox_Recherches.Enabled = True
         Btn_NEW_Collec.Enabled = True
         Btn_EDIT_Collec.Enabled = True
-        Btn_Print.Enabled = True
+        Bouton_Suivant.Enabled = True
         Btn_DEL_Collec.Enabled = True
-        Grille_Catalog.Enabled = True
-        Grille_Catalog.Visible = True
+        DataGrid_Listes.Enabled = True
+        DataGrid_Listes.Visible = True
     End Sub
     Private Sub Btn_Rest_Click(ByVal e As Object, ByVal o As System.EventArgs)
         ' Texte_Temp2 takes the title as it was before this click rebuilds it, and the export
         ' reads it from there.
-        Texte_Temp2 = Txt_Clipboard0.Text
-        If CB_Tris.SelectedIndex = -1 Then Btn_Print.Enabled = False : Exit Sub
-        If Grille_Catalog.Rows.Count = 0 Then
-            Btn_Print.Enabled = False
+        Texte_Temp2 = TextBox_Résultat.Text
+        If ListBox_Recherches.SelectedIndex = -1 Then Bouton_Suivant.Enabled = False : Exit Sub
+        If DataGrid_Listes.Rows.Count = 0 Then
+            Bouton_Suivant.Enabled = False
         End If
 
         If Choix_Pays_Lots2 <> "" Then
 
-            Dim Plage_Pays As Object = CStr(Liste_Coll_Pays.SelectedItem)
-            If Liste_Coll_Pays.SelectedItems.Count <> 1 And Liste_Coll_Pays.SelectedIndex <> 0 Then
+            Dim Plage_Pays As Object = CStr(ListBox_Années.SelectedItem)
+            If ListBox_Années.SelectedItems.Count <> 1 And ListBox_Années.SelectedIndex <> 0 Then
                 Dim Dernier As String = "zz_nb_null"
                 Dim Pays_Item As String
-                For Each Pays_Item In Liste_Coll_Pays.SelectedItems
+                For Each Pays_Item In ListBox_Années.SelectedItems
                     ' Dernier only changes when an item compares greater than "zz_nb_null".
                     If Pays_Item > Dernier Then Dernier = Pays_Item
                 Next
 
-                Plage_Pays = CStr(Liste_Coll_Pays.SelectedItem) + " à " + Dernier
+                Plage_Pays = CStr(ListBox_Années.SelectedItem) + " à " + Dernier
             End If
-            Dim Pa As String = CB_Sel_Pays1.Text
-            If CB_Tris.SelectedIndex = 15 Then ' sélection par pages sans tri Pays
+            Dim Pa As String = ComboBox_Texte_Saisi.Text
+            If ListBox_Recherches.SelectedIndex = 15 Then ' sélection par pages sans tri Pays
                 ' Right(..., Length - 5) drops the 5-character prefix of the sort entry, so "03 -
                 ' Par date" gives "Par date".
-                Txt_Clipboard0.Text = "Pays " + Pa + " " + CStr(Liste_Coll_Pays.SelectedItem) + " " + Microsoft.VisualBasic.Right(CStr(CB_Tris.SelectedItem), CB_Tris.SelectedItem.ToString.Length - 5) + " Sans tri Pays"
+                TextBox_Résultat.Text = "Pays " + Pa + " " + CStr(ListBox_Années.SelectedItem) + " " + Microsoft.VisualBasic.Right(CStr(ListBox_Recherches.SelectedItem), ListBox_Recherches.SelectedItem.ToString.Length - 5) + " Sans tri Pays"
                 Exit Sub
             End If
-            If LstB_Select_C1_Histo.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
-                Txt_Clipboard0.Text = "Pays " + CStr(Liste_Pays_Collec.SelectedItem) + " " + Plage_Pays + " " + Microsoft.VisualBasic.Right(CStr(CB_Tris.SelectedItem), CB_Tris.SelectedItem.ToString.Length - 5) + " - " + vbTab + "_VD_" + Dossier_Appli & "Collecteur_Files_Coll"
+            If Liste_Pays.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
+                TextBox_Résultat.Text = "Pays " + CStr(ListBox_Pays_Lots.SelectedItem) + " " + Plage_Pays + " " + Microsoft.VisualBasic.Right(CStr(ListBox_Recherches.SelectedItem), ListBox_Recherches.SelectedItem.ToString.Length - 5) + " - " + vbTab + "_VD_" + Dossier_Appli & "\Collecteur_Files_Coll"
             End If
             ' If both history lists hold the lot, this second assignment wins with the same text.
-            If LstB_Select_C2_Histo.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
-                Txt_Clipboard0.Text = "Pays " + CStr(Liste_Pays_Collec.SelectedItem) + " " + Plage_Pays + " " + Microsoft.VisualBasic.Right(CStr(CB_Tris.SelectedItem), CB_Tris.SelectedItem.ToString.Length - 5) + " - " + vbTab + "_VD_" + Dossier_Appli & "Collecteur_Files_Coll"
+            If Liste_Lots_Thèmes.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
+                TextBox_Résultat.Text = "Pays " + CStr(ListBox_Pays_Lots.SelectedItem) + " " + Plage_Pays + " " + Microsoft.VisualBasic.Right(CStr(ListBox_Recherches.SelectedItem), ListBox_Recherches.SelectedItem.ToString.Length - 5) + " - " + vbTab + "_VD_" + Dossier_Appli & "\Collecteur_Files_Coll"
             End If
         End If
+    End Sub
+    ''' <summary>
+    ''' Copies the model file named Modele (in the program folder) to the model file of the lot
+    ''' being started: the file beside the front image zg whose ".DB1" becomes ".txt", the one
+    ''' Btn_NEW_Click and Btn_EDIT_Click look for. A missing model copies nothing.
+    ''' </summary>
+    Private Sub Copy_Model_Collec(ByVal Modele As String)
+        Dim Fichier_Modele As String = Dossier_Appli & "\" & Modele
+        If System.IO.File.Exists(Fichier_Modele) = False Then Exit Sub
+        System.IO.File.Copy(Fichier_Modele, zg.Replace(".DB1", ".txt").ToLower, True)
     End Sub
     Private Sub ClearSup_Click(ByVal e As Object, ByVal o As System.EventArgs)
         If Txt_Couper.Text <> "" Then
@@ -367,6 +376,13 @@ Partial Public Class Collector
             Txt_Coller.Focus()
             Txt_Coller.SelectAll()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Copie le texte du résumé des recherches dans le presse-papiers.
+    ''' </summary>
+    Private Sub Txt_Clipboard0_KeyDown(ByVal sender As Object, ByVal e As System.EventArgs)
+        If TextBox_Résultat.Text <> "" Then Clipboard.SetText(TextBox_Résultat.Text)
     End Sub
 
 End Class

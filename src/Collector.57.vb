@@ -9,97 +9,97 @@ Imports ICSharpCode.SharpZipLib
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
-    Private Sub CalculerPrixColonne1()
-        뀩뀉.Text = 뀩뀉.Text.Replace(꿢뀉, "").Replace(꿐꿤, "")
-        뀀뀨.Text = 뀀뀨.Text.Replace(꿢뀉, "").Replace(꿐꿤, "")
-        ' An emptied field is refilled with 꿐꿛 so that it never stays blank after the strip above.
-        If 뀩뀉.Text = "" Then 뀩뀉.Text = 꿐꿛
-        If 뀀뀨.Text = "" Then 뀀뀨.Text = 꿐꿛
+    Private Sub CalculerPrixColonne1() Handles CheckBox_TauxCollec.CheckedChanged
+        ComboBox_NbNeuf.Text = ComboBox_NbNeuf.Text.Replace(a.f.꿢뀉(), "").Replace(a.f.꿐꿤(), "")
+        ComboBox_NbOblitere.Text = ComboBox_NbOblitere.Text.Replace(a.f.꿢뀉(), "").Replace(a.f.꿐꿤(), "")
+        ' An emptied field is refilled with a.f.꿐꿛() so that it never stays blank after the strip above.
+        If ComboBox_NbNeuf.Text = "" Then ComboBox_NbNeuf.Text = a.f.꿐꿛()
+        If ComboBox_NbOblitere.Text = "" Then ComboBox_NbOblitere.Text = a.f.꿐꿛()
         Dim nombreheures, nombrefacture As Double
-        ' The 뀩뀉 copies are priced at 꿐 and the 뀀뀨 copies at 꿢. For 3 and 1 at 2.00 and 5.00, the
+        ' The ComboBox_NbNeuf copies are priced at TextBox_CoteNeuf and the ComboBox_NbOblitere copies at TextBox_CoteOblitere. For 3 and 1 at 2.00 and 5.00, the
         ' base is 2*3 + 5*1 = 11; at 50% and 20% the share is 5.50 + 1.00 = 6.50.
-        nombreheures = Val(뀩뀉.Text) + Val(뀀뀨.Text)
-        nombrefacture = Val(뀀뀨.Text)
+        nombreheures = Val(ComboBox_NbNeuf.Text) + Val(ComboBox_NbOblitere.Text)
+        nombrefacture = Val(ComboBox_NbOblitere.Text)
         Dim prixacquisition As Double = 0
         Dim prixinitial As Double = 0
         Dim AppelePourcent, BoulePourcent As Double
 
-        ' The sign 꿢꿋 is stripped before Val, so "20" becomes 0.2. Text Val can't read counts as
+        ' The sign a.f.꿢꿋() is stripped before Val, so "20" becomes 0.2. Text Val can't read counts as
         ' 0.
-        AppelePourcent = Val(뀀뀉.Text.Replace(꿢꿋, "")) / 100
-        BoulePourcent = Val(뀀뀋.Text.Replace(꿢꿋, "")) / 100
+        AppelePourcent = Val(ComboBox_TauxNeufCollec.Text.Replace(a.f.꿢꿋(), "")) / 100
+        BoulePourcent = Val(ComboBox_TauxOblitCollec.Text.Replace(a.f.꿢꿋(), "")) / 100
 
-        If 꿐.Text <> "" Then prixinitial = 꿬(꿐.Text)
-        If 꿢.Text <> "" Then prixacquisition = 꿬(꿢.Text)
+        If TextBox_CoteNeuf.Text <> "" Then prixinitial = GetDoubleMonnaie(TextBox_CoteNeuf.Text)
+        If TextBox_CoteOblitere.Text <> "" Then prixacquisition = GetDoubleMonnaie(TextBox_CoteOblitere.Text)
         ' Above one copy, the label shows the count. Otherwise it uses fixed text. With zero
         ' copies and the box unchecked, the amount is left untouched and the percentage is hidden.
         If nombreheures > 1 Then
-            ' Unchecked shows the amount kept in 꿇뀌. Checked first saves the displayed amount back
-            ' into 꿇뀌, so unchecking restores it.
-            If 뀀뀲.Checked = False Then
-                꿇꿶.Visible = True
-                뀩뀦.Text = 꿛꿡 & nombreheures & 꿐뀞
-                꿇꿹.BackColor = Color.AliceBlue
-                꿇꿹.Text = FormatCurrency(꿬(꿇뀌.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
-                ' A zero total hides the percentage and replaces the amount with 꿏뀷.
-                If 꿇꿹.Text = 0 Then
-                    꿇꿶.Visible = False
-                    꿇꿹.Text = 꿏뀷
+            ' Unchecked shows the amount kept in TextBox_Valeur_Sauve. Checked first saves the displayed amount back
+            ' into TextBox_Valeur_Sauve, so unchecking restores it.
+            If CheckBox_TauxCollec.Checked = False Then
+                Label_Pourcent_Collection.Visible = True
+                Label_Qté_Collection.Text = a.f.꿛꿡() & nombreheures & a.f.꿐뀞()
+                TextBox_Valeur.BackColor = Color.AliceBlue
+                TextBox_Valeur.Text = FormatCurrency(GetDoubleMonnaie(TextBox_Valeur_Sauve.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
+                ' A zero total hides the percentage and replaces the amount with a.f.꿏뀷().
+                If TextBox_Valeur.Text = 0 Then
+                    Label_Pourcent_Collection.Visible = False
+                    TextBox_Valeur.Text = a.f.꿏뀷()
                 End If
                 ' The value is read back from the formatted text, so the percentage is based on
                 ' the amount rounded to 2 decimals.
-                Dim tauxrobcolonne As Double = 꿬(꿇꿹.Text)
+                Dim tauxrobcolonne As Double = GetDoubleMonnaie(TextBox_Valeur.Text)
                 ' This is a Double division, so a zero denominator gives Infinity or NaN instead
                 ' of throwing. The result is only shown when the check below passes.
                 Dim roboldpour100 = 100 * tauxrobcolonne / (prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture)
                 ' With both prices at zero, the percentage is hidden even if an amount exists.
                 If prixacquisition + prixinitial = 0 Then
-                    꿇꿶.Visible = False
+                    Label_Pourcent_Collection.Visible = False
                 End If
                 ' The percentage is truncated toward zero by Int before it is displayed.
                 If prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture <> 0 Then
-                    꿇꿶.Text = 뀌꿾 & Int(roboldpour100) & 꿛뀃
+                    Label_Pourcent_Collection.Text = a.f.뀌꿾() & Int(roboldpour100) & a.f.꿛뀃()
                 End If
             Else
-                꿇뀌.Text = 꿬(꿇꿹.Text)
-                뀩뀦.Text = 꿛뀗 & nombreheures & 꿛꿞
-                꿇꿹.BackColor = Color.FromArgb(255, 249, 227)
-                꿇꿹.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
-                꿇꿶.Visible = False
+                TextBox_Valeur_Sauve.Text = GetDoubleMonnaie(TextBox_Valeur.Text)
+                Label_Qté_Collection.Text = a.f.꿛뀗() & nombreheures & a.f.꿛꿞()
+                TextBox_Valeur.BackColor = Color.FromArgb(255, 249, 227)
+                TextBox_Valeur.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
+                Label_Pourcent_Collection.Visible = False
             End If
 
         Else
-            If 뀀뀲.Checked = False Then
-                꿇꿶.Visible = True
-                뀩뀦.Text = 꿛꿠
-                꿇꿹.BackColor = Color.AliceBlue
+            If CheckBox_TauxCollec.Checked = False Then
+                Label_Pourcent_Collection.Visible = True
+                Label_Qté_Collection.Text = a.f.꿛꿠()
+                TextBox_Valeur.BackColor = Color.AliceBlue
                 ' When the total count is zero, no amount is formatted and only the percentage
                 ' label is hidden.
                 If nombreheures <> 0 Then
-                    꿇꿹.Text = FormatCurrency(꿬(꿇뀌.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
+                    TextBox_Valeur.Text = FormatCurrency(GetDoubleMonnaie(TextBox_Valeur_Sauve.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
                     Dim tauxappelecolonne As Double
-                    tauxappelecolonne = 꿬(꿇꿹.Text)
+                    tauxappelecolonne = GetDoubleMonnaie(TextBox_Valeur.Text)
                     Dim boldpour100 = 100 * tauxappelecolonne / (prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture)
                     If prixacquisition + prixinitial = 0 Then
-                        꿇꿶.Visible = False
+                        Label_Pourcent_Collection.Visible = False
                     End If
                     If prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture <> 0 Then
-                        꿇꿶.Text = 뀌꿾 & Int(boldpour100) & 꿛뀃
+                        Label_Pourcent_Collection.Text = a.f.뀌꿾() & Int(boldpour100) & a.f.꿛뀃()
                     End If
 
-                    If 꿇꿹.Text = 0 Then
-                        꿇꿶.Visible = False
-                        꿇꿹.Text = 꿏뀷
+                    If TextBox_Valeur.Text = 0 Then
+                        Label_Pourcent_Collection.Visible = False
+                        TextBox_Valeur.Text = a.f.꿏뀷()
                     End If
                 Else
-                    꿇꿶.Visible = False
+                    Label_Pourcent_Collection.Visible = False
                 End If
             Else
-                꿇뀌.Text = 꿬(꿇꿹.Text)
-                뀩뀦.Text = 꿛꿫
-                꿇꿹.BackColor = Color.FromArgb(255, 249, 227)
-                꿇꿹.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
-                꿇꿶.Visible = False
+                TextBox_Valeur_Sauve.Text = GetDoubleMonnaie(TextBox_Valeur.Text)
+                Label_Qté_Collection.Text = a.f.꿛꿫()
+                TextBox_Valeur.BackColor = Color.FromArgb(255, 249, 227)
+                TextBox_Valeur.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
+                Label_Pourcent_Collection.Visible = False
             End If
         End If
         뀭뀚 = False
@@ -108,19 +108,19 @@ Partial Public Class Collector
     ''' <summary>
     ''' Same rules as column 1, using this column's fields and percentage boxes.
     ''' </summary>
-    Private Sub CalculerPrixColonne2()
+    Private Sub CalculerPrixColonne2() Handles CheckBox_TauxDispo.CheckedChanged
 
-        꿇뀭.Text = 꿇뀭.Text.Replace(꿢뀉, "").Replace(꿐꿤, "")
-        뀩꿧.Text = 뀩꿧.Text.Replace(꿢뀉, "").Replace(꿐꿤, "")
+        ComboBox_NbNeuf2.Text = ComboBox_NbNeuf2.Text.Replace(a.f.꿢뀉(), "").Replace(a.f.꿐꿤(), "")
+        ComboBox_NbOblitere2.Text = ComboBox_NbOblitere2.Text.Replace(a.f.꿢뀉(), "").Replace(a.f.꿐꿤(), "")
 
 
-        If 꿇뀭.Text = "" Then 꿇뀭.Text = 꿐꿛
-        If 뀩꿧.Text = "" Then 뀩꿧.Text = 꿐꿛
+        If ComboBox_NbNeuf2.Text = "" Then ComboBox_NbNeuf2.Text = a.f.꿐꿛()
+        If ComboBox_NbOblitere2.Text = "" Then ComboBox_NbOblitere2.Text = a.f.꿐꿛()
 
         Dim nombreheures, nombrefacture
 
-        nombreheures = Val(꿇뀭.Text) + Val(뀩꿧.Text)
-        nombrefacture = Val(뀩꿧.Text)
+        nombreheures = Val(ComboBox_NbNeuf2.Text) + Val(ComboBox_NbOblitere2.Text)
+        nombrefacture = Val(ComboBox_NbOblitere2.Text)
 
 
         Dim prixacquisition, prixinitial As Double
@@ -128,65 +128,65 @@ Partial Public Class Collector
         prixinitial = 0
         Dim AppelePourcent, BoulePourcent As Double
 
-        AppelePourcent = Val(꿇꿎.Text.Replace(꿢꿋, "")) / 100
-        BoulePourcent = Val(꿇뀸.Text.Replace(꿢꿋, "")) / 100
+        AppelePourcent = Val(ComboBox_TauxNeufDispo.Text.Replace(a.f.꿢꿋(), "")) / 100
+        BoulePourcent = Val(ComboBox_TauxOblitDispo.Text.Replace(a.f.꿢꿋(), "")) / 100
 
 
-        If 꿐.Text <> "" Then prixinitial = 꿬(꿐.Text)
-        If 꿢.Text <> "" Then prixacquisition = 꿬(꿢.Text)
+        If TextBox_CoteNeuf.Text <> "" Then prixinitial = GetDoubleMonnaie(TextBox_CoteNeuf.Text)
+        If TextBox_CoteOblitere.Text <> "" Then prixacquisition = GetDoubleMonnaie(TextBox_CoteOblitere.Text)
 
         If nombreheures > 1 Then
-            If 꿇꿅.Checked = False Then
-                꿇꿢.Text = 꿛뀾 & nombreheures & 꿐뀞
-                꿇꿌.BackColor = Color.AliceBlue
-                꿇뀜.Visible = True
-                꿇꿌.Text = FormatCurrency(꿬(꿇뀔.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
-                If 꿇꿌.Text = 0 Then
-                    꿇뀜.Visible = False
-                    꿇꿌.Text = 꿏뀷
+            If CheckBox_TauxDispo.Checked = False Then
+                Label_Qté_Dispoliste.Text = a.f.꿛뀾() & nombreheures & a.f.꿐뀞()
+                TextBox_Valeur2.BackColor = Color.AliceBlue
+                Label_Pourcent_Dispoliste.Visible = True
+                TextBox_Valeur2.Text = FormatCurrency(GetDoubleMonnaie(TextBox_Valeur_Sauve2.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
+                If TextBox_Valeur2.Text = 0 Then
+                    Label_Pourcent_Dispoliste.Visible = False
+                    TextBox_Valeur2.Text = a.f.꿏뀷()
                 End If
-                Dim tauxrobcolonne As Double = 꿬(꿇꿌.Text)
+                Dim tauxrobcolonne As Double = GetDoubleMonnaie(TextBox_Valeur2.Text)
                 Dim roboldpour100 As Double = 100 * tauxrobcolonne / (prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture)
 
                 If prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture <> 0 Then
-                    꿇뀜.Text = 뀌꿾 & Int(roboldpour100) & 꿛뀃
+                    Label_Pourcent_Dispoliste.Text = a.f.뀌꿾() & Int(roboldpour100) & a.f.꿛뀃()
                 End If
             Else
-                꿇뀔.Text = 꿬(꿇꿌.Text)
-                꿇꿢.Text = 꿛뀗 & nombreheures & 꿛꿞
-                꿇꿌.BackColor = Color.FromArgb(255, 249, 227)
-                꿇꿌.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
-                꿇뀜.Visible = False
+                TextBox_Valeur_Sauve2.Text = GetDoubleMonnaie(TextBox_Valeur2.Text)
+                Label_Qté_Dispoliste.Text = a.f.꿛뀗() & nombreheures & a.f.꿛꿞()
+                TextBox_Valeur2.BackColor = Color.FromArgb(255, 249, 227)
+                TextBox_Valeur2.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
+                Label_Pourcent_Dispoliste.Visible = False
             End If
 
         Else
-            If 꿇꿅.Checked = False Then
-                꿇꿢.Text = 꿛꿔
-                꿇꿌.BackColor = Color.AliceBlue
+            If CheckBox_TauxDispo.Checked = False Then
+                Label_Qté_Dispoliste.Text = a.f.꿛꿔()
+                TextBox_Valeur2.BackColor = Color.AliceBlue
                 If nombreheures <> 0 Then
-                    꿇뀜.Visible = True
-                    꿇꿌.Text = FormatCurrency(꿬(꿇뀔.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
+                    Label_Pourcent_Dispoliste.Visible = True
+                    TextBox_Valeur2.Text = FormatCurrency(GetDoubleMonnaie(TextBox_Valeur_Sauve2.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
                     Dim tauxappelecolonne As Double
-                    tauxappelecolonne = 꿬(꿇꿌.Text)
+                    tauxappelecolonne = GetDoubleMonnaie(TextBox_Valeur2.Text)
                     Dim boldpour100 As Double = 100 * tauxappelecolonne / (prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture)
 
                     If prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture <> 0 Then
-                        꿇뀜.Text = 뀌꿾 & Int(boldpour100) & 꿛뀃
+                        Label_Pourcent_Dispoliste.Text = a.f.뀌꿾() & Int(boldpour100) & a.f.꿛뀃()
                     End If
 
-                    If 꿇꿌.Text = 0 Then
-                        꿇뀜.Visible = False
-                        꿇꿌.Text = 꿏뀷
+                    If TextBox_Valeur2.Text = 0 Then
+                        Label_Pourcent_Dispoliste.Visible = False
+                        TextBox_Valeur2.Text = a.f.꿏뀷()
                     End If
                 Else
-                    꿇뀜.Visible = False
+                    Label_Pourcent_Dispoliste.Visible = False
                 End If
             Else
-                꿇뀔.Text = 꿬(꿇꿌.Text)
-                꿇꿢.Text = 꿛뀯
-                꿇꿌.BackColor = Color.FromArgb(255, 249, 227)
-                꿇꿌.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
-                꿇뀜.Visible = False
+                TextBox_Valeur_Sauve2.Text = GetDoubleMonnaie(TextBox_Valeur2.Text)
+                Label_Qté_Dispoliste.Text = a.f.꿛뀯()
+                TextBox_Valeur2.BackColor = Color.FromArgb(255, 249, 227)
+                TextBox_Valeur2.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
+                Label_Pourcent_Dispoliste.Visible = False
             End If
         End If
         뀭뀚 = False
@@ -195,84 +195,84 @@ Partial Public Class Collector
     ''' <summary>
     ''' Same rules as column 1, using this column's fields and percentage boxes.
     ''' </summary>
-    Private Sub CalculerPrixColonne3()
+    Private Sub CalculerPrixColonne3() Handles CheckBox_TauxManco.CheckedChanged
 
 
-        꿇꿒.Text = 꿇꿒.Text.Replace(꿢뀉, "").Replace(꿐꿤, "")
-        뀀꿮.Text = 뀀꿮.Text.Replace(꿢뀉, "").Replace(꿐꿤, "")
-        If 꿇꿒.Text = "" Then 꿇꿒.Text = 꿐꿛
-        If 뀀꿮.Text = "" Then 뀀꿮.Text = 꿐꿛
+        ComboBox_NbNeuf1.Text = ComboBox_NbNeuf1.Text.Replace(a.f.꿢뀉(), "").Replace(a.f.꿐꿤(), "")
+        ComboBox_NbOblitere1.Text = ComboBox_NbOblitere1.Text.Replace(a.f.꿢뀉(), "").Replace(a.f.꿐꿤(), "")
+        If ComboBox_NbNeuf1.Text = "" Then ComboBox_NbNeuf1.Text = a.f.꿐꿛()
+        If ComboBox_NbOblitere1.Text = "" Then ComboBox_NbOblitere1.Text = a.f.꿐꿛()
         Dim nombreheures, nombrefacture
-        nombreheures = Val(꿇꿒.Text) + Val(뀀꿮.Text)
-        nombrefacture = Val(뀀꿮.Text)
+        nombreheures = Val(ComboBox_NbNeuf1.Text) + Val(ComboBox_NbOblitere1.Text)
+        nombrefacture = Val(ComboBox_NbOblitere1.Text)
         Dim prixacquisition, prixinitial As Double
         prixacquisition = 0
         prixinitial = 0
         Dim AppelePourcent, BoulePourcent As Double
-        AppelePourcent = Val(뀀꿙.Text.Replace(꿢꿋, "")) / 100
-        BoulePourcent = Val(뀀뀦.Text.Replace(꿢꿋, "")) / 100
+        AppelePourcent = Val(ComboBox_TauxNeufManco.Text.Replace(a.f.꿢꿋(), "")) / 100
+        BoulePourcent = Val(ComboBox_TauxOblitManco.Text.Replace(a.f.꿢꿋(), "")) / 100
 
-        If 꿐.Text <> "" Then prixinitial = 꿬(꿐.Text)
-        If 꿢.Text <> "" Then prixacquisition = 꿬(꿢.Text)
+        If TextBox_CoteNeuf.Text <> "" Then prixinitial = GetDoubleMonnaie(TextBox_CoteNeuf.Text)
+        If TextBox_CoteOblitere.Text <> "" Then prixacquisition = GetDoubleMonnaie(TextBox_CoteOblitere.Text)
         If nombreheures > 1 Then
-            If 뀩꿬.Checked = False Then
-                꿇꿪.Visible = True
-                꿇뀁.Text = 꿛꿱 & nombreheures & 꿐뀞
-                꿇꿏.BackColor = Color.AliceBlue
-                꿇꿏.Text = FormatCurrency(꿬(꿇꿛.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
-                If 꿇꿏.Text = 0 Then
-                    꿇꿪.Visible = False
-                    꿇꿏.Text = 꿏뀷
+            If CheckBox_TauxManco.Checked = False Then
+                Label_Pourcent_Mancoliste.Visible = True
+                Label_Qté_Mancoliste.Text = a.f.꿛꿱() & nombreheures & a.f.꿐뀞()
+                TextBox_Valeur1.BackColor = Color.AliceBlue
+                TextBox_Valeur1.Text = FormatCurrency(GetDoubleMonnaie(TextBox_Valeur_Sauve1.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
+                If TextBox_Valeur1.Text = 0 Then
+                    Label_Pourcent_Mancoliste.Visible = False
+                    TextBox_Valeur1.Text = a.f.꿏뀷()
                 End If
-                Dim tauxrobcolonne As Double = 꿬(꿇꿏.Text)
+                Dim tauxrobcolonne As Double = GetDoubleMonnaie(TextBox_Valeur1.Text)
                 Dim roboldpour100 As Double = 100 * tauxrobcolonne / (prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture)
 
                 If prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture <> 0 Then
-                    꿇꿪.Text = 뀌꿾 & Int(roboldpour100) & 꿛뀃
+                    Label_Pourcent_Mancoliste.Text = a.f.뀌꿾() & Int(roboldpour100) & a.f.꿛뀃()
                 End If
             Else
-                꿇꿛.Text = 꿬(꿇꿏.Text)
-                꿇뀁.Text = 꿛뀗 & nombreheures & 꿛꿞
-                꿇꿏.BackColor = Color.FromArgb(255, 249, 227)
-                꿇꿏.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
-                꿇꿪.Visible = False
+                TextBox_Valeur_Sauve1.Text = GetDoubleMonnaie(TextBox_Valeur1.Text)
+                Label_Qté_Mancoliste.Text = a.f.꿛뀗() & nombreheures & a.f.꿛꿞()
+                TextBox_Valeur1.BackColor = Color.FromArgb(255, 249, 227)
+                TextBox_Valeur1.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
+                Label_Pourcent_Mancoliste.Visible = False
             End If
 
         Else
-            If 뀩꿬.Checked = False Then
-                꿇뀁.Text = 꿛꿓
-                꿇꿏.BackColor = Color.AliceBlue
+            If CheckBox_TauxManco.Checked = False Then
+                Label_Qté_Mancoliste.Text = a.f.꿛꿓()
+                TextBox_Valeur1.BackColor = Color.AliceBlue
                 If nombreheures <> 0 Then
-                    꿇꿪.Visible = True
-                    꿇꿏.Text = FormatCurrency(꿬(꿇꿛.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
+                    Label_Pourcent_Mancoliste.Visible = True
+                    TextBox_Valeur1.Text = FormatCurrency(GetDoubleMonnaie(TextBox_Valeur_Sauve1.Text), 2, TriState.UseDefault, TriState.True, TriState.True)
                     Dim tauxappelecolonne As Double
-                    tauxappelecolonne = 꿬(꿇꿏.Text)
+                    tauxappelecolonne = GetDoubleMonnaie(TextBox_Valeur1.Text)
                     Dim boldpour100 As Double = 100 * tauxappelecolonne / (prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture)
 
                     If prixinitial * (nombreheures - nombrefacture) + prixacquisition * nombrefacture <> 0 Then
-                        꿇꿪.Text = 뀌꿾 & Int(boldpour100) & 꿛뀃
+                        Label_Pourcent_Mancoliste.Text = a.f.뀌꿾() & Int(boldpour100) & a.f.꿛뀃()
                     End If
 
-                    If 꿇꿏.Text = 0 Then
-                        꿇꿪.Visible = False
-                        꿇꿏.Text = 꿏뀷
+                    If TextBox_Valeur1.Text = 0 Then
+                        Label_Pourcent_Mancoliste.Visible = False
+                        TextBox_Valeur1.Text = a.f.꿏뀷()
                     End If
                 Else
-                    꿇꿪.Visible = False
+                    Label_Pourcent_Mancoliste.Visible = False
                 End If
             Else
-                꿇꿛.Text = 꿬(꿇꿏.Text)
-                꿇뀁.Text = 꿛꿫
-                꿇꿏.BackColor = Color.FromArgb(255, 249, 227)
-                꿇꿏.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
-                꿇꿪.Visible = False
+                TextBox_Valeur_Sauve1.Text = GetDoubleMonnaie(TextBox_Valeur1.Text)
+                Label_Qté_Mancoliste.Text = a.f.꿛꿫()
+                TextBox_Valeur1.BackColor = Color.FromArgb(255, 249, 227)
+                TextBox_Valeur1.Text = FormatCurrency(prixinitial * (nombreheures - nombrefacture) * AppelePourcent + prixacquisition * nombrefacture * BoulePourcent, 2, TriState.UseDefault, TriState.True, TriState.True)
+                Label_Pourcent_Mancoliste.Visible = False
             End If
         End If
         뀭뀚 = False
     End Sub
 
-    Private Sub RepartirDoubles(ByVal sender As Object, ByVal e As System.EventArgs)
-        뀩꿋.Text = 꿎꿔
+    Private Sub RepartirDoubles(ByVal sender As Object, ByVal e As System.EventArgs) Handles DANSLADISPOLISTEToolStripMenuItem.Click
+        Label_ListeTimbresInfoOrigine.Text = Outil.Textes.MsgTraitementEnCours
         Cursor = Cursors.WaitCursor
         꿍뀕 = True
         꿍뀷 = True
@@ -280,23 +280,23 @@ Partial Public Class Collector
         ' The selected indices are copied first because each pass below clears the selection. The
         ' copy also restores the selection at the end.
         Dim indicenombrevuedejaclique() As Integer, i As Integer, taillenombrevuedejaclique
-        taillenombrevuedejaclique = 꿇.SelectedItems.Count - 1
+        taillenombrevuedejaclique = Liste_Années.SelectedItems.Count - 1
         ReDim indicenombrevuedejaclique(taillenombrevuedejaclique)
-        꿇.SelectedIndices.CopyTo(indicenombrevuedejaclique, 0)
+        Liste_Années.SelectedIndices.CopyTo(indicenombrevuedejaclique, 0)
 
         ' Each selected entry is processed on its own, selected alone, before its lists are read.
         For i = 0 To taillenombrevuedejaclique
 
             꿍끀 = True
-            꿇.ClearSelected()
+            Liste_Années.ClearSelected()
             꿍끀 = False
-            꿇.SelectedIndex = indicenombrevuedejaclique(i)
+            Liste_Années.SelectedIndex = indicenombrevuedejaclique(i)
             Dim code, id()
             Dim i1 As Integer
 
             ' With an empty list, code is -1: ReDim gives empty arrays and the loops below don't
             ' run.
-            code = 뀩뀍.Items.Count - 1
+            code = Liste_Timbres2.Items.Count - 1
             ReDim id(code)
 
             Dim identifiantancien()
@@ -308,11 +308,11 @@ Partial Public Class Collector
             Dim nfix() As Integer
             Dim q, j As Integer
 
-            code2 = 뀩꿞.Items.Count - 1
+            code2 = ListBox_Dispoliste.Items.Count - 1
             ReDim newold(code2)
             ReDim nfix(code2)
 
-            뀩뀍.Items.CopyTo(identifiantancien, 0)
+            Liste_Timbres2.Items.CopyTo(identifiantancien, 0)
 
 
             ' This is an identity order, so items are read in list order.
@@ -326,11 +326,11 @@ Partial Public Class Collector
 
 
             For t As Integer = 0 To code
-                id(t) = 뀩끁.Items(ordreaffichage(t))
+                id(t) = ListBox_Clés_Collection.Items(ordreaffichage(t))
             Next
 
             For q = 0 To code2
-                newold(q) = 뀩꿡.Items(nfix(q))
+                newold(q) = ListBox_Clés_Dispoliste.Items(nfix(q))
             Next
 
             ' Using disposes BddTimbres at the end of each pass, so the field has to be reassigned
@@ -342,7 +342,7 @@ Partial Public Class Collector
                     RequeteBddTimbres.Connection = BddTimbres
                     RequeteBddTimbres.Transaction = ConnectBddTimbres
                     For t2 As Integer = 0 To code
-                        RequeteBddTimbres.CommandText = 꿛꿯 & id(t2)
+                        RequeteBddTimbres.CommandText = Recherche_cases & id(t2)
                         Dim lecture As OleDb.OleDbDataReader = RequeteBddTimbres.ExecuteReader
                         ' The first two columns of the row are taken as the total count and the
                         ' invoiced count.
@@ -367,18 +367,19 @@ Partial Public Class Collector
                             If i5 < 0 Then i5 = 0
                             nfactajout = nhrsajout - i5
 
-                            ' If the old identifier is missing from 뀩꿞, the extra counts go
-                            ' through 뀌끄 on the same id. Otherwise they are added to the counts
-                            ' already on record newold(t2).
-                            If 뀩꿞.Items.IndexOf(identifiantancien(t2)) = -1 Then
-                                RequeteBddTimbres.CommandText = 뀌끄 & nhrsajout & 꿐뀖 & nfactajout & 꿛꿲 & id(t2)
+                            ' If the old identifier is missing from ListBox_Dispoliste, the extra counts go
+                            ' through deplacer_timbre1 on the same id. Otherwise they are added to the counts
+                            ' already on the Dispoliste record of the same stamp.
+                            If ListBox_Dispoliste.Items.IndexOf(identifiantancien(t2)) = -1 Then
+                                RequeteBddTimbres.CommandText = deplacer_timbre1 & nhrsajout & deplacer_timbre2 & nfactajout & deplacer_timbre3 & id(t2)
                                 RequeteBddTimbres.ExecuteNonQuery()
 
                             Else
 
-                                ' newold is indexed by the position in 뀩뀍, so 뀩꿡 must hold an
-                                ' entry at that same position whenever this branch runs.
-                                RequeteBddTimbres.CommandText = 꿛꿯 & newold(t2)
+                                ' newold is parallel to ListBox_Dispoliste, so the record is taken at the
+                                ' position of the same stamp in ListBox_Dispoliste, not at its position in
+                                ' Liste_Timbres2.
+                                RequeteBddTimbres.CommandText = Recherche_cases & newold(ListBox_Dispoliste.Items.IndexOf(identifiantancien(t2)))
                                 Dim lecture2 As OleDb.OleDbDataReader = RequeteBddTimbres.ExecuteReader
                                 lecture2.Read()
                                 Dim newnhrs, newnfact As Integer
@@ -387,12 +388,12 @@ Partial Public Class Collector
                                 newnhrs = lecture2.GetValue(0) + nhrsajout
                                 newnfact = lecture2.GetValue(1) + nfactajout
                                 lecture2.Close()
-                                RequeteBddTimbres.CommandText = 꿶꿒 & newnhrs & 꿶뀩 & newnfact & 뀟꿴 & newold(t2)
+                                RequeteBddTimbres.CommandText = deplacer_case1 & newnhrs & deplacer_case2 & newnfact & deplacer_timbre4 & newold(ListBox_Dispoliste.Items.IndexOf(identifiantancien(t2)))
                                 RequeteBddTimbres.ExecuteNonQuery()
                             End If
                             ' The source record is rewritten after the target, inside the same
                             ' transaction. It keeps nhrs - nhrsajout, which is always 1.
-                            RequeteBddTimbres.CommandText = 꿶꿒 & nhrs - nhrsajout & 꿶뀩 & nfact - nfactajout & 뀟꿴 & id(t2)
+                            RequeteBddTimbres.CommandText = deplacer_case1 & nhrs - nhrsajout & deplacer_case2 & nfact - nfactajout & deplacer_timbre4 & id(t2)
                             RequeteBddTimbres.ExecuteNonQuery()
 
                         End If
@@ -400,24 +401,24 @@ Partial Public Class Collector
                     ConnectBddTimbres.Commit()
                     BddTimbres.Close()
                 Catch ex As Exception
-                    ConnectBddTimbres.Commit()
+                    ' Closing without Commit rolls the pass back, so no half-moved doubles are kept.
                     BddTimbres.Close()
                 End Try
             End Using
 
-            ' This rebuilds the connection from 꿢뀑 and opens it, because the Using block above has
+            ' This rebuilds the connection from AccesBddTimbres and opens it, because the Using block above has
             ' disposed the previous one.
-            BddTimbres = New OleDb.OleDbConnection(꿢뀑)
+            BddTimbres = New OleDb.OleDbConnection(AccesBddTimbres)
             BddTimbres.Open()
         Next i
 
-        If 꿤.Items.IndexOf(꿐꿮) = -1 Then 꿍뀸()
-        꿇.ClearSelected()
+        If Liste_Lots_Thèmes.Items.IndexOf(NonClassé) = -1 Then Chargement_Choix()
+        Liste_Années.ClearSelected()
         꿍뀞 = True
 
         ' The original selection is restored while 꿍뀞 is True, then 꿍뀞 is cleared.
         For i = taillenombrevuedejaclique To 0 Step -1
-            꿇.SelectedIndex = indicenombrevuedejaclique(i)
+            Liste_Années.SelectedIndex = indicenombrevuedejaclique(i)
         Next i
         꿍뀞 = False
         뀀꿱(Nothing, Nothing)

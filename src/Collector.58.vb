@@ -31,42 +31,42 @@ Partial Public Class Collector
     Dim Vignette_Taille As Double
     Public PingPhila As Boolean
 #Region "Evènements aux réduction/ agrandissement de la form ou à la sélection d'un onglet"
-    Private Sub pb_vignette_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pb_vignette_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbImage.SizeChanged
         Try
             ' A negative thumbnail size or a disabled Panel1 only switches tabs, and no image is
             ' loaded.
             If Me.Vignette_Taille < 0 Then
-                Me.TabControl.SelectedIndex = 0
+                Me.Onglets.SelectedIndex = 0
                 Exit Sub
             ElseIf Me.Panel1.Enabled = False Then
-                Me.TabControl.SelectedIndex = 2
+                Me.Onglets.SelectedIndex = 2
                 Exit Sub
             End If
 
-            Dim Im As String = Me.Pb_Vignette.ImageLocation
+            Dim Im As String = Me.pbImage.ImageLocation
             If Im = Chaine_Lettrine("뀫") Then Exit Sub
 
-            Me.Lbl_Curr_img.Text = Im
+            Me.lbFileName.Text = Im
             Dim taille_tamp As Long
             Dim stream As New System.IO.FileStream(Im, System.IO.FileMode.Open)
-            Me.PictureBox1.Image = Drawing.Image.FromStream(stream)
+            Me.pbNewImage.Image = Drawing.Image.FromStream(stream)
             taille_tamp = stream.Length()
             stream.Close()
-            Me.PictureBox1.ImageLocation = Im
+            Me.pbNewImage.ImageLocation = Im
             Me.Img_Curr = Im
 
             ' Physical size is pixels × 25.4 / dpi. For example, 600 pixels at 300 dpi gives 50.8
             ' mm. The dpi is rounded up first, so a 299.5 dpi file is treated as 300.
-            PctW = Math.Ceiling(Me.PictureBox1.Image.HorizontalResolution)
+            PctW = Math.Ceiling(Me.pbNewImage.Image.HorizontalResolution)
             Me.Vue_Maximale = True
             ' The copy is only used to read the dimensions and is disposed right after.
-            Dim img As New Bitmap(Me.PictureBox1.Image)
-            Me.Lbl_Taille.Text = CStr(img.Width) & " X " & CStr(img.Height) & " pixels, " & CStr(PctW) & " dpi, " & (25.4 * (img.Width) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " X " & (25.4 * (img.Height) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " mm" & ", " & Format(taille_tamp / 1024, "#,### Ko") & Chaine_Lettrine("꿛뀑")
+            Dim img As New Bitmap(Me.pbNewImage.Image)
+            Me.Label_DimScan.Text = CStr(img.Width) & " X " & CStr(img.Height) & " pixels, " & CStr(PctW) & " dpi, " & (25.4 * (img.Width) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " X " & (25.4 * (img.Height) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " mm" & ", " & Format(taille_tamp / 1024, "#,### Ko") & Chaine_Lettrine("꿛뀑")
 
             ' The dpi label is left untouched for any path containing "Clip". The test is
             ' case-sensitive.
-            If Not InStr(Me.Lbl_Curr_img.Text, "Clip") > 0 Then
-                Me.Lbl_dpi.Text = CStr(PctW) & " dpi"
+            If Not InStr(Me.lbFileName.Text, "Clip") > 0 Then
+                Me.Label_Résolution.Text = CStr(PctW) & " dpi"
             End If
             img.Dispose()
 
@@ -80,15 +80,15 @@ Partial Public Class Collector
     ''' example, an 800×400 image in a 400×300 box gives 0.75 vertically and 0.5 horizontally, so
     ''' 0.5 is kept.
     ''' </summary>
-    Private Sub Pb_Etiq_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) '-->pour calculer le Zoom_Coef
-        If Not IsNothing(Me.Pb_Etiq.Image) Then
+    Private Sub Pb_Etiq_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles pbNewImage.SizeChanged '-->pour calculer le Zoom_Coef
+        If Not IsNothing(Me.pbNewImage.Image) Then
 
-            Dim o_Bmp As Bitmap = Me.Pb_Etiq.Image.Clone
+            Dim o_Bmp As Bitmap = Me.pbNewImage.Image.Clone
             Dim o_Image_Height = o_Bmp.Height
             Dim o_Image_width = o_Bmp.Width
 
-            Dim Hauteur_Panel = Me.Pb_Etiq.Height
-            Dim largeur_Panel = Me.Pb_Etiq.Width
+            Dim Hauteur_Panel = Me.pbNewImage.Height
+            Dim largeur_Panel = Me.pbNewImage.Width
             Dim Facteur_Zoom_Vertical = Hauteur_Panel / o_Image_Height
             Dim Facteur_Zoom_Horizontal = largeur_Panel / o_Image_width
             Me.Zoom_Coef = Facteur_Zoom_Vertical
@@ -96,7 +96,7 @@ Partial Public Class Collector
             o_Bmp.Dispose()
         End If
     End Sub
-    Private Sub SplitContainer1_SplitterMoved(ByVal sender As Object, ByVal e As SplitterEventArgs)
+    Private Sub SplitContainer1_SplitterMoved(ByVal sender As Object, ByVal e As SplitterEventArgs) Handles SplitContainer1.SplitterMoved
         ' The splitter distance is capped at Width − 501, so the right-hand pane never gets
         ' narrower than that.
         If Me.SplitContainer1.SplitterDistance > Me.SplitContainer1.Width - 500 Then
@@ -105,7 +105,7 @@ Partial Public Class Collector
     End Sub
 #End Region
 #Region "Appel direct du scanner Twain"
-    Private Sub BtScan_Twain_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub BtScan_Twain_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Bouton_Scanner.Click
         ' The TWAIN source is chosen only on the first scan. A zero Twain_Dev means none has been
         ' selected yet, and later scans reuse the stored one.
         If Me.Twain_Dev = 0 Then
@@ -114,22 +114,22 @@ Partial Public Class Collector
         Dim mm As Object
         mm = EZTwainLibrary.EZTwain.AcquireNative(EZTwainLibrary.EZTwain.PixelTypes.RGB)
         If mm <> Chaine_Lettrine("뀫") Then
-            Me.Lbl_Curr_img.Text = mm
+            Me.lbFileName.Text = mm
             Dim taille_tamp As Long
             Dim Resol As Single
             Dim stream As New System.IO.FileStream(mm, System.IO.FileMode.Open)
-            Me.PictureBox1.Image = Drawing.Image.FromStream(stream)
+            Me.pbNewImage.Image = Drawing.Image.FromStream(stream)
             taille_tamp = stream.Length
-            Resol = Me.PictureBox1.Image.HorizontalResolution
-            Me.PictureBox1.ImageLocation = mm
+            Resol = Me.pbNewImage.Image.HorizontalResolution
+            Me.pbNewImage.ImageLocation = mm
             stream.Close()
             PctW = Math.Ceiling(Resol)
-            If Not InStr(Me.Lbl_Curr_img.Text, "Clip") > 0 Then
-                Me.Lbl_dpi.Text = CStr(PctW) & " dpi"
+            If Not InStr(Me.lbFileName.Text, "Clip") > 0 Then
+                Me.Label_Résolution.Text = CStr(PctW) & " dpi"
             End If
-            Dim img As New Bitmap(Me.PictureBox1.Image)
+            Dim img As New Bitmap(Me.pbNewImage.Image)
             ' Unlike the thumbnail path, this label always ends with a fixed 96 dpi note.
-            Me.Lbl_Taille.Text = CStr(img.Width) & " X " & CStr(img.Height) & " pixels, " & CStr(PctW) & " dpi, " & (25.4 * (img.Width) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " X " & (25.4 * (img.Height) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " mm" & ", " & Format(taille_tamp / 1024, "#,### Ko") & " - 96 dpi"
+            Me.Label_DimScan.Text = CStr(img.Width) & " X " & CStr(img.Height) & " pixels, " & CStr(PctW) & " dpi, " & (25.4 * (img.Width) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " X " & (25.4 * (img.Height) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " mm" & ", " & Format(taille_tamp / 1024, "#,### Ko") & " - 96 dpi"
             ' Img_Curr points to the fixed temp file, not to the path the scanner returned.
             Me.Img_Curr = Dossier_Appli & "\temp\ImagettesPhila.JPG"
 
@@ -140,33 +140,33 @@ Partial Public Class Collector
     End Sub
 #End Region
 #Region "Evènements de la barre de la Barre d'outils principale"
-    Private Sub Btm_trait_MouseUp(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Btm_trait_MouseUp(ByVal sender As Object, ByVal e As EventArgs) Handles Réglages_ImageRet.MouseUp
         ' At most one adjustment is applied per click, chosen by the button caption, before the
         ' crop step.
-        If Me.Btn_Traitements.Text = Chaine_Lettrine("뀀뀸") Then
-            luminosity(Me.Nud_Efx_CorrPh.Value)
+        If Me.ComboBoxRet.Text = Chaine_Lettrine("뀀뀸") Then
+            luminosity(Me.Réglages_ImageRet.Value)
 
         End If
-        If Me.Btn_Traitements.Text = Chaine_Lettrine("뀀꿶") Then
-            Satur(Me.Nud_Efx_CorrPh.Value)
+        If Me.ComboBoxRet.Text = Chaine_Lettrine("뀀꿶") Then
+            Satur(Me.Réglages_ImageRet.Value)
         End If
-        If Me.Btn_Traitements.Text = Chaine_Lettrine("뀀뀃") Then
-            contrasT(Me.Nud_Efx_CorrPh.Value)
+        If Me.ComboBoxRet.Text = Chaine_Lettrine("뀀뀃") Then
+            contrasT(Me.Réglages_ImageRet.Value)
         End If
 
 
         ' x1/y1 hold left/right and x2/y2 hold top/bottom. Their fixed start values always resolve
         ' to the full bitmap, so an 800×600 image gives the rectangle (0, 0, 800, 600). Any
         ' failure in the crop leaves the current image unchanged.
-        If Not IsNothing(Me.Pb_Etiq.Image) Then
-            Dim o_Bmp As New Bitmap(Me.Pb_Etiq.Image)
+        If Not IsNothing(Me.pbNewImage.Image) Then
+            Dim o_Bmp As New Bitmap(Me.pbNewImage.Image)
             Dim x1, x2, y1, y2
             x1 = 1000
             y1 = 0
             x2 = 1000
             y2 = 0
             Try
-                Me.Pb_Etiq.Image = o_Bmp
+                Me.pbNewImage.Image = o_Bmp
                 MasterBitmap = o_Bmp.Clone
                 If x1 = 1000 Then x1 = 0
                 If x2 = 1000 Then x2 = 0
@@ -182,10 +182,10 @@ Partial Public Class Collector
                 ' stays black.
                 graphi.FillRectangle(Brushes.Black, 0, 0, WCrd, HCrd)
                 graphi.DrawImage(CroppedBitmap, 0, 0)
-                Me.Pb_Etiq.Image = Bitmap_Recad
-                Me.Pb_Etiq.Refresh()
+                Me.pbNewImage.Image = Bitmap_Recad
+                Me.pbNewImage.Refresh()
                 MasterBitmap = Bitmap_Recad.Clone()
-                Choix_Image()
+                ImageBouge()
 
             Catch
             End Try
@@ -196,8 +196,8 @@ Partial Public Class Collector
     End Sub
 
     Private Sub contrasT(ByVal valeur As Object)
-        If Not IsNothing(Me.Pb_Etiq.Image) Then
-            Dim img_Source As Object = Me.Pb_Etiq.Image
+        If Not IsNothing(Me.pbNewImage.Image) Then
+            Dim img_Source As Object = Me.pbNewImage.Image
             Dim coef As Single = CSng(valeur)
             ' Positive values scale faster than negative ones. For example, 40 gives 1.5 with an
             ' offset of −0.25, and −100 gives 0.5 with an offset of +0.25.
@@ -221,13 +221,13 @@ Partial Public Class Collector
             Me.dssimag = CallByName(img_Source, Chaine_Lettrine("꿛끄"), CallType.Get)
             Me.Prcsr = Graphics.FromImage(Me.dssimag)
             CallByName(Me.Prcsr, Chaine_Lettrine("꿛뀼"), CallType.Method, img_Source, New Rectangle(0, 0, Me.dssimag.Width, Me.dssimag.Height), 0, 0, Me.dssimag.Width, Me.dssimag.Height, GraphicsUnit.Pixel, attributs)
-            Me.Pb_Etiq.Image = Me.dssimag
+            Me.pbNewImage.Image = Me.dssimag
         End If
     End Sub
 
     Private Sub luminosity(ByVal valeur As Object)
-        If Not IsNothing(Me.Pb_Etiq.Image) Then
-            Dim img_Source As Object = Me.Pb_Etiq.Image
+        If Not IsNothing(Me.pbNewImage.Image) Then
+            Dim img_Source As Object = Me.pbNewImage.Image
             Dim coef As Single = CSng(valeur)
             If coef > 0 Then
                 coef = coef / 33 + 1
@@ -250,13 +250,13 @@ Partial Public Class Collector
             Me.dssimag = CallByName(img_Source, Chaine_Lettrine("꿛끄"), CallType.Get)
             Me.Prcsr = Graphics.FromImage(Me.dssimag)
             CallByName(Me.Prcsr, Chaine_Lettrine("꿛뀼"), CallType.Method, img_Source, New Rectangle(0, 0, Me.dssimag.Width, Me.dssimag.Height), 0, 0, Me.dssimag.Width, Me.dssimag.Height, GraphicsUnit.Pixel, attributs)
-            Me.Pb_Etiq.Image = Me.dssimag
+            Me.pbNewImage.Image = Me.dssimag
         End If
     End Sub
 
     Private Sub Satur(ByVal valeur As Object)
-        If Not IsNothing(Me.Pb_Etiq.Image) Then
-            Dim img_Source As Object = Me.Pb_Etiq.Image
+        If Not IsNothing(Me.pbNewImage.Image) Then
+            Dim img_Source As Object = Me.pbNewImage.Image
             ' The value becomes the same additive offset on R, G and B. For example, 100 adds 0.5
             ' to each channel, and −100 removes 0.5.
             Dim coef As Single = CSng(valeur / 200)
@@ -272,7 +272,7 @@ Partial Public Class Collector
             Me.dssimag = CallByName(img_Source, Chaine_Lettrine("꿛끄"), CallType.Get)
             Me.Prcsr = Graphics.FromImage(Me.dssimag)
             CallByName(Me.Prcsr, Chaine_Lettrine("꿛뀼"), CallType.Method, img_Source, New Rectangle(0, 0, Me.dssimag.Width, Me.dssimag.Height), 0, 0, Me.dssimag.Width, Me.dssimag.Height, GraphicsUnit.Pixel, attributs)
-            Me.Pb_Etiq.Image = Me.dssimag
+            Me.pbNewImage.Image = Me.dssimag
         End If
     End Sub
 
@@ -283,52 +283,52 @@ Partial Public Class Collector
     ''' Leaving or clicking the image list resets the adjustment value to 0, so the next adjustment
     ''' starts from neutral.
     ''' </summary>
-    Private Sub LstvImg_Leave(ByVal sender As Object, ByVal e As EventArgs)
-        Me.Nud_Efx_CorrPh.Value = 0
+    Private Sub LstvImg_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles DataGridView_BddImages.Leave
+        Me.Réglages_ImageRet.Value = 0
     End Sub
 
-    Private Sub Lv_Img_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
-        Me.Nud_Efx_CorrPh.Value = 0
+    Private Sub Lv_Img_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DataGridView_BddImages.MouseDown
+        Me.Réglages_ImageRet.Value = 0
     End Sub
 
     Private Sub Btn_Actu_Click(ByVal sender As System.Object, _
-        ByVal e As System.EventArgs)
+        ByVal e As System.EventArgs) Handles Bouton_Actualiser2.Click
 
         ' A call with no sender rebuilds only when the image list is empty. A click always
         ' rebuilds.
-        If IsNothing(sender) And Me.Lv_Img.Rows.Count <> 0 Then Exit Sub
+        If IsNothing(sender) And Me.DataGridView_BddImages.Rows.Count <> 0 Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
         Me.Btn_Annul_Depot.Enabled = False
-        Me.prgbar.Text = Chaine_Lettrine("꿌뀢")
-        Me.Progressbar1.Maximum = 100
-        Me.Lv_Img.Rows.Clear()
+        Me.TextBox_RechercherGrille.Text = Chaine_Lettrine("꿌뀢")
+        Me.ProgressBar_Partage.Maximum = 100
+        Me.DataGridView_BddImages.Rows.Clear()
 
-        Me.Lv_Img.Refresh()
-        Me.Cbb_Export.SelectedIndex = 0
+        Me.DataGridView_BddImages.Refresh()
+        Me.ComboBox_RechercheMotCle.SelectedIndex = 0
         Me.Lbl_Export.Text = Chaine_Lettrine("꿐꿛")
         Me.btn_Recup_Dsq.Enabled = False
         Me.Lv_Dossier.Refresh()
-        Dim Fich_Name = Dossier_Appli & Chaine_Lettrine("꿢뀏") & CStr(Me.Cbx_CollectList.SelectedIndex) & Chaine_Lettrine("꿢뀶")
+        Dim Fich_Name = Dossier_Appli & Chaine_Lettrine("꿢뀏") & CStr(Me.CheckedList_Collections.SelectedIndex) & Chaine_Lettrine("꿢뀶")
         ' The list file is per collection, because its name embeds the selected index. It is
-        ' written only when it is missing: first Max_New entries of CBB_New, then Max_Mod entries
-        ' of CBB_Mod, all upper-cased. Each Max value must be numeric and no larger than its
+        ' written only when it is missing: first TextBox_Nb_Pays entries of Liste_Pays, then TextBox_Nb_Lots entries
+        ' of Liste_Lots_Thèmes, all upper-cased. Each Max value must be numeric and no larger than its
         ' combo's item count, or the loop throws.
         If Not IO.File.Exists(Fich_Name) Then ' si le fichier CaddieName.txt est effacé ou inexistant, on le reconstruit
             Dim sw As New StreamWriter(Fich_Name, True, System.Text.Encoding.UTF8)
             Dim XNew_Item As Object
-            Dim i1 As Object = CInt(Me.Max_New.Text)
+            Dim i1 As Object = CInt(Me.TextBox_Nb_Pays.Text)
             Dim i2 As Object
             If i1 > 0 Then
                 For Xi As Integer = 0 To i1 - 1
-                    XNew_Item = Me.CBB_New.Items(Xi).ToString.ToUpper & Chaine_Lettrine("꿵꿌")
+                    XNew_Item = Me.Liste_Pays.Items(Xi).ToString.ToUpper & Chaine_Lettrine("꿵꿌")
                     sw.WriteLine(XNew_Item)
                 Next
             End If
 
-            i2 = CInt(Me.Max_Mod.Text)
+            i2 = CInt(Me.TextBox_Nb_Lots.Text)
             If i2 > 0 Then
                 For Xi2 As Integer = 0 To i2 - 1
-                    XNew_Item = Me.CBB_Mod.Items(Xi2).ToString.ToUpper & Chaine_Lettrine("꿵꿌")
+                    XNew_Item = Me.Liste_Lots_Thèmes.Items(Xi2).ToString.ToUpper & Chaine_Lettrine("꿵꿌")
                     sw.WriteLine(XNew_Item)
                 Next
 
@@ -336,13 +336,13 @@ Partial Public Class Collector
             sw.Close()
 
         End If
-        Charge_CbbList()
+        Chargement()
         ' This early exit re-enables the same controls as the normal end, but skips the date and
         ' message steps.
         If Me.Lbl_Export.Text = Chaine_Lettrine("꿏뀜") Then
             Me.Lbl_Export.Text = Chaine_Lettrine("꿐꿛")
             Me.Cursor = Cursors.Default
-            Me.Cbb_Export.Enabled = True
+            Me.ComboBox_RechercheMotCle.Enabled = True
             Me.Pnl_New.Enabled = True
             Me.Pnl_Mod.Enabled = True
             Me.btn_Recup_Dsq.Enabled = True
@@ -350,29 +350,36 @@ Partial Public Class Collector
 
             Exit Sub
         End If
-        If Not Me.Lv_Img.Rows.Count = 0 Then
-            Me.Lv_Img.Refresh()
-            Retaillage()
+        If Not Me.DataGridView_BddImages.Rows.Count = 0 Then
+            Me.DataGridView_BddImages.Refresh()
+            PROC_Trie_Par_date()
             ' Column 6 must hold date values in every row. If the first row is later than the
-            ' last, Retaillage runs a second time before the dates are loaded.
-            Dim mincol = CDate(Me.Lv_Img.Item(6, 0).Value)
-            Dim maxcol = CDate(Me.Lv_Img.Item(6, Me.Lv_Img.RowCount - 1).Value)
-            If mincol > maxcol Then Retaillage()
+            ' last, PROC_Trie_Par_date runs a second time before the dates are loaded.
+            Dim mincol = CDate(Me.DataGridView_BddImages.Item(6, 0).Value)
+            Dim maxcol = CDate(Me.DataGridView_BddImages.Item(6, Me.DataGridView_BddImages.RowCount - 1).Value)
+            If mincol > maxcol Then PROC_Trie_Par_date()
             Charge_dates()
         End If
-        Me.Lv_Img.ClearSelection()
+        Me.DataGridView_BddImages.ClearSelection()
 
         If Me.PingPhila And Not Me.CBB_DsqPhil.Checked Then
-            Me.Lbl_FileMess.Text = Chaine_Lettrine("꿛뀆") 'si traitement phila et bdd phila
+            Me.TextBox_InfoPartage.Text = Chaine_Lettrine("꿛뀆") 'si traitement phila et bdd phila
 
-        Else : Me.Lbl_FileMess.Text = Chaine_Lettrine("뀫")
+        Else : Me.TextBox_InfoPartage.Text = Chaine_Lettrine("뀫")
         End If
         ' Texte_Temp3 keeps a copy of the message just shown.
-        Me.Texte_Temp3 = Me.Lbl_FileMess.Text
+        Me.Texte_Temp3 = Me.TextBox_InfoPartage.Text
         Me.Cursor = Cursors.Default
-        Me.Cbb_Export.Enabled = True
+        Me.ComboBox_RechercheMotCle.Enabled = True
         Me.btn_Recup_Dsq.Enabled = True
         Me.Btn_Annul_Depot.Enabled = False
+    End Sub
+
+    ''' <summary>
+    ''' Called once the grid is sorted on its dates (column 6). No file of the program defines it
+    ''' and no control holds a date range, so it has nothing to load.
+    ''' </summary>
+    Private Sub Charge_dates()
     End Sub
 #End Region
 End Class

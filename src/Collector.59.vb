@@ -11,36 +11,48 @@ Partial Public Class Collector
 
 #Region " Initial load "
 
+    ''' <summary>
+    ''' The list being read; a field, so each reader below reuses it.
+    ''' </summary>
+    Private ReadFile As StreamReader
+    ''' <summary>
+    ''' Text looked for in column 5 of the records of the second list: found gives Lang.TB,
+    ''' otherwise Lang.AR. Nothing sets it, so InStr finds the empty text in any non-empty cell.
+    ''' </summary>
+    Private Rech As String
+
     Private Sub Chargement()
 
-        YearScreen.Enabled = False
+        TabPagePartager.Enabled = False
         ' Labels are reset from Lang on every load because the counters are appended to them
         ' at the end. Without the reset, repeated loads would stack the counts.
-        ListeSecteur.Items(0) = Lang.Secteur0
-        ListeSecteur.Items(1) = Lang.Secteur1
-        ListeSecteur.Items(2) = Lang.Secteur2
-        ListeSecteur.Items(3) = Lang.Secteur3
-        ListeSecteur.Items(4) = Lang.Secteur4
-        ListeSecteur.Items(5) = Lang.Secteur5
-        ListeSecteur.Items(6) = Lang.Secteur6
+        Liste_Avancement.Items(0) = Lang.Secteur0
+        Liste_Avancement.Items(1) = Lang.Secteur1
+        Liste_Avancement.Items(2) = Lang.Secteur2
+        Liste_Avancement.Items(3) = Lang.Secteur3
+        Liste_Avancement.Items(4) = Lang.Secteur4
+        Liste_Avancement.Items(5) = Lang.Secteur5
+        Liste_Avancement.Items(6) = Lang.Secteur6
         ' Initialisation des titres 
-        MoisEncours.Text = Lang.MoisEncours
-        Synchronisation()
+        Lab_GoogleFTP.Text = Lang.MoisEncours
+        Verifications()
         ' When the server does not answer, the form is unlocked in offline mode and the rest
         ' of the load, including the counters, is skipped.
         If PingFTP = False Then
 
-            MoisEncours.Text = Lang.Hors_Ligne
-            YearScreen.Enabled = True
+            Lab_GoogleFTP.Text = Lang.Hors_Ligne
+            TabPagePartager.Enabled = True
             MsgBox(Lang.noftp, MsgBoxStyle.Exclamation, Lang.HSSI)
-            MenuStripStaus.Checked = True
+            CheckBox_Hors_Connexion.Checked = True
             Exit Sub
 
         End If
 
         ' A checked status item stops loading before anything is downloaded.
-        If MenuStripStaus.Checked = True Then
+        If CheckBox_Hors_Connexion.Checked = True Then
             MsgBox(Lang.FS, MsgBoxStyle.Exclamation, Lang.HSSI)
+            ' The tab was disabled above; it is enabled again, as on the offline exit.
+            TabPagePartager.Enabled = True
             Exit Sub
         End If
 
@@ -51,9 +63,9 @@ Partial Public Class Collector
         Dim TotalMoy As Object = Lang.TotalInit
         Dim TotalBT As Object = Lang.TotalInit
         Dim TotalPro As Object = Lang.TotalInit
-        ' TotalCut is reset here because it is not a local and the readers below only add to
+        ' URLs_Corrigees is reset here because it is not a local and the readers below only add to
         ' it.
-        TotalCut = 0
+        URLs_Corrigees = 0
         Dim TotalGO As Object = Lang.TotalInit
 
         ' Download runtime files
@@ -67,10 +79,10 @@ Partial Public Class Collector
         Dim indcode, cntgrille As Integer
         Dim filepathfilter As String
 
-        If MoisEncours.Text <> Lang.Hors_Ligne AndAlso MoisEncours.Text <> Lang.Arret Then
+        If Lab_GoogleFTP.Text <> Lang.Hors_Ligne AndAlso Lab_GoogleFTP.Text <> Lang.Arret Then
             ' Each stage advances the bar by 25. It is set back to 0 once loading ends.
-            Progress1.Step = 25
-            Progress1.PerformStep()
+            ProgressBar_Partage.Step = 25
+            ProgressBar_Partage.PerformStep()
 
             '   FICHIER GRID 
             If System.IO.File.Exists(Dossier_Appli & Lang.finv) Then
@@ -83,7 +95,7 @@ Partial Public Class Collector
                 ' Val gives 0 for a missing or non-numeric count, so the loop then adds no
                 ' rows.
                 For CountFile = 1 To CInt(Val(TotalPro))
-                    With Datagrid
+                    With DataGridView_BddImages
                         ' RowCount before the increment is the index of the row being added.
                         Dim GridLine As Object = .RowCount
                         .RowCount = .RowCount + 1
@@ -112,9 +124,9 @@ Partial Public Class Collector
 
             '   FICHIER BT 
 
-            Year.Text = Lang.BTTrait
-            Year.Refresh()
-            Progress1.PerformStep()
+            TextBox_InfoPartage.Text = Lang.BTTrait
+            TextBox_InfoPartage.Refresh()
+            ProgressBar_Partage.PerformStep()
 
             If System.IO.File.Exists(Dossier_Appli & Lang.ftagbt) = True Then System.IO.File.Delete(Dossier_Appli & Lang.ftagbt)
             Download.Download(Lang.btt, Dossier_Appli & Lang.ftagbt, False, FtpClient)
@@ -123,16 +135,16 @@ Partial Public Class Collector
             If System.IO.File.Exists(Dossier_Appli & Lang.ftagbt) Then
                 ReadFile = System.IO.File.OpenText(Dossier_Appli & Lang.ftagbt)
 
-                ' TotalCut starts as the BT record count, and both average readers below add
+                ' URLs_Corrigees starts as the BT record count, and both average readers below add
                 ' one for each miscoded token. The sector counter therefore mixes the two.
                 ' CInt throws on a non-numeric header, where the other readers use Val and get
                 ' 0.
-                TotalCut = CInt(ReadFile.ReadLine())
+                URLs_Corrigees = CInt(ReadFile.ReadLine())
                 ReadFile.ReadLine()
 
-                For CountFile = 1 To TotalCut
+                For CountFile = 1 To URLs_Corrigees
 
-                    With Datagrid
+                    With DataGridView_BddImages
                         Dim GridLine As Object = .RowCount
                         .RowCount = .RowCount + 1
                         .Item(1, CInt(GridLine)).Value = ReadFile.ReadLine
@@ -163,9 +175,9 @@ Partial Public Class Collector
 
             ' GO 
 
-            Year.Text = Lang.GOTrait
-            Year.Refresh()
-            Progress1.PerformStep()
+            TextBox_InfoPartage.Text = Lang.GOTrait
+            TextBox_InfoPartage.Refresh()
+            ProgressBar_Partage.PerformStep()
 
             If System.IO.File.Exists(Dossier_Appli & Lang.fgo) = True Then System.IO.File.Delete(Dossier_Appli & Lang.fgo)
             Download.Download(Lang.go, Dossier_Appli & Lang.fgo, False, FtpClient)
@@ -176,7 +188,7 @@ Partial Public Class Collector
                 ReadFile.ReadLine()
 
                 For CountFile = 1 To CInt(Val(TotalGO))
-                    With Datagrid
+                    With DataGridView_BddImages
                         Dim GridLine As Object = .RowCount
                         .RowCount = .RowCount + 1
                         .Item(1, CInt(GridLine)).Value = ReadFile.ReadLine
@@ -199,11 +211,11 @@ Partial Public Class Collector
 
             ' FICHIER DES TAG EN ERREUR
 
-            Year.Text = Lang.TagEnerr
-            Year.Refresh()
+            TextBox_InfoPartage.Text = Lang.TagEnerr
+            TextBox_InfoPartage.Refresh()
             ' The reference file name includes the station's list index, so reordering
-            ' TxtBoxStation changes which file is read.
-            FileGridCodeGrill = Dossier_Appli & Lang.outf1 & TxtBoxStation.SelectedIndex & Lang.outf2
+            ' CheckedList_Collections changes which file is read.
+            FileGridCodeGrill = Dossier_Appli & Lang.outf1 & CheckedList_Collections.SelectedIndex & Lang.outf2
 
 
             ' Row 0 of Cut holds the sector code and row 1 its expected part code. Both
@@ -237,7 +249,7 @@ Partial Public Class Collector
             End If
 
 
-            Progress1.PerformStep()
+            ProgressBar_Partage.PerformStep()
 
 
             'TEMPO Desequilibre
@@ -254,7 +266,7 @@ Partial Public Class Collector
 
                 For CountFile = 1 To CInt(Val(TotalBT))
 
-                    With Datagrid
+                    With DataGridView_BddImages
                         Dim GridLine As Object = .RowCount
                         .RowCount = .RowCount + 1
                         filepathfilter = ReadFile.ReadLine
@@ -284,7 +296,7 @@ Partial Public Class Collector
                             For cntgrille = 0 To indcode
                                 ' On the first match for a token, setting cntgrille to indcode
                                 ' ends the inner loop, so each token adds at most one to
-                                ' TotalCut. A record with several matching tokens can still
+                                ' URLs_Corrigees. A record with several matching tokens can still
                                 ' add more than one.
                                 If TabCode(IndCodage) = Cut(0, cntgrille) Then
 
@@ -299,7 +311,7 @@ Partial Public Class Collector
                                     Else
                                         ' Codage associé n'est pas Piece prob db
                                         filepathfilter = Lang.AR
-                                        TotalCut += 1
+                                        URLs_Corrigees += 1
                                     End If
                                     cntgrille = indcode
                                     trouve = True
@@ -324,9 +336,9 @@ Partial Public Class Collector
 
 
             ' Cluster tag
-            Year.Text = Lang.Cluster
-            Year.Refresh()
-            Progress1.PerformStep()
+            TextBox_InfoPartage.Text = Lang.Cluster
+            TextBox_InfoPartage.Refresh()
+            ProgressBar_Partage.PerformStep()
 
             If System.IO.File.Exists(Dossier_Appli & Lang.fcluster) = True Then System.IO.File.Delete(Dossier_Appli & Lang.fcluster)
             Download.Download(Lang.clu, Dossier_Appli & Lang.fcluster, False, FtpClient)
@@ -336,7 +348,7 @@ Partial Public Class Collector
                 TotalClu = ReadFile.ReadLine()
                 ReadFile.ReadLine()
                 For CountFile = 1 To CInt(Val(TotalClu))
-                    With Datagrid
+                    With DataGridView_BddImages
 
                         Dim GridLine As Object = .RowCount
                         .RowCount = .RowCount + 1
@@ -361,9 +373,9 @@ Partial Public Class Collector
 
 
             ' Tag en erreur 
-            Year.Text = Lang.Termoyense
-            Year.Refresh()
-            Progress1.PerformStep()
+            TextBox_InfoPartage.Text = Lang.Termoyense
+            TextBox_InfoPartage.Refresh()
+            ProgressBar_Partage.PerformStep()
 
             If System.IO.File.Exists(Dossier_Appli & Lang.fmoy) = True Then System.IO.File.Delete(Dossier_Appli & Lang.fmoy)
             Download.Download(Lang.moy, Dossier_Appli & Lang.fmoy, False, FtpClient)
@@ -374,7 +386,7 @@ Partial Public Class Collector
                 ReadFile.ReadLine()
 
                 For CountFile = 1 To CInt(Val(TotalMoy))
-                    With Datagrid
+                    With DataGridView_BddImages
                         Dim GridLine As Object = .RowCount
                         .RowCount = .RowCount + 1
                         filepathfilter = ReadFile.ReadLine
@@ -413,7 +425,7 @@ Partial Public Class Collector
                                     Else
                                         ' Codage associé n'est pas Piece prob db
                                         filepathfilter = Lang.AR
-                                        TotalCut += 1
+                                        URLs_Corrigees += 1
                                         TabCode(IndCodage) = Lang.AR
                                     End If
                                     cntgrille = indcode
@@ -448,42 +460,42 @@ Partial Public Class Collector
                 System.IO.File.Delete(Dossier_Appli & Lang.fmoy)
             End If
 
-            Year.Text = Lang.Termine
-            Year.Refresh()
+            TextBox_InfoPartage.Text = Lang.Termine
+            TextBox_InfoPartage.Refresh()
 
         End If
 
 
-        Datagrid.ClearSelection()
-        Progress1.Value = 0
-        ListeSecteur.Items(4) = ListeSecteur.Items(4) & Lang.TagVir2 & TotalPro & Lang.TagVir
+        DataGridView_BddImages.ClearSelection()
+        ProgressBar_Partage.Value = 0
+        Liste_Avancement.Items(4) = Liste_Avancement.Items(4) & Lang.TagVir2 & TotalPro & Lang.TagVir
 
-        ' This counter shows TotalCut, i.e. the BT count plus the miscoded tokens counted
+        ' This counter shows URLs_Corrigees, i.e. the BT count plus the miscoded tokens counted
         ' above.
-        ListeSecteur.Items(5) = ListeSecteur.Items(5) & Lang.TagVir2 & TotalCut & Lang.TagVir
+        Liste_Avancement.Items(5) = Liste_Avancement.Items(5) & Lang.TagVir2 & URLs_Corrigees & Lang.TagVir
 
-        ListeSecteur.Items(6) = ListeSecteur.Items(6) & Lang.TagVir2 & TotalGO & Lang.TagVir
+        Liste_Avancement.Items(6) = Liste_Avancement.Items(6) & Lang.TagVir2 & TotalGO & Lang.TagVir
 
-        ListeSecteur.Items(1) = ListeSecteur.Items(1) & Lang.TagVir2 & TotalBT & Lang.TagVir
+        Liste_Avancement.Items(1) = Liste_Avancement.Items(1) & Lang.TagVir2 & TotalBT & Lang.TagVir
 
-        ListeSecteur.Items(3) = ListeSecteur.Items(3) + Lang.TagVir2 + TotalClu + Lang.TagVir
-        ListeSecteur.Items(2) = ListeSecteur.Items(2) & Lang.TagVir2 & TotalMoy & Lang.TagVir
+        Liste_Avancement.Items(3) = Liste_Avancement.Items(3) + Lang.TagVir2 + TotalClu + Lang.TagVir
+        Liste_Avancement.Items(2) = Liste_Avancement.Items(2) & Lang.TagVir2 & TotalMoy & Lang.TagVir
         ' Val turns a missing or non-numeric count into 0. For example, with Pro 2, GO 3, Clu
-        ' 0, Moy 4 and BT 1, the total is 1 + 10 = 11. TotalCut is not included.
-        ListeSecteur.Items(0) = ListeSecteur.Items(0) & Lang.TagVir2 & Trim(Val(1) + Val(TotalPro) + Val(TotalGO) + Val(TotalClu) + Val(TotalMoy) + Val(TotalBT)) & Lang.TagVir
+        ' 0, Moy 4 and BT 1, the total is 1 + 10 = 11. URLs_Corrigees is not included.
+        Liste_Avancement.Items(0) = Liste_Avancement.Items(0) & Lang.TagVir2 & Trim(Val(1) + Val(TotalPro) + Val(TotalGO) + Val(TotalClu) + Val(TotalMoy) + Val(TotalBT)) & Lang.TagVir
 
-        ' For example, TotalCut = 5 shows 4 miscoded sectors. A value of 0 or 1 shows the
-        ' neutral grey text.
-        If TotalCut > 1 Then
-            NumberSecteur.ForeColor = Color.OrangeRed
-            If TotalCut = 2 Then NumberSecteur.Text = Lang.OCSUsecteur
-            If TotalCut > 3 Then NumberSecteur.Text = TotalCut - 1 & Lang.OCSsecteur
+        ' For example, URLs_Corrigees = 5 shows 4 miscoded sectors, 2 shows the singular text. A
+        ' value of 0 or 1 shows the neutral grey text.
+        If URLs_Corrigees > 1 Then
+            뀩뀘.ForeColor = Color.OrangeRed
+            If URLs_Corrigees = 2 Then 뀩뀘.Text = Lang.OCSUsecteur
+            If URLs_Corrigees > 2 Then 뀩뀘.Text = URLs_Corrigees - 1 & Lang.OCSsecteur
         Else
-            NumberSecteur.ForeColor = Color.FromArgb(80, 80, 80)
-            NumberSecteur.Text = Lang.NTBsecteur
+            뀩뀘.ForeColor = Color.FromArgb(80, 80, 80)
+            뀩뀘.Text = Lang.NTBsecteur
         End If
 
-        YearScreen.Enabled = True
+        TabPagePartager.Enabled = True
     End Sub
 
 #End Region

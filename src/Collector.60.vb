@@ -82,9 +82,9 @@ Partial Public Class Collector
         BddTimbres.Open()
         ' A list goes back to its first entry only when firstValue is 0 and both paired boxes read
         ' 0. Val reads blank text as 0. With an empty ids array, firstValue stays 0.
-        If firstValue = 0 And Val(뀩뀉.Text) = 0 And Val(뀀뀨.Text) = 0 Then 뀀꿤.SelectedIndex = 0
-        If firstValue = 0 And Val(꿇뀭.Text) = 0 And Val(뀩꿧.Text) = 0 Then 뀀뀄.SelectedIndex = 0
-        If firstValue = 0 And Val(꿇꿒.Text) = 0 And Val(뀀꿮.Text) = 0 Then 뀩뀡.SelectedIndex = 0
+        If firstValue = 0 And Val(ComboBox_NbNeuf.Text) = 0 And Val(ComboBox_NbOblitere.Text) = 0 Then ComboBox_Qualité.SelectedIndex = 0
+        If firstValue = 0 And Val(ComboBox_NbNeuf2.Text) = 0 And Val(ComboBox_NbOblitere2.Text) = 0 Then ComboBox_QualitéDispo.SelectedIndex = 0
+        If firstValue = 0 And Val(ComboBox_NbNeuf1.Text) = 0 And Val(ComboBox_NbOblitere1.Text) = 0 Then ComboBox_QualitéManco.SelectedIndex = 0
     End Sub
 
     ''' <summary>
@@ -107,22 +107,22 @@ Partial Public Class Collector
                     End If
                     ' Only the focused checkbox counts. When none has focus, each code is written
                     ' back as read, or as the default when it is 5 characters or shorter.
-                    If 꿇뀨.Focused Then
-                        If 꿇뀨.Checked Then
+                    If CheckBox_Série.Focused Then
+                        If CheckBox_Série.Checked Then
                             Mid(codes(i), 1, 1) = a.f.뀩뀗()
                         Else
                             Mid(codes(i), 1, 1) = a.f.꿐꿞()
                         End If
                     End If
-                    If 꿇꿗.Focused Then
-                        If 꿇꿗.Checked Then
+                    If CheckBox_SérieManco.Focused Then
+                        If CheckBox_SérieManco.Checked Then
                             Mid(codes(i), 1, 1) = a.f.뀩뀗()
                         Else
                             Mid(codes(i), 1, 1) = a.f.꿐꿞()
                         End If
                     End If
-                    If 꿇뀚.Focused Then
-                        If 꿇뀚.Checked Then
+                    If CheckBox_SérieDispo.Focused Then
+                        If CheckBox_SérieDispo.Checked Then
                             Mid(codes(i), 1, 1) = a.f.뀩뀗()
                         Else
                             Mid(codes(i), 1, 1) = a.f.꿐꿞()
@@ -160,30 +160,30 @@ Partial Public Class Collector
     Private Sub MarkStatus2_Click(ByVal sender As Object, ByVal e As EventArgs)
         Select Case 뀭꿿
             Case a.f.꿒꿋()
-                뀀꿤.SelectedIndex = 2
-                Dim lastIndex As Object = 뀩뀍.SelectedItems.Count - 1
+                ComboBox_Qualité.SelectedIndex = 2
+                Dim lastIndex As Object = Liste_Timbres2.SelectedItems.Count - 1
                 ' With nothing selected, lastIndex is -1 and Dim makes an empty array, so
                 ' SaveStatus writes nothing.
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭꿤(뀩뀍.SelectedIndices(i))
+                    ids(i) = 뀭꿤(Liste_Timbres2.SelectedIndices(i))
                 Next
                 ' SaveStatus can set the combo back to 0 after it was set to 2 above.
                 SaveStatus(ids, 2)
             Case a.f.꿒뀒()
-                뀩뀡.SelectedIndex = 2
-                Dim lastIndex As Object = 뀩꿠.SelectedItems.Count - 1
+                ComboBox_QualitéManco.SelectedIndex = 2
+                Dim lastIndex As Object = ListBox_Mancoliste.SelectedItems.Count - 1
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭뀔(뀩꿠.SelectedIndices(i))
+                    ids(i) = 뀭뀔(ListBox_Mancoliste.SelectedIndices(i))
                 Next
                 SaveStatus(ids, 2)
             Case a.f.뀓()
-                뀀뀄.SelectedIndex = 2
-                Dim lastIndex As Object = 뀩꿞.SelectedItems.Count - 1
+                ComboBox_QualitéDispo.SelectedIndex = 2
+                Dim lastIndex As Object = ListBox_Dispoliste.SelectedItems.Count - 1
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭뀄(뀩꿞.SelectedIndices(i))
+                    ids(i) = 뀭뀄(ListBox_Dispoliste.SelectedIndices(i))
                 Next
                 SaveStatus(ids, 2)
         End Select
@@ -196,27 +196,27 @@ Partial Public Class Collector
     Private Sub MarkStatus3_Click(ByVal sender As Object, ByVal e As EventArgs)
         Select Case 뀭꿿
             Case a.f.꿒꿋()
-                뀀꿤.SelectedIndex = 3
-                Dim lastIndex As Object = 뀩뀍.SelectedItems.Count - 1
+                ComboBox_Qualité.SelectedIndex = 3
+                Dim lastIndex As Object = Liste_Timbres2.SelectedItems.Count - 1
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭꿤(뀩뀍.SelectedIndices(i))
+                    ids(i) = 뀭꿤(Liste_Timbres2.SelectedIndices(i))
                 Next
                 SaveStatus(ids, 3)
             Case a.f.꿒뀒()
-                뀩뀡.SelectedIndex = 3
-                Dim lastIndex As Object = 뀩꿠.SelectedItems.Count - 1
+                ComboBox_QualitéManco.SelectedIndex = 3
+                Dim lastIndex As Object = ListBox_Mancoliste.SelectedItems.Count - 1
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭뀔(뀩꿠.SelectedIndices(i))
+                    ids(i) = 뀭뀔(ListBox_Mancoliste.SelectedIndices(i))
                 Next
                 SaveStatus(ids, 3)
             Case a.f.뀓()
-                뀀뀄.SelectedIndex = 3
-                Dim lastIndex As Object = 뀩꿞.SelectedItems.Count - 1
+                ComboBox_QualitéDispo.SelectedIndex = 3
+                Dim lastIndex As Object = ListBox_Dispoliste.SelectedItems.Count - 1
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭뀄(뀩꿞.SelectedIndices(i))
+                    ids(i) = 뀭뀄(ListBox_Dispoliste.SelectedIndices(i))
                 Next
                 SaveStatus(ids, 3)
         End Select
@@ -229,27 +229,27 @@ Partial Public Class Collector
     Private Sub MarkStatus5_Click(ByVal sender As Object, ByVal e As EventArgs)
         Select Case 뀭꿿
             Case a.f.꿒꿋()
-                뀀꿤.SelectedIndex = 5
-                Dim lastIndex As Object = 뀩뀍.SelectedItems.Count - 1
+                ComboBox_Qualité.SelectedIndex = 5
+                Dim lastIndex As Object = Liste_Timbres2.SelectedItems.Count - 1
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭꿤(뀩뀍.SelectedIndices(i))
+                    ids(i) = 뀭꿤(Liste_Timbres2.SelectedIndices(i))
                 Next
                 SaveStatus(ids, 5)
             Case a.f.꿒뀒()
-                뀩뀡.SelectedIndex = 5
-                Dim lastIndex As Object = 뀩꿠.SelectedItems.Count - 1
+                ComboBox_QualitéManco.SelectedIndex = 5
+                Dim lastIndex As Object = ListBox_Mancoliste.SelectedItems.Count - 1
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭뀔(뀩꿠.SelectedIndices(i))
+                    ids(i) = 뀭뀔(ListBox_Mancoliste.SelectedIndices(i))
                 Next
                 SaveStatus(ids, 5)
             Case a.f.뀓()
-                뀀뀄.SelectedIndex = 5
-                Dim lastIndex As Object = 뀩꿞.SelectedItems.Count - 1
+                ComboBox_QualitéDispo.SelectedIndex = 5
+                Dim lastIndex As Object = ListBox_Dispoliste.SelectedItems.Count - 1
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭뀄(뀩꿞.SelectedIndices(i))
+                    ids(i) = 뀭뀄(ListBox_Dispoliste.SelectedIndices(i))
                 Next
                 SaveStatus(ids, 5)
         End Select
@@ -261,27 +261,27 @@ Partial Public Class Collector
     Private Sub MarkStatus8_Click(ByVal sender As Object, ByVal e As EventArgs)
         Select Case 뀭꿿
             Case a.f.꿒꿋()
-                뀀꿤.SelectedIndex = 8
-                Dim lastIndex As Object = 뀩뀍.SelectedItems.Count - 1
+                ComboBox_Qualité.SelectedIndex = 8
+                Dim lastIndex As Object = Liste_Timbres2.SelectedItems.Count - 1
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭꿤(뀩뀍.SelectedIndices(i))
+                    ids(i) = 뀭꿤(Liste_Timbres2.SelectedIndices(i))
                 Next
                 SaveStatus(ids, 8)
             Case a.f.꿒뀒()
-                뀩뀡.SelectedIndex = 8
-                Dim lastIndex As Object = 뀩꿠.SelectedItems.Count - 1
+                ComboBox_QualitéManco.SelectedIndex = 8
+                Dim lastIndex As Object = ListBox_Mancoliste.SelectedItems.Count - 1
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭뀔(뀩꿠.SelectedIndices(i))
+                    ids(i) = 뀭뀔(ListBox_Mancoliste.SelectedIndices(i))
                 Next
                 SaveStatus(ids, 8)
             Case a.f.뀓()
-                뀀뀄.SelectedIndex = 8
-                Dim lastIndex As Object = 뀩꿞.SelectedItems.Count - 1
+                ComboBox_QualitéDispo.SelectedIndex = 8
+                Dim lastIndex As Object = ListBox_Dispoliste.SelectedItems.Count - 1
                 Dim ids(lastIndex) As Object
                 For i As Integer = 0 To lastIndex
-                    ids(i) = 뀭뀄(뀩꿞.SelectedIndices(i))
+                    ids(i) = 뀭뀄(ListBox_Dispoliste.SelectedIndices(i))
                 Next
                 SaveStatus(ids, 8)
         End Select

@@ -3,12 +3,17 @@ Imports Excel = Microsoft.Office.Interop.Excel
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
-    Private Sub Déclencheur_Export_par_Excel(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    ' True from the start of an Excel export.
+    Private ExportInProgress As Boolean
+    ' The program's title, written in the sheet's version cell.
+    Private ReadOnly ProductTitle As String = My.Application.Info.Title
+
+    Private Sub Déclencheur_Export_par_Excel(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bouton_Exportxls.Click
         ' The export does nothing, with no message, if no workbook is listed, the grid is empty,
         ' or index 15 is chosen with a blank concatenated name.
-        If List_Classeur.Items.Count <> 0 Then
-            If DonneeGrid.Rows.Count <> 0 Then
-                If Not (List_ConcatName.Text = StringTable.BlankText() And List_Regroup2.SelectedIndex = 15) Then
+        If ListBox_Pays_Lots.Items.Count <> 0 Then
+            If DataGrid_Listes.Rows.Count <> 0 Then
+                If Not (ComboBox_Texte_Saisi.Text = StringTable.BlankText() And ListBox_Recherches.SelectedIndex = 15) Then
 
                     Dim image_option As Boolean = True
                     ' Answering No writes NoImageText in column 1 and uses the shorter 37.5 row
@@ -18,24 +23,24 @@ Partial Public Class Collector
                     End If
 
                     ExportInProgress = True
-                    Dim GroupName2_Enabled As Boolean = GroupName2.Enabled
-                    DonneeGrid.Enabled = False
-                    List_Classeur.Enabled = False
-                    List_Selection.Enabled = False
-                    List_Regroup2.Enabled = False
-                    CheckedListBox1.Enabled = False
-                    Export_avec_Images.Enabled = False
-                    Export_JPG.Enabled = False
-                    List_Regroup.Enabled = False
-                    DonneeGrid.Enabled = False
-                    DonneeGrid.Visible = False
-                    GroupName2.Enabled = False
-                    LBLCptSignAtt.Enabled = False
+                    Dim GroupName2_Enabled As Boolean = Texte_NumeroLot.Enabled
+                    DataGrid_Listes.Enabled = False
+                    ListBox_Pays_Lots.Enabled = False
+                    ListBox_Années.Enabled = False
+                    ListBox_Recherches.Enabled = False
+                    CheckedList_Collections.Enabled = False
+                    Bouton_Exportxls.Enabled = False
+                    Bouton_Exportcsv.Enabled = False
+                    ComboBox_Filtrer_Recherche.Enabled = False
+                    DataGrid_Listes.Enabled = False
+                    DataGrid_Listes.Visible = False
+                    Texte_NumeroLot.Enabled = False
+                    TextBox_Résultat.Enabled = False
 
-                    Dim C2_Name As String = List_Classeur.SelectedItem
+                    Dim C2_Name As String = ListBox_Pays_Lots.SelectedItem
 
-                    If IsNothing(C2_Name) And List_Regroup2.SelectedIndex = 15 Then
-                        C2_Name = List_ConcatName.Text
+                    If IsNothing(C2_Name) And ListBox_Recherches.SelectedIndex = 15 Then
+                        C2_Name = ComboBox_Texte_Saisi.Text
                     End If
 
                     Cursor = Cursors.WaitCursor
@@ -94,7 +99,7 @@ Partial Public Class Collector
                         ' Grid columns 1 to 13 give the headers of sheet columns 3 to 15.
                         ' Formatting covers columns 1 to 16.
                         If j < 14 Then
-                            objSheet.Cells(3, j + 2) = Trim(DonneeGrid.Columns(j).HeaderText)
+                            objSheet.Cells(3, j + 2) = Trim(DataGrid_Listes.Columns(j).HeaderText)
                         End If
                         objSheet.Cells(3, j).Font.Bold = True
                         objSheet.Cells(3, j).Interior.ColorIndex = 37
@@ -172,17 +177,17 @@ Partial Public Class Collector
                         RowHeightImages = 85.8
                     End If
 
-                    CacheExportImages.Visible = True
-                    CacheExportImages.BringToFront()
+                    Label_ExportXLS2.Visible = True
+                    Label_ExportXLS2.BringToFront()
 
-                    Dim maxi As Integer = DonneeGrid.Rows.Count - 1
-                    Dim txt_c As Integer = DonneeGrid.Rows.Count
+                    Dim maxi As Integer = DataGrid_Listes.Rows.Count - 1
+                    Dim txt_c As Integer = DataGrid_Listes.Rows.Count
                     txt_c.ToString()
-                    Dim Total_Cells As Integer = DonneeGrid.GetCellCount(DataGridViewElementStates.Visible)
+                    Dim Total_Cells As Integer = DataGrid_Listes.GetCellCount(DataGridViewElementStates.Visible)
 
-                    Dim index_dms As Integer = CInt(DonneeGrid.Columns(4).Visible)
-                    Dim index_cds As Integer = CInt(DonneeGrid.Columns(18).Visible)
-                    Dim index_trg As Integer = CInt(DonneeGrid.Columns(19).Visible)
+                    Dim index_dms As Integer = CInt(DataGrid_Listes.Columns(4).Visible)
+                    Dim index_cds As Integer = CInt(DataGrid_Listes.Columns(18).Visible)
+                    Dim index_trg As Integer = CInt(DataGrid_Listes.Columns(19).Visible)
 
                     ' CInt of a visible column's flag is -1, so each of grid columns 4, 18 and 19
                     ' that is visible adds one to the divisor (12 to 15). The result estimates the
@@ -192,14 +197,14 @@ Partial Public Class Collector
                     txt_c = maxi
                     For i As Integer = 0 To txt_c
 
-                        If DonneeGrid.Rows.Item(i).Visible = True Then
+                        If DataGrid_Listes.Rows.Item(i).Visible = True Then
                             ' Data starts on sheet row 4, below the title and header rows. row1
                             ' counts the hidden grid rows skipped so far, so visible rows are
                             ' written without gaps. Grid row 5 with 2 hidden rows before it goes
                             ' to sheet row 7.
                             cpt1 = i + 4 - row1
 
-                            CacheExportImages.Text = StringTable.ProgressPrefix() & CStr(cpt1 - 3) & StringTable.ProgressOf() & linescoeff.ToString & StringTable.ProgressSuffix()
+                            Label_ExportXLS2.Text = StringTable.ProgressPrefix() & CStr(cpt1 - 3) & StringTable.ProgressOf() & linescoeff.ToString & StringTable.ProgressSuffix()
 
                             If image_option = True Then
                                 objSheet.Rows(cpt1).Rowheight = RowHeightImages
@@ -207,8 +212,8 @@ Partial Public Class Collector
                                 objSheet.Rows(cpt1).Rowheight = 37.5
                             End If
 
-                            Dim UserCod_IDX As String = DonneeGrid(1, i).Value
-                            Dim IDX = DonneeGrid(17, i).Value
+                            Dim UserCod_IDX As String = DataGrid_Listes(1, i).Value
+                            Dim IDX = DataGrid_Listes(17, i).Value
 
                             Dim cheminImage As String = Dossier_Appli + StringTable.ImageFolder() + IDX + StringTable.ImageSeparator() + UserCod_IDX + StringTable.ImageExtension()
 
@@ -217,7 +222,6 @@ Partial Public Class Collector
 
                                     Dim SourceImageStream As New IO.FileStream(cheminImage, IO.FileMode.Open)
                                     Dim SourceImage As Bitmap = System.Drawing.Image.FromStream(SourceImageStream)
-                                    SourceImageStream.Close()
                                     Dim Img_x As Int32 = SourceImage.Width
                                     Dim Img_y As Int32 = SourceImage.Height
                                     Dim Img_Ratio As Double = Img_x / Img_y
@@ -233,6 +237,9 @@ Partial Public Class Collector
                                     End If
 
                                     Dim source As Bitmap = SourceImage.GetThumbnailImage(Img_x, Img_y, Nothing, IntPtr.Zero)
+                                    ' GDI+ reads the picture from its stream, so the stream stays open until
+                                    ' the thumbnail is made.
+                                    SourceImageStream.Close()
 
                                     ' Every row reuses one thumbnail file. AddPicture is called
                                     ' with LinkToFile False and SaveWithDocument True, so Excel
@@ -262,14 +269,14 @@ Partial Public Class Collector
                             objSheet.Rows(cpt1).ShrinkToFit = True
                             objSheet.Rows(cpt1).WrapText = True
 
-                            objSheet.Cells(cpt1, 2) = DonneeGrid(17, i).Value
+                            objSheet.Cells(cpt1, 2) = DataGrid_Listes(17, i).Value
 
                             ' Grid columns 1 to 13 go to sheet columns 3 to 15. Blank values are
                             ' skipped, so those cells stay empty. j = 14 is sheet column 15, which
                             ' gets its own number format.
                             j = 2
                             Do
-                                Dim Valeur As Object = DonneeGrid(j - 1, i).Value
+                                Dim Valeur As Object = DataGrid_Listes(j - 1, i).Value
                                 If Valeur.ToString <> StringTable.BlankText() Then
                                     objSheet.Cells(cpt1, j + 1) = Valeur
                                     If j = 14 Then
@@ -279,7 +286,7 @@ Partial Public Class Collector
                                 j += 1
                             Loop Until j = 15
 
-                            objSheet.Cells(cpt1, 16) = DonneeGrid(18, i).Value
+                            objSheet.Cells(cpt1, 16) = DataGrid_Listes(18, i).Value
 
                             objSheet.Range(StringTable.RowBorderStart() & cpt1 & StringTable.RowBorderEnd() & cpt1).Borders(9).Weight = 2
 
@@ -295,7 +302,7 @@ Partial Public Class Collector
                             ' Answering No sets i to the last index so the loop ends after this
                             ' pass. Rows already written stay, and the totals are still built from
                             ' them.
-                            If MsgBox(StringTable.CancelQuestion(), MsgBoxStyle.Critical Or MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, StringTable.ExportTitle()) = MsgBoxResult.No Then i = DonneeGrid.Rows.Count - 1
+                            If MsgBox(StringTable.CancelQuestion(), MsgBoxStyle.Critical Or MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, StringTable.ExportTitle()) = MsgBoxResult.No Then i = DataGrid_Listes.Rows.Count - 1
 
                         End If
                     Next
@@ -341,18 +348,18 @@ Partial Public Class Collector
                         objSheet.Range(StringTable.TotalCell3() & (cpt1 + 1)).Formula = StringTable.Formula3() & sign_formula
                         objSheet.Range(StringTable.TotalCell4() & (cpt1 + 1)).Formula = StringTable.Formula4() & sign_formula
 
-                        If List_Classeur.SelectedItem <> StringTable.BlankText() Then
-                            objSheet.Cells(1, 1) = StringTable.TitleSpacer() & List_Classeur.SelectedItem.ToString.ToUpper & StringTable.NameSeparator() & List_Selection.SelectedItem.ToString.Replace(StringTable.ReplaceFrom(), StringTable.ReplaceTo()) & StringTable.CountPrefix() & (cpt1 - 3) & StringTable.FormulaSuffix()
+                        If ListBox_Pays_Lots.SelectedItem <> StringTable.BlankText() Then
+                            objSheet.Cells(1, 1) = StringTable.TitleSpacer() & ListBox_Pays_Lots.SelectedItem.ToString.ToUpper & StringTable.NameSeparator() & ListBox_Années.SelectedItem.ToString.Replace(StringTable.ReplaceFrom(), StringTable.ReplaceTo()) & StringTable.CountPrefix() & (cpt1 - 3) & StringTable.FormulaSuffix()
                         Else
-                            objSheet.Cells(1, 1) = StringTable.TitleSpacer() & List_ConcatName.Text.ToUpper & StringTable.NameSeparator() & List_Selection.SelectedItem.ToString.Replace(StringTable.ReplaceFrom(), StringTable.ReplaceTo()) & StringTable.CountPrefix() & (cpt1 - 3) & StringTable.FormulaSuffix()
+                            objSheet.Cells(1, 1) = StringTable.TitleSpacer() & ComboBox_Texte_Saisi.Text.ToUpper & StringTable.NameSeparator() & ListBox_Années.SelectedItem.ToString.Replace(StringTable.ReplaceFrom(), StringTable.ReplaceTo()) & StringTable.CountPrefix() & (cpt1 - 3) & StringTable.FormulaSuffix()
                         End If
 
                     Else
 
-                        If List_Classeur.SelectedItem <> StringTable.BlankText() Then
-                            objSheet.Cells(1, 1) = StringTable.TitleSpacer() & List_Classeur.SelectedItem.ToString.ToUpper & StringTable.NameSeparator() & List_Selection.SelectedItem.ToString.Replace(StringTable.ReplaceFrom(), StringTable.ReplaceTo()) & StringTable.EmptyTitleSuffix()
+                        If ListBox_Pays_Lots.SelectedItem <> StringTable.BlankText() Then
+                            objSheet.Cells(1, 1) = StringTable.TitleSpacer() & ListBox_Pays_Lots.SelectedItem.ToString.ToUpper & StringTable.NameSeparator() & ListBox_Années.SelectedItem.ToString.Replace(StringTable.ReplaceFrom(), StringTable.ReplaceTo()) & StringTable.EmptyTitleSuffix()
                         Else
-                            objSheet.Cells(1, 1) = StringTable.TitleSpacer() & List_ConcatName.Text.ToUpper & StringTable.NameSeparator() & List_Selection.SelectedItem.ToString.Replace(StringTable.ReplaceFrom(), StringTable.ReplaceTo()) & StringTable.EmptyTitleSuffix()
+                            objSheet.Cells(1, 1) = StringTable.TitleSpacer() & ComboBox_Texte_Saisi.Text.ToUpper & StringTable.NameSeparator() & ListBox_Années.SelectedItem.ToString.Replace(StringTable.ReplaceFrom(), StringTable.ReplaceTo()) & StringTable.EmptyTitleSuffix()
                         End If
 
                         objSheet.Rows(1).WrapText = -4108
@@ -362,9 +369,9 @@ Partial Public Class Collector
                     ' index error goes to ErrorHandler.
                     Dim ImageTop = Split(Texte_Temp2, StringTable.SplitSeparator())
 
-                    If List_Regroup2.SelectedItem <> StringTable.BlankText() Then
+                    If ListBox_Recherches.SelectedItem <> StringTable.BlankText() Then
                         Dim suffixe = StringTable.BlankText()
-                        If GroupName2_Enabled Then suffixe = StringTable.NameSeparator() + GroupName2.Text
+                        If GroupName2_Enabled Then suffixe = StringTable.NameSeparator() + Texte_NumeroLot.Text
                         objSheet.Cells(2, 1) = StringTable.TitleSpacer() & ImageTop(1).Replace(StringTable.ReplaceFrom(), StringTable.ReplaceTo()) + suffixe
                     End If
 
@@ -376,35 +383,35 @@ Partial Public Class Collector
 
                     Cursor = Cursors.Default
 
-                    CacheExportImages.Visible = False
-                    List_Classeur.Enabled = True
-                    List_Selection.Enabled = True
-                    List_Regroup2.Enabled = True
-                    CheckedListBox1.Enabled = True
-                    Export_avec_Images.Enabled = True
-                    Export_JPG.Enabled = True
-                    List_Regroup.Enabled = True
-                    DonneeGrid.Enabled = True
-                    DonneeGrid.Visible = True
-                    GroupName2.Enabled = True
-                    LBLCptSignAtt.Enabled = True
+                    Label_ExportXLS2.Visible = False
+                    ListBox_Pays_Lots.Enabled = True
+                    ListBox_Années.Enabled = True
+                    ListBox_Recherches.Enabled = True
+                    CheckedList_Collections.Enabled = True
+                    Bouton_Exportxls.Enabled = True
+                    Bouton_Exportcsv.Enabled = True
+                    ComboBox_Filtrer_Recherche.Enabled = True
+                    DataGrid_Listes.Enabled = True
+                    DataGrid_Listes.Visible = True
+                    Texte_NumeroLot.Enabled = GroupName2_Enabled
+                    TextBox_Résultat.Enabled = True
                     ' This keeps the success path from falling into ErrorHandler.
                     Exit Sub
 
 ErrorHandler:
                     MsgBox(StringTable.ErrorMessage(), MsgBoxStyle.Exclamation, StringTable.ExportTitle())
-                    CacheExportImages.Visible = False
-                    List_Classeur.Enabled = True
-                    List_Selection.Enabled = True
-                    List_Regroup2.Enabled = True
-                    CheckedListBox1.Enabled = True
-                    Export_avec_Images.Enabled = True
-                    Export_JPG.Enabled = True
-                    List_Regroup.Enabled = True
-                    DonneeGrid.Enabled = True
-                    DonneeGrid.Visible = True
-                    GroupName2.Enabled = True
-                    LBLCptSignAtt.Enabled = True
+                    Label_ExportXLS2.Visible = False
+                    ListBox_Pays_Lots.Enabled = True
+                    ListBox_Années.Enabled = True
+                    ListBox_Recherches.Enabled = True
+                    CheckedList_Collections.Enabled = True
+                    Bouton_Exportxls.Enabled = True
+                    Bouton_Exportcsv.Enabled = True
+                    ComboBox_Filtrer_Recherche.Enabled = True
+                    DataGrid_Listes.Enabled = True
+                    DataGrid_Listes.Visible = True
+                    Texte_NumeroLot.Enabled = GroupName2_Enabled
+                    TextBox_Résultat.Enabled = True
                     Cursor = Cursors.Default
                 End If
             End If

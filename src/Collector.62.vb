@@ -19,85 +19,85 @@ Partial Public Class Collector
 
     Private 뀭꿶 As Integer
 
-    Private Sub Liste_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Liste_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ListBox_Années.SelectedIndexChanged
         'Retient la référence en mémoire dans la chaine globale texte temporaire2
-        Texte_Temp2 = 꿋.Text
+        Texte_Temp2 = TextBox_Résultat.Text
 
         ' With nothing selected, the method stops here. With an empty grid, the button is disabled
         ' but the reference is still rebuilt.
-        If 끃.SelectedIndex = -1 Then
-            뀀뀼.Enabled = False
+        If ListBox_Recherches.SelectedIndex = -1 Then
+            Bouton_Suivant.Enabled = False
             Exit Sub
-        ElseIf 뀝.Rows.Count = 0 Then
-            뀀뀼.Enabled = False
+        ElseIf DataGrid_Listes.Rows.Count = 0 Then
+            Bouton_Suivant.Enabled = False
         End If
 
         Dim Selection As Object
         Dim Plus_Grand As String
         If Choix_Pays_Lots2 <> a.f.뀫() Then
-            Selection = CStr(뀫.SelectedItem)
-            If 뀫.SelectedItems.Count = 1 Or 뀫.SelectedIndex = 0 Then
+            Selection = CStr(ListBox_Années.SelectedItem)
+            If ListBox_Années.SelectedItems.Count = 1 Or ListBox_Années.SelectedIndex = 0 Then
             Else
                 Plus_Grand = a.f.꿐꿸()
                 Dim Element As String
                 ' For a multiple selection, the largest item by string comparison becomes the end
                 ' of the range, after the first selected item.
-                For Each Element In 뀫.SelectedItems
+                For Each Element In ListBox_Années.SelectedItems
                     If Element > Plus_Grand Then
                         Plus_Grand = Element
                     End If
                 Next
-                Selection = 뀫.SelectedItem & a.f.꿢끁() & Plus_Grand
+                Selection = ListBox_Années.SelectedItem & a.f.꿢끁() & Plus_Grand
             End If
-            Dim fcn As String = 꿖.Text
+            Dim fcn As String = ComboBox_Texte_Saisi.Text
             ' Right keeps all but the first 5 characters of the item. For example, a 12-character
             ' item keeps its last 7.
-            If 끃.SelectedIndex = 15 Then
-                꿋.Text = a.f.꿛뀅() & fcn & a.f.꿢뀗() & 뀫.SelectedItem & a.f.꿢뀗() & Microsoft.VisualBasic.Right(끃.SelectedItem, 끃.SelectedItem.ToString.Length - 5) & a.f.꿤뀠()
-            ElseIf 꿒.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
-                꿋.Text = a.f.꿛끁() & 뀮.SelectedItem & a.f.꿢뀗() & Selection & a.f.꿢뀗() & Microsoft.VisualBasic.Right(끃.SelectedItem, 끃.SelectedItem.ToString.Length - 5) & a.f.뀟뀯() & a.f.꿢뀔() & a.f.꿤끁()
-            ElseIf 꿤.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
-                꿋.Text = a.f.꿛끁() & 뀮.SelectedItem & a.f.꿢뀗() & Selection & a.f.꿢뀗() & Microsoft.VisualBasic.Right(끃.SelectedItem, 끃.SelectedItem.ToString.Length - 5) & a.f.뀟뀯() & a.f.꿢뀔() & a.f.꿤끁()
+            If ListBox_Recherches.SelectedIndex = 15 Then
+                TextBox_Résultat.Text = a.f.꿛뀅() & fcn & a.f.꿢뀗() & ListBox_Années.SelectedItem & a.f.꿢뀗() & Microsoft.VisualBasic.Right(ListBox_Recherches.SelectedItem, ListBox_Recherches.SelectedItem.ToString.Length - 5) & a.f.꿤뀠()
+            ElseIf Liste_Pays.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
+                TextBox_Résultat.Text = a.f.꿛끁() & ListBox_Pays_Lots.SelectedItem & a.f.꿢뀗() & Selection & a.f.꿢뀗() & Microsoft.VisualBasic.Right(ListBox_Recherches.SelectedItem, ListBox_Recherches.SelectedItem.ToString.Length - 5) & a.f.뀟뀯() & a.f.꿢뀔() & a.f.꿤끁()
+            ElseIf Liste_Lots_Thèmes.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
+                TextBox_Résultat.Text = a.f.꿛끁() & ListBox_Pays_Lots.SelectedItem & a.f.꿢뀗() & Selection & a.f.꿢뀗() & Microsoft.VisualBasic.Right(ListBox_Recherches.SelectedItem, ListBox_Recherches.SelectedItem.ToString.Length - 5) & a.f.뀟뀯() & a.f.꿢뀔() & a.f.꿤끁()
             End If
         End If
 
     End Sub
 
-    Private Sub Restaure_Reference(ByVal sender As Object, ByVal e As EventArgs)
-        꿋.Text = Texte_Temp2
+    Private Sub Restaure_Reference(ByVal sender As Object, ByVal e As EventArgs) Handles TextBox_Résultat.MouseClick
+        TextBox_Résultat.Text = Texte_Temp2
     End Sub
 
-    Private Sub Enregistrer_Image_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Enregistrer_Image_Click(ByVal sender As Object, ByVal e As EventArgs) Handles bSave.Click
         Enregistre_Image()
     End Sub
     Private Sub Enregistre_Image()
         'Enregistre Image
-        If Not (IsNothing((Me.뀀꿟.Image))) Then
-            SaveJPGWithCompressionSetting(Me.뀀꿟.Image, Me.Dossier_Appli & a.f.꿤꿊(), 뀀꿊.Value)
-            꿇뀕.Text = 뀀뀾.Text.Replace(a.f.꿐꿤(), a.f.뀫()) & a.f.꿐뀖() & 뀀꿊.Value & a.f.꿤꿲() & Format((FileSystem.FileLen(Me.Dossier_Appli & a.f.꿤꿊()) / 1024), a.f.꿶뀔()) & a.f.꿶뀄()
+        If Not (IsNothing((Me.pbNewImage.Image))) Then
+            SaveJPGWithCompressionSetting(Me.pbNewImage.Image, Me.Dossier_Appli & a.f.꿤꿊(), tbCompression.Value)
+            Label_ImgRetouchée.Text = Label_Résolution.Text.Replace(a.f.꿐꿤(), a.f.뀫()) & a.f.꿐뀖() & tbCompression.Value & a.f.꿤꿲() & Format((FileSystem.FileLen(Me.Dossier_Appli & a.f.꿤꿊()) / 1024), a.f.꿶뀔()) & a.f.꿶뀄()
 
             Dim Echelle As Double
 
             ' The scale is read as pixels per inch. Millimetres are pixels times 25.4 divided by
             ' the scale, so 1200 pixels at 600 give 50.8 mm.
-            Echelle = CDbl(Trim(뀀뀾.Text.Replace(a.f.꿵뀙(), a.f.뀫()).Replace(a.f.꿐꿤(), a.f.뀫())))
+            Echelle = CDbl(Trim(Label_Résolution.Text.Replace(a.f.꿵뀙(), a.f.뀫()).Replace(a.f.꿐꿤(), a.f.뀫())))
 
-            뀀뀿.Text = a.f.꿵꿈() & 뀀꿟.Image.Width & a.f.꿶꿹() & 뀀꿟.Image.Height & a.f.꿶뀌() & Echelle & a.f.꿶꿵() & (25.4 * 뀀꿟.Image.Width / Echelle).ToString(a.f.꿶꿛()) & a.f.꿶꿹() & (25.4 * 뀀꿟.Image.Height / Echelle).ToString(a.f.꿶꿛()) & a.f.꿵뀎()
+            Label_DimScan.Text = a.f.꿵꿈() & pbNewImage.Image.Width & a.f.꿶꿹() & pbNewImage.Image.Height & a.f.꿶뀌() & Echelle & a.f.꿶꿵() & (25.4 * pbNewImage.Image.Width / Echelle).ToString(a.f.꿶꿛()) & a.f.꿶꿹() & (25.4 * pbNewImage.Image.Height / Echelle).ToString(a.f.꿶꿛()) & a.f.꿵뀎()
         End If
     End Sub
-    Private Sub Recherche_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
-        If e.KeyChar = Chr(13) AndAlso 뀀꿢.RowCount() <> 0 Then
-            Dim Texte_Recherche = 뀀뀆.Text.ToLower
+    Private Sub Recherche_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox_RechercherGrille.KeyPress
+        If e.KeyChar = Chr(13) AndAlso DataGridView_BddImages.RowCount() <> 0 Then
+            Dim Texte_Recherche = TextBox_RechercherGrille.Text.ToLower
             Filtre_Grille(Texte_Recherche)
         End If
     End Sub
-    Private Sub Bouton_Recherche_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Bouton_Recherche_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Bouton_RechercheBDD.Click
         'Surligne la ligne du view trouvée et sélectionnée dans la liste
-        If 뀀뀆.Text = a.f.꿌뀢() Then
-            뀀뀆.Focus()
-            뀀뀆.SelectAll()
+        If TextBox_RechercherGrille.Text = a.f.꿌뀢() Then
+            TextBox_RechercherGrille.Focus()
+            TextBox_RechercherGrille.SelectAll()
         Else
-            Dim Texte_Recherche = 뀀뀆.Text.ToLower
+            Dim Texte_Recherche = TextBox_RechercherGrille.Text.ToLower
             Filtre_Grille(Texte_Recherche)
         End If
     End Sub
@@ -105,48 +105,48 @@ Partial Public Class Collector
     Private Sub Filtre_Grille(ByVal Recherche As String)
         Dim Compteur As Integer
 
-        뀀꿢.ClearSelection()
-        뀀꿯.Enabled = False
+        DataGridView_BddImages.ClearSelection()
+        Btn_Annul_Depot.Enabled = False
 
         ' An empty search leaves row visibility as it was. Only the selection is cleared.
         If Recherche <> a.f.뀫() Then
             ' All rows are shown again first, so rows hidden by an earlier search can match the
             ' new one.
-            For Compteur = 0 To 뀀꿢.RowCount() - 1
-                뀀꿢.Rows.Item(Compteur).Visible = True
+            For Compteur = 0 To DataGridView_BddImages.RowCount() - 1
+                DataGridView_BddImages.Rows.Item(Compteur).Visible = True
             Next
             ' A row stays visible only if the search text appears in column 1, 5, 6 or 7. Both
             ' sides are lower-cased, so the match ignores case.
-            For Compteur = 0 To 뀀꿢.RowCount() - 1
-                If InStr(뀀꿢.Item(1, Compteur).Value.ToString.ToLower, Recherche) = 0 _
-                    And InStr(뀀꿢.Item(5, Compteur).Value.ToString.ToLower, Recherche) = 0 _
-                    And InStr(뀀꿢.Item(6, Compteur).Value.ToString.ToLower, Recherche) = 0 _
-                    And InStr(뀀꿢.Item(7, Compteur).Value.ToString.ToLower, Recherche) = 0 Then
-                    뀀꿢.Rows(Compteur).Visible = False
+            For Compteur = 0 To DataGridView_BddImages.RowCount() - 1
+                If InStr(DataGridView_BddImages.Item(1, Compteur).Value.ToString.ToLower, Recherche) = 0 _
+                    And InStr(DataGridView_BddImages.Item(5, Compteur).Value.ToString.ToLower, Recherche) = 0 _
+                    And InStr(DataGridView_BddImages.Item(6, Compteur).Value.ToString.ToLower, Recherche) = 0 _
+                    And InStr(DataGridView_BddImages.Item(7, Compteur).Value.ToString.ToLower, Recherche) = 0 Then
+                    DataGridView_BddImages.Rows(Compteur).Visible = False
                 End If
             Next
         End If
 
     End Sub
-    Private Sub Recherche_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Recherche_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox_RechercherGrille.Enter
         'Permet de sélectionner le texte de la texte box de recherche lorsqu'elle a le focus, sans avoir à utiliser la souris
-        If 뀀뀆.Text = a.f.꿌뀢() Then 뀀뀆.SelectAll()
+        If TextBox_RechercherGrille.Text = a.f.꿌뀢() Then TextBox_RechercherGrille.SelectAll()
     End Sub
 
-    Private Sub Ajoute_MotCle(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Ajoute_MotCle(ByVal sender As Object, ByVal e As EventArgs) Handles 뀩뀪.SelectedIndexChanged
         'Ajoute un séparateur à la liste des Mots Clés, avant chaque nouveau mot clé
-        If InStr(꿇뀺.Text, a.f.꿵꿋()) = 0 Then
+        If InStr(Commentaire3TB.Text, a.f.꿵꿋()) = 0 Then
             ' The starting marker is added only once. Every keyword is then appended with its own
             ' separator.
-            If 꿇뀺.Text = a.f.뀫() Then
-                꿇뀺.Text = 꿇뀺.Text & a.f.꿵꿋()
+            If Commentaire3TB.Text = a.f.뀫() Then
+                Commentaire3TB.Text = Commentaire3TB.Text & a.f.꿵꿋()
             Else
-                꿇뀺.Text = 꿇뀺.Text & a.f.꿤꿡()
-                꿇뀺.Text = 꿇뀺.Text.Replace(a.f.꿤뀗(), a.f.뀟뀕())
+                Commentaire3TB.Text = Commentaire3TB.Text & a.f.꿤꿡()
+                Commentaire3TB.Text = Commentaire3TB.Text.Replace(a.f.꿤뀗(), a.f.뀟뀕())
             End If
         End If
 
-        꿇뀺.Text = 꿇뀺.Text & 뀩뀪.SelectedItem & a.f.꿐뀖()
+        Commentaire3TB.Text = Commentaire3TB.Text & 뀩뀪.SelectedItem & a.f.꿐뀖()
 
     End Sub
 
@@ -154,7 +154,7 @@ Partial Public Class Collector
         ' Errors are swallowed one statement at a time, so a failed lookup does not stop x and y
         ' from being assigned.
         On Error Resume Next
-        Dim Ght As String = 꿲.Document.GetElementById(id).Style.ToString
+        Dim Ght As String = WebBrowser_Pages.Document.GetElementById(id).Style.ToString
         x = CInt(GetValue(Ght, a.f.꿤꿞()))
         y = CInt(GetValue(Ght, a.f.꿤꿠()))
     End Sub
@@ -176,7 +176,7 @@ Partial Public Class Collector
         ' The parsed value is scaled by 10 over the zoom value, then kept between 1 and a maximum
         ' that depends on the tag. For example, 150 at zoom 5 gives 300, which is then clamped. A
         ' missing tag gives 0, which ends up as 1.
-        RetValue = CInt((RetValue * 10) / 뀒.Value)
+        RetValue = CInt((RetValue * 10) / TrackBar1.Value)
         If RetValue < 1 Then RetValue = 1
         If RetValue > 209 And sTag = a.f.꿤꿞() Then RetValue = 209
         If RetValue > 296 And sTag = a.f.꿤꿠() Then RetValue = 296
@@ -212,12 +212,12 @@ Partial Public Class Collector
     Public Sub Récup_TEXTES()
         Dim Ligne_Timbre
 
-        With My.Forms.뀩
-            If .꿍.Items.Count <> 0 Then
+        With My.Forms.MiseEnPage
+            If .Liste_Textes.Items.Count <> 0 Then
                 'Dernière place sélectionnée avant la mise à jour du Timbre
-                Dim Liste_Sélectionnée_TEXTES_before = .꿍.SelectedIndex
-                For Ligne_Timbre = 0 To .꿍.Items.Count - 1
-                    Dim Textes_temp As String = Recup_Position(.꿍.Items.Item(Ligne_Timbre))
+                Dim Liste_Sélectionnée_TEXTES_before = .Liste_Textes.SelectedIndex
+                For Ligne_Timbre = 0 To .Liste_Textes.Items.Count - 1
+                    Dim Textes_temp As String = Recup_Position(.Liste_Textes.Items.Item(Ligne_Timbre))
 
                     'Si différent du contenu de la grille, on remet à jour l'information de position
                     If Textes(Ligne_Timbre + 1, 2) <> Textes_temp And Textes_temp <> a.f.꿤꿫() Then
@@ -227,7 +227,7 @@ Partial Public Class Collector
                         Dim Indice_Txt_Fk_Timbres As Object = Textes(Ligne_Timbre + 1, 0)
 
                         If Ligne_Timbre = Liste_Sélectionnée_TEXTES_before Then
-                            .꿌.Text = Textes_temp
+                            .TextBox_XYTexte.Text = Textes_temp
                         End If
 
                         'Update a Texte
@@ -256,18 +256,18 @@ Partial Public Class Collector
 
     Public Sub Récup_POCHETTES()
         Dim Ligne_Image
-        With My.Forms.뀩
+        With My.Forms.MiseEnPage
 
-            If .뀭.Items.Count <> 0 Then
-                Dim index_image_actuel_before = .뀭.SelectedIndex
-                For Ligne_Image = 0 To .뀭.Items.Count - 1
-                    Dim Image_temp As String = Recup_Position(.뀭.Items.Item(Ligne_Image))
+            If .Liste_Timbres_Page.Items.Count <> 0 Then
+                Dim index_image_actuel_before = .Liste_Timbres_Page.SelectedIndex
+                For Ligne_Image = 0 To .Liste_Timbres_Page.Items.Count - 1
+                    Dim Image_temp As String = Recup_Position(.Liste_Timbres_Page.Items.Item(Ligne_Image))
                     ' Clef_Timbre is indexed from row 1. Column 0 holds the key and column 1 holds
                     ' the position.
                     If CStr(Clef_Timbre(Ligne_Image + 1, 1)) <> Image_temp And Image_temp <> a.f.꿤꿫() Then
                         Clef_Timbre(Ligne_Image + 1, 1) = Image_temp
                         If Ligne_Image = index_image_actuel_before Then
-                            .꿌.Text = Image_temp
+                            .TextBox_XYTexte.Text = Image_temp
                         End If
 
                         'Update a la BDD
@@ -283,7 +283,7 @@ Partial Public Class Collector
                                 BddTimbres.Close()
                                 ' This runs only after the commit succeeds, and so do the two
                                 ' flags below it.
-                                Me.꿬(ClefDeplacement, Image_temp, a.f.뀁뀁(), 0, 0)
+                                Me.Actualise_Grille(ClefDeplacement, Image_temp, a.f.뀁뀁(), 0, 0)
 
                                 꿍꿋 = True
                                 꿍뀷 = True
@@ -300,7 +300,7 @@ Partial Public Class Collector
         End With
     End Sub
 
-    Private Sub Clignote_Tick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Clignote_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Timer_025.Tick
         'Fait clignoter le label pour ne pas oublier d'enregistrer une image
         If 뀀뀊.ForeColor = Color.Black Then
             뀀뀊.ForeColor = Color.Teal
@@ -311,7 +311,7 @@ Partial Public Class Collector
         ' After 11 toggles starting from black, the label would be teal. It is set back to black,
         ' and the counter is reset for the next run.
         If 뀭꿶 = 11 Then
-            뀀뀵.Stop()
+            Timer_025.Stop()
             뀭꿶 = 0
             뀀뀊.ForeColor = Color.Black
         End If
@@ -323,32 +323,32 @@ Partial Public Class Collector
 
         Récup_TEXTES()
     End Sub
-    Private Sub Ouvre_Edition(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Ouvre_Edition(ByVal sender As Object, ByVal e As EventArgs) Handles Bouton_Préface.Click
         Dim SelectedItem_A_String
-        If 끀.Items.IndexOf(a.f.꿅꿚()) = -1 Then
+        If ListBox_PagesAlbum.Items.IndexOf(a.f.꿅꿚()) = -1 Then
             ' Any error is swallowed, so a failure part way through leaves the editor only partly
             ' set up.
             Try
-                My.Forms.뀩.꿍.Items.Clear()
-                My.Forms.뀩.뀭.Items.Clear()
-                My.Forms.뀩.꿹.Text = a.f.꿤꿔()
-                My.Forms.뀩.꿌.Text = a.f.꿤뀯()
-                My.Forms.뀩.뀃.SelectedItem = a.f.꿤꿱()
+                My.Forms.MiseEnPage.Liste_Textes.Items.Clear()
+                My.Forms.MiseEnPage.Liste_Timbres_Page.Items.Clear()
+                My.Forms.MiseEnPage.TextBox_Texte.Text = a.f.꿤꿔()
+                My.Forms.MiseEnPage.TextBox_XYTexte.Text = a.f.꿤뀯()
+                My.Forms.MiseEnPage.ComboBox_Taille.SelectedItem = a.f.꿤꿱()
 
-                My.Forms.뀩.Show()
-                My.Forms.뀩.꿛.CheckState = CheckState.Checked
-                My.Forms.뀩.뀌.CheckState = CheckState.Checked
-                My.Forms.뀩.꿵.CheckState = CheckState.Unchecked
-                My.Forms.뀩.Bouton_AjoutTexte_Click(Nothing, Nothing)
-                뀀뀙.Enabled = False
-                끁.SelectedIndex = 0
+                My.Forms.MiseEnPage.Show()
+                My.Forms.MiseEnPage.cbGras.CheckState = CheckState.Checked
+                My.Forms.MiseEnPage.cbCentre.CheckState = CheckState.Checked
+                My.Forms.MiseEnPage.cbGauche.CheckState = CheckState.Unchecked
+                My.Forms.MiseEnPage.Bouton_AjoutTexte_Click(Nothing, Nothing)
+                Bouton_Préface.Enabled = False
+                TabControl_Albums.SelectedIndex = 0
 
                 ' Clearing and then reselecting the same item raises the selection events again.
-                SelectedItem_A_String = 뀕.SelectedItem
-                뀕.ClearSelected()
-                뀕.SelectedItem = SelectedItem_A_String
+                SelectedItem_A_String = ListBox_PaysAlbum.SelectedItem
+                ListBox_PaysAlbum.ClearSelected()
+                ListBox_PaysAlbum.SelectedItem = SelectedItem_A_String
 
-                끀.SelectedItem = a.f.꿅꿚()
+                ListBox_PagesAlbum.SelectedItem = a.f.꿅꿚()
             Catch ex As Exception
             End Try
         End If
@@ -356,23 +356,23 @@ Partial Public Class Collector
 
     Private Sub Zoom_Minimum(ByVal sender As Object, ByVal e As EventArgs)
         ' Zoom changes are ignored while index 2 is selected.
-        If 끁.SelectedIndex <> 2 Then
-            뀒.Value = 뀒.Minimum
-            꿯(Nothing, Nothing)
+        If TabControl_Albums.SelectedIndex <> 2 Then
+            TrackBar1.Value = TrackBar1.Minimum
+            ComboBoxTypeObjet_SelectedIndexChanged(Nothing, Nothing)
         End If
     End Sub
 
     Private Sub Zoom_Moyen(ByVal sender As Object, ByVal e As EventArgs)
-        If 끁.SelectedIndex <> 2 Then
-            뀒.Value = (뀒.Minimum + 뀒.Maximum) / 2
-            꿯(Nothing, Nothing)
+        If TabControl_Albums.SelectedIndex <> 2 Then
+            TrackBar1.Value = (TrackBar1.Minimum + TrackBar1.Maximum) / 2
+            ComboBoxTypeObjet_SelectedIndexChanged(Nothing, Nothing)
         End If
     End Sub
 
     Private Sub Zoom_Maximum(ByVal sender As Object, ByVal e As EventArgs)
-        If 끁.SelectedIndex <> 2 Then
-            뀒.Value = 뀒.Maximum
-            꿯(Nothing, Nothing)
+        If TabControl_Albums.SelectedIndex <> 2 Then
+            TrackBar1.Value = TrackBar1.Maximum
+            ComboBoxTypeObjet_SelectedIndexChanged(Nothing, Nothing)
         End If
     End Sub
 
@@ -382,7 +382,7 @@ Partial Public Class Collector
             Try
                 If System.IO.File.Exists(zl.ToLower.Replace(a.f.꿐꿓(), a.f.꿛뀮())) Then System.IO.File.Delete(zl.ToLower.Replace(a.f.꿐꿓(), a.f.꿛뀮()))
                 If System.IO.File.Exists(zl.ToLower) Then System.IO.File.Delete(zl.ToLower)
-                Me.뀓(a.f.꿐꿞())
+                Me.Copy_Model_Collec(a.f.꿐꿞())
                 Dim eic As String = zl.ToLower.Replace(a.f.꿎꿬(), a.f.꿎뀀())
                 If System.IO.File.Exists(eic) Then System.IO.File.Delete(eic)
                 If System.IO.File.Exists(eic.Replace(a.f.꿐꿓(), a.f.꿛뀮())) Then System.IO.File.Delete(eic.Replace(a.f.꿐꿓(), a.f.꿛뀮()))
@@ -390,20 +390,20 @@ Partial Public Class Collector
                 MsgBox(a.f.꿤꿓(), MsgBoxStyle.Exclamation, a.f.꿎뀣())
             End Try
             zl = Dossier_Appli & a.f.꿢뀽()
-            뀩꿋.Text = zh & a.f.꿛끃()
+            Label_ListeTimbresInfoOrigine.Text = zh & a.f.꿛끃()
             CptDos = 0
-            뀀꿬(Nothing, Nothing)
+            Album_Dossier_Album_Amont1(Nothing, Nothing)
             Catal_Collec = 0
-            뀁(Nothing, Nothing)
+            Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
             꿍뀷 = True
         End If
     End Sub
 
-    Private Sub Ouvre_Lien_Internet1(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Ouvre_Lien_Internet1(ByVal sender As Object, ByVal e As EventArgs) Handles 꿾.Click
         'Si reseau internet indisponible message
         꿾.Enabled = False
         뀬.Enabled = False
-        꿷.SaveFile(Dossier_Appli & a.f.꿢꿞(), System.Windows.Forms.RichTextBoxStreamType.RichText)
+        RichTextBox.SaveFile(Dossier_Appli & a.f.꿢꿞(), System.Windows.Forms.RichTextBoxStreamType.RichText)
         ' IsAvailable only reports whether a network connection exists, not whether the link can
         ' be reached. The text is saved before this check either way.
         If My.Computer.Network.IsAvailable = False Then
@@ -413,11 +413,11 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub Ouvre_Lien_Internet2(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Ouvre_Lien_Internet2(ByVal sender As Object, ByVal e As EventArgs) Handles 뀬.Click
         'Si reseau internet indisponible message
         꿾.Enabled = False
         뀬.Enabled = False
-        꿷.SaveFile(Dossier_Appli & a.f.꿢꿞(), System.Windows.Forms.RichTextBoxStreamType.RichText)
+        RichTextBox.SaveFile(Dossier_Appli & a.f.꿢꿞(), System.Windows.Forms.RichTextBoxStreamType.RichText)
         ' IsAvailable only reports whether a network connection exists, not whether the link can
         ' be reached. The text is saved before this check either way.
         If My.Computer.Network.IsAvailable = False Then
@@ -426,18 +426,18 @@ Partial Public Class Collector
             Process.Start(a.f.꿤뀼())
         End If
     End Sub
-    Private Sub Choix_Premier(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Choix_Premier(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenu_AjoutNeuf.Click
         꿍뀕 = True
         꿍뀷 = True
         꿍꿟 = False
-        뀀(1, 0)
+        AjouterAuStock(1, 0)
     End Sub
 
-    Private Sub Choix_Second(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Choix_Second(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenu_AjoutOblitéré.Click
         꿍뀕 = True
         꿍뀷 = True
         꿍꿟 = False
-        뀀(0, 1)
+        AjouterAuStock(0, 1)
     End Sub
 
 

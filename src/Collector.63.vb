@@ -20,22 +20,17 @@ Partial Public Class Collector
 
 Private NumGraf As Integer
 
-Private hdddata As String
+' The image path (Chemin_Destination) is Collector.22's field, the selected year (zx) Collector.12's,
+' the reselection flag (joy) Collector.44's and the year-list flag (꿍끀) Collector.14's.
 
 Private nomdos As String
 
 Private nomfich As String
 
-Private ChoixRef As String
-
 
 Private UpdChange As Boolean
 
-Private Majdes As Boolean
-
 Private UpdChangeCat As Boolean
-
-Private MajSerie As Boolean
 
 Private UtilChgt As Boolean
 
@@ -56,33 +51,33 @@ Private Sub AjoutGraf(ByVal NumGraf As Integer, ByVal NumCol As Integer)
 	Dim graf As Integer
 
 	
-	LblMiseAjour.Text = "23353"
+	Label_ListeTimbresInfoOrigine.Text = "23353"
 
 	Cursor = System.Windows.Forms.Cursors.WaitCursor
 
-	Dim Ind As Integer = ListNewRef.SelectedItems.Count - 1
+	Dim Ind As Integer = Liste_Timbres.SelectedItems.Count - 1
 
 	Dim tabselNum(Ind) As Object
 
-	Dim tabSelListeRef(ListNewRef.SelectedItems.Count - 1) As Object
+	Dim tabSelListeRef(Liste_Timbres.SelectedItems.Count - 1) As Object
 
 	Dim tabSelIndiceNum(Ind) As Integer
 
 	Dim p As String = Choix_Pays
 
-	Dim Iscat As String = ChoixRef
+	Dim Iscat As String = zx
 
-	ListNewRef.SelectedItems.CopyTo(tabSelListeRef, 0)
+	Liste_Timbres.SelectedItems.CopyTo(tabSelListeRef, 0)
 
-	ListNewRef.SelectedIndices.CopyTo(tabSelIndiceNum, 0)
+	Liste_Timbres.SelectedIndices.CopyTo(tabSelIndiceNum, 0)
 
 	For m As Integer = 0 To Ind
 
 		If p <> "6932" Then
 
-			tabselNum(m) = LstbNumTous.Items(tabSelIndiceNum(m))
+			tabselNum(m) = ListBox_Clés_Timbres.Items(tabSelIndiceNum(m))
 		Else
-			tabselNum(m) = LstbNumTousCat.Items(tabSelIndiceNum(m))
+			tabselNum(m) = ListBox_Clés_Dispoliste.Items(tabSelIndiceNum(m))
 		End If
 	Next
 
@@ -179,25 +174,25 @@ Private Sub AjoutGraf(ByVal NumGraf As Integer, ByVal NumCol As Integer)
 
 	BddTimbres.Open()
 	
-	If cbonew_pays.Items.IndexOf("4128") = -1 Then
+	If Liste_Lots_Thèmes.Items.IndexOf("4128") = -1 Then
 
-		AjoutNewPays()
+		Chargement_Choix()
 
 	End If
 
-	cbonew_pays_SelectedIndexChanged(Nothing, Nothing)
+	Pays_SelectedIndexChanged(Nothing, Nothing)
 
-	cboAdd_Type_SelectedIndexChanged(Nothing, Nothing)
+	Reference_SelectedIndexChanged(Nothing, Nothing)
 	
-	Majdes = True 
+	joy = True 
 
 	For j = Ind To 0 Step -1
-		ListNewRef.SelectedIndex = LstbNumTous.Items.IndexOf(tabselNum(j))
+		Liste_Timbres.SelectedIndex = ListBox_Clés_Timbres.Items.IndexOf(tabselNum(j))
 	Next j
 
-	Majdes = False
+	joy = False
 
-	RafraichirSelection(Nothing, Nothing)
+	Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
 	Cursor = System.Windows.Forms.Cursors.Default
 
@@ -219,29 +214,29 @@ Private Sub SupChange()
 
 	Dim idx As Integer
 
-	LblMiseAjour.Text = "23353"
+	Label_ListeTimbresInfoOrigine.Text = "23353"
 
 	Cursor = System.Windows.Forms.Cursors.WaitCursor
 
 	Dim pays As String = Choix_Pays
 
-	Dim Ind As Integer = ListeSerie.SelectedItems.Count - 1
+	Dim Ind As Integer = Liste_Années.SelectedItems.Count - 1
 
 	Dim tabselSerie(Ind) As Integer
 
-	ListeSerie.SelectedIndices.CopyTo(tabselSerie, 0)
+	Liste_Années.SelectedIndices.CopyTo(tabselSerie, 0)
 
 	For i As Integer = 0 To Ind
 
-		MajSerie = True
+		꿍끀 = True
 
-		ListeSerie.ClearSelected()
+		Liste_Années.ClearSelected()
 
-		MajSerie = False
+		꿍끀 = False
 
-		ListeSerie.SelectedIndex = tabselSerie(i)
+		Liste_Années.SelectedIndex = tabselSerie(i)
 
-		Dim Ind1 As Integer = ListNewRef.Items.Count - 1
+		Dim Ind1 As Integer = Liste_Timbres.Items.Count - 1
 
 		Dim tabSelrecup(Ind1) As Object
 
@@ -249,14 +244,14 @@ Private Sub SupChange()
 
 		Dim tabSelrecupIndice(Ind1) As Integer
 
-		ListNewRef.Items.CopyTo(tabSelrecupNum, 0)
+		Liste_Timbres.Items.CopyTo(tabSelrecupNum, 0)
 
 		For m As Integer = 0 To Ind1
 			tabSelrecupIndice(m) = m
 		Next m
 
 		For m As Integer = 0 To Ind1
-			tabSelrecup(m) = LstbNumTous.Items(tabSelrecupIndice(m))
+			tabSelrecup(m) = ListBox_Clés_Timbres.Items(tabSelrecupIndice(m))
 		Next m
 		
 		Using BddTimbres
@@ -282,7 +277,7 @@ Private Sub SupChange()
 					UpdR.Close()
 
 					RequeteBddTimbres.CommandText = _
-					CStr("2264" + GetStringSQL(pays) + "4204" + CStr(ListeSerie.SelectedItem) + "843" + GetStringSQL(CStr(tabSelrecupNum(m))) + "4329")
+					CStr("2264" + GetStringSQL(pays) + "4204" + CStr(Liste_Années.SelectedItem) + "843" + GetStringSQL(CStr(tabSelrecupNum(m))) + "4329")
 
 					Dim UpdR3 As OleDbDataReader = RequeteBddTimbres.ExecuteReader()
 
@@ -367,21 +362,21 @@ Private Sub SupChange()
 
 	Next i
 	
-	If cbonew_pays.Items.IndexOf("4128") = -1 Then
-		AjoutNewPays()
+	If Liste_Lots_Thèmes.Items.IndexOf("4128") = -1 Then
+		Chargement_Choix()
 	End If
 
-	ListeSerie.ClearSelected()
+	Liste_Années.ClearSelected()
 
-	Majdes = True
+	joy = True
 	
 	For i As Integer = Ind To 0 Step -1
-		ListeSerie.SelectedIndex = tabselSerie(i)
+		Liste_Années.SelectedIndex = tabselSerie(i)
 	Next i
 	
-	Majdes = False
+	joy = False
 
-	cboAdd_Type_SelectedIndexChanged(Nothing, Nothing)
+	Reference_SelectedIndexChanged(Nothing, Nothing)
 
 	Cursor = System.Windows.Forms.Cursors.Default
 End Sub
@@ -390,23 +385,23 @@ End Sub
 
 		Dim newpays As String
 
-		Dim Ind As Integer = ListNewRef.SelectedItems.Count - 1
+		Dim Ind As Integer = Liste_Timbres.SelectedItems.Count - 1
 
 		Dim tabselNum(Ind) As Object
 
-		Dim tabselNewRef(ListNewRef.SelectedItems.Count - 1) As Object
+		Dim tabselNewRef(Liste_Timbres.SelectedItems.Count - 1) As Object
 
 		Dim tabselIndiceNum(Ind) As Integer
 
-		ListNewRef.SelectedItems.CopyTo(tabselNewRef, 0)
+		Liste_Timbres.SelectedItems.CopyTo(tabselNewRef, 0)
 
-		ListNewRef.SelectedIndices.CopyTo(tabselIndiceNum, 0)
+		Liste_Timbres.SelectedIndices.CopyTo(tabselIndiceNum, 0)
 
 		For m As Integer = 0 To Ind
-			tabselNum(m) = LstbNumTous.Items(tabselIndiceNum(m))
+			tabselNum(m) = ListBox_Clés_Timbres.Items(tabselIndiceNum(m))
 		Next m
 
-		newpays = CStr(GetStringPays(Trim(txtAdd_Pays.Text)))
+		newpays = CStr(GetStringPays(Trim(ComboBox_Pays.Text)))
 
 		If newpays = "Œ Monnaies ˜†" Then
 			newpays = "2330"
@@ -421,7 +416,7 @@ End Sub
 
 				For m As Integer = 0 To Ind
 
-					If cbonew_paysCat.Items.IndexOf(tabselNewRef(m)) = -1 Then
+					If ListBox_Dispoliste.Items.IndexOf(tabselNewRef(m)) = -1 Then
 
 						RequeteBddTimbres.CommandText = "1514" & newpays & _
 						"1628" & CStr(tabselNum(m))
@@ -451,13 +446,13 @@ End Sub
 
 		If NumGraf <> 0 Then
 
-			If cboTri.SelectedIndex <> 0 Then
-				cboColonne.SelectedIndex = 27
-			ElseIf cboColonne.Items.Count <> 0 Then
-				cboColonne.SelectedIndex = 18
+			If ComboBox_Filtrer_Recherche.SelectedIndex <> 0 Then
+				ListBox_Recherches.SelectedIndex = 27
+			ElseIf ListBox_Recherches.Items.Count <> 0 Then
+				ListBox_Recherches.SelectedIndex = 18
 			End If
 
-			cboColonne_SelectedIndexChanged(Nothing, Nothing)
+			ListeRecherche_SelectedIndexChanged(Nothing, Nothing)
 
 			Cursor = System.Windows.Forms.Cursors.Default
 
@@ -474,12 +469,12 @@ End Sub
 
 			Dim DownLB As Object = e.BytesReceived / (1024 * 1024)
 
-			ProgressInfoUpLoad.Text = FormatNumber(DownLB, 1, TriState.True, TriState.UseDefault, TriState.UseDefault) & "75783"
-			lblProgInfo.Text = ProgressInfoUpLoad.Text
+			lblnb1ma.Text = FormatNumber(DownLB, 1, TriState.True, TriState.UseDefault, TriState.UseDefault) & "75783"
+			DLEncours.Text = lblnb1ma.Text
 
 			Dim DownTB As Object = e.TotalBytesToReceive
 
-			ProgressBarUpLoad.Value = CInt(DownLB * 10)
+			ProgressBarFTP.Value = CInt(DownLB * 10)
 
 		Catch
 
@@ -490,11 +485,11 @@ End Sub
 
 		Try
 
-			ProgressInfoUpLoad.Text = "245973"
+			lblnb1ma.Text = "245973"
 
-			lblProgInfo.Text = ProgressInfoUpLoad.Text
+			DLEncours.Text = lblnb1ma.Text
 
-			ProgressBarUpLoad.Value = 0
+			ProgressBarFTP.Value = 0
 		Catch
 
 		End Try
@@ -506,15 +501,15 @@ End Sub
 	Private Sub MajProgBar(ByVal i As Double)
 
 		Cursor = System.Windows.Forms.Cursors.WaitCursor
-		ProgressBar1.Minimum = 0
-		ProgressBar1.Maximum = CInt(i * 100)
-		ProgressBar1.Step = 1
-		ProgressBar1.Value = 0
+		ProgressBar_Import.Minimum = 0
+		ProgressBar_Import.Maximum = CInt(i * 100)
+		ProgressBar_Import.Step = 1
+		ProgressBar_Import.Value = 0
 
 		Dim j
 
 		For j = 1 To (i * 100)
-			ProgressBar1.Increment(20)
+			ProgressBar_Import.Increment(20)
 			System.Threading.Thread.Sleep(10)
 			Application.DoEvents()
 			Cursor = System.Windows.Forms.Cursors.WaitCursor
@@ -526,9 +521,9 @@ End Sub
 #End Region
 
 #Region "Coller une image ou photo"
-	Private Sub ColerImage(ByVal sender As Object, ByVal e As System.EventArgs)
-		Dim chem As String = hdddata
-		Dim dossierCOLLER As String = hdddata.Replace("5703", "3612").Replace("5689", "5715")
+	Private Sub ColerImage(ByVal sender As Object, ByVal e As System.EventArgs) Handles Picture_ContextMenuStrip1.Click
+		Dim chem As String = Chemin_Destination
+		Dim dossierCOLLER As String = Chemin_Destination.Replace("5703", "3612").Replace("5689", "5715")
 		
 		If CptDos = 1 Then
 
@@ -584,7 +579,7 @@ End Sub
 			'fin en enregistrant la photo
 
 			nomfich = dossierCOLLER
-			hdddata = chem
+			Chemin_Destination = chem
 		
 			If CptDos = 1 Then
 				nomdos = dossierCOLLER
@@ -611,21 +606,21 @@ End Sub
 			End If
 
 			Try
-				PicAffiche.Image = CType(Clipboard.GetDataObject().GetData(DataFormats.Bitmap), Image)
+				PictureBox_Timbre.Image = CType(Clipboard.GetDataObject().GetData(DataFormats.Bitmap), Image)
 
-				Dim bmpX As Bitmap = CType(PicAffiche.Image, Bitmap)
+				Dim bmpX As Bitmap = CType(PictureBox_Timbre.Image, Bitmap)
 
 				If ResExist = 0 Then
 
-					ResExist = PicAffiche.Image.HorizontalResolution
+					ResExist = PictureBox_Timbre.Image.HorizontalResolution
 
 				Else
 					bmpX.SetResolution(ResExist, ResExist)
 
 				End If
 
-				PicAffiche.Image = CType(bmpX, Image)
-				PicAffiche.ImageLocation = dossierCOLLER.Replace("5687", "3626")
+				PictureBox_Timbre.Image = CType(bmpX, Image)
+				PictureBox_Timbre.ImageLocation = dossierCOLLER.Replace("5687", "3626")
 
 				Dim dossign As Object = InStrRev(chem, "5662", , vbBinaryCompare)
 				Dim dossierfich As Object = Microsoft.VisualBasic.Left(chem, dossign - 1)
@@ -644,7 +639,7 @@ End Sub
 			End Try
 
 			nomfich = dossierCOLLER
-			hdddata = chem
+			Chemin_Destination = chem
 			If CptDos = 1 Then
 				nomdos = dossierCOLLER
 			End If
@@ -662,7 +657,7 @@ End Sub
 	Private Sub VerifCriteres(ByVal image As String)
 		If EncourEdit = "5314" Then
 
-			Dim tabCritere As String = LstbNumTous.Items(ListNewRef.SelectedIndex).ToString
+			Dim tabCritere As String = ListBox_Clés_Timbres.Items(Liste_Timbres.SelectedIndex).ToString
 
 			Using BddTimbres
 				Try
@@ -715,30 +710,35 @@ End Sub
 		
 	End Sub
 
+	' Shows the pasted picture again in the given zoom mode. No file defines it and no twin was
+	' found, so it does nothing yet.
+	Private Sub ChangeTypeZoom(ByVal Type As String)
+	End Sub
+
 #End Region
 
 #Region "menu contextuel listenewref"
-	Private Sub MnuNewRef_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+	Private Sub MnuNewRef_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Picture_ContextMenuStrip.Opening
 
 		Dim ilycopy As Boolean = True
 
-		mnuNewRefColler.Enabled = True
+		Picture_ContextMenuStrip1.Enabled = True
 
 		If Catal_Collec = 1 Then
 
-			mnuNewRefColler.Enabled = False
+			Picture_ContextMenuStrip1.Enabled = False
 
 		End If
 
-		If ListNewRef.SelectedItem = "6932" Then
+		If Liste_Timbres.SelectedItem = "6932" Then
 
-			mnuNewRefColler.Enabled = False
+			Picture_ContextMenuStrip1.Enabled = False
 
 		End If
 		
-		mnuNewRefAfficherImg.Enabled = ilycopy And (File.Exists(hdddata) Or File.Exists(hdddata.ToLower.Replace("3626", "1292")))
-		mnuNewRefSupprImg.Enabled = ilycopy And File.Exists(hdddata)
-		mnuNewRefSupprVign.Enabled = ilycopy And File.Exists(hdddata.ToLower.Replace("3626", "1292"))
+		Picture_ContextMenuStrip2.Enabled = ilycopy And (File.Exists(Chemin_Destination) Or File.Exists(Chemin_Destination.ToLower.Replace("3626", "1292")))
+		Picture_ContextMenuStrip3.Enabled = ilycopy And File.Exists(Chemin_Destination)
+		Picture_ContextMenuStrip4.Enabled = ilycopy And File.Exists(Chemin_Destination.ToLower.Replace("3626", "1292"))
 		
 	End Sub
 #End Region

@@ -4,10 +4,7 @@ Imports System.Data.OleDb
 Partial Public Class Collector
     Inherits Form
 
-    Public Dossier_Appli$
-
     Private 꿍끁 As Object
-    Private 꿍꿔 As Object
     Private 꿍뀉 As Double
     Private 꿍뀲 As Double
     Private 꿍뀦 As Integer
@@ -17,7 +14,7 @@ Partial Public Class Collector
     ''' Fills the statistics labels for the chosen year, filtered by month or by agent. Year 0 shows
     ''' only a message and runs no query.
     ''' </summary>
-    Private Sub AfficheStatistiques()
+    Private Sub AfficheStatistiques() Handles Bouton_Statistiques.Click
         Dim Requete As OleDbCommand = BddTimbres.CreateCommand()
         Dim Requete1 As OleDbCommand = BddTimbres.CreateCommand()
         Dim Requete2 As OleDbCommand = BddTimbres.CreateCommand()
@@ -124,16 +121,16 @@ Partial Public Class Collector
         If zd <> 0 Then
             Cursor = Cursors.WaitCursor
             DeplacerWeb = False
-            ' CheckLoc is always set to the opposite of CheckTimbres.
-            If CheckTimbres.CheckState = CheckState.Checked Then
-                CheckLoc.CheckState = CheckState.Unchecked
+            ' cbPhiligrane is always set to the opposite of cbGrille.
+            If cbGrille.CheckState = CheckState.Checked Then
+                cbPhiligrane.CheckState = CheckState.Unchecked
             Else
-                CheckLoc.CheckState = CheckState.Checked
+                cbPhiligrane.CheckState = CheckState.Checked
             End If
-            ' ModeAff index 0, 1 or 2 picks the view to redraw. Any other index redraws nothing.
-            If ModeAff.SelectedIndex = 0 Then AfficheHTML()
-            If ModeAff.SelectedIndex = 1 Then STR_발송_자동()
-            If ModeAff.SelectedIndex = 2 Then STR_출력_DB()
+            ' TabControl_Albums index 0, 1 or 2 picks the view to redraw. Any other index redraws nothing.
+            If TabControl_Albums.SelectedIndex = 0 Then AfficheHTML()
+            If TabControl_Albums.SelectedIndex = 1 Then AfficheHTMLdePhotos()
+            If TabControl_Albums.SelectedIndex = 2 Then ScannerVignettesPhotos()
 
             Cursor = Cursors.Default
         End If
@@ -143,7 +140,7 @@ Partial Public Class Collector
     ''' Moves attachments with no matching database row into a subfolder, then lists the names that
     ''' occur more than once.
     ''' </summary>
-    Private Sub ClickVoirPJ(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ClickVoirPJ(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bouton_VoirPJ.Click
         Dim Choix As Object
         Dim DossierPJ As Object
         Dim Repertoire As System.IO.DirectoryInfo
@@ -175,10 +172,11 @@ Partial Public Class Collector
             For Each OneFile As String In My.Computer.FileSystem.GetFiles(Dossier_Appli & (Language.Item(102)) & Choix)
                 My.Application.DoEvents()
                 ' FichierBrut is trimmed for the database lookup, while NomRel keeps the on-disk
-                ' name used for the move.
+                ' name used for the move. Everything after the last separator is kept, that is the
+                ' whole file name.
                 Dim FichierBrut As String = OneFile
                 Dim Position As String = InStrRev(FichierBrut, Language.Item(105))
-                FichierBrut = Microsoft.VisualBasic.Right(FichierBrut, FichierBrut.ToString.Length - Position - 1)
+                FichierBrut = Microsoft.VisualBasic.Right(FichierBrut, FichierBrut.ToString.Length - Position)
                 Dim NomRel As String = FichierBrut
                 FichierBrut = FichierBrut.ToString.Replace(Language.Item(106), Language.Item(0)).Replace(Language.Item(107), Language.Item(0))
                 Requete = BddTimbres.CreateCommand()
@@ -209,7 +207,8 @@ Partial Public Class Collector
                 Dim FichierLoc As Object = Reader.GetString(0)
                 Dim Requete_loc As OleDbCommand
                 Requete_loc = BddTimbres.CreateCommand()
-                Requete_loc.CommandText = Language.Item(9) & GetStringSQL(Choix) & Language.Item(109) & GetStringSQL(FichierLoc) & Language.Item(4)
+                ' The count is taken on the agent when the choice is an agent, as the lookup above.
+                Requete_loc.CommandText = If(Agent.Items.IndexOf(Choix) <> -1, Language.Item(16) & GetStringSQL(Choix) & Language.Item(111), Language.Item(9) & GetStringSQL(Choix) & Language.Item(109)) & GetStringSQL(FichierLoc) & Language.Item(4)
 
                 ' A count above 1 adds the file name to the duplicate list.
                 If Requete_loc.ExecuteScalar > 1 Then
@@ -225,12 +224,12 @@ Partial Public Class Collector
     ''' <summary>
     ''' The current status text is kept in Texte_Temp3 before it is replaced.
     ''' </summary>
-    Private Sub ClickCpyDossier(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Texte_Temp3 = Operation.Text
-        Operation.Text = Language.Item(66)
+    Private Sub ClickCpyDossier(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopieFTP.MouseEnter
+        Texte_Temp3 = TextBox_InfoPartage.Text
+        TextBox_InfoPartage.Text = Language.Item(66)
     End Sub
 
-    Private Sub ClickDesign(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ClickDesign(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblPathFTP.Leave
 
         ' This local zd is a String that hides the Integer field of the same name inside this
         ' handler.
@@ -241,8 +240,8 @@ Partial Public Class Collector
         Dim Impaire As Object
         Dim i As Object
         ' 꿍꿔 holds the last accepted text, so an unchanged entry is not processed again.
-        If 꿍꿔 <> DesignList.Text Then
-            zd = DesignList.Text
+        If 꿍꿔 <> lblPathFTP.Text Then
+            zd = lblPathFTP.Text
             If zd <> Language.Item(0) Then
                 Paire = Language.Item(116)
                 Impaire = Language.Item(117)
@@ -255,44 +254,44 @@ Partial Public Class Collector
                 Next i
 
                 zd = Trim(zd)
-                DesignList.Text = zd
+                lblPathFTP.Text = zd
                 ' A rejected name clears the field and returns focus without touching the
                 ' registry.
-                If InStr(DesignList.Text, Language.Item(118)) < InStrRev(DesignList.Text, Language.Item(68)) And (DesignList.Text.Length - InStrRev(DesignList.Text, Language.Item(68))) < 2 Or InStr(DesignList.Text, Language.Item(68)) = 0 Or InStr(Microsoft.VisualBasic.Right(DesignList.Text, 5), Language.Item(68)) = 0 Or Microsoft.VisualBasic.Left(DesignList.Text, 1) = Language.Item(118) Then
-                    Operation.Text = Language.Item(119)
-                    DesignList.Text = Language.Item(0)
-                    DesignList.Focus()
+                If InStr(lblPathFTP.Text, Language.Item(118)) < InStrRev(lblPathFTP.Text, Language.Item(68)) And (lblPathFTP.Text.Length - InStrRev(lblPathFTP.Text, Language.Item(68))) < 2 Or InStr(lblPathFTP.Text, Language.Item(68)) = 0 Or InStr(Microsoft.VisualBasic.Right(lblPathFTP.Text, 5), Language.Item(68)) = 0 Or Microsoft.VisualBasic.Left(lblPathFTP.Text, 1) = Language.Item(118) Then
+                    TextBox_InfoPartage.Text = Language.Item(119)
+                    lblPathFTP.Text = Language.Item(0)
+                    lblPathFTP.Focus()
                     Exit Sub
                 End If
-                ' The old registry value is read before it is overwritten so FichList can swap the
+                ' The old registry value is read before it is overwritten so txtFTPCreerDossier can swap the
                 ' old name for the new one.
-                Dim ValeurPrecedente = My.Computer.Registry.GetValue(꿍꿘, Language.Item(120), Nothing)
+                Dim ValeurPrecedente = My.Computer.Registry.GetValue(Cle_Application, Language.Item(120), Nothing)
                 If ValeurPrecedente = Nothing Then ValeurPrecedente = Language.Item(0)
-                My.Computer.Registry.SetValue(꿍꿘, Language.Item(120), DesignList.Text)
-                DesignList.Text = zd
-                꿍꿔 = DesignList.Text
-                꿍끁 = My.Computer.Registry.GetValue(꿍꿘, Language.Item(121), Nothing)
-                MajListeDesign()
+                My.Computer.Registry.SetValue(Cle_Application, Language.Item(120), lblPathFTP.Text)
+                lblPathFTP.Text = zd
+                꿍꿔 = lblPathFTP.Text
+                꿍끁 = My.Computer.Registry.GetValue(Cle_Application, Language.Item(121), Nothing)
+                ChargementConfig_txtFTPCreerDossier()
 
-                zd = DesignList.Text
-                If FichList.Text <> Language.Item(0) And ValeurPrecedente <> Language.Item(0) Then
-                    FichList.Text = FichList.Text.Replace(ValeurPrecedente, 꿍꿔)
-                    FichList.Text = FichList.Text.Replace(Language.Item(122) + 꿍끁, Language.Item(123))
+                zd = lblPathFTP.Text
+                If txtFTPCreerDossier.Text <> Language.Item(0) And ValeurPrecedente <> Language.Item(0) Then
+                    txtFTPCreerDossier.Text = txtFTPCreerDossier.Text.Replace(ValeurPrecedente, 꿍꿔)
+                    txtFTPCreerDossier.Text = txtFTPCreerDossier.Text.Replace(Language.Item(122) + 꿍끁, Language.Item(123))
                 Else
-                    FichList.Text = DesignList.Text
-                    FichList.Text += Language.Item(124)
+                    txtFTPCreerDossier.Text = lblPathFTP.Text
+                    txtFTPCreerDossier.Text += Language.Item(124)
                 End If
 
                 ' The field is disabled once a name is accepted.
-                DesignList.Enabled = False
+                lblPathFTP.Enabled = False
             End If
         End If
     End Sub
 
     Private Sub ClickPJ(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The status text is kept in Texte_Temp7 before the tooltip text replaces it.
-        Texte_Temp7 = Operation.Text
-        Operation.Text = ToolList.GetToolTip(sender).Replace(Language.Item(126), Language.Item(0))
+        Texte_Temp7 = TextBox_InfoPartage.Text
+        TextBox_InfoPartage.Text = ToolTip_Aide.GetToolTip(sender).Replace(Language.Item(126), Language.Item(0))
         If sender.name = Language.Item(82) Or sender.name = Language.Item(85) Then
             PJ잠금TBTX.Text = Language.Item(127)
         End If

@@ -7,7 +7,17 @@ Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub Bouton_Envoyer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    ''' <summary>
+    ''' Program version written in the header of the listing.
+    ''' </summary>
+    Private NumeroVersion As String = My.Application.Info.Version.ToString()
+    ''' <summary>
+    ''' Empty: the header carries the generic user lines; otherwise the user's code and name.
+    ''' Nothing sets it.
+    ''' </summary>
+    Private Entete_Utilisateur As String
+
+    Private Sub Bouton_Envoyer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnvoiFTP.Click
 
         Dim Time_display As DateTime
         Dim Diff_time As TimeSpan
@@ -26,14 +36,14 @@ Partial Public Class Collector
         ' Both buttons stay disabled while DoEvents pumps messages below, so a second click cannot
         ' start another export mid-run. Every exit after this point must go through label 9875321,
         ' which re-enables them.
-        Bouton_Envoyer.Enabled = False
+        btnEnvoiFTP.Enabled = False
         Bouton_Recevoir.Enabled = False
 
-        Dim Code_utilisateur As Object = TextBox_Code.Text
+        Dim Code_utilisateur As Object = TextBox_Compte_Utilisateur.Text
 
         If Code_utilisateur = vbNullString Then
             MsgBox(d_char56, MsgBoxStyle.Exclamation, d_char39)
-            TextBox_Code.Focus()
+            TextBox_Compte_Utilisateur.Focus()
             ' GoTo instead of Exit Sub, so the common exit block restores the buttons and cursor.
             GoTo 9875321
         End If
@@ -73,7 +83,7 @@ Partial Public Class Collector
             fichier_listeArea.WriteLine(d_char50)
         Else
             fichier_listeArea.WriteLine(d_char12045 & Code_utilisateur & d_char12046)
-            fichier_listeArea.WriteLine(d_char12047 & TextBox_Nom.Text & d_char48)
+            fichier_listeArea.WriteLine(d_char12047 & TextBox_Pseudo.Text & d_char48)
         End If
 
         Cursor = Cursors.WaitCursor
@@ -115,9 +125,9 @@ Partial Public Class Collector
         End While
         Reader.Close()
 
-        ProgressBar_Sample.Maximum = RowCounter
-        ProgressBar_Sample.Minimum = 0
-        ProgressBar_Sample.Refresh()
+        ProgressBarFTP.Maximum = RowCounter
+        ProgressBarFTP.Minimum = 0
+        ProgressBarFTP.Refresh()
 
         Label_ExportMC.Visible = True
 
@@ -138,7 +148,7 @@ Partial Public Class Collector
             If i Mod 7 = 1 Then ' délai d'apparition de la table d'avancement
 
                 Label_ExportMC.Text = d_char46 & CStr(i + 1) & d_char47 & RowCounter & d_char51031 & ArrayValues(0, i) & d_char50993 & ArrayValues(1, i) & d_char51031 & d_char53206
-                ProgressBar_Sample.Value = i
+                ProgressBarFTP.Value = i
                 ' The flag is cleared just before DoEvents, so only a cancel click processed
                 ' during this pump is seen.
                 CancelPressed = False
@@ -147,8 +157,8 @@ Partial Public Class Collector
 
                 ' Minutes and leftover seconds, for example 125 s gives Int(2.08) = 2 and 125 -
                 ' 120 = 5.
-                Temps_restant.Text = d_char46965 & Int(Diff_time.TotalMinutes) & d_char36895 & Int(Diff_time.TotalSeconds) - 60 * Int(Diff_time.TotalMinutes) & d_char36898
-                ComboBox_vues.SelectedIndex = 7
+                lblnb1ma.Text = d_char46965 & Int(Diff_time.TotalMinutes) & d_char36895 & Int(Diff_time.TotalSeconds) - 60 * Int(Diff_time.TotalMinutes) & d_char36898
+                Onglets.SelectedIndex = 7
                 Application.DoEvents()
 
                 If CancelPressed = True Then
@@ -510,9 +520,9 @@ Partial Public Class Collector
         ' bytes gives 2.5, which becomes 2.
         Dim MaximumProgress As Object = File_infos.Length / 1024
 
-        ProgressBar_Sample.Minimum = 0
-        ProgressBar_Sample.Maximum = MaximumProgress
-        ProgressBar_Sample.Value = 0
+        ProgressBarFTP.Minimum = 0
+        ProgressBarFTP.Maximum = MaximumProgress
+        ProgressBarFTP.Value = 0
 
         Dim area_temporaire As String = Replace_all_characters(ComboBox_Area.Text.ToLower)
         Dim nom_fichier_photo As String = ComboBox_Area.Text.ToLower
@@ -533,7 +543,7 @@ Partial Public Class Collector
             GoTo 36
         End If
 
-        Temps_restant.Text = d_char41089
+        lblnb1ma.Text = d_char41089
         Dim conv_size = FileLen(NomFichierListeArea)
         Dim ask_format As String
 
@@ -545,8 +555,8 @@ Partial Public Class Collector
             ask_format = FormatNumber(conv_size / (1024), 0) & d_char32529
         End If
 
-        If MsgBox(d_char41105 & ask_format & d_char261508 & TextBox_Code.Text & d_char34892, MsgBoxStyle.YesNo + MsgBoxStyle.Question, d_char39) = MsgBoxResult.No Then
-            Temps_restant.Text = d_char36893
+        If MsgBox(d_char41105 & ask_format & d_char261508 & TextBox_Compte_Utilisateur.Text & d_char34892, MsgBoxStyle.YesNo + MsgBoxStyle.Question, d_char39) = MsgBoxResult.No Then
+            lblnb1ma.Text = d_char36893
             GoTo 35
         End If
 
@@ -554,13 +564,13 @@ Partial Public Class Collector
         ' confirmation or ping sets d_char36893, so label 35 deletes the files.
         If PingFTP = False Then
             MsgBox(d_char26500633, MsgBoxStyle.Exclamation, d_char41177)
-            Temps_restant.Text = d_char36893
+            lblnb1ma.Text = d_char36893
             GoTo 35
         End If
 
-        If CheckBox_HorsLigne.Checked = True Then
+        If CheckBox_Hors_Connexion.Checked = True Then
             MsgBox(d_char41112, MsgBoxStyle.Exclamation, d_char41177)
-            ' Temps_restant is left unchanged here, so the cleanup at label 35 keeps both files.
+            ' lblnb1ma is left unchanged here, so the cleanup at label 35 keeps both files.
             GoTo 35
         End If
 
@@ -572,12 +582,12 @@ Partial Public Class Collector
         FtpClientUpload.UploadFileAsync(New Uri(Site_ftp & d_char41170 & Code_utilisateur & ".xlm"), NomFichierListeArea.ToString.Replace(".csv", ".xlm"))
 
 
-        ' The loop ends only when Temps_restant.Text becomes d_char36893. Nothing in this method
+        ' The loop ends only when lblnb1ma.Text becomes d_char36893. Nothing in this method
         ' sets it during the loop, so it depends on handlers run by DoEvents.
-        While Temps_restant.Text <> d_char36893
+        While lblnb1ma.Text <> d_char36893
             Application.DoEvents()
             Cursor = Cursors.WaitCursor
-            If ComboBox_vues.SelectedIndex <> 7 Then ComboBox_vues.SelectedIndex = 7
+            If Onglets.SelectedIndex <> 7 Then Onglets.SelectedIndex = 7
         End While
 
 35:
@@ -585,7 +595,7 @@ Partial Public Class Collector
         Try
             ' Files are removed only after the upload finished or was declined, since the async
             ' upload may still be reading the .xlm.
-            If Temps_restant.Text = d_char36893 Then
+            If lblnb1ma.Text = d_char36893 Then
                 If File.Exists(NomFichierListeArea) Then File.Delete(NomFichierListeArea)
                 If File.Exists(NomFichierListeArea.ToString.Replace(".csv", ".xlm")) Then File.Delete(NomFichierListeArea.ToString.Replace(".csv", ".xlm"))
             End If
@@ -621,11 +631,11 @@ Partial Public Class Collector
 
             Dim Count_photosTotal As Integer = Commande.ExecuteScalar
 
-            ProgressBar_Sample.Maximum = Count_photosTotal
+            ProgressBarFTP.Maximum = Count_photosTotal
             Commande.CommandText = ZipCode01_Img
             Reader = Commande.ExecuteReader
-            ProgressBar_Sample.Minimum = 0
-            ProgressBar_Sample.Value = 0
+            ProgressBarFTP.Minimum = 0
+            ProgressBarFTP.Value = 0
             Dim TotImg As Integer = 0
             Dim File_image01, File_image02 As String
             Label_ExportMC.Visible = True
@@ -675,13 +685,13 @@ Partial Public Class Collector
                     If TotImg Mod 3 = 1 Then ' délai d'apparition de la table d'avancement
 
                         Label_ExportMC.Text = d_char12053 & nom_photo & d_char50993 & extension_format & d_char2432
-                        ProgressBar_Sample.Value = TotImg
+                        ProgressBarFTP.Value = TotImg
                         CancelPressed = False
                         ' Comparer DateTime.Current et DateTime_start pour avoir le temps écoulé
                         Diff_time = DateTime.Now.Subtract(Time_display)
 
-                        Temps_restant.Text = d_char46965 & Int(Diff_time.TotalMinutes) & d_char36895 & Int(Diff_time.TotalSeconds) - 60 * Int(Diff_time.TotalMinutes) & d_char36898
-                        ComboBox_vues.SelectedIndex = 7
+                        lblnb1ma.Text = d_char46965 & Int(Diff_time.TotalMinutes) & d_char36895 & Int(Diff_time.TotalSeconds) - 60 * Int(Diff_time.TotalMinutes) & d_char36898
+                        Onglets.SelectedIndex = 7
                         Application.DoEvents()
 
                         If CancelPressed = True Then
@@ -784,23 +794,23 @@ Partial Public Class Collector
                 End If
 
 
-                If MsgBox(d_char41105 & File_info_ZIP_F & d_char45887 & Nb_images.ToString & d_char26500 & TextBox_Code.Text & d_char34892, MsgBoxStyle.YesNo + MsgBoxStyle.Question, d_char39) = MsgBoxResult.No Then
-                    Temps_restant.Text = d_char36893
+                If MsgBox(d_char41105 & File_info_ZIP_F & d_char45887 & Nb_images.ToString & d_char26500 & TextBox_Compte_Utilisateur.Text & d_char34892, MsgBoxStyle.YesNo + MsgBoxStyle.Question, d_char39) = MsgBoxResult.No Then
+                    lblnb1ma.Text = d_char36893
                 Else
 
-                    Temps_restant.Text = d_char41089
+                    lblnb1ma.Text = d_char41089
                     FtpClientUpload.Credentials = New System.Net.NetworkCredential(stringUserMdp(0), stringUserMdp(1))
                     FtpClientUpload.UploadFileAsync(New Uri(Site_ftp & d_char41170 & Code_utilisateur & ".xlm"), Nom_fichier_ZIP)
 
-                    While Temps_restant.Text <> d_char36893
+                    While lblnb1ma.Text <> d_char36893
                         Application.DoEvents()
                         Cursor = Cursors.WaitCursor
-                        If ComboBox_vues.SelectedIndex <> 7 Then ComboBox_vues.SelectedIndex = 7
+                        If Onglets.SelectedIndex <> 7 Then Onglets.SelectedIndex = 7
                     End While
                 End If
 
                 ' The zip is kept only while an upload is still running.
-                If Temps_restant.Text = d_char36893 And File.Exists(Nom_fichier_ZIP) = True Then File.Delete(Nom_fichier_ZIP)
+                If lblnb1ma.Text = d_char36893 And File.Exists(Nom_fichier_ZIP) = True Then File.Delete(Nom_fichier_ZIP)
 
             Catch ex As Exception
 
@@ -822,11 +832,52 @@ Partial Public Class Collector
         ' Single exit point that restores the cursor, buttons and progress display on every path.
         Cursor = Cursors.Default
         Bouton_Recevoir.Enabled = True
-        Bouton_Envoyer.Enabled = True
+        btnEnvoiFTP.Enabled = True
 
-        Temps_restant.Text = d_char41074
-        ProgressBar_Sample.Value = 0
-        Label_Etat.Text = vbNullString
+        lblnb1ma.Text = d_char41074
+        ProgressBarFTP.Value = 0
+        TextBox_InfoPartage.Text = vbNullString
 
     End Sub
+
+    ''' <summary>
+    ''' Fills ListBox_Areas with the countries that hold stamps of the three lists, and
+    ''' ComboBox_Area with the same countries after its first item (index 0: all countries),
+    ''' keeping the country chosen in it. False when the base has none.
+    ''' </summary>
+    Private Function Charger_Liste_Areas() As Boolean
+        Dim Commande As OleDbCommand = BddTimbres.CreateCommand
+        Commande.CommandText = RequeteListeAreas
+        Dim Lecteur As OleDbDataReader = Commande.ExecuteReader()
+        Dim Choix As String = ComboBox_Area.Text
+        ListBox_Areas.Items.Clear()
+        ComboBox_Area.Items.Clear()
+        ComboBox_Area.Items.Add(ToutesLesAreas)
+        While Lecteur.Read()
+            ListBox_Areas.Items.Add(Lecteur.GetValue(0).ToString)
+            ComboBox_Area.Items.Add(Lecteur.GetValue(0).ToString)
+        End While
+        Lecteur.Close()
+        ComboBox_Area.SelectedIndex = Math.Max(0, ComboBox_Area.Items.IndexOf(Choix))
+        Return ListBox_Areas.Items.Count > 0
+    End Function
+
+    ''' <summary>
+    ''' Folds a text for the identifiers and folder names of the export: accents are removed and
+    ''' the characters that a file name or a tag cannot hold become d_char43; the d_char60002
+    ''' separators are kept. For example "côte d'ivoire;1960;12a" gives "cote_d_ivoire;1960;12a".
+    ''' </summary>
+    Private Function Replace_all_characters(ByVal Texte As String) As String
+        Dim Decompose As String = Texte.Normalize(System.Text.NormalizationForm.FormD)
+        Dim Resultat As New System.Text.StringBuilder
+        For Each Caractere As Char In Decompose
+            If Globalization.CharUnicodeInfo.GetUnicodeCategory(Caractere) = Globalization.UnicodeCategory.NonSpacingMark Then Continue For
+            If Char.IsLetterOrDigit(Caractere) OrElse d_char60002.IndexOf(Caractere) >= 0 OrElse Caractere = "-"c Then
+                Resultat.Append(Caractere)
+            Else
+                Resultat.Append(d_char43)
+            End If
+        Next
+        Return Resultat.ToString.Normalize(System.Text.NormalizationForm.FormC)
+    End Function
 End Class

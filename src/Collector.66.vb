@@ -11,7 +11,7 @@ Partial Public Class Collector
     Private zc As StreamReader
 
     Private 꿍뀪 As Double
-    Private 꿍꿉, 뀭꿌, 뀭꿢 As Object
+    Private 뀭꿌, 뀭꿢 As Object
     Private 뀭꿵 As Object
     Private ReadOnly 뀭꿪 As Object
     Private 뀭꿻 As Double
@@ -22,11 +22,11 @@ Partial Public Class Collector
     ''' When e is Nothing the check runs silently: no result dialog is shown, and the outcome
     ''' goes to the status labels instead.
     ''' </summary>
-    Private Sub 뀩꿜(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub Check_Zoom_Click(ByVal e As Object, ByVal o As EventArgs)
 
         Label_ExportMC.Visible = False
-        If 꿍꿉 = False Then
-            뀩뀤.Text = a.f.뀔뀆()
+        If CléUSB = False Then
+            Lab_GoogleFTP.Text = a.f.뀔뀆()
             뀩뀘.Text = a.f.뀔뀆()
             Exit Sub
         End If
@@ -39,22 +39,22 @@ Partial Public Class Collector
                     MsgBox(a.f.꿛꿆(), MsgBoxStyle.Exclamation, a.f.뀔뀖())
                 End If
             End If
-            뀩뀤.Text = a.f.뀔뀙()
+            Lab_GoogleFTP.Text = a.f.뀔뀙()
             뀩뀘.Text = a.f.뀔뀙()
             Exit Sub
         End If
-        꿍꿺()
+        Verifications()
         If PingFTP = False Then
             If Not (IsNothing(e)) Then
                 MsgBox(a.f.꿛꿆(), MsgBoxStyle.Exclamation, a.f.뀔뀖())
             End If
             뀩뀸.Focus()
-            꿍뀭.Checked = True
-            뀩뀤.ForeColor = Color.OrangeRed
-            뀩뀤.Text = a.f.꿢꿮()
+            CheckBox_Hors_Connexion.Checked = True
+            Lab_GoogleFTP.ForeColor = Color.OrangeRed
+            Lab_GoogleFTP.Text = a.f.꿢꿮()
             Exit Sub
         Else
-            If 꿍뀭.Checked Then
+            If CheckBox_Hors_Connexion.Checked Then
                 ' This message appears even in silent mode, because e is not checked here.
                 MsgBox(a.f.뀔꿖(), MsgBoxStyle.Exclamation, a.f.뀔뀖())
                 Exit Sub
@@ -62,14 +62,14 @@ Partial Public Class Collector
             End If
         End If
 
-        뀩꿉.Visible = True
+        Label_Patienter.Visible = True
         ' Downloads run on the UI thread, so the indicator is only painted if the form is
         ' refreshed first.
         Me.Refresh()
 
         Dim myFile_info As String = Dossier_Appli & a.f.꿛꿼()
         Dim myFile_arti As String = Dossier_Appli & a.f.꿛뀢()
-        Dim myFile_jour As String = Dossier_Appli & a.f.꿢뀏() & 뀀뀣.SelectedIndex & a.f.꿢뀶()
+        Dim myFile_jour As String = Dossier_Appli & a.f.꿢뀏() & CheckedList_Collections.SelectedIndex & a.f.꿢뀶()
 
         Dim PPWeb As Object = New PPWebFunction(Site_ftp, Dossier_ftp, stringUserMdp(0), stringUserMdp(1))
 
@@ -95,18 +95,18 @@ Partial Public Class Collector
 
                 ' CInt throws on non-numeric label text, and that exception is handled by the
                 ' Catch below. The count must not exceed the list's items.
-                Dim LastAddLigne1 As Object = CInt(뀌.Text)
+                Dim LastAddLigne1 As Object = CInt(TextBox_Nb_Pays.Text)
                 If LastAddLigne1 > 0 Then
                     For i As Integer = 0 To LastAddLigne1 - 1
-                        Dim LigneDeplu2 As Object = 꿒.Items(i).ToString.ToUpper() & a.f.꿵꿌()
+                        Dim LigneDeplu2 As Object = Liste_Pays.Items(i).ToString.ToUpper() & a.f.꿵꿌()
                         writer2.WriteLine(LigneDeplu2)
                     Next
                 End If
 
-                Dim LastAddLigne2 As Object = CInt(꿛.Text)
+                Dim LastAddLigne2 As Object = CInt(TextBox_Nb_Lots.Text)
                 If LastAddLigne2 > 0 Then
                     For i As Integer = 0 To LastAddLigne2 - 1
-                        Dim LigneDeplu2 As Object = 꿤.Items(i).ToString.ToUpper() & a.f.꿵꿌()
+                        Dim LigneDeplu2 As Object = Liste_Lots_Thèmes.Items(i).ToString.ToUpper() & a.f.꿵꿌()
                         writer2.WriteLine(LigneDeplu2)
                     Next
                 End If
@@ -188,7 +188,9 @@ Partial Public Class Collector
                 Tableau_INFO(0, nombredeligne_info + 1 + Indice) = reader.ToString.ToUpper()
                 ReDim Preserve Tableau_INFO(2, nombredeligne_info + 1 + Indice + 1)
             Next
-            nombredeligne_info = nombredeligne_info + Indice - 1
+            ' Here Indice is the count of the second file, so this is the last filled index of
+            ' both files together.
+            nombredeligne_info = nombredeligne_info + Indice
             zc.Close()
 
             Dim Found As Object = False
@@ -258,7 +260,7 @@ Partial Public Class Collector
                 Liste_Doublon = Liste_Doublon + a.f.뀔꿨()
             End If
 
-            뀩꿉.Visible = False
+            Label_Patienter.Visible = False
 
             If Not (IsNothing(e)) Then
                 Dim rep As MsgBoxResult
@@ -269,12 +271,12 @@ Partial Public Class Collector
                 Else
                     rep = MsgBox(a.f.뀔뀡(), MsgBoxStyle.Information + MsgBoxStyle.YesNo, a.f.뀔꿧())
                 End If
-                ' Yes switches to tab 7 and runs 뀩뀀 with Nothing.
+                ' Yes switches to tab 7 and runs the full server load, Chargement.
                 If rep = MsgBoxResult.Yes Then
-                    꿠.SelectedIndex = 7
-                    뀀뀓.Refresh()
+                    Onglets.SelectedIndex = 7
+                    Bouton_Sauvegarde.Refresh()
                     Me.Refresh()
-                    뀩뀀(Nothing, Nothing)
+                    Chargement()
                 End If
 
 
@@ -302,7 +304,7 @@ Partial Public Class Collector
 
             ' zc may already be closed here, and closing it again does nothing.
             If zc IsNot Nothing Then zc.Close()
-            뀩꿉.Visible = False
+            Label_Patienter.Visible = False
             MsgBox(a.f.뀔꿚(), MsgBoxStyle.Exclamation, a.f.뀔뀢())
             If IO.File.Exists(myFile_arti) Then
                 IO.File.Delete(myFile_arti)
@@ -325,12 +327,42 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub 뀩꿭(ByVal e As Object, ByVal o As EventArgs)
+    ''' <summary>
+    ''' Sets PingFTP (the program's FTP server answers) and PingBeltebex (its web site answers).
+    ''' Both are tried on the host of Site_ftp: the FTP server on the address's port (21 for
+    ''' ftp://), the web site on port 80. A failure, or an empty Site_ftp, leaves the flag False.
+    ''' </summary>
+    Private Sub Verifications()
+        PingFTP = False
+        PingBeltebex = False
+        Dim Adresse As Uri = Nothing
+        If String.IsNullOrEmpty(Site_ftp) OrElse Not Uri.TryCreate(Site_ftp, UriKind.Absolute, Adresse) Then Exit Sub
+        PingFTP = Serveur_Repond(Adresse.Host, If(Adresse.Port > 0, Adresse.Port, 21))
+        PingBeltebex = Serveur_Repond(Adresse.Host, 80)
+    End Sub
+
+    ''' <summary>
+    ''' True when a TCP connection to Hote:Port opens within two seconds; never throws.
+    ''' </summary>
+    Private Function Serveur_Repond(ByVal Hote As String, ByVal Port As Integer) As Boolean
+        Try
+            Using Client As New System.Net.Sockets.TcpClient()
+                Dim Essai As IAsyncResult = Client.BeginConnect(Hote, Port, Nothing, Nothing)
+                If Not Essai.AsyncWaitHandle.WaitOne(2000) Then Return False
+                Client.EndConnect(Essai)
+                Return Client.Connected
+            End Using
+        Catch
+            Return False
+        End Try
+    End Function
+
+    Private Sub 뀩꿭(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox_ContextMenuStrip5.Click
         ' This acts on the control stored by 꿍, not on the current ActiveControl.
         CallByName(뀭꿵, a.f.꿵뀫(), CallType.Let, a.f.뀫())
     End Sub
 
-    Private Sub 뀩뀰(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub 뀩뀰(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox_ContextMenuStrip2.Click
         If Clipboard.ContainsText = True Then
             ' Only text is pasted; any other clipboard content gets a message.
             CallByName(뀭꿵, a.f.꿛뀪(), CallType.Let, Clipboard.GetText())
@@ -339,7 +371,7 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub 뀩뀻(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub 뀩뀻(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox_ContextMenuStrip1.Click
         If CallByName(뀭꿵, a.f.꿵뀫(), CallType.Get) = a.f.뀫() Then Exit Sub
         If CallByName(뀭꿵, a.f.꿐뀼(), CallType.Get) = a.f.꿍꿢() Then Exit Sub
         ' When the property named by 꿛뀪 equals 뀫(), the property named by 꿵뀫 is copied
@@ -355,41 +387,41 @@ Partial Public Class Collector
     ''' The active control is captured before the menu takes focus; cut, copy and paste act on
     ''' this stored control.
     ''' </summary>
-    Private Sub 꿍(ByVal e As Object, ByVal o As CancelEventArgs)
+    Private Sub 꿍(ByVal e As Object, ByVal o As CancelEventArgs) Handles ComboBox_ContextMenuStrip.Opening
         뀭꿵 = Me.ActiveControl
-        뀀뀡.Enabled = True
-        뀀뀏.Enabled = True
-        꿒꿟.Enabled = True
-        꿒꿴.Enabled = True
-        뀀뀏.Select()
+        ComboBox_ContextMenuStrip1.Enabled = True
+        ComboBox_ContextMenuStrip2.Enabled = True
+        ComboBox_ContextMenuStrip3.Enabled = True
+        ComboBox_ContextMenuStrip4.Enabled = True
+        ComboBox_ContextMenuStrip2.Select()
         ' InStr returns a nonzero position when the text is found, and that counts as True
         ' here.
         If InStr(CallByName(뀭꿵, a.f.꿐뀼(), CallType.Get), a.f.뀔꿳()) Or CallByName(뀭꿵, a.f.꿐뀼(), CallType.Get) = a.f.꿍뀪() Then
-            뀀뀏.Enabled = False
-            뀀뀶.Enabled = False
-            뀀꿳.Enabled = False
-            뀀꿽.Enabled = False
-            꿒꿟.Enabled = False
-            꿒꿴.Enabled = False
+            ComboBox_ContextMenuStrip2.Enabled = False
+            ComboBox_ContextMenuStrip5.Enabled = False
+            ComboBox_ContextMenuStrip6.Enabled = False
+            ComboBox_ContextMenuStrip7.Enabled = False
+            ComboBox_ContextMenuStrip3.Enabled = False
+            ComboBox_ContextMenuStrip4.Enabled = False
             Exit Sub
         End If
         If CallByName(뀭꿵, a.f.꿐뀼(), CallType.Get) = a.f.꿏꿨() Or CallByName(뀭꿵, a.f.꿐뀫(), CallType.Get) = a.f.꿌뀃() Or CallByName(뀭꿵, a.f.꿐뀫(), CallType.Get) = a.f.꿏뀆() Then
-            뀀뀶.Enabled = False
-            뀀꿳.Enabled = False
-            뀀꿽.Enabled = False
+            ComboBox_ContextMenuStrip5.Enabled = False
+            ComboBox_ContextMenuStrip6.Enabled = False
+            ComboBox_ContextMenuStrip7.Enabled = False
         Else
-            뀀뀶.Enabled = True
-            뀀꿳.Enabled = True
-            뀀꿽.Enabled = True
+            ComboBox_ContextMenuStrip5.Enabled = True
+            ComboBox_ContextMenuStrip6.Enabled = True
+            ComboBox_ContextMenuStrip7.Enabled = True
         End If
-        If (CallByName(뀭꿵, a.f.꿐뀫(), CallType.Get) = a.f.뀭꿌() Or CallByName(뀭꿵, a.f.꿐뀫(), CallType.Get) = a.f.뀭꿻()) And 뀩().BackColor <> 뀭뀴 Then
-            뀀뀏.Enabled = False
+        If (CallByName(뀭꿵, a.f.꿐뀫(), CallType.Get) = a.f.뀭꿌() Or CallByName(뀭꿵, a.f.꿐뀫(), CallType.Get) = a.f.뀭꿻()) And Liste_Timbres.BackColor <> 뀭뀴 Then
+            ComboBox_ContextMenuStrip2.Enabled = False
             Exit Sub
         End If
         If CallByName(뀭꿵, a.f.꿐뀫(), CallType.Get) = a.f.뀭꿩() Or CallByName(뀭꿵, a.f.꿐뀫(), CallType.Get) = a.f.뀭뀙() Or CallByName(뀭꿵, a.f.꿐뀫(), CallType.Get) = a.f.뀭꿪() Or CallByName(뀭꿵, a.f.꿐뀫(), CallType.Get) = a.f.뀭꿢() Then
-            뀀뀡.Enabled = True
-            뀀뀏.Enabled = False
-            뀀뀶.Select()
+            ComboBox_ContextMenuStrip1.Enabled = True
+            ComboBox_ContextMenuStrip2.Enabled = False
+            ComboBox_ContextMenuStrip5.Select()
         End If
     End Sub
 

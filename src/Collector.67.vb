@@ -3,8 +3,24 @@ Imports System.Data.OleDb
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
+    ' Edit state of the sheet, used only by this file.
+    Dim Text_Annee_Erreur As Boolean
+    Dim Doit_on_sauvegarder As Boolean
+    Dim Traitement_en_cours As Boolean
+    Dim Selection_en_cours As Boolean
+    Dim Modification_en_attente As Boolean
+    Dim Etat_Saisie As Integer
+
     Private Sub Valider_Saisie(ByVal e As Object, _
-                               ByVal o As EventArgs)
+                               ByVal o As EventArgs) Handles TextBox_CoteNeuf.Leave, TextBox_CoteOblitere.Leave, TextBox_ValeurCouleur.Leave, _
+        TextBox_Description.Leave, RichTextBox_Observation.Leave, TextBox_DateEmission.Leave, TextBox_DateRetrait.Leave, _
+        TextBox_Tirage.Leave, ComboBox_Dentelure.Leave, ComboBox_Impression.Leave, ComboBox_Graveur.Leave, _
+        ComboBox_Dessinateur.Leave, ComboBox_Album.Leave, TextBox_Numero2.Leave, ComboBox_Numero3.Leave, _
+        ComboBox_Thème.Leave, TextBox_Valeur.Leave, TextBox_Valeur2.Leave, TextBox_Valeur1.Leave, _
+        ComboBox_NbNeuf.Leave, ComboBox_NbOblitere.Leave, ComboBox_NbNeuf2.Leave, ComboBox_NbOblitere2.Leave, _
+        ComboBox_NbNeuf1.Leave, ComboBox_NbOblitere1.Leave, ComboBox_Qualité.Leave, ComboBox_QualitéDispo.Leave, _
+        ComboBox_QualitéManco.Leave, CheckBox_Série.Leave, CheckBox_SérieDispo.Leave, CheckBox_SérieManco.Leave, _
+        ComboBox_Lots.Leave, TextBox_Année.Leave
 
         Dim Quantite As Integer
 
@@ -16,15 +32,15 @@ Partial Public Class Collector
         Dim Nom, Code_Postal As String
         Dim Nb_Decimales, Prenom, Annee As Object
 
-        Nom = Trim(Text_Nom.Text)
-        Prenom = Trim(Text_Prenom.Text)
-        Annee = Trim(Text_Annee.Text)
+        Nom = Trim(TextBox_Numero_Timbre.Text)
+        Prenom = Trim(ComboBox_Lots.Text)
+        Annee = Trim(TextBox_Année.Text)
 
         ' A non-numeric year stops before any SQL is built. The buffer is still cleared, as at
         ' the normal end.
         If IsNumeric(Annee) = False Then
             Text_Annee_Erreur = True
-            Label_Text_Annee_Erreur.Text = Ressources.Chaines.Msg_Champ_Non_Numerique()
+            Label_ListeTimbresInfoOrigine.Text = Ressources.Chaines.Msg_Champ_Non_Numerique()
 
             MsgBox(Ressources.Chaines.Msg_Champ_Non_Numerique(), _
                    MsgBoxStyle.Exclamation, Ressources.Chaines.Titre_Message())
@@ -33,7 +49,7 @@ Partial Public Class Collector
             Exit Sub
         End If
 
-        Code_Postal = Trim(Text_Code_Postal.Text)
+        Code_Postal = Trim(ComboBox_Pays.Text)
 
         Dim Valeur_à_Modifier(0) As Object
         Dim Ligne_Selectionnée(0) As Object
@@ -49,23 +65,23 @@ Partial Public Class Collector
         ' exits before writing.
         Somme = -1
 
-        Dim Couleur_Actif As System.Drawing.Color = Couleur_Defaut
+        Dim Couleur_Actif As System.Drawing.Color = CouleurFond
         Dim Timbre_Selectionne, Pays_Selectionne As Object
 
         'on place la ligne séléctionnée dans une variable
-        Dim Index_Timbre As Integer = CBID_Code_Timbre.SelectedIndex - 1
+        Dim Index_Timbre As Integer = Liste_Années.SelectedIndex - 1
 
         Index_Timbre.ToString.Replace(Ressources.Chaines.Motif_Index(), 0)
 
-        Timbre_Selectionne = CBID_Code_Timbre.SelectedItem
-        Pays_Selectionne = CBID_Choix_Pays.SelectedItem
+        Timbre_Selectionne = Liste_Années.SelectedItem
+        Pays_Selectionne = Liste_Pays.SelectedItem
 
         ' The seller field with several stamps selected and no row picked in the ID, product,
         ' note or code lists updates by stamp code rather than by row id.
-        If LB_SELLER.Focused And CBID_Code_Timbre.SelectedItems.Count > 0 _
-        And LB_ID.SelectedIndex = -1 And CBID_Code_ID.SelectedIndex = -1 And LB_NOTE.SelectedIndex = -1 And LB_PROD.SelectedIndex = -1 Then
+        If ComboBox_Dessinateur.Focused And Liste_Années.SelectedItems.Count > 0 _
+        And Liste_Timbres.SelectedIndex = -1 And Liste_Timbres2.SelectedIndex = -1 And ListBox_Mancoliste.SelectedIndex = -1 And ListBox_Dispoliste.SelectedIndex = -1 Then
 
-            Somme = CBID_Code_Timbre.SelectedItems.Count - 1
+            Somme = Liste_Années.SelectedItems.Count - 1
             If Somme < 0 Then Exit Sub
 
             ' Grows the array to Somme + 1 slots. For example, 3 selected stamps give Somme =
@@ -73,60 +89,60 @@ Partial Public Class Collector
             ReDim Preserve Ligne_Selectionnée(Somme)
             'On copie les timbres sélectionnés
             For n = 0 To Somme
-                Ligne_Selectionnée(n) = CBID_Code_Timbre.SelectedItems.Item(n)
+                Ligne_Selectionnée(n) = Liste_Années.SelectedItems.Item(n)
             Next
 
-            Dim Countalpha As Integer = CB_Choix_Alphabétique.SelectedIndex
+            Dim Countalpha As Integer = ListBox_Recherches.SelectedIndex
 
             ' Clearing and then setting the same index raises a selection change, which
             ' setting the unchanged index alone would not.
             If Countalpha = 15 Then
-                CB_Choix_Alphabétique.ClearSelected()
-                CB_Choix_Alphabétique.SelectedIndex = Countalpha
+                ListBox_Recherches.ClearSelected()
+                ListBox_Recherches.SelectedIndex = Countalpha
             End If
 
         Else
 
-            If LB_ID.BackColor = Couleur_Defaut Or LB_ID.BackColor = Couleur_Selection Then
-                Dim Id_index As Integer = CBID_Code_ID.SelectedIndex - 1
+            If Liste_Timbres.BackColor = CouleurFond Or Liste_Timbres.BackColor = Couleur_Selection Then
+                Dim Id_index As Integer = Liste_Timbres2.SelectedIndex - 1
                 Dim Id_Converti As Integer = CInt(Id_index.ToString.Replace(Ressources.Chaines.Motif_Index(), 0).ToString.Replace(Ressources.Chaines.Motif_Code(), 0))
 
                 ' With nothing selected Somme is -1, so the arrays resize to zero length and
                 ' CopyTo copies nothing before the exit below.
-                Somme = LB_ID.SelectedItems.Count - 1
+                Somme = Liste_Timbres.SelectedItems.Count - 1
                 ReDim Preserve Row(Somme)
                 ReDim Preserve Identifiant(Somme)
 
-                CBID_Code_ID.SelectedIndices.CopyTo(Row, 0)
-                LB_ID.SelectedItems.CopyTo(Identifiant, 0)
+                Liste_Timbres.SelectedIndices.CopyTo(Row, 0)
+                Liste_Timbres.SelectedItems.CopyTo(Identifiant, 0)
 
                 If Somme < 0 Then Exit Sub
 
-                Couleur_Actif = Couleur_ID
-                Dim Vide As Integer = CBID_Code_ID.Items.Count
+                Couleur_Actif = CouleurBordSelection
+                Dim Vide As Integer = Liste_Timbres2.Items.Count
 
                 ReDim Preserve Valeur_à_Modifier(Somme)
                 ReDim Preserve Column(Somme)
                 ReDim Preserve Index_Selection(Somme)
 
                 For n = 0 To Somme
-                    ' Tab_ID is indexed by list position, so it must stay in step with the
-                    ' order of LB_ID.
-                    Valeur_à_Modifier(n) = Tab_ID(LB_ID.SelectedIndices(n))
-                    Column(n) = LB_ID.SelectedIndices(n)
-                    Index_Selection(n) = LB_ID.SelectedIndices(n)
+                    ' 뀭꿛 is indexed by list position, so it must stay in step with the
+                    ' order of Liste_Timbres.
+                    Valeur_à_Modifier(n) = 뀭꿛(Liste_Timbres.SelectedIndices(n))
+                    Column(n) = Liste_Timbres.SelectedIndices(n)
+                    Index_Selection(n) = Liste_Timbres.SelectedIndices(n)
                 Next
             End If
             ' These blocks run in order and each overwrites the arrays and the active colour.
             ' When several lists qualify, notes win over products, and products over ids.
             ' Index_Selection and Identifiant are only filled by the ID block.
-            If LB_PROD.BackColor = Couleur_Prod And LB_PROD.SelectedItems.Count <> 0 Then
-                Dim Prod_index As Integer = LB_PROD.SelectedIndex - 1
+            If ListBox_Dispoliste.BackColor = CouleurAlerte And ListBox_Dispoliste.SelectedItems.Count <> 0 Then
+                Dim Prod_index As Integer = ListBox_Dispoliste.SelectedIndex - 1
                 Dim Prod_Converti As Integer = CInt(Prod_index.ToString.Replace(Ressources.Chaines.Motif_Index(), 0).ToString.Replace(Ressources.Chaines.Motif_Code(), 0))
 
-                Couleur_Actif = Couleur_Prod
-                Somme = LB_PROD.SelectedItems.Count - 1
-                Dim Vide As Integer = LB_PROD.Items.Count
+                Couleur_Actif = CouleurAlerte
+                Somme = ListBox_Dispoliste.SelectedItems.Count - 1
+                Dim Vide As Integer = ListBox_Dispoliste.Items.Count
 
                 If Somme < 0 Then Exit Sub
 
@@ -134,19 +150,19 @@ Partial Public Class Collector
                 ReDim Preserve Column(Somme)
 
                 For n = 0 To Somme
-                    Valeur_à_Modifier(n) = Tab_Prod(LB_PROD.SelectedIndices(n))
-                    Column(n) = LB_PROD.SelectedIndices(n)
+                    Valeur_à_Modifier(n) = 뀭뀄(ListBox_Dispoliste.SelectedIndices(n))
+                    Column(n) = ListBox_Dispoliste.SelectedIndices(n)
                 Next
 
             End If
-            If LB_NOTE.BackColor = Couleur_Note And LB_NOTE.SelectedItems.Count <> 0 Then
+            If ListBox_Mancoliste.BackColor = CouleurCaseC And ListBox_Mancoliste.SelectedItems.Count <> 0 Then
 
-                Dim Note_index As Integer = LB_NOTE.SelectedIndex - 1
+                Dim Note_index As Integer = ListBox_Mancoliste.SelectedIndex - 1
                 Dim Note_Converti As Integer = CInt(Note_index.ToString.Replace(Ressources.Chaines.Motif_Index(), 0).ToString.Replace(Ressources.Chaines.Motif_Code(), 0))
-                Couleur_Actif = Couleur_Note
+                Couleur_Actif = CouleurCaseC
 
-                Somme = LB_NOTE.SelectedItems.Count - 1
-                Dim Vide As Integer = LB_NOTE.Items.Count
+                Somme = ListBox_Mancoliste.SelectedItems.Count - 1
+                Dim Vide As Integer = ListBox_Mancoliste.Items.Count
 
                 If Somme < 0 Then Exit Sub
 
@@ -154,8 +170,8 @@ Partial Public Class Collector
                 ReDim Preserve Column(Somme)
 
                 For n = 0 To Somme
-                    Valeur_à_Modifier(n) = Tab_Note(LB_NOTE.SelectedIndices(n))
-                    Column(n) = LB_NOTE.SelectedIndices(n)
+                    Valeur_à_Modifier(n) = 뀭뀔(ListBox_Mancoliste.SelectedIndices(n))
+                    Column(n) = ListBox_Mancoliste.SelectedIndices(n)
                 Next
 
             End If
@@ -167,37 +183,37 @@ Partial Public Class Collector
         ' Page and option controls only change the ticket state and return. No SQL or reload
         ' runs, and the resets at the end are skipped too. A missing selection counts as index
         ' 0.
-        If CB_Page_Nombre.Focused = True Or LB_PAGE.Focused = True Or LB_Pages.Focused = True Then 'on agit sur la colonne page
+        If ComboBox_Qualité.Focused = True Or ComboBox_QualitéDispo.Focused = True Or ComboBox_QualitéManco.Focused = True Then 'on agit sur la colonne page
             Dim Pages As Integer = -1
 
-            If CB_Page_Nombre.Focused = True Then
-                Pages = CB_Page_Nombre.SelectedIndex
+            If ComboBox_Qualité.Focused = True Then
+                Pages = ComboBox_Qualité.SelectedIndex
                 If Pages = -1 Then Pages = 0
             End If
-            If LB_PAGE.Focused = True Then
-                Pages = LB_PAGE.SelectedIndex
+            If ComboBox_QualitéDispo.Focused = True Then
+                Pages = ComboBox_QualitéDispo.SelectedIndex
                 If Pages = -1 Then Pages = 0
             End If
-            If LB_Pages.Focused = True Then
-                Pages = LB_Pages.SelectedIndex
+            If ComboBox_QualitéManco.Focused = True Then
+                Pages = ComboBox_QualitéManco.SelectedIndex
                 If Pages = -1 Then Pages = 0
             End If
-            Modif_LB_TICKET(Valeur_à_Modifier, Pages)
+            SaveStatus(Valeur_à_Modifier, Pages)
             Exit Sub
         End If
 
-        If CB_Option_A.Focused = True Or CB_Option_B.Focused = True Or CB_Option_C.Focused = True Then
+        If CheckBox_Série.Focused = True Or CheckBox_SérieDispo.Focused = True Or CheckBox_SérieManco.Focused = True Then
 
-            Modif_LB_TICKET(Valeur_à_Modifier)
+            SaveStatus(Valeur_à_Modifier)
             Exit Sub
         End If
-        ' The two boxes are summed. For example, 3 in TB_Vendeur and 2 in LB_Acheteur give
+        ' The two boxes are summed. For example, 3 in ComboBox_NbOblitere and 2 in ComboBox_NbNeuf give
         ' Acheteur = 3 and Vendeur = 5. The entry separator is swapped so that Val reads the
         ' decimal part. The Integer assignments then round the result.
-        If LB_Acheteur.Focused = True Or TB_Vendeur.Focused = True Then
+        If ComboBox_NbNeuf.Focused = True Or ComboBox_NbOblitere.Focused = True Then
 
-            Dim Valeur_Texte_Acheteur As Integer = Val(TB_Vendeur.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))
-            Dim Valeur_Texte_Vendeur As Integer = CInt(Val(LB_Acheteur.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))) + Valeur_Texte_Acheteur
+            Dim Valeur_Texte_Acheteur As Integer = Val(ComboBox_NbOblitere.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))
+            Dim Valeur_Texte_Vendeur As Integer = CInt(Val(ComboBox_NbNeuf.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))) + Valeur_Texte_Acheteur
 
             Quantite = Valeur_Texte_Vendeur
 
@@ -208,263 +224,263 @@ Partial Public Class Collector
             ' non-zero values, sets no state. Only the zero case appends the closing SQL.
             If Valeur_Texte_Vendeur = 0 Then
                 Requete = Requete & Ressources.Chaines.Sql_Echange_Fin()
-                Modif_LB_TICKET(Valeur_à_Modifier, 0)
+                SaveStatus(Valeur_à_Modifier, 0)
             End If
 
             If Valeur_Texte_Vendeur > 0 And Valeur_Texte_Acheteur = 0 Then
 
-                Modif_LB_TICKET(Valeur_à_Modifier, 2)
+                SaveStatus(Valeur_à_Modifier, 2)
 
             End If
 
             If Valeur_Texte_Vendeur = Valeur_Texte_Acheteur And Valeur_Texte_Vendeur <> 0 Then
 
-                Modif_LB_TICKET(Valeur_à_Modifier, 5)
+                SaveStatus(Valeur_à_Modifier, 5)
             End If
 
         End If
-        If LB_Vendeur.Focused = True Or TB_Acheteur.Focused = True Then
+        If ComboBox_NbNeuf2.Focused = True Or ComboBox_NbOblitere2.Focused = True Then
 
-            Dim Valeur_Texte_Acheteur As Integer = Val(TB_Acheteur.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))
-            Dim Valeur_Texte_Vendeur As Object = CInt(Val(LB_Vendeur.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))) + Valeur_Texte_Acheteur
+            Dim Valeur_Texte_Acheteur As Integer = Val(ComboBox_NbOblitere2.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))
+            Dim Valeur_Texte_Vendeur As Object = CInt(Val(ComboBox_NbNeuf2.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))) + Valeur_Texte_Acheteur
 
             Quantite = Valeur_Texte_Vendeur
             Requete = Ressources.Chaines.Sql_Echange_Debut() + GetStringSQL(CStr(Valeur_Texte_Vendeur)) + Ressources.Chaines.Sql_Echange_Milieu() + GetStringSQL(CStr(Valeur_Texte_Acheteur))
 
             If Valeur_Texte_Vendeur = 0 Then
                 Requete = Requete & Ressources.Chaines.Sql_Echange_Fin()
-                Modif_LB_TICKET(Valeur_à_Modifier, 0)
+                SaveStatus(Valeur_à_Modifier, 0)
             End If
             If Valeur_Texte_Vendeur > 0 And Valeur_Texte_Acheteur = 0 Then
 
-                Modif_LB_TICKET(Valeur_à_Modifier, 2)
+                SaveStatus(Valeur_à_Modifier, 2)
 
             End If
             If Valeur_Texte_Vendeur = Valeur_Texte_Acheteur And Valeur_Texte_Vendeur <> 0 Then
 
-                Modif_LB_TICKET(Valeur_à_Modifier, 5)
+                SaveStatus(Valeur_à_Modifier, 5)
             End If
 
         End If
-        If LB_Echange.Focused = True Or TB_Echange.Focused = True Then
+        If ComboBox_NbNeuf1.Focused = True Or ComboBox_NbOblitere1.Focused = True Then
 
-            Dim Valeur_Texte_Acheteur As Integer = Val(TB_Echange.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))
-            Dim Valeur_Texte_Vendeur As Object = CInt(Val(LB_Echange.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))) + Valeur_Texte_Acheteur
+            Dim Valeur_Texte_Acheteur As Integer = Val(ComboBox_NbOblitere1.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))
+            Dim Valeur_Texte_Vendeur As Object = CInt(Val(ComboBox_NbNeuf1.Text.Replace(Ressources.Chaines.Separateur_Saisie(), Ressources.Chaines.Separateur_Val()))) + Valeur_Texte_Acheteur
 
             Quantite = Valeur_Texte_Vendeur
             Requete = Ressources.Chaines.Sql_Echange_Debut() + GetStringSQL(CStr(Valeur_Texte_Vendeur)) + Ressources.Chaines.Sql_Echange_Milieu() + GetStringSQL(CStr(Valeur_Texte_Acheteur))
 
             If Valeur_Texte_Vendeur = 0 Then
                 Requete = Requete & Ressources.Chaines.Sql_Echange_Fin()
-                Modif_LB_TICKET(Valeur_à_Modifier, 0)
+                SaveStatus(Valeur_à_Modifier, 0)
             End If
             If Valeur_Texte_Vendeur > 0 And Valeur_Texte_Acheteur = 0 Then
 
-                Modif_LB_TICKET(Valeur_à_Modifier, 2)
+                SaveStatus(Valeur_à_Modifier, 2)
 
             End If
             If Valeur_Texte_Vendeur = Valeur_Texte_Acheteur And Valeur_Texte_Vendeur <> 0 Then
 
-                Modif_LB_TICKET(Valeur_à_Modifier, 5)
+                SaveStatus(Valeur_à_Modifier, 5)
             End If
 
         End If
 
-        If Text_Prix.Focused = True Then 'price
+        If TextBox_CoteNeuf.Focused = True Then 'price
             Requete = Ressources.Chaines.Sql_Colonne_Prix()
-            Argument = GetDoubleSQL(Text_Prix.Text)
+            Argument = GetDoubleSQL(TextBox_CoteNeuf.Text)
             ' Amounts of 100 or more show no decimals, and smaller ones show two. For example,
             ' 150 gives no decimals and 12.5 gives two. The SQL separator is swapped first so
             ' that FormatCurrency parses the text in the current culture. Argument keeps the
             ' SQL form.
-            If Me.Valeur_Prix(Text_Prix.Text) >= 100 Then
+            If Me.GetDoubleMonnaie(TextBox_CoteNeuf.Text) >= 100 Then
                 Nb_Decimales = 0
             Else
                 Nb_Decimales = 2
             End If
 
-            Text_Prix.Text = FormatCurrency(Argument.ToString.Replace(Ressources.Chaines.Separateur_Sql(), Ressources.Chaines.Separateur_Affichage()), Nb_Decimales, TriState.UseDefault, TriState.True, TriState.True)
+            TextBox_CoteNeuf.Text = FormatCurrency(Argument.ToString.Replace(Ressources.Chaines.Separateur_Sql(), Ressources.Chaines.Separateur_Affichage()), Nb_Decimales, TriState.UseDefault, TriState.True, TriState.True)
             Requete = Requete & Argument
         End If
-        If Text_Cote.Focused = True Then 'cote
+        If TextBox_CoteOblitere.Focused = True Then 'cote
             Requete = Ressources.Chaines.Sql_Colonne_Cote()
-            Argument = GetDoubleSQL(Text_Cote.Text)
-            If Me.Valeur_Prix(Text_Cote.Text) >= 100 Then
+            Argument = GetDoubleSQL(TextBox_CoteOblitere.Text)
+            If Me.GetDoubleMonnaie(TextBox_CoteOblitere.Text) >= 100 Then
                 Nb_Decimales = 0
             Else
                 Nb_Decimales = 2
             End If
 
-            Text_Cote.Text = FormatCurrency(Argument.ToString.Replace(Ressources.Chaines.Separateur_Sql(), Ressources.Chaines.Separateur_Affichage()), Nb_Decimales, TriState.UseDefault, TriState.True, TriState.True)
+            TextBox_CoteOblitere.Text = FormatCurrency(Argument.ToString.Replace(Ressources.Chaines.Separateur_Sql(), Ressources.Chaines.Separateur_Affichage()), Nb_Decimales, TriState.UseDefault, TriState.True, TriState.True)
             Requete = Requete & Argument
         End If
         'on adapte maintenant les différents textes à leur format caractéristique
-        If Text_Titre.Focused = True Then
-            Text_Titre.Text = Modification_Case_Texte(Text_Titre.Text, 128) 'on limite le nb de caractères a 128
+        If TextBox_ValeurCouleur.Focused = True Then
+            TextBox_ValeurCouleur.Text = Reduit_Texte(TextBox_ValeurCouleur.Text, 128) 'on limite le nb de caractères a 128
             Requete = Ressources.Chaines.Sql_Colonne_Titre() 'on ajoute le nom de la colonne concernée
-            Argument = GetStringSQL(Text_Titre.Text) 'on met la valeur textuelle en forme pour SQL
+            Argument = GetStringSQL(TextBox_ValeurCouleur.Text) 'on met la valeur textuelle en forme pour SQL
             Requete = Requete & Argument
         End If
 
-        If Text_Pays.Focused = True Then
-            Text_Pays.Text = Modification_Case_Texte(Text_Pays.Text, 512) 'on limite le nb de caractères a 512
+        If TextBox_Description.Focused = True Then
+            TextBox_Description.Text = Reduit_Texte(TextBox_Description.Text, 512) 'on limite le nb de caractères a 512
 
             Requete = Ressources.Chaines.Sql_Colonne_Pays() 'on ajoute le nom de la colonne concernée
 
-            Argument = GetStringSQL(Text_Pays.Text) 'on met la valeur textuelle en forme pour SQL
+            Argument = GetStringSQL(TextBox_Description.Text) 'on met la valeur textuelle en forme pour SQL
             Requete = Requete & Argument
         End If
 
         ' These three amount fields always format with two decimals, unlike price and cote.
-        If Label_MONTANT_TOTAL.Focused = True Then
+        If TextBox_Valeur.Focused = True Then
 
             Requete = Ressources.Chaines.Sql_Colonne_Montant()
-            Argument = GetDoubleSQL(Label_MONTANT_TOTAL.Text)
-            Label_MONTANT_TOTAL.Text = FormatCurrency(Argument.ToString.Replace(Ressources.Chaines.Separateur_Sql(), Ressources.Chaines.Separateur_Affichage()), 2, TriState.UseDefault, TriState.True, TriState.True)
+            Argument = GetDoubleSQL(TextBox_Valeur.Text)
+            TextBox_Valeur.Text = FormatCurrency(Argument.ToString.Replace(Ressources.Chaines.Separateur_Sql(), Ressources.Chaines.Separateur_Affichage()), 2, TriState.UseDefault, TriState.True, TriState.True)
             Requete = Requete & Argument
         End If
-        If LABEL_MONTANT_EXPEDITION.Focused = True Then
+        If TextBox_Valeur2.Focused = True Then
 
             Requete = Ressources.Chaines.Sql_Colonne_Montant()
-            Argument = GetDoubleSQL(LABEL_MONTANT_EXPEDITION.Text)
-            LABEL_MONTANT_EXPEDITION.Text = FormatCurrency(Argument.ToString.Replace(Ressources.Chaines.Separateur_Sql(), Ressources.Chaines.Separateur_Affichage()), 2, TriState.UseDefault, TriState.True, TriState.True)
-            Requete = Requete & Argument
-
-        End If
-        If Label_NET_A_PAYER.Focused = True Then
-
-            Requete = Ressources.Chaines.Sql_Colonne_Montant()
-            Argument = GetDoubleSQL(Label_NET_A_PAYER.Text)
-            Label_NET_A_PAYER.Text = FormatCurrency(Argument.ToString.Replace(Ressources.Chaines.Separateur_Sql(), Ressources.Chaines.Separateur_Affichage()), 2, TriState.UseDefault, TriState.True, TriState.True)
+            Argument = GetDoubleSQL(TextBox_Valeur2.Text)
+            TextBox_Valeur2.Text = FormatCurrency(Argument.ToString.Replace(Ressources.Chaines.Separateur_Sql(), Ressources.Chaines.Separateur_Affichage()), 2, TriState.UseDefault, TriState.True, TriState.True)
             Requete = Requete & Argument
 
         End If
-        If Text_Date_Achat.Focused = True Then
+        If TextBox_Valeur1.Focused = True Then
+
+            Requete = Ressources.Chaines.Sql_Colonne_Montant()
+            Argument = GetDoubleSQL(TextBox_Valeur1.Text)
+            TextBox_Valeur1.Text = FormatCurrency(Argument.ToString.Replace(Ressources.Chaines.Separateur_Sql(), Ressources.Chaines.Separateur_Affichage()), 2, TriState.UseDefault, TriState.True, TriState.True)
+            Requete = Requete & Argument
+
+        End If
+        If TextBox_DateEmission.Focused = True Then
             Requete = Ressources.Chaines.Sql_Colonne_Date_Achat()
             ' A date that does not parse writes the default date and empties the box.
-            If IsDate(Text_Date_Achat.Text) Then
-                Argument = GetStringSQL(Text_Date_Achat.Text)
+            If IsDate(TextBox_DateEmission.Text) Then
+                Argument = GetStringSQL(TextBox_DateEmission.Text)
             Else
                 Argument = Ressources.Chaines.Date_Par_Defaut() 'on place la date par defaut
-                Text_Date_Achat.Text = Ressources.Chaines.Chaine_Vide()
+                TextBox_DateEmission.Text = Ressources.Chaines.Chaine_Vide()
             End If
             Requete = Requete & Argument
         End If
-        If Text_Date_Vente.Focused = True Then
+        If TextBox_DateRetrait.Focused = True Then
             Requete = Ressources.Chaines.Sql_Colonne_Date_Vente()
-            If IsDate(Text_Date_Vente.Text) Then
-                Argument = GetStringSQL(Text_Date_Vente.Text)
+            If IsDate(TextBox_DateRetrait.Text) Then
+                Argument = GetStringSQL(TextBox_DateRetrait.Text)
             Else
                 Argument = Ressources.Chaines.Date_Par_Defaut() 'on place la date par defaut
-                Text_Date_Vente.Text = Ressources.Chaines.Chaine_Vide()
+                TextBox_DateRetrait.Text = Ressources.Chaines.Chaine_Vide()
             End If
             Requete = Requete & Argument
         End If
-        If Text_Pages.Focused = True Then
+        If TextBox_Tirage.Focused = True Then
             Requete = Ressources.Chaines.Sql_Colonne_Pages()
             ' Val takes the leading number only, so "12 p" stores 12.
-            Argument = GetDoubleSQL(Val(Text_Pages.Text))
+            Argument = GetDoubleSQL(Val(TextBox_Tirage.Text))
 
-            Text_Pages.Text = Trim(Format(Val(Text_Pages.Text), Ressources.Chaines.Format_Pages()))
+            TextBox_Tirage.Text = Trim(Format(Val(TextBox_Tirage.Text), Ressources.Chaines.Format_Pages()))
 
             Requete = Requete & Argument
         End If
-        If Text_Code_Producteur.Focused = True Then 'code producteur
+        If ComboBox_Dentelure.Focused = True Then 'code producteur
             ' Runs before the text is read, so the value written is whatever this validation
             ' leaves in the box.
             Valider_Code_Producteur(Nothing, Nothing)
             Requete = Ressources.Chaines.Sql_Colonne_Producteur()
 
-            Argument = GetStringSQL(Text_Code_Producteur.Text)
+            Argument = GetStringSQL(ComboBox_Dentelure.Text)
             Requete = Requete & Argument
 
         End If
 
-        If LB_Pays.Focused = True Then
+        If ComboBox_Album.Focused = True Then
             Requete = Ressources.Chaines.Sql_Colonne_LB_Pays()
-            Argument = GetStringSQL(LB_Pays.Text)
+            Argument = GetStringSQL(ComboBox_Album.Text)
             Requete = Requete & Argument
         End If
 
-        If Text_Zp.Focused = True Then 'zp
+        If TextBox_Numero2.Focused = True Then 'zp
             Requete = Ressources.Chaines.Sql_Colonne_Zp()
-            Argument = GetStringSQL(Text_Zp.Text)
+            Argument = GetStringSQL(TextBox_Numero2.Text)
             Requete = Requete & Argument
 
         End If
-        If Text_Zs.Focused = True Then 'zs
+        If ComboBox_Numero3.Focused = True Then 'zs
             Requete = Ressources.Chaines.Sql_Colonne_Zs()
-            Argument = GetStringSQL(Text_Zs.Text)
+            Argument = GetStringSQL(ComboBox_Numero3.Text)
             Requete = Requete & Argument
 
         End If
-        If Text_Ze.Focused = True Then 'ze
+        If ComboBox_Thème.Focused = True Then 'ze
             Requete = Ressources.Chaines.Sql_Colonne_Ze()
-            Argument = GetStringSQL(Text_Ze.Text)
+            Argument = GetStringSQL(ComboBox_Thème.Text)
             Requete = Requete & Argument
         End If
 
-        If Text_EchangeursID.Focused = True Then
+        If ComboBox_Impression.Focused = True Then
             Valider_Echangeur(Nothing, Nothing) ' on verifie l'echangeur
             Requete = Ressources.Chaines.Sql_Colonne_Echangeur() 'colonne
-            Argument = GetStringSQL(Text_EchangeursID.Text)
+            Argument = GetStringSQL(ComboBox_Impression.Text)
             Requete = Requete & Argument
 
-            Dim Argument_Temp As Object = Text_EchangeursID.Text
+            Dim Argument_Temp As Object = ComboBox_Impression.Text
             ' A new exchanger is added to the dropdown once. An empty value is not added.
-            If Text_EchangeursID.Items.IndexOf(Argument_Temp) = -1 And Argument_Temp <> Ressources.Chaines.Chaine_Vide() Then
-                Text_EchangeursID.Items.Add(Argument_Temp)
+            If ComboBox_Impression.Items.IndexOf(Argument_Temp) = -1 And Argument_Temp <> Ressources.Chaines.Chaine_Vide() Then
+                ComboBox_Impression.Items.Add(Argument_Temp)
             End If
         End If
 
         ' A code still at its default is not written. A code cleared to empty is reset to the
         ' default and written, but the default is never added to the list.
-        If Text_CodeTimbre.Focused = True And Text_CodeTimbre.Text <> Ressources.Chaines.Code_Timbre_Defaut() Then 'code du timbre
+        If ComboBox_Graveur.Focused = True And ComboBox_Graveur.Text <> Ressources.Chaines.Code_Timbre_Defaut() Then 'code du timbre
             Requete = Ressources.Chaines.Sql_Colonne_Code_Timbre()
-            Text_CodeTimbre.Text = Trim(Text_CodeTimbre.Text)
+            ComboBox_Graveur.Text = Trim(ComboBox_Graveur.Text)
 
-            If Text_CodeTimbre.Text = Ressources.Chaines.Chaine_Vide() Then
-                Text_CodeTimbre.Text = Ressources.Chaines.Code_Timbre_Defaut() 'si la case est vide, alors on lui donne la valeur par defaut
+            If ComboBox_Graveur.Text = Ressources.Chaines.Chaine_Vide() Then
+                ComboBox_Graveur.Text = Ressources.Chaines.Code_Timbre_Defaut() 'si la case est vide, alors on lui donne la valeur par defaut
             End If
 
-            Argument = GetStringSQL(Text_CodeTimbre.Text)
+            Argument = GetStringSQL(ComboBox_Graveur.Text)
             Requete = Requete & Argument
 
-            Dim Argument_Temp As Object = Text_CodeTimbre.Text
-            If Text_CodeTimbre.Items.IndexOf(Argument_Temp) = -1 And Argument_Temp <> Ressources.Chaines.Chaine_Vide() And Argument_Temp <> Ressources.Chaines.Code_Timbre_Defaut() Then
-                Text_CodeTimbre.Items.Add(Argument_Temp)
+            Dim Argument_Temp As Object = ComboBox_Graveur.Text
+            If ComboBox_Graveur.Items.IndexOf(Argument_Temp) = -1 And Argument_Temp <> Ressources.Chaines.Chaine_Vide() And Argument_Temp <> Ressources.Chaines.Code_Timbre_Defaut() Then
+                ComboBox_Graveur.Items.Add(Argument_Temp)
             End If
         End If
 
         ' The default seller text is never written.
-        If LB_SELLER.Focused = True And LB_SELLER.Text <> Ressources.Chaines.Vendeur_Defaut() Then
+        If ComboBox_Dessinateur.Focused = True And ComboBox_Dessinateur.Text <> Ressources.Chaines.Vendeur_Defaut() Then
             Requete = Ressources.Chaines.Sql_Colonne_Vendeur()
 
-            Argument = GetStringSQL(LB_SELLER.Text)
+            Argument = GetStringSQL(ComboBox_Dessinateur.Text)
             Requete = Requete & Argument
 
-            Dim Argument_Temp As String = LB_SELLER.Text 'on crée une chaine contenant le nom à modifier
-            If LB_SELLER.Items.IndexOf(Argument_Temp) = -1 And Argument_Temp <> Ressources.Chaines.Chaine_Vide() Then 'si le nom n'existe pas déja 
+            Dim Argument_Temp As String = ComboBox_Dessinateur.Text 'on crée une chaine contenant le nom à modifier
+            If ComboBox_Dessinateur.Items.IndexOf(Argument_Temp) = -1 And Argument_Temp <> Ressources.Chaines.Chaine_Vide() Then 'si le nom n'existe pas déja 
                 'dans la liste et que la case n'est pas vide
                 'on ajoute le nom enregistré à la listbox
-                LB_SELLER.Items.Add(Argument_Temp)
+                ComboBox_Dessinateur.Items.Add(Argument_Temp)
             End If
 
-            Dim Countalpha As Integer = CB_Choix_Alphabétique.SelectedIndex
+            Dim Countalpha As Integer = ListBox_Recherches.SelectedIndex
 
             If Countalpha = 15 Then
-                CB_Choix_Alphabétique.ClearSelected()
-                CB_Choix_Alphabétique.SelectedIndex = Countalpha
+                ListBox_Recherches.ClearSelected()
+                ListBox_Recherches.SelectedIndex = Countalpha
             End If
         End If
-        If Text_Page.Focused = True Then
+        If RichTextBox_Observation.Focused = True Then
             ' Replace makes a single pass, so the loop repeats it until no occurrence is left,
             ' cutting to 512 characters each time.
-            While InStr(Text_Page.Text, Ressources.Chaines.Motif_Page()) <> 0
-                Text_Page.Text = Trim(Mid(Text_Page.Text.Replace(Ressources.Chaines.Motif_Page(), Ressources.Chaines.Remplacement_Page()), 1, 512))
+            While InStr(RichTextBox_Observation.Text, Ressources.Chaines.Motif_Page()) <> 0
+                RichTextBox_Observation.Text = Trim(Mid(RichTextBox_Observation.Text.Replace(Ressources.Chaines.Motif_Page(), Ressources.Chaines.Remplacement_Page()), 1, 512))
             End While
             Requete = Ressources.Chaines.Sql_Colonne_Page()
-            Argument = GetStringSQL(Text_Page.Text)
+            Argument = GetStringSQL(RichTextBox_Observation.Text)
             Requete = Requete & Argument
 
         End If
@@ -472,35 +488,35 @@ Partial Public Class Collector
         ' An edited lot field, with no country chosen and all four identity fields filled,
         ' only calls FERMERFEUILLE. No SQL is built in that case, since the update block sits
         ' in the Else.
-        If Text_Prenom.Focused = True And CBID_Choix_Pays.SelectedIndex = -1 And LB_ID.BackColor = Couleur_Defaut And _
-            Trim(Text_Prenom.Text) <> Ressources.Chaines.Chaine_Vide() And Trim(Text_Nom.Text) <> Ressources.Chaines.Chaine_Vide() And _
-            Trim(Text_Annee.Text) <> Ressources.Chaines.Chaine_Vide() And Trim(Text_Code_Postal.Text) <> Ressources.Chaines.Chaine_Vide() Then
+        If ComboBox_Lots.Focused = True And Liste_Pays.SelectedIndex = -1 And Liste_Timbres.BackColor = CouleurFond And _
+            Trim(ComboBox_Lots.Text) <> Ressources.Chaines.Chaine_Vide() And Trim(TextBox_Numero_Timbre.Text) <> Ressources.Chaines.Chaine_Vide() And _
+            Trim(TextBox_Année.Text) <> Ressources.Chaines.Chaine_Vide() And Trim(ComboBox_Pays.Text) <> Ressources.Chaines.Chaine_Vide() Then
 
             FERMERFEUILLE()
 
         Else
 
-            If Text_Prenom.Focused = True And Not (CBID_Choix_Pays.SelectedIndex = -1) And LB_ID.BackColor = Couleur_Defaut And _
-                Trim(Text_Prenom.Text) <> Ressources.Chaines.Chaine_Vide() And Trim(Text_Nom.Text) <> Ressources.Chaines.Chaine_Vide() And _
-                Trim(Text_Annee.Text) <> Ressources.Chaines.Chaine_Vide() And Trim(Text_Code_Postal.Text) <> Ressources.Chaines.Chaine_Vide() Then
+            If ComboBox_Lots.Focused = True And Not (Liste_Pays.SelectedIndex = -1) And Liste_Timbres.BackColor = CouleurFond And _
+                Trim(ComboBox_Lots.Text) <> Ressources.Chaines.Chaine_Vide() And Trim(TextBox_Numero_Timbre.Text) <> Ressources.Chaines.Chaine_Vide() And _
+                Trim(TextBox_Année.Text) <> Ressources.Chaines.Chaine_Vide() And Trim(ComboBox_Pays.Text) <> Ressources.Chaines.Chaine_Vide() Then
 
                 Requete = Ressources.Chaines.Sql_Colonne_Lot()
-                Argument = GetStringSQL(Text_Prenom.Text)
+                Argument = GetStringSQL(ComboBox_Lots.Text)
                 Requete = Requete & Argument
             End If
 
-            If Text_Annee.Focused = True And Trim(Text_Nom.Text) <> Ressources.Chaines.Chaine_Vide() And Trim(Text_Code_Postal.Text) <> Ressources.Chaines.Chaine_Vide() Then
+            If TextBox_Année.Focused = True And Trim(TextBox_Numero_Timbre.Text) <> Ressources.Chaines.Chaine_Vide() And Trim(ComboBox_Pays.Text) <> Ressources.Chaines.Chaine_Vide() Then
 
                 Requete = Ressources.Chaines.Sql_Colonne_Annee()
                 ' Years of 1800 or below are replaced with the default year. For example, 1750
                 ' becomes the default.
-                If Val(Text_Annee.Text) <= 1800 Then
-                    Text_Annee.Text = Ressources.Chaines.Annee_Par_Defaut()
+                If Val(TextBox_Année.Text) <= 1800 Then
+                    TextBox_Année.Text = Ressources.Chaines.Annee_Par_Defaut()
                 End If
 
-                Annee = Text_Annee.Text
+                Annee = TextBox_Année.Text
 
-                Argument = GetStringSQL(Text_Annee.Text)
+                Argument = GetStringSQL(TextBox_Année.Text)
                 Requete = Requete & Argument
 
             End If
@@ -534,7 +550,7 @@ Partial Public Class Collector
                             ' together with the updates.
                             Command.CommandText = Ressources.Chaines.Sql_Update_Debut() & Requete & Ressources.Chaines.Sql_Where_Id() & CStr(Valeur_à_Modifier(Col))
                             Command.ExecuteNonQuery()
-                            Ajout_Story(Valeur_à_Modifier(Col), Requete, Ressources.Chaines.Chaine_Vide(), 0, 0)
+                            Actualise_Grille(Valeur_à_Modifier(Col), Requete, Ressources.Chaines.Chaine_Vide(), 0, 0)
                         Next
                         Command.CommandText = Ressources.Chaines.Sql_Commande_Finale()
                         Command.ExecuteNonQuery()
@@ -574,44 +590,44 @@ Partial Public Class Collector
                 ' The lists are only rebuilt in sort mode 1.
                 If CB_Mode_Tri.SelectedIndex = 1 Then
 
-                    Vider_Listes()
+                    Chargement_Choix()
                     zq = Ressources.Chaines.Valeur_Zq()
                     If Choix_Lot <> Ressources.Chaines.Chaine_Vide() Then
-                        Charger_Par_Lot()
+                        Choix_Lots_Click(Nothing, Nothing)
                     Else
-                        Charger_Par_Pays()
+                        Pays_SelectedIndexChanged(Nothing, Nothing)
                     End If
-                    ' Set before Remplir_Listes so that the stamp selected on entry is
+                    ' Set before Reference_SelectedIndexChanged so that the stamp selected on entry is
                     ' reloaded.
                     zx = CStr(Timbre_Selectionne)
-                    Remplir_Listes()
+                    Reference_SelectedIndexChanged(Nothing, Nothing)
 
-                    If Couleur_Actif = Couleur_Prod Then
-                        Afficher_Prod(Nothing, Nothing)
+                    If Couleur_Actif = CouleurAlerte Then
+                        Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
                     End If
-                    If Couleur_Actif = Couleur_Note Then
-                        Afficher_Note(Nothing, Nothing)
+                    If Couleur_Actif = CouleurCaseC Then
+                        Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
                     End If
 
                     ' Held True only while the selection is rebuilt, and cleared before
                     ' Actualiser runs.
                     Selection_en_cours = True
-                    LB_ID.ClearSelected()
+                    Liste_Timbres.ClearSelected()
 
                     ' A zero quantity reselects by item value, because the saved positions no
                     ' longer apply. Otherwise the saved indices are restored. Each attempt is
                     ' wrapped so that one missing item does not stop the others.
                     If Quantite = 0 Then
-                        For Col = LB_ID.Items.Count - 1 To 0 Step -1
+                        For Col = Liste_Timbres.Items.Count - 1 To 0 Step -1
                             Try
-                                If Couleur_Actif = Couleur_Prod Then
-                                    LB_PROD.SelectedItem = LB_ID.Items(Col)
+                                If Couleur_Actif = CouleurAlerte Then
+                                    ListBox_Dispoliste.SelectedItem = Liste_Timbres.Items(Col)
                                 End If
-                                If Couleur_Actif = Couleur_Note Then
-                                    LB_NOTE.SelectedItem = LB_ID.Items(Col)
+                                If Couleur_Actif = CouleurCaseC Then
+                                    ListBox_Mancoliste.SelectedItem = Liste_Timbres.Items(Col)
                                 End If
-                                If Couleur_Actif = Couleur_ID Then
-                                    CBID_Code_ID.SelectedItem = LB_ID.Items(Col)
+                                If Couleur_Actif = CouleurBordSelection Then
+                                    Liste_Timbres2.SelectedItem = Liste_Timbres.Items(Col)
                                 End If
                             Catch ex As Exception
                             End Try
@@ -621,39 +637,39 @@ Partial Public Class Collector
                         ' list throws and is skipped.
                         For Col = Index_Selection.Length - 1 To 0 Step -1
                             Try
-                                LB_ID.SelectedIndex = Index_Selection(Col)
+                                Liste_Timbres.SelectedIndex = Index_Selection(Col)
                             Catch ex As Exception
                             End Try
                         Next
                     End If
 
                     Selection_en_cours = False
-                    Actualiser(Nothing, Nothing)
+                    Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
-                    If Couleur_Actif = Couleur_Prod Then
-                        Afficher_Prod(Nothing, Nothing)
+                    If Couleur_Actif = CouleurAlerte Then
+                        Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
                     End If
-                    If Couleur_Actif = Couleur_Note Then
-                        Afficher_Note(Nothing, Nothing)
+                    If Couleur_Actif = CouleurCaseC Then
+                        Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
                     End If
-                    If Couleur_Actif = Couleur_ID Then
-                        Afficher_ID(Nothing, Nothing)
+                    If Couleur_Actif = CouleurBordSelection Then
+                        Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
                     End If
 
                     ' Fallback when nothing could be reselected: the last item of the active
                     ' list, and then the first row.
-                    If LB_ID.SelectedItems.Count = 0 Then
-                        If Couleur_Actif = Couleur_Prod And LB_PROD.Items.Count <> 0 Then
-                            LB_ID.SelectedItem = LB_PROD.Items(LB_PROD.Items.Count - 1)
+                    If Liste_Timbres.SelectedItems.Count = 0 Then
+                        If Couleur_Actif = CouleurAlerte And ListBox_Dispoliste.Items.Count <> 0 Then
+                            Liste_Timbres.SelectedItem = ListBox_Dispoliste.Items(ListBox_Dispoliste.Items.Count - 1)
                         End If
-                        If Couleur_Actif = Couleur_Note And LB_NOTE.Items.Count <> 0 Then
-                            LB_ID.SelectedItem = LB_NOTE.Items(LB_NOTE.Items.Count - 1)
+                        If Couleur_Actif = CouleurCaseC And ListBox_Mancoliste.Items.Count <> 0 Then
+                            Liste_Timbres.SelectedItem = ListBox_Mancoliste.Items(ListBox_Mancoliste.Items.Count - 1)
                         End If
-                        If Couleur_Actif = Couleur_ID And CBID_Code_ID.Items.Count <> 0 Then
-                            LB_ID.SelectedItem = CBID_Code_ID.Items(CBID_Code_ID.Items.Count - 1)
+                        If Couleur_Actif = CouleurBordSelection And Liste_Timbres2.Items.Count <> 0 Then
+                            Liste_Timbres.SelectedItem = Liste_Timbres2.Items(Liste_Timbres2.Items.Count - 1)
                         End If
-                        If LB_ID.SelectedItems.Count = 0 Then
-                            LB_ID.SelectedIndex = 0
+                        If Liste_Timbres.SelectedItems.Count = 0 Then
+                            Liste_Timbres.SelectedIndex = 0
                         End If
                     End If
 
@@ -667,34 +683,34 @@ Partial Public Class Collector
             ' Runs only when the new lot text differs from the selected country item. The
             ' lists are reloaded for that lot and the saved ids are reselected.
             If Composant_Actif = Ressources.Chaines.Nom_Text_Prenom() And Prenom <> Pays_Selectionne Then
-                Vider_Listes()
+                Chargement_Choix()
                 Choix_Lot = CStr(Prenom)
                 zq = Ressources.Chaines.Valeur_Zq()
                 If Choix_Lot <> Ressources.Chaines.Chaine_Vide() Then
-                    Charger_Par_Lot()
+                    Choix_Lots_Click(Nothing, Nothing)
                 End If
                 zx = CStr(Timbre_Selectionne)
                 ' The stamp list is matched as Double. A non-numeric value throws here, and
                 ' the outer Try skips the rest of the block.
-                CBID_Code_Timbre.SelectedItem = CDbl(zx)
+                Liste_Années.SelectedItem = CDbl(zx)
                 For n = Somme To 0 Step -1
-                    LB_ID.SelectedItem = Identifiant(n)
+                    Liste_Timbres.SelectedItem = Identifiant(n)
                 Next
             End If
             ' The list is reloaded for the stamp whose code equals the new year.
             If Composant_Actif = Ressources.Chaines.Nom_Text_Annee() And Annee <> Timbre_Selectionne Then
-                Vider_Listes()
+                Chargement_Choix()
                 zq = Ressources.Chaines.Valeur_Zq()
                 If Choix_Pays <> Ressources.Chaines.Chaine_Vide() And Choix_Lot = Ressources.Chaines.Chaine_Vide() Then
-                    Charger_Par_Pays()
+                    Pays_SelectedIndexChanged(Nothing, Nothing)
                 End If
                 If Choix_Lot <> Ressources.Chaines.Chaine_Vide() Then
-                    Charger_Par_Lot()
+                    Choix_Lots_Click(Nothing, Nothing)
                 End If
                 zx = CStr(Annee)
-                CBID_Code_Timbre.SelectedItem = CDbl(zx)
+                Liste_Années.SelectedItem = CDbl(zx)
                 For n = Somme To 0 Step -1
-                    LB_ID.SelectedItem = Identifiant(n)
+                    Liste_Timbres.SelectedItem = Identifiant(n)
                 Next
             End If
         Catch ex As Exception
@@ -705,6 +721,23 @@ Partial Public Class Collector
         Etat_Saisie = 1
         Tamp_Supprimer()
 
+    End Sub
+
+    ' Routines that only this file calls and that no file defines, under any name: their bodies
+    ' are lost. They are declared here so the callers run; each does nothing.
+    ' Tamp_Supprimer: clears the edit buffer, on the error exit and at the normal end.
+    Private Sub Tamp_Supprimer()
+    End Sub
+
+    ' FERMERFEUILLE: a lot typed with no country chosen closes the sheet.
+    Private Sub FERMERFEUILLE()
+    End Sub
+
+    ' Checks on the typed code and exchanger, run before the value is read.
+    Private Sub Valider_Code_Producteur(ByVal e As Object, ByVal o As EventArgs)
+    End Sub
+
+    Private Sub Valider_Echangeur(ByVal e As Object, ByVal o As EventArgs)
     End Sub
 
 End Class

@@ -15,22 +15,22 @@ Partial Public Class Collector
 
             Cursor = Cursors.WaitCursor
             DeplacerWeb = False
-            If TabLesScript.SelectedIndex = 0 Then ' Affichage de tous les script d'appel sélectionnés
-                If CkScriptToutVoir.Checked Then HScript.Value = HScript.Maximum ' Afficher tous les script
+            If TabControl_Albums.SelectedIndex = 0 Then ' Affichage de tous les script d'appel sélectionnés
+                If CheckBox_ToutVoir.Checked Then TrackBar1.Value = TrackBar1.Maximum ' Afficher tous les script
                 AfficheHTML()
             End If
-            If TabLesScript.SelectedIndex = 1 Then vBAfficheScriptCTI() ' Affichage du code du script sélectionné avec sa fonction associée
+            If TabControl_Albums.SelectedIndex = 1 Then AfficheHTMLdePhotos() ' Affichage du code du script sélectionné avec sa fonction associée
             Cursor = Cursors.Default
         End If
     End Sub
-    Private Sub TypeCTIScriptMenu_Clic(ByVal e As Object, ByVal o As System.EventArgs)
-        FileDialog5.InitialDirectory = Dossier_Appli & RepScript
-        FileDialog5.FileName = FIScriptCfrg
-        FileDialog5.Filter = CfgFichierScript
-        FileDialog5.Title = TitreComEchange
-        FileDialog5.ShowDialog()
+    Private Sub TypeCTIScriptMenu_Clic(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_Choix_Philigrane.Click
+        OpenFileDialog1.InitialDirectory = Dossier_Appli & RepScript
+        OpenFileDialog1.FileName = FIScriptCfrg
+        OpenFileDialog1.Filter = CfgFichierScript
+        OpenFileDialog1.Title = TitreComEchange
+        OpenFileDialog1.ShowDialog()
 
-        Dim dossierChoisi = FileDialog5.FileName
+        Dim dossierChoisi = OpenFileDialog1.FileName
 
         ' FileName was preset to FIScriptCfrg, so an unchanged value means the dialog was closed
         ' without a choice.
@@ -41,10 +41,11 @@ Partial Public Class Collector
 
         Dim PosDossierDeLaDate As String = FIScriptCfrg
         ' Later tests override earlier ones, so a path containing several of these names takes the
-        ' last match. An import file is stored under the export name and an export file under the
-        ' import name. If nothing matches, the target stays FIScriptCfrg.
-        If InStr(dossierChoisi.ToString.ToLower, CfgImportScript) Then PosDossierDeLaDate = CfgExportScript
-        If InStr(dossierChoisi.ToString.ToLower, CfgExportScript) Then PosDossierDeLaDate = CfgImportScript
+        ' last match. A file named like one of the three variants is stored under that variant's
+        ' name (the two variant names are lowercased for the search). If nothing matches, the
+        ' target stays FIScriptCfrg.
+        If InStr(dossierChoisi.ToString.ToLower, CfgImportScript.ToLower) Then PosDossierDeLaDate = CfgImportScript
+        If InStr(dossierChoisi.ToString.ToLower, CfgExportScript.ToLower) Then PosDossierDeLaDate = CfgExportScript
         If InStr(dossierChoisi.ToString.ToLower, CfgTobeCalledScripts) Then PosDossierDeLaDate = CfgCalledScripts
 
         ' This copy runs before On Error Resume Next, so a failed copy still raises.
@@ -66,22 +67,22 @@ Partial Public Class Collector
             System.IO.File.Delete(Dossier_Appli & RepScript & FODataScriptFormat)
         End If
 
-        If TabLesScript.SelectedIndex = 0 Then ' Affichage de tous les script d'appel sélectionnés
-            If CkScriptToutVoir.Checked Then HScript.Value = HScript.Maximum ' Afficher tous les script
+        If TabControl_Albums.SelectedIndex = 0 Then ' Affichage de tous les script d'appel sélectionnés
+            If CheckBox_ToutVoir.Checked Then TrackBar1.Value = TrackBar1.Maximum ' Afficher tous les script
             AfficheHTML()
         End If
-        If TabLesScript.SelectedIndex = 1 Then vBAfficheScriptCTI() ' Affichage du code du script sélectionné avec sa fonction associée
+        If TabControl_Albums.SelectedIndex = 1 Then AfficheHTMLdePhotos() ' Affichage du code du script sélectionné avec sa fonction associée
 
         Cursor = Cursors.Default
 
     End Sub
 
     Private Sub EditeCTIScriptMenu_Clic(ByVal e As Object, ByVal o As System.EventArgs)
-        vBEditeUnScript()
+        Ouvre_Edition(Nothing, Nothing)
     End Sub
 
-    Private Sub ShowNomScript(ByVal e As Object, ByVal o As System.EventArgs)
-        LbTACTISConsult.Text = TitreConsultScript
+    Private Sub ShowNomScript(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_Choix_Philigrane.MouseEnter
+        TextBox_InfoPartage.Text = TitreConsultScript
     End Sub
 
 #End Region

@@ -7,7 +7,14 @@ Partial Public Class Collector
 
 #Region "Fonctions concernant la base de données"
 
-    Private Sub ExportBase_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    ''' <summary>
+    ''' Set when a reception starts: no image is expected (FlagImages) and a download is under way
+    ''' (EnCoursDownload). BaseDeDonneesDejaPresente holds the text shown after a merge.
+    ''' </summary>
+    Private FlagImages, EnCoursDownload As Boolean
+    Private BaseDeDonneesDejaPresente As String
+
+    Private Sub ExportBase_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_Recevoir.Click
 
         Dim PresentationCounter, Cpt_Marque As Integer
         Dim Serie As Object
@@ -29,14 +36,14 @@ Partial Public Class Collector
         Dim NomSerie As String
 
         If IsInternetActif() = False Then Exit Sub
-        ExportBase.Enabled = False
-        ExportHTML.Enabled = False
+        Bouton_Recevoir.Enabled = False
+        btnEnvoiFTP.Enabled = False
 
-        Serie = TextBoxSerie.Text
+        Serie = TextBox_Compte_Utilisateur.Text
         If Serie = Chaine_Audace Then
             MsgBox(My.Resources.Chaine_AudaceMessage, MsgBoxStyle.Exclamation, My.Resources.Chaine_Collection)
-            TextBoxSerie.Focus()
-            TextBoxSerie.SelectAll()
+            TextBox_Compte_Utilisateur.Focus()
+            TextBox_Compte_Utilisateur.SelectAll()
             GoTo Fin
         End If
         If MsgBox(My.Resources.Changement_Bdd, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, My.Resources.Chaine_Collection) = MsgBoxResult.No Then
@@ -121,8 +128,8 @@ Partial Public Class Collector
                     Application.DoEvents()
                     TempsEcoule = Date.Now.Subtract(TempsDebut)
 
-                    MaskLabelLoadDataBase.Text = My.Resources.Chaine_Rib5_9 & Int(TempsEcoule.TotalMinutes) & My.Resources.Chaine_Make_13 & Int(TempsEcoule.TotalSeconds) - 60.0 * Int(TempsEcoule.TotalMinutes) & My.Resources.Chaine_Export_Secondes_5_16
-                    TabControlPrincipal.SelectedIndex = 7
+                    lblnb1ma.Text = My.Resources.Chaine_Rib5_9 & Int(TempsEcoule.TotalMinutes) & My.Resources.Chaine_Make_13 & Int(TempsEcoule.TotalSeconds) - 60.0 * Int(TempsEcoule.TotalMinutes) & My.Resources.Chaine_Export_Secondes_5_16
+                    Onglets.SelectedIndex = 7
                 End If
                 NewOeuvre = ChemOeuvre.Item(PasNomCounter)
 
@@ -131,7 +138,7 @@ Partial Public Class Collector
                 MarqueC(PresentationCounter) = NewOeuvre(Chaine_Export_MV_8).InnerText.Replace(Chaine_Export_2_9, Chaine_Export_10)
                 Identifier(PresentationCounter) = NewOeuvre(Chaine_Export_MV_27).InnerText.Replace(Chaine_Export_2_9, Chaine_Export_10)
                 If Identifier(PresentationCounter).Length > 64 Then Identifier(PresentationCounter) = Identifier(PresentationCounter).Substring(0, 64)
-                If ComboBoxNouveaux.Items.IndexOf(Identifier(PresentationCounter)) = -1 And ListBoxBase.Items.IndexOf(Identifier(PresentationCounter)) = -1 And Identifier(PresentationCounter) <> Chaine_Export_1_5 And Identifier(PresentationCounter) <> Chaine_Export_1_6 Then
+                If ComboBoxNouveaux.Items.IndexOf(Identifier(PresentationCounter)) = -1 And ListBox_Areas.Items.IndexOf(Identifier(PresentationCounter)) = -1 And Identifier(PresentationCounter) <> Chaine_Export_1_5 And Identifier(PresentationCounter) <> Chaine_Export_1_6 Then
                     If Marque(PresentationCounter) <> Chaine_Export_Arrow Then ComboBoxNouveaux.Items.Add(Identifier(PresentationCounter))
                 End If
                 If ListBoxExport.Items.IndexOf(Identifier(PresentationCounter)) = -1 Then
@@ -233,7 +240,7 @@ Partial Public Class Collector
             Catch ex As Exception
             End Try
         Next PasNomCounter
-        ActualiserListe(Nothing, Nothing)
+        Chargement_Choix()
 
         If MsgBox(My.Resources.Changement_Bdd2, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, My.Resources.Chaine_Collection) = MsgBoxResult.No Then
             If File.Exists(Stockage_Xml) Then
@@ -260,7 +267,7 @@ Partial Public Class Collector
 
         For Index As Integer = 0 To ListBoxExport.Items.Count - 1
             NomSerie = CType(ListBoxExport.Items(Index), String)
-            If ListBoxBase.Items.IndexOf(NomSerie) <> -1 Then
+            If ListBox_Areas.Items.IndexOf(NomSerie) <> -1 Then
                 CmdBdd.CommandText = Chaine_Export_UPDate_Base + GetStringSQL(NomSerie) + Chaine_Magic_2
                 CmdBdd.ExecuteNonQuery()
             End If
@@ -271,16 +278,16 @@ Partial Public Class Collector
         TableInsertSQL = Chaine_Export_UPDATE_23
 
         Dim Erreur(24) As String : CtpErr = 0 : Do : Erreur(CtpErr) = Chaine_Export_Vide : CtpErr += 1 : Loop Until CtpErr = 25
-        BarreExport.Minimum = 0 : BarreExport.Maximum = PresentationCounter
+        ProgressBarFTP.Minimum = 0 : ProgressBarFTP.Maximum = PresentationCounter
         Label_ExportMC.Visible = True
         For CtpErr = 0 To PresentationCounter - 1
             If (CtpErr Mod 10) = 1 Then
-                CancelPressed = False : BarreExport.Value = CtpErr
+                CancelPressed = False : ProgressBarFTP.Value = CtpErr
                 Application.DoEvents()
                 Label_ExportMC.Text = My.Resources.Chaine_Export_1_7 & (CtpErr + 1) & My.Resources.Chaine_Export_of & PresentationCounter & My.Resources.Chaine_Export_Au5 & Identifier(CtpErr) & My.Resources.Chaine_Export_AugmentationExport & Annee(CtpErr) & Chaine_Export_Fleche_2
                 TempsEcoule = Date.Now.Subtract(TempsDebut)
-                MaskLabelLoadDataBase.Text = My.Resources.Chaine_Rib5_9 & Int(TempsEcoule.TotalMinutes) & My.Resources.Chaine_Make_13 & Int(TempsEcoule.TotalSeconds) - 60.0 * Int(TempsEcoule.TotalMinutes) & My.Resources.Chaine_Export_Secondes_5_16
-                TabControlPrincipal.SelectedIndex = 7
+                lblnb1ma.Text = My.Resources.Chaine_Rib5_9 & Int(TempsEcoule.TotalMinutes) & My.Resources.Chaine_Make_13 & Int(TempsEcoule.TotalSeconds) - 60.0 * Int(TempsEcoule.TotalMinutes) & My.Resources.Chaine_Export_Secondes_5_16
+                Onglets.SelectedIndex = 7
                 If CancelPressed = True Then
                     If MsgBox(My.Resources.Cancel_Gen_7_2, MsgBoxStyle.Question Or MsgBoxStyle.YesNo, My.Resources.Chaine_Reperage_5) = MsgBoxResult.Yes Then Exit For
                 End If
@@ -425,7 +432,7 @@ Partial Public Class Collector
 
         Next CtpErr
         Label_ExportMC.Visible = False
-        MaskLabelLoadDataBase.Text = Chaine_Export_Fini
+        lblnb1ma.Text = Chaine_Export_Fini
         BddTimbres.Close()
         BddTimbres = New OleDbConnection(ChaineConnection)
         BddTimbres.Open()
@@ -471,15 +478,22 @@ Partial Public Class Collector
             Next Index
         End If
 
-        BarreExport.Value = 0 : ComboBoxNouveaux.Items.Clear() : ListBoxExport.Items.Clear()
+        ProgressBarFTP.Value = 0 : ComboBoxNouveaux.Items.Clear() : ListBoxExport.Items.Clear()
         MsgBox((My.Resources.Chaine_ModifyExport & CStr(Cpt_Maj + Cpt_Nouveau + Cpt_Marque) & My.Resources.Chaine_Export_of & CStr(Cpt_Mp) & My.Resources.Chaine_Modif_13 & CStr(Cpt_Fal) & My.Resources.Chaine_Modif_13add & CStr(Cpt_Ach) & Chaine_Saut) + SommeBottom, MsgBoxStyle.Information, My.Resources.Chaine_Collection)
         BaseDeDonneesDejaPresente = My.Resources.Chaine_Export_Missing
-        MontreBaseDejanBDD() : MontreBaseDejaPresente()
+        Charger_Liste_Areas() : MontreBaseDejaPresente()
 
 Fin:
         Me.Cursor = Cursors.Default
-        ExportBase.Enabled = True
-        ExportHTML.Enabled = True
+        Bouton_Recevoir.Enabled = True
+        btnEnvoiFTP.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Shows the state of the base after a reception in the information line of the sharing tab.
+    ''' </summary>
+    Private Sub MontreBaseDejaPresente()
+        TextBox_InfoPartage.Text = BaseDeDonneesDejaPresente
     End Sub
 
 #End Region

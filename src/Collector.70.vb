@@ -55,7 +55,7 @@ Partial Public Class Collector
         End Try
     End Sub
 
-    Private Sub btnCopieFTP_Click(sender As Object, e As EventArgs)
+    Private Sub btnCopieFTP_Click(sender As Object, e As EventArgs) Handles btnCopieFTP.Click
         Dim NomFichier As String
 
         NomFichier = My.Resources.Resource1.String171
@@ -73,7 +73,7 @@ Partial Public Class Collector
         My.Computer.Clipboard.SetImage(pbxImageFTP.Image)
     End Sub
 
-    Private Sub BtnCopieSuite_Click(sender As Object, e As EventArgs)
+    Private Sub BtnCopieSuite_Click(sender As Object, e As EventArgs) Handles BtnCopieSuite.Click
         If txtSujet.Text = My.Resources.Resource1.String382 And txtCorps.Text = My.Resources.Resource1.String892 Then
             btnGenerateConnect.Visible = True
         Else
@@ -252,7 +252,7 @@ Partial Public Class Collector
 
         Dim Lecteur As String
 
-        Lecteur = Microsoft.VisualBasic.Left(afficheaff.SelectedItem, 5)
+        Lecteur = Microsoft.VisualBasic.Left(ListBox_Recherches.SelectedItem, 5)
 
         BooleanColonne(1) = True
         BooleanColonne(2) = True

@@ -5,7 +5,7 @@ Partial Class MiseEnPage
     ''' Runs on both keyboard focus and pointer entry into the list. The current hint is kept in a
     ''' setting so that the matching leave handler can put it back.
     ''' </summary>
-    Private Sub Liste_Textes_Enter(sender As Object, e As EventArgs) Handles Liste_Textes.Enter, Liste_Textes.MouseEnter, Me.FormClosed
+    Private Sub Liste_Textes_Enter(sender As Object, e As EventArgs) Handles Liste_Textes.Enter, Liste_Textes.MouseEnter
         ' This must run before the label is cleared, or the stored hint would be empty.
         My.Settings.TexteAlbum_Temp = Label_ErreurTexte.Text
         Label_ErreurTexte.Text = ""

@@ -1,134 +1,134 @@
 Partial Public Class MiseEnPage
     Inherits System.Windows.Forms.Form
 
-    Public Sub Liste_Textes_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub Liste_Textes_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Liste_Textes.SelectedIndexChanged
 
         Dim Cpt As Integer
 
         ' The two lists clear each other's selection. Each handler ignores index -1, so the
         ' clearing does not run the other handler's work.
         If Liste_Textes.SelectedIndex <> -1 Then
-            Nom_Texte.Text = NO_TEXT_Selected
-            MiseEnPage.Clef_Inst.TexteAlbum_Temp = NO_TEXT_Selected
-            Listbox_Musique.Enabled = True
-            Liste_Musique.ClearSelected()
-            Cat_Texte.Enabled = True
-            Polices.Enabled = True
-            Corps_Police.Enabled = True
-            Taille_Texte.Enabled = True
-            Gras_texte.Enabled = True
-            Souligne_texte.Enabled = True
-            Italique_texte.Enabled = True
-            Couleur_Texte.Enabled = True
-            LeftAlign.Enabled = True
-            Reglage_Texte.Enabled = True
-            Largeur.Enabled = True
-            Redimension_Pla.Visible = False
-            Normal_texte.Enabled = True
-            AlignCenter.Enabled = True
-            RightAlign.Enabled = True
+            Label_ErreurTexte.Text = NO_TEXT_Selected
+            My.Forms.Collector.TexteAlbum_Temp = NO_TEXT_Selected
+            TextBox_Prochain.Enabled = True
+            Liste_Timbres_Page.ClearSelected()
+            Bouton_SupTexte.Enabled = True
+            ComboBox_Pas.Enabled = True
+            ComboBox_Taille.Enabled = True
+            TextBox_Texte.Enabled = True
+            cbGras.Enabled = True
+            cbSouligné.Enabled = True
+            cbItalique.Enabled = True
+            ListBox_Couleur.Enabled = True
+            Label12.Enabled = True
+            Bouton_ModTexte.Enabled = True
+            Bouton_CopieTexte.Enabled = True
+            TextBox_LHTexte.Visible = False
+            cbGauche.Enabled = True
+            cbCentre.Enabled = True
+            cbDroite.Enabled = True
             If Liste_Textes.SelectedIndex > -1 Then
-                MiseEnPage.Clef_Inst.Choix_Texte = CStr(Liste_Textes.SelectedItem)
-                ' Textes rows are 1-based, hence SelectedIndex + 1. Column 2 holds width and
-                ' height, 3 the style string and 4 the text size.
-                Taille_Police.Text = MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 2)
-                Taille_Texte.Text = MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 4).Replace(Format_Avant(), Format_Apres())
-                If InStr(MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 3), Gras()) <> 0 Then
-                    Gras_texte.Checked = True
+                My.Forms.Collector.Choix_Texte = CStr(Liste_Textes.SelectedItem)
+                ' Textes rows are 1-based, hence SelectedIndex + 1. Column 2 holds the position
+                ' x-y, 3 the style string and 4 the text itself.
+                TextBox_XYTexte.Text = My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 2)
+                TextBox_Texte.Text = My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 4).Replace(Format_Avant(), Format_Apres())
+                If InStr(My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 3), Gras()) <> 0 Then
+                    cbGras.Checked = True
                 Else
-                    Gras_texte.Checked = False
+                    cbGras.Checked = False
                 End If
 
-                If InStr(MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 3), Souligne()) <> 0 Then
-                    Souligne_texte.Checked = True
+                If InStr(My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 3), Souligne()) <> 0 Then
+                    cbSouligné.Checked = True
                 Else
-                    Souligne_texte.Checked = False
+                    cbSouligné.Checked = False
                 End If
 
-                If InStr(MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 3), Italique()) <> 0 Then
-                    Italique_texte.Checked = True
+                If InStr(My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 3), Italique()) <> 0 Then
+                    cbItalique.Checked = True
                 Else
-                    Italique_texte.Checked = False
+                    cbItalique.Checked = False
                 End If
 
-                Normal_texte.Checked = True
+                cbGauche.Checked = True
                 ' The alignment is read from the last character of the style string. An empty
                 ' style string makes Substring throw.
-                If MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 3).Substring(MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 3).Length - 1, 1) = Centr() Then
-                    AlignCenter.Checked = True
+                If My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 3).Substring(My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 3).Length - 1, 1) = Centr() Then
+                    cbCentre.Checked = True
                 End If
 
-                If MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 3).Substring(MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 3).Length - 1, 1) = LeftA() Then
-                    RightAlign.Checked = True
+                If My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 3).Substring(My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 3).Length - 1, 1) = LeftA() Then
+                    cbDroite.Checked = True
                 End If
 
                 ' The font size is whatever comes before SizeTag, with InStr being 1-based. A tag
                 ' at position 4 gives the first 3 characters.
-                Cpt = System.Convert.ToInt32(InStr(1, MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 3), SizeTag()))
+                Cpt = System.Convert.ToInt32(InStr(1, My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 3), SizeTag()))
                 If Cpt <> 0 Then
-                    Corps_Police.SelectedItem = Mid(MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 3), _
+                    ComboBox_Taille.SelectedItem = Mid(My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 3), _
                                                      1, Cpt - 1)
                 Else
-                    Corps_Police.SelectedItem = NewSizing()
+                    ComboBox_Taille.SelectedItem = NewSizing()
                 End If
 
-                Cpt = System.Convert.ToInt32(InStr(1, MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 3), _
+                Cpt = System.Convert.ToInt32(InStr(1, My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 3), _
                                                    Couleur_d_Texte()))
                 If Cpt <> 0 Then
                     ' The colour code is the 7 characters starting at the tag. Substring is
                     ' 0-based, hence Cpt - 1, and it throws if fewer than 7 characters remain.
-                    Couleur_Texte.SelectedItem = MiseEnPage.Clef_Inst.GetCouleur(MiseEnPage.Clef_Inst.Textes(Liste_Textes.SelectedIndex + 1, 3).Substring(Cpt - 1, 7))
+                    ListBox_Couleur.SelectedItem = My.Forms.Collector.GetCouleur(My.Forms.Collector.Textes(Liste_Textes.SelectedIndex + 1, 3).Substring(Cpt - 1, 7))
                 Else
-                    Couleur_Texte.SelectedItem = Noir()
+                    ListBox_Couleur.SelectedItem = Noir()
                 End If
 
-                Nom_Texte.Text = EscapeMe_Text()
+                Label_ErreurTexte.Text = EscapeMe_Text()
             End If
         End If
     End Sub
 
-    Private Sub Bouton_AjouTexte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Bouton_AjouTexte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Liste_Timbres_Page.Enter, Liste_Timbres_Page.MouseEnter
 
         ' The label is saved before the waiting message replaces it. Taille_Police_Lost_Focus puts
-        ' TexteAlbum_Temp back into Nom_Texte.
-        MiseEnPage.Clef_Inst.TexteAlbum_Temp = Nom_Texte.Text
-        Nom_Texte.Text = TEXT_In_Wait
-        Liste_ListeDisplay.Visible = True
-        Liste_de_Musique.Visible = True
+        ' TexteAlbum_Temp back into Label_ErreurTexte.
+        My.Forms.Collector.TexteAlbum_Temp = Label_ErreurTexte.Text
+        Label_ErreurTexte.Text = TEXT_In_Wait
+        PictureAlignCentre.Visible = True
+        PictureAlignVertical.Visible = True
     End Sub
 
-    Private Sub Liste_Musique_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Liste_Musique_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Liste_Timbres_Page.SelectedIndexChanged
 
-        If Liste_Musique.SelectedIndex <> -1 Then
-            Nom_Texte.Text = NO_TEXT_Selected
-            MiseEnPage.Clef_Inst.TexteAlbum_Temp = NO_TEXT_Selected
-            Liste_ListeDisplay.Visible = True
-            Liste_de_Musique.Visible = True
-            Listbox_Musique.Enabled = False
+        If Liste_Timbres_Page.SelectedIndex <> -1 Then
+            Label_ErreurTexte.Text = NO_TEXT_Selected
+            My.Forms.Collector.TexteAlbum_Temp = NO_TEXT_Selected
+            PictureAlignCentre.Visible = True
+            PictureAlignVertical.Visible = True
+            TextBox_Prochain.Enabled = False
             Liste_Textes.ClearSelected()
-            Cat_Texte.Enabled = False
-            Polices.Enabled = True
-            Corps_Police.Enabled = False
-            Taille_Texte.Enabled = False
-            Gras_texte.Enabled = False
-            Souligne_texte.Enabled = False
-            Italique_texte.Enabled = False
-            Couleur_Texte.Enabled = False
-            LeftAlign.Enabled = False
-            Reglage_Texte.Enabled = True
-            Largeur.Enabled = False
-            Redimension_Pla.Visible = True
-            Normal_texte.Enabled = False
-            AlignCenter.Enabled = False
-            RightAlign.Enabled = False
-            Nom_Texte.Text = TIMBRE_Selected
+            Bouton_SupTexte.Enabled = False
+            ComboBox_Pas.Enabled = True
+            ComboBox_Taille.Enabled = False
+            TextBox_Texte.Enabled = False
+            cbGras.Enabled = False
+            cbSouligné.Enabled = False
+            cbItalique.Enabled = False
+            ListBox_Couleur.Enabled = False
+            Label12.Enabled = False
+            Bouton_ModTexte.Enabled = True
+            Bouton_CopieTexte.Enabled = False
+            TextBox_LHTexte.Visible = True
+            cbGauche.Enabled = False
+            cbCentre.Enabled = False
+            cbDroite.Enabled = False
+            Label_ErreurTexte.Text = TIMBRE_Selected
             ' Clef_Timbre rows are 1-based as well.
-            Taille_Police.Text = CStr(MiseEnPage.Clef_Inst.Clef_Timbre(Liste_Musique.SelectedIndex + 1, 1))
-            Hauteur.Text = CStr(MiseEnPage.Clef_Inst.Clef_Timbre(Liste_Musique.SelectedIndex + 1, 2))
+            TextBox_XYTexte.Text = CStr(My.Forms.Collector.Clef_Timbre(Liste_Timbres_Page.SelectedIndex + 1, 1))
+            TextBox_LHTexte.Text = CStr(My.Forms.Collector.Clef_Timbre(Liste_Timbres_Page.SelectedIndex + 1, 2))
         End If
     End Sub
 
-    Private Sub Bouton_ModTexte_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Bouton_ModTexte_Click1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureAlignHaut.Click
 
         Dim Cpt_S As Integer
 
@@ -138,11 +138,11 @@ Partial Public Class MiseEnPage
 
         ' Nothing happens while the size field shows NO_TEXT_Selected. With no item selected Cpt_S
         ' is 0 and every loop is skipped.
-        If Taille_Police.Text <> NO_TEXT_Selected Then
+        If TextBox_XYTexte.Text <> NO_TEXT_Selected Then
 
-            Cpt_S = Liste_Musique.SelectedItems.Count   '  S = selection d'éléments
+            Cpt_S = Liste_Timbres_Page.SelectedItems.Count   '  S = selection d'éléments
 
-            If Liste_Musique.SelectedItems.Count = 0 Then
+            If Liste_Timbres_Page.SelectedItems.Count = 0 Then
                 Cpt_S = Liste_Textes.SelectedItems.Count
             End If
 
@@ -153,13 +153,13 @@ Partial Public Class MiseEnPage
             ReDim New_Taille(0 To Cpt_S)
 
             ' This is the start value for the minimum search. It is above the largest accepted
-            ' height of 297 mm, so any valid height replaces it.
+            ' y of 297 mm, so any valid y replaces it.
             New_Taille(0) = 300
 
             For Cpt_T = 1 To Cpt_S
-                If Liste_Musique.SelectedItems.Count <> 0 Then
+                If Liste_Timbres_Page.SelectedItems.Count <> 0 Then
 
-                    New_ListeS(Cpt_T) = Liste_Musique.SelectedIndices(Cpt_T - 1)
+                    New_ListeS(Cpt_T) = Liste_Timbres_Page.SelectedIndices(Cpt_T - 1)
 
                 Else
                     New_ListeS(Cpt_T) = Liste_Textes.SelectedIndices(Cpt_T - 1)
@@ -168,12 +168,12 @@ Partial Public Class MiseEnPage
 
 
             ' Each item is selected alone so that its SelectedIndexChanged handler loads its own
-            ' width and height into Taille_Police for the parsing below.
+            ' position x-y into TextBox_XYTexte for the parsing below.
             For Cpt_T = 1 To Cpt_S
-                If Liste_Musique.SelectedItems.Count <> 0 Then
+                If Liste_Timbres_Page.SelectedItems.Count <> 0 Then
 
-                    Liste_Musique.ClearSelected()
-                    Liste_Musique.SelectedIndex = New_ListeS(Cpt_T)
+                    Liste_Timbres_Page.ClearSelected()
+                    Liste_Timbres_Page.SelectedIndex = New_ListeS(Cpt_T)
                 Else
                     Liste_Textes.ClearSelected()
                     Liste_Textes.SelectedIndex = New_ListeS(Cpt_T)
@@ -182,14 +182,14 @@ Partial Public Class MiseEnPage
                 ' j'ai pris les deux chaines dans le nom
                 Dim Pos As Integer
 
-                Pos = InStr(1, Taille_Police.Text, Separator(), CompareMethod.Binary)
+                Pos = InStr(1, TextBox_XYTexte.Text, Separator(), CompareMethod.Binary)
 
                 If Pos > 0 Then
                     Dim wx As String
                     Dim wy As String
 
-                    wx = Mid(Taille_Police.Text, 1, Pos - 1)
-                    wy = Mid(Taille_Police.Text, Pos + 1, 20)
+                    wx = Mid(TextBox_XYTexte.Text, 1, Pos - 1)
+                    wy = Mid(TextBox_XYTexte.Text, Pos + 1, 20)
 
                     ' wy is converted to Integer here. An item whose value has no separator keeps
                     ' 0, and that 0 then becomes the minimum.
@@ -200,8 +200,8 @@ Partial Public Class MiseEnPage
             Next
             ' cherche le minimum
             For Cpt_T = 1 To Cpt_S
-                If Liste_Musique.SelectedItems.Count <> 0 Then
-                    Liste_Musique.SelectedIndex = New_ListeS(Cpt_T)
+                If Liste_Timbres_Page.SelectedItems.Count <> 0 Then
+                    Liste_Timbres_Page.SelectedIndex = New_ListeS(Cpt_T)
                 Else
                     Liste_Textes.SelectedIndex = New_ListeS(Cpt_T)
                 End If
@@ -210,12 +210,12 @@ Partial Public Class MiseEnPage
                 End If
             Next
 
-            ' Every selected item gets the smallest height but keeps its own width. For example,
-            ' items of 50 by 40 and 30 by 25 end up as 50 by 25 and 30 by 25.
+            ' Every selected item gets the smallest y but keeps its own x. For example, items at
+            ' 50-40 and 30-25 end up at 50-25 and 30-25.
             For Cpt_T = 1 To Cpt_S
-                If Liste_Musique.SelectedItems.Count <> 0 Then
-                    Liste_Musique.ClearSelected()
-                    Liste_Musique.SelectedIndex = New_ListeS(Cpt_T)
+                If Liste_Timbres_Page.SelectedItems.Count <> 0 Then
+                    Liste_Timbres_Page.ClearSelected()
+                    Liste_Timbres_Page.SelectedIndex = New_ListeS(Cpt_T)
                 Else
                     Liste_Textes.ClearSelected()
                     Liste_Textes.SelectedIndex = New_ListeS(Cpt_T)
@@ -225,130 +225,130 @@ Partial Public Class MiseEnPage
                 Dim wy As Object
                 Dim Pos As Integer
 
-                Pos = InStr(1, Taille_Police.Text, Separator(), CompareMethod.Binary)
+                Pos = InStr(1, TextBox_XYTexte.Text, Separator(), CompareMethod.Binary)
 
 
                 Dim Newz As String
 
                 If Pos > 0 Then
 
-                    wx = Mid(Taille_Police.Text, 1, Pos - 1)
-                    wy = Mid(Taille_Police.Text, Pos + 1, 20)
+                    wx = Mid(TextBox_XYTexte.Text, 1, Pos - 1)
+                    wy = Mid(TextBox_XYTexte.Text, Pos + 1, 20)
 
                     Newz = wx
                 Else
                     Newz = NONE
                 End If
 
-                Taille_Police.Text = Newz + Separator() + CStr(New_Taille(0))
+                TextBox_XYTexte.Text = Newz + Separator() + CStr(New_Taille(0))
                 ' This applies the new size to the single item now selected.
                 Bouton_ModTexte_Click(Nothing, Nothing)
             Next
 
             ' quand ca marche, on redonne au champ la totalité des valeurs
             For Cpt_T = 1 To Cpt_S
-                If Liste_Musique.SelectedItems.Count <> 0 Then
-                    Liste_Musique.SelectedIndex = New_ListeS(Cpt_T)
+                If Liste_Timbres_Page.SelectedItems.Count <> 0 Then
+                    Liste_Timbres_Page.SelectedIndex = New_ListeS(Cpt_T)
                 Else
                     Liste_Textes.SelectedIndex = New_ListeS(Cpt_T)
                 End If
             Next
 
-            Nom_Texte.Text = NO_TEXT_Selected
-            MiseEnPage.Clef_Inst.TexteAlbum_Temp = NO_TEXT_Selected
+            Label_ErreurTexte.Text = NO_TEXT_Selected
+            My.Forms.Collector.TexteAlbum_Temp = NO_TEXT_Selected
         End If
 
 
     End Sub
 
-    Private Sub EscapeMe_Text_Lost_Focus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EscapeMe_Text_Lost_Focus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_XYTexte.Enter
         ' This uses the same save-then-replace order as Bouton_AjouTexte_Click.
-        MiseEnPage.Clef_Inst.TexteAlbum_Temp = Nom_Texte.Text
-        Nom_Texte.Text = ESCAPEME_TEXT_TEMP
+        My.Forms.Collector.TexteAlbum_Temp = Label_ErreurTexte.Text
+        Label_ErreurTexte.Text = ESCAPEME_TEXT_TEMP
     End Sub
 
-    Private Sub Liste_Musique_Lost_Focus(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        MiseEnPage.Clef_Inst.TexteAlbum_Temp = Nom_Texte.Text
-        Nom_Texte.Text = LISTE_MUSIQUE_TEMP
+    Private Sub Liste_Musique_Lost_Focus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureAlignHaut.MouseEnter
+        My.Forms.Collector.TexteAlbum_Temp = Label_ErreurTexte.Text
+        Label_ErreurTexte.Text = LISTE_MUSIQUE_TEMP
     End Sub
 
-    Private Sub Taille_Police_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Taille_Police_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox_XYTexte.KeyPress
 
         ' Chr(13) is the Enter key.
         If e.KeyChar = Chr(13) Then
-            Taille_Police.Text = Taille_Police.Text.ToLower
+            TextBox_XYTexte.Text = TextBox_XYTexte.Text.ToLower
             Dim Pos As Integer
 
-            Pos = InStr(1, Taille_Police.Text, Separator(), CompareMethod.Binary)
+            Pos = InStr(1, TextBox_XYTexte.Text, Separator(), CompareMethod.Binary)
 
             Dim wx As String = NONE
             Dim wy As String = NONE
 
             If Pos > 0 Then
-                wx = Mid(Taille_Police.Text, 1, Pos - 1)
+                wx = Mid(TextBox_XYTexte.Text, 1, Pos - 1)
                 ' At most 20 characters after the separator are read.
-                wy = Mid(Taille_Police.Text, Pos + 1, 20)
+                wy = Mid(TextBox_XYTexte.Text, Pos + 1, 20)
             End If
-            ' Sizes are millimetres within an A4 page: width above 0 up to 210, height above 0 up
-            ' to 297. Val gives 0 for text that isn't a number, so that input fails here.
+            ' Positions are millimetres within an A4 page: x above 0 up to 210, y above 0 up to
+            ' 297. Val gives 0 for text that isn't a number, so that input fails here.
             If Val(wx) <= 0 Or Val(wy) <= 0 Or (Val(wx) > 210) Or (Val(wy) > 297) Then
-                Nom_Texte.Text = WRONG_DIMENSION_Fixing_
-                MiseEnPage.Clef_Inst.TexteAlbum_Temp = NO_TEXT_Selected
+                Label_ErreurTexte.Text = WRONG_DIMENSION_Fixing_
+                My.Forms.Collector.TexteAlbum_Temp = NO_TEXT_Selected
                 Exit Sub
             Else
                 ' Int drops decimals, so 12.7 is stored as 12.
-                Taille_Police.Text = CStr(Int(Val(wx))) + Separator() + CStr(Int(Val(wy)))
+                TextBox_XYTexte.Text = CStr(Int(Val(wx))) + Separator() + CStr(Int(Val(wy)))
             End If
 
             ' The value is applied at once only when exactly one item is selected. Otherwise the
             ' label is kept in TexteAlbum_Temp and a waiting message is shown.
-            If Liste_Musique.SelectedItems.Count = 1 Then
+            If Liste_Timbres_Page.SelectedItems.Count = 1 Then
                 Bouton_ModTexte_Click(Nothing, Nothing)
             Else
 
-                MiseEnPage.Clef_Inst.TexteAlbum_Temp = Nom_Texte.Text
-                Nom_Texte.Text = LISTE_MUSIQUE_WAIT
+                My.Forms.Collector.TexteAlbum_Temp = Label_ErreurTexte.Text
+                Label_ErreurTexte.Text = LISTE_MUSIQUE_WAIT
             End If
 
             If Liste_Textes.SelectedItems.Count = 1 Then
 
                 Bouton_ModTexte_Click(Nothing, Nothing)
             Else
-                MiseEnPage.Clef_Inst.TexteAlbum_Temp = Nom_Texte.Text
-                Nom_Texte.Text = LISTE_TEXTES_WAIT
+                My.Forms.Collector.TexteAlbum_Temp = Label_ErreurTexte.Text
+                Label_ErreurTexte.Text = LISTE_TEXTES_WAIT
             End If
 
         End If
     End Sub
 
-    Private Sub Taille_Police_Lost_Focus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Taille_Police_Lost_Focus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox_XYTexte.Leave
 
-        Taille_Police.Text = Taille_Police.Text.ToLower
+        TextBox_XYTexte.Text = TextBox_XYTexte.Text.ToLower
 
         Dim Pos As Integer
 
-        Pos = InStr(1, Taille_Police.Text, Separator(), CompareMethod.Binary)
+        Pos = InStr(1, TextBox_XYTexte.Text, Separator(), CompareMethod.Binary)
 
         Dim wx As String = NONE
         Dim wy As String = NONE
 
         If Pos > 0 Then
-            wx = Mid(Taille_Police.Text, 1, Pos - 1)
-            wy = Mid(Taille_Police.Text, Pos + 1, 20)
+            wx = Mid(TextBox_XYTexte.Text, 1, Pos - 1)
+            wy = Mid(TextBox_XYTexte.Text, Pos + 1, 20)
         End If
 
 
         ' This is the same A4 range check as on Enter.
         If Val(wx) <= 0 Or Val(wy) <= 0 Or (Val(wx) > 210) Or (Val(wy) > 297) Then
-            Nom_Texte.Text = WRONG_DIMENSION_Fixing_
-            MiseEnPage.Clef_Inst.TexteAlbum_Temp = NO_TEXT_Selected
-            Taille_Police.Text = WRONG_DIMENSION_Fixing()
+            Label_ErreurTexte.Text = WRONG_DIMENSION_Fixing_
+            My.Forms.Collector.TexteAlbum_Temp = NO_TEXT_Selected
+            TextBox_XYTexte.Text = WRONG_DIMENSION_Fixing()
         Else
-            Nom_Texte.Text = NO_TEXT_Selected
+            Label_ErreurTexte.Text = NO_TEXT_Selected
         End If
-        Nom_Texte.Text = MiseEnPage.Clef_Inst.TexteAlbum_Temp
+        Label_ErreurTexte.Text = My.Forms.Collector.TexteAlbum_Temp
 
-        Taille_Police.Text = CStr(Int(Val(wx))) + Separator() + CStr(Int(Val(wy)))
+        TextBox_XYTexte.Text = CStr(Int(Val(wx))) + Separator() + CStr(Int(Val(wy)))
 
     End Sub
 

@@ -1,7 +1,7 @@
 Partial Public Class MiseEnPage
     Inherits System.Windows.Forms.Form
 
-    Private Sub Bouton_DeplaceBas_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Bouton_DeplaceBas_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles PictureAlignBas.Click
 
         Dim Sauve_Y As Object
         Dim NbItemsSelect, CptItem As Object
@@ -9,108 +9,108 @@ Partial Public Class MiseEnPage
         Dim TableauIND(), TableauY(), TableauYRef() As Integer
         Dim PosAlb As String
 
-        If TextePosition.Text = Chaines.Liste.C01() Then Exit Sub
+        If TextBox_XYTexte.Text = Chaines.Liste.C01() Then Exit Sub
 
-        NbItemsSelect = ListeTextesPage.SelectedItems.Count
-        If ListeTextesPage.SelectedItems.Count = 0 Then NbItemsSelect = ListeTextes.SelectedItems.Count
+        NbItemsSelect = Liste_Timbres_Page.SelectedItems.Count
+        If Liste_Timbres_Page.SelectedItems.Count = 0 Then NbItemsSelect = Liste_Textes.SelectedItems.Count
         ReDim TableauIND(NbItemsSelect), TableauY(NbItemsSelect), TableauYRef(NbItemsSelect)
         TableauY(0) = 0
         For CptItem = 1 To NbItemsSelect
-            If ListeTextesPage.SelectedItems.Count <> 0 Then
-                TableauIND(CptItem) = ListeTextesPage.SelectedIndices(CptItem - 1)
+            If Liste_Timbres_Page.SelectedItems.Count <> 0 Then
+                TableauIND(CptItem) = Liste_Timbres_Page.SelectedIndices(CptItem - 1)
             Else
-                TableauIND(CptItem) = ListeTextes.SelectedIndices(CptItem - 1)
+                TableauIND(CptItem) = Liste_Textes.SelectedIndices(CptItem - 1)
             End If
         Next CptItem
 
         For CptItem = 1 To NbItemsSelect
-            If ListeTextesPage.SelectedItems.Count <> 0 Then
-                ListeTextesPage.ClearSelected()
-                ListeTextesPage.SelectedIndex = TableauIND(CptItem)
+            If Liste_Timbres_Page.SelectedItems.Count <> 0 Then
+                Liste_Timbres_Page.ClearSelected()
+                Liste_Timbres_Page.SelectedIndex = TableauIND(CptItem)
             Else
-                ListeTextes.ClearSelected()
-                ListeTextes.SelectedIndex = TableauIND(CptItem)
+                Liste_Textes.ClearSelected()
+                Liste_Textes.SelectedIndex = TableauIND(CptItem)
             End If
-            Sauve_Y = InStr(1, TextePosition.Text, Chaines.Liste.C02(), CompareMethod.Binary)
-            PosY = InStr(1, TexteOrigine.Text, Chaines.Liste.C02(), CompareMethod.Binary) 'Y
+            Sauve_Y = InStr(1, TextBox_XYTexte.Text, Chaines.Liste.C02(), CompareMethod.Binary)
+            PosY = InStr(1, TextBox_LHTexte.Text, Chaines.Liste.C02(), CompareMethod.Binary) 'Y
 
             If PosY > 0 Then
-                TableauYRef(CptItem) = CInt(Mid(TexteOrigine.Text, PosY + 1, 20))
+                TableauYRef(CptItem) = CInt(Mid(TextBox_LHTexte.Text, PosY + 1, 20))
             End If
             If Sauve_Y > 0 Then  'orientation paysage et position posy
-                TableauY(CptItem) = CDbl(Mid(TextePosition.Text, Sauve_Y + 1, 20)) + TableauYRef(CptItem)
+                TableauY(CptItem) = CDbl(Mid(TextBox_XYTexte.Text, Sauve_Y + 1, 20)) + TableauYRef(CptItem)
             End If
         Next CptItem
 
         For CptItem = 1 To NbItemsSelect
-            If ListeTextesPage.SelectedItems.Count <> 0 Then
-                ListeTextesPage.SelectedIndex = TableauIND(CptItem)
+            If Liste_Timbres_Page.SelectedItems.Count <> 0 Then
+                Liste_Timbres_Page.SelectedIndex = TableauIND(CptItem)
             Else
-                ListeTextes.SelectedIndex = TableauIND(CptItem)
+                Liste_Textes.SelectedIndex = TableauIND(CptItem)
             End If
             If TableauY(CptItem) > TableauY(0) Then TableauY(0) = TableauY(CptItem)
         Next CptItem
 
 
         For CptItem = 1 To NbItemsSelect
-            If ListeTextesPage.SelectedItems.Count <> 0 Then
-                ListeTextesPage.ClearSelected()
-                ListeTextesPage.SelectedIndex = TableauIND(CptItem)
+            If Liste_Timbres_Page.SelectedItems.Count <> 0 Then
+                Liste_Timbres_Page.ClearSelected()
+                Liste_Timbres_Page.SelectedIndex = TableauIND(CptItem)
             Else
-                ListeTextes.ClearSelected()
-                ListeTextes.SelectedIndex = TableauIND(CptItem)
+                Liste_Textes.ClearSelected()
+                Liste_Textes.SelectedIndex = TableauIND(CptItem)
             End If
-            Sauve_Y = InStr(1, TextePosition.Text, Chaines.Liste.C02(), CompareMethod.Binary)
+            Sauve_Y = InStr(1, TextBox_XYTexte.Text, Chaines.Liste.C02(), CompareMethod.Binary)
             PosAlb = Chaines.Liste.C03()
             If Sauve_Y > 0 Then  'orientation paysage et position posy
-                PosAlb = Mid(TextePosition.Text, 1, Sauve_Y - 1)
+                PosAlb = Mid(TextBox_XYTexte.Text, 1, Sauve_Y - 1)
             End If
-            TextePosition.Text = PosAlb & Chaines.Liste.C02() & CInt(TableauY(0) - TableauYRef(CptItem))
+            TextBox_XYTexte.Text = PosAlb & Chaines.Liste.C02() & CInt(TableauY(0) - TableauYRef(CptItem))
             Bouton_ModTexte_Click(Nothing, Nothing)
         Next CptItem
 
         For CptItem = 1 To NbItemsSelect
-            If ListeTextesPage.SelectedItems.Count <> 0 Then
-                ListeTextesPage.SelectedIndex = TableauIND(CptItem)
+            If Liste_Timbres_Page.SelectedItems.Count <> 0 Then
+                Liste_Timbres_Page.SelectedIndex = TableauIND(CptItem)
             Else
-                ListeTextes.SelectedIndex = TableauIND(CptItem)
+                Liste_Textes.SelectedIndex = TableauIND(CptItem)
             End If
         Next CptItem
 
 
-        TexteCommande.Text = Chaines.Liste.C01()
-        Bdd_AfficherVersion.TexteAlbum_Temp = Chaines.Liste.C01()
+        Label_ErreurTexte.Text = Chaines.Liste.C01()
+        My.Forms.Collector.TexteAlbum_Temp = Chaines.Liste.C01()
 
     End Sub
 
-    Private Sub Bouton_Supprimer_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Bouton_Supprimer_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles PictureAlignBas.MouseEnter
 
-        Bdd_AfficherVersion.TexteAlbum_Temp = TexteCommande.Text
-        TexteCommande.Text = Chaines.Liste.C04()
-
-    End Sub
-
-    Private Sub Bouton_SupprimeP_Click(ByVal e As Object, ByVal o As System.EventArgs)
-
-        Bdd_AfficherVersion.TexteAlbum_Temp = TexteCommande.Text
-        TexteCommande.Text = Chaines.Liste.C05() & TexteParam.Text & Chaines.Liste.C06()
+        My.Forms.Collector.TexteAlbum_Temp = Label_ErreurTexte.Text
+        Label_ErreurTexte.Text = Chaines.Liste.C04()
 
     End Sub
 
-    Private Sub Bouton_SupprimeTail_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Bouton_SupprimeP_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles ComboBox_Pas.MouseEnter
 
-        Bdd_AfficherVersion.TexteAlbum_Temp = TexteCommande.Text
-        TexteCommande.Text = Chaines.Liste.C07() & ComboTypeAlbum.Text
+        My.Forms.Collector.TexteAlbum_Temp = Label_ErreurTexte.Text
+        Label_ErreurTexte.Text = Chaines.Liste.C05() & ComboBox_Pas.Text & Chaines.Liste.C06()
 
     End Sub
 
-    Private Sub Bouton_DecoupeAlbum_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Bouton_SupprimeTail_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles ComboBox_Taille.MouseEnter
 
-        Bdd_AfficherVersion.TexteAlbum_Temp = TexteCommande.Text
-        TexteCommande.Text = Chaines.Liste.C08() & TexteAlbum.Text & Chaines.Liste.C09()
+        My.Forms.Collector.TexteAlbum_Temp = Label_ErreurTexte.Text
+        Label_ErreurTexte.Text = Chaines.Liste.C07() & ComboBox_Taille.Text
+
     End Sub
 
-    Public Sub Bouton_AjoutTexte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Bouton_DecoupeAlbum_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_AjoutTexte.MouseEnter
+
+        My.Forms.Collector.TexteAlbum_Temp = Label_ErreurTexte.Text
+        Label_ErreurTexte.Text = Chaines.Liste.C08() & TextBox_Prochain.Text & Chaines.Liste.C09()
+    End Sub
+
+    Public Sub Bouton_AjoutTexte_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bouton_AjoutTexte.Click
         Dim Valeur As String
         Dim Catalogue As Object
         Dim RSBdd As System.Data.OleDb.OleDbDataReader
@@ -119,25 +119,25 @@ Partial Public Class MiseEnPage
         Dim cpt As Integer
 
 
-        TexteAlbum.Enabled = True
-        TexteParam.Enabled = True
-        ComboTypeAlbum.Enabled = True
-        TexteReducteurs.Enabled = True
-        CaseOption1.Enabled = True
-        CaseOption2.Enabled = True
-        CaseOption3.Enabled = True
-        ComboCouleur.Enabled = True
-        Choix1.Enabled = True
-        Choix2.Enabled = True
-        Choix3.Enabled = True
+        TextBox_Prochain.Enabled = True
+        ComboBox_Pas.Enabled = True
+        ComboBox_Taille.Enabled = True
+        TextBox_Texte.Enabled = True
+        cbGras.Enabled = True
+        cbItalique.Enabled = True
+        cbSouligné.Enabled = True
+        ListBox_Couleur.Enabled = True
+        cbGauche.Enabled = True
+        cbCentre.Enabled = True
+        cbDroite.Enabled = True
 
-        If ListeTextes.Items.Count > 49 Then
-            TexteReducteurs.Text = Chaines.Liste.C10()
+        If Liste_Textes.Items.Count > 49 Then
+            TextBox_Texte.Text = Chaines.Liste.C10()
             Exit Sub
         End If
 
-        If TextePosition.Text = Chaines.Liste.C01() Then
-            TextePosition.Text = Chaines.Liste.C11()
+        If TextBox_XYTexte.Text = Chaines.Liste.C01() Then
+            TextBox_XYTexte.Text = Chaines.Liste.C11()
 
         Else
             Dim Sauve_Y As Object
@@ -145,203 +145,203 @@ Partial Public Class MiseEnPage
 
             S1 = Chaines.Liste.C03()
             S2 = Chaines.Liste.C03()
-            Sauve_Y = InStr(1, TextePosition.Text, Chaines.Liste.C02(), CompareMethod.Binary)
+            Sauve_Y = InStr(1, TextBox_XYTexte.Text, Chaines.Liste.C02(), CompareMethod.Binary)
 
 
             If Sauve_Y > 0 Then
-                S1 = Mid(TextePosition.Text, 1, Sauve_Y - 1)
-                S2 = Mid(TextePosition.Text, Sauve_Y + 1, 20)
+                S1 = Mid(TextBox_XYTexte.Text, 1, Sauve_Y - 1)
+                S2 = Mid(TextBox_XYTexte.Text, Sauve_Y + 1, 20)
             End If
 
             S2 = CDbl(S2) + 5
             If Val(S1) <= 0.0# Or Val(S2) <= 0.0# Or Val(S1) > 210 Or Val(S2) > 297 Then
                 S2 = CDbl(S2) - 5
             End If
-            TextePosition.Text = Chaines.Liste.C12() & S2
-            If TexteReducteurs.Text = Chaines.Liste.C13() Then TextePosition.Text = Chaines.Liste.C14() & S2
+            TextBox_XYTexte.Text = Chaines.Liste.C12() & S2
+            If TextBox_Texte.Text = Chaines.Liste.C13() Then TextBox_XYTexte.Text = Chaines.Liste.C14() & S2
 
         End If
 
-        If TexteReducteurs.Text = Chaines.Liste.C01() Then TexteReducteurs.Text = Chaines.Liste.C15()
-        If ComboTypeAlbum.Text = Chaines.Liste.C01() Then
+        If TextBox_Texte.Text = Chaines.Liste.C01() Then TextBox_Texte.Text = Chaines.Liste.C15()
+        If ComboBox_Taille.Text = Chaines.Liste.C01() Then
 
-            ComboTypeAlbum.SelectedItem = Chaines.Liste.C16()
-            ComboTypeAlbum.SelectedIndex = 3
+            ComboBox_Taille.SelectedItem = Chaines.Liste.C16()
+            ComboBox_Taille.SelectedIndex = 3
         End If
-        If TexteAlbum.Text = Chaines.Liste.C01() Then TexteAlbum.Text = Chaines.Liste.C17()
+        If TextBox_Prochain.Text = Chaines.Liste.C01() Then TextBox_Prochain.Text = Chaines.Liste.C17()
 
         'CHAMP 1
 
-        Bdd_AfficherVersion.Champ(1) = (TexteAlbum.Text)
+        My.Forms.Collector.Champ(1) = (TextBox_Prochain.Text)
 
         'CHAMP 2    TYPE DE PAPIER
 
-        If (Bdd_AfficherVersion.ListePaysA.Items.IndexOf(Bdd_AfficherVersion.SauvePaysLotAlbum)) <> -1 Then Bdd_AfficherVersion.Champ(2) = Chaines.Liste.C18()
-        If (Bdd_AfficherVersion.ListePaysB.Items.IndexOf(Bdd_AfficherVersion.SauvePaysLotAlbum)) <> -1 Then Bdd_AfficherVersion.Champ(2) = Chaines.Liste.C19()
-        If (Bdd_AfficherVersion.ComboPays.SelectedItem = Chaines.Liste.C20()) Or (Bdd_AfficherVersion.ComboPays.SelectedItem = Chaines.Liste.C21()) Then Bdd_AfficherVersion.Champ(2) = Chaines.Liste.C19()
+        If (My.Forms.Collector.Liste_Pays.Items.IndexOf(My.Forms.Collector.SauvePaysLotAlbum)) <> -1 Then My.Forms.Collector.Champ(2) = Chaines.Liste.C18()
+        If (My.Forms.Collector.Liste_Lots_Thèmes.Items.IndexOf(My.Forms.Collector.SauvePaysLotAlbum)) <> -1 Then My.Forms.Collector.Champ(2) = Chaines.Liste.C19()
+        If (My.Forms.Collector.ListBox_PaysAlbum.SelectedItem = Chaines.Liste.C20()) Or (My.Forms.Collector.ListBox_PaysAlbum.SelectedItem = Chaines.Liste.C21()) Then My.Forms.Collector.Champ(2) = Chaines.Liste.C19()
 
 
         'CHAMP 3 TYPE D'ALBUM ET COULEUR REGLET RETOUR
 
-        Valeur = ComboTypeAlbum.SelectedItem + Chaines.Liste.C22()
+        Valeur = ComboBox_Taille.SelectedItem + Chaines.Liste.C22()
 
-        If CaseOption1.Checked = True Then Valeur = Valeur + Chaines.Liste.C23()
-        If CaseOption2.Checked = True Then Valeur = Valeur + Chaines.Liste.C24()
-        If CaseOption3.Checked = True Then Valeur = Valeur + Chaines.Liste.C25()
+        If cbGras.Checked = True Then Valeur = Valeur + Chaines.Liste.C23()
+        If cbItalique.Checked = True Then Valeur = Valeur + Chaines.Liste.C24()
+        If cbSouligné.Checked = True Then Valeur = Valeur + Chaines.Liste.C25()
 
-        Valeur = Valeur + Bdd_AfficherVersion.WriteCouleur(ComboCouleur.SelectedItem)
+        Valeur = Valeur + My.Forms.Collector.WriteCouleur(ListBox_Couleur.SelectedItem)
         Valeur = Valeur + Chaines.Liste.C22()  'pour calcul [1]
-        If CaseStyle1.Checked = True Then Valeur = Valeur + Chaines.Liste.C26()
-        If CaseStyle2.Checked = True Then Valeur = Valeur + Chaines.Liste.C27()
-        If CaseStyle3.Checked = True Then Valeur = Valeur + Chaines.Liste.C28()
-        Bdd_AfficherVersion.Champ(3) = (Bdd_AfficherVersion.GetStringSQL(Valeur))
+        If cbGauche.Checked = True Then Valeur = Valeur + Chaines.Liste.C26()
+        If cbCentre.Checked = True Then Valeur = Valeur + Chaines.Liste.C27()
+        If cbDroite.Checked = True Then Valeur = Valeur + Chaines.Liste.C28()
+        My.Forms.Collector.Champ(3) = (My.Forms.Collector.GetStringSQL(Valeur))
 
 
         'CHAMP 4    REDUCTEURS
 
-        Bdd_AfficherVersion.Champ(4) = (Bdd_AfficherVersion.GetStringSQL(TexteReducteurs.Text))
+        My.Forms.Collector.Champ(4) = (My.Forms.Collector.GetStringSQL(TextBox_Texte.Text))
 
 
         'PAYS DE LA REDUCTION   Champ 11
 
-        If (Bdd_AfficherVersion.ListePaysA.Items.IndexOf(Bdd_AfficherVersion.SauvePaysLotAlbum)) <> -1 _
+        If (My.Forms.Collector.Liste_Pays.Items.IndexOf(My.Forms.Collector.SauvePaysLotAlbum)) <> -1 _
         Then
-            Bdd_AfficherVersion.Champ(11) = (Bdd_AfficherVersion.GetStringPays(Bdd_AfficherVersion.SauvePaysLotAlbum))
+            My.Forms.Collector.Champ(11) = (My.Forms.Collector.GetStringPays(My.Forms.Collector.SauvePaysLotAlbum))
         Else
-            Bdd_AfficherVersion.Champ(11) = (Chaines.Liste.C29())
+            My.Forms.Collector.Champ(11) = (Chaines.Liste.C29())
         End If
 
 
         'Etat du timbre Champ 18
 
-        Bdd_AfficherVersion.Champ(18) = (Bdd_AfficherVersion.GetStringSQL(Chaines.Liste.C11()))
+        My.Forms.Collector.Champ(18) = (My.Forms.Collector.GetStringSQL(Chaines.Liste.C11()))
 
         'LOT / ALBUM Champ19
 
-        Bdd_AfficherVersion.Champ(19) = (Bdd_AfficherVersion.GetStringSQL(TextePosition.Text))
+        My.Forms.Collector.Champ(19) = (My.Forms.Collector.GetStringSQL(TextBox_XYTexte.Text))
 
 
         'PAYS PROVENANCE Champ 20
 
 
-        If (Bdd_AfficherVersion.ListePaysB.Items.IndexOf(Bdd_AfficherVersion.SauvePaysLotAlbum)) <> -1 Then
-            Bdd_AfficherVersion.Champ(20) = (Bdd_AfficherVersion.GetStringPays(Bdd_AfficherVersion.SauvePaysLotAlbum))
-            Bdd_AfficherVersion.Champ(11) = (Bdd_AfficherVersion.GetStringPays(Bdd_AfficherVersion.SauvePaysLotAlbum))
-        ElseIf Bdd_AfficherVersion.ComboPays.SelectedItem = Chaines.Liste.C20() Or Bdd_AfficherVersion.ComboPays.SelectedItem = Chaines.Liste.C21() Then
-            Bdd_AfficherVersion.Champ(20) = Chaines.Liste.C30() + Bdd_AfficherVersion.ComboPays.SelectedItem + Chaines.Liste.C30()
-            Bdd_AfficherVersion.Champ(11) = Chaines.Liste.C30() + Bdd_AfficherVersion.ComboPays.SelectedItem + Chaines.Liste.C30()
+        If (My.Forms.Collector.Liste_Lots_Thèmes.Items.IndexOf(My.Forms.Collector.SauvePaysLotAlbum)) <> -1 Then
+            My.Forms.Collector.Champ(20) = (My.Forms.Collector.GetStringPays(My.Forms.Collector.SauvePaysLotAlbum))
+            My.Forms.Collector.Champ(11) = (My.Forms.Collector.GetStringPays(My.Forms.Collector.SauvePaysLotAlbum))
+        ElseIf My.Forms.Collector.ListBox_PaysAlbum.SelectedItem = Chaines.Liste.C20() Or My.Forms.Collector.ListBox_PaysAlbum.SelectedItem = Chaines.Liste.C21() Then
+            My.Forms.Collector.Champ(20) = Chaines.Liste.C30() + My.Forms.Collector.ListBox_PaysAlbum.SelectedItem + Chaines.Liste.C30()
+            My.Forms.Collector.Champ(11) = Chaines.Liste.C30() + My.Forms.Collector.ListBox_PaysAlbum.SelectedItem + Chaines.Liste.C30()
         Else
-            Bdd_AfficherVersion.Champ(20) = (Chaines.Liste.C29())
+            My.Forms.Collector.Champ(20) = (Chaines.Liste.C29())
 
         End If
 
         'CATALOGUE Champ 21
 
-        Catalogue = Trim(Bdd_AfficherVersion.ComboCatalogue.Text)
+        Catalogue = Trim(My.Forms.Collector.ListBox_PagesAlbum.Text)
 
 
-        If Bdd_AfficherVersion.ComboCatalogue.Text = Chaines.Liste.C31() Then
+        If My.Forms.Collector.ListBox_PagesAlbum.Text = Chaines.Liste.C31() Then
             Catalogue = Chaines.Liste.C32()
-            Bdd_AfficherVersion.BoutonCatalogue.Enabled = False
+            My.Forms.Collector.Bouton_Préface.Enabled = False
         End If
 
-        If Bdd_AfficherVersion.ComboCatalogue.Items.IndexOf(Chaines.Liste.C32()) = -1 And Catalogue = Chaines.Liste.C32() Then
-            Bdd_AfficherVersion.ComboCatalogue.Items.Add(Chaines.Liste.C32())
-            Bdd_AfficherVersion.ComboCatalogue2.SelectedIndex = 0
-            Bdd_AfficherVersion.ComboCatalogue.SelectedItem = Chaines.Liste.C32()
-            Bdd_AfficherVersion.BoutonCatalogue.Enabled = False
-            If TexteReducteurs.Text = Chaines.Liste.C01() Then
-                TexteReducteurs.Text = Chaines.Liste.C13()
-                TexteAlbum.Text = Chaines.Liste.C17()
-                TextePosition.Text = Chaines.Liste.C33()
+        If My.Forms.Collector.ListBox_PagesAlbum.Items.IndexOf(Chaines.Liste.C32()) = -1 And Catalogue = Chaines.Liste.C32() Then
+            My.Forms.Collector.ListBox_PagesAlbum.Items.Add(Chaines.Liste.C32())
+            My.Forms.Collector.TabControl_Albums.SelectedIndex = 0
+            My.Forms.Collector.ListBox_PagesAlbum.SelectedItem = Chaines.Liste.C32()
+            My.Forms.Collector.Bouton_Préface.Enabled = False
+            If TextBox_Texte.Text = Chaines.Liste.C01() Then
+                TextBox_Texte.Text = Chaines.Liste.C13()
+                TextBox_Prochain.Text = Chaines.Liste.C17()
+                TextBox_XYTexte.Text = Chaines.Liste.C33()
             End If
         End If
 
-        If TexteReducteurs.Text = Chaines.Liste.C13() Then
+        If TextBox_Texte.Text = Chaines.Liste.C13() Then
             Catalogue = Chaines.Liste.C32()
-            Bdd_AfficherVersion.BoutonCatalogue.Enabled = False
+            My.Forms.Collector.Bouton_Préface.Enabled = False
         End If
 
-        Bdd_AfficherVersion.Champ(21) = Bdd_AfficherVersion.GetStringSQL(Catalogue)
+        My.Forms.Collector.Champ(21) = My.Forms.Collector.GetStringSQL(Catalogue)
 
         ' Mise en BDD
 
 
-        Connect = Bdd_AfficherVersion.BddTimbres.CreateCommand
+        Connect = My.Forms.Collector.BddTimbres.CreateCommand
         Connect.CommandText = Chaines.Liste.C34()
         RSBdd = Connect.ExecuteReader
 
         RSBdd.Read() 'defilement du tableau résultat BDD
 
         If IsDBNull(RSBdd.GetValue(0)) Then
-            Bdd_AfficherVersion.Clef_Max = 1
+            My.Forms.Collector.Clef_Max = 1
         Else
 
-            Bdd_AfficherVersion.Clef_Max = RSBdd.GetValue(0) + 1
+            My.Forms.Collector.Clef_Max = RSBdd.GetValue(0) + 1
         End If
         RSBdd.Close()
 
 
-        Using Bdd_AfficherVersion.BddTimbres
-            Bdd_AfficherVersion.ConnectBddTimbres = Bdd_AfficherVersion.BddTimbres.BeginTransaction
+        Using My.Forms.Collector.BddTimbres
+            My.Forms.Collector.ConnectBddTimbres = My.Forms.Collector.BddTimbres.BeginTransaction
 
-            Bdd_AfficherVersion.RequeteBddTimbres.Connection = Bdd_AfficherVersion.BddTimbres
-            Bdd_AfficherVersion.RequeteBddTimbres.Transaction = Bdd_AfficherVersion.ConnectBddTimbres
+            My.Forms.Collector.RequeteBddTimbres.Connection = My.Forms.Collector.BddTimbres
+            My.Forms.Collector.RequeteBddTimbres.Transaction = My.Forms.Collector.ConnectBddTimbres
 
-            Bdd_AfficherVersion.RequeteBddTimbres.CommandText = Chaines.Liste.C35() & Str(Bdd_AfficherVersion.Clef_Max) & Chaines.Liste.C36() & Bdd_AfficherVersion.Champ(1) & _
-            Chaines.Liste.C37() & Bdd_AfficherVersion.Champ(2) & Chaines.Liste.C38() & Bdd_AfficherVersion.Champ(3) & Chaines.Liste.C39() & Bdd_AfficherVersion.Champ(4) & Chaines.Liste.C38() & _
-            Bdd_AfficherVersion.Champ(11) & Chaines.Liste.C40() & Bdd_AfficherVersion.Champ(19) & Chaines.Liste.C38() & _
-            Bdd_AfficherVersion.Champ(18) & Chaines.Liste.C38() & Bdd_AfficherVersion.Champ(20) & Chaines.Liste.C38() & _
-            Bdd_AfficherVersion.Champ(21) & Chaines.Liste.C41()
+            My.Forms.Collector.RequeteBddTimbres.CommandText = Chaines.Liste.C35() & Str(My.Forms.Collector.Clef_Max) & Chaines.Liste.C36() & My.Forms.Collector.Champ(1) & _
+            Chaines.Liste.C37() & My.Forms.Collector.Champ(2) & Chaines.Liste.C38() & My.Forms.Collector.Champ(3) & Chaines.Liste.C39() & My.Forms.Collector.Champ(4) & Chaines.Liste.C38() & _
+            My.Forms.Collector.Champ(11) & Chaines.Liste.C40() & My.Forms.Collector.Champ(19) & Chaines.Liste.C38() & _
+            My.Forms.Collector.Champ(18) & Chaines.Liste.C38() & My.Forms.Collector.Champ(20) & Chaines.Liste.C38() & _
+            My.Forms.Collector.Champ(21) & Chaines.Liste.C41()
 
-            Bdd_AfficherVersion.RequeteBddTimbres.ExecuteNonQuery()
+            My.Forms.Collector.RequeteBddTimbres.ExecuteNonQuery()
 
-            Bdd_AfficherVersion.ConnectBddTimbres.Commit()
-            Bdd_AfficherVersion.BddTimbres.Close()
+            My.Forms.Collector.ConnectBddTimbres.Commit()
+            My.Forms.Collector.BddTimbres.Close()
         End Using
 
         ''Access Database Connection (Connection à la BdD modifiée)''
-        Bdd_AfficherVersion.BddTimbres = New System.Data.OleDb.OleDbConnection(Chaines.Liste.C42())
+        My.Forms.Collector.BddTimbres = New System.Data.OleDb.OleDbConnection(Chaines.Liste.C42())
         ' Open database
-        Bdd_AfficherVersion.BddTimbres.Open()
+        My.Forms.Collector.BddTimbres.Open()
         ' The existing connection is perfect to define our command
-        Connect = Bdd_AfficherVersion.BddTimbres.CreateCommand
+        Connect = My.Forms.Collector.BddTimbres.CreateCommand
 
-        If (Bdd_AfficherVersion.ListePaysA.Items.IndexOf(Bdd_AfficherVersion.SauvePaysLotAlbum)) <> -1 Then
-            Connect.CommandText = Chaines.Liste.C43() & Bdd_AfficherVersion.GetStringSQL(Bdd_AfficherVersion.SauvePaysLotAlbum) & Chaines.Liste.C44() & Bdd_AfficherVersion.GetStringSQL(Trim(Bdd_AfficherVersion.ComboCatalogue.Text)) & Chaines.Liste.C45()
+        If (My.Forms.Collector.Liste_Pays.Items.IndexOf(My.Forms.Collector.SauvePaysLotAlbum)) <> -1 Then
+            Connect.CommandText = Chaines.Liste.C43() & My.Forms.Collector.GetStringSQL(My.Forms.Collector.SauvePaysLotAlbum) & Chaines.Liste.C44() & My.Forms.Collector.GetStringSQL(Trim(My.Forms.Collector.ListBox_PagesAlbum.Text)) & Chaines.Liste.C45()
         End If
-        If (Bdd_AfficherVersion.ListePaysB.Items.IndexOf(Bdd_AfficherVersion.SauvePaysLotAlbum)) <> -1 Then
-            Connect.CommandText = Chaines.Liste.C46() & Bdd_AfficherVersion.GetStringSQL(Bdd_AfficherVersion.SauvePaysLotAlbum) & Chaines.Liste.C47() & Bdd_AfficherVersion.GetStringSQL(Trim(Bdd_AfficherVersion.ComboCatalogue.Text)) & Chaines.Liste.C45()
+        If (My.Forms.Collector.Liste_Lots_Thèmes.Items.IndexOf(My.Forms.Collector.SauvePaysLotAlbum)) <> -1 Then
+            Connect.CommandText = Chaines.Liste.C46() & My.Forms.Collector.GetStringSQL(My.Forms.Collector.SauvePaysLotAlbum) & Chaines.Liste.C47() & My.Forms.Collector.GetStringSQL(Trim(My.Forms.Collector.ListBox_PagesAlbum.Text)) & Chaines.Liste.C45()
         End If
-        If (Bdd_AfficherVersion.ComboPays.SelectedItem = Chaines.Liste.C20()) Or (Bdd_AfficherVersion.ComboPays.SelectedItem = Chaines.Liste.C21()) Then
-            Connect.CommandText = Chaines.Liste.C46() & Bdd_AfficherVersion.GetStringSQL(Bdd_AfficherVersion.SauvePaysLotAlbum) & Chaines.Liste.C47() & Bdd_AfficherVersion.GetStringSQL(Trim(Bdd_AfficherVersion.ComboCatalogue.Text)) & Chaines.Liste.C45()
+        If (My.Forms.Collector.ListBox_PaysAlbum.SelectedItem = Chaines.Liste.C20()) Or (My.Forms.Collector.ListBox_PaysAlbum.SelectedItem = Chaines.Liste.C21()) Then
+            Connect.CommandText = Chaines.Liste.C46() & My.Forms.Collector.GetStringSQL(My.Forms.Collector.SauvePaysLotAlbum) & Chaines.Liste.C47() & My.Forms.Collector.GetStringSQL(Trim(My.Forms.Collector.ListBox_PagesAlbum.Text)) & Chaines.Liste.C45()
         End If
 
         RS = Connect.ExecuteReader
 
-        ListeTextes.Items.Clear()
+        Liste_Textes.Items.Clear()
         cpt = 0
         While (RS.Read())
             cpt = cpt + 1
 
-            ListeTextes.Items.Add(RS.GetString(1))
+            Liste_Textes.Items.Add(RS.GetString(1))
 
-            Bdd_AfficherVersion.Textes(cpt, 0) = RS.GetValue(0)
-            Bdd_AfficherVersion.Textes(cpt, 1) = RS.GetString(1)
+            My.Forms.Collector.Textes(cpt, 0) = RS.GetValue(0)
+            My.Forms.Collector.Textes(cpt, 1) = RS.GetString(1)
             If Not IsDBNull(RS.GetValue(2)) Then
-                Bdd_AfficherVersion.Textes(cpt, 2) = RS.GetValue(2)
+                My.Forms.Collector.Textes(cpt, 2) = RS.GetValue(2)
             Else
-                Bdd_AfficherVersion.Textes(cpt, 2) = Chaines.Liste.C01()
+                My.Forms.Collector.Textes(cpt, 2) = Chaines.Liste.C01()
             End If
             If Not IsDBNull(RS.GetValue(3)) Then
-                Bdd_AfficherVersion.Textes(cpt, 3) = RS.GetValue(3)
+                My.Forms.Collector.Textes(cpt, 3) = RS.GetValue(3)
             Else
-                Bdd_AfficherVersion.Textes(cpt, 3) = Chaines.Liste.C16()
+                My.Forms.Collector.Textes(cpt, 3) = Chaines.Liste.C16()
             End If
             If Not IsDBNull(RS.GetValue(4)) Then
-                Bdd_AfficherVersion.Textes(cpt, 4) = RS.GetValue(4)
+                My.Forms.Collector.Textes(cpt, 4) = RS.GetValue(4)
             Else
-                Bdd_AfficherVersion.Textes(cpt, 4) = Chaines.Liste.C01()
+                My.Forms.Collector.Textes(cpt, 4) = Chaines.Liste.C01()
             End If
 
 
@@ -349,21 +349,21 @@ Partial Public Class MiseEnPage
         RS.Close()
 
 
-        Bdd_AfficherVersion.AfficheHTML()
+        My.Forms.Collector.AfficheHTML()
 
-        ListeTextes.SelectedItem = (TexteAlbum.Text)
-        If ListeTextes.Items.Count <> 0 Then
-            TexteAlbum.Text = Chaines.Liste.C48() & Format(CInt(Strings.Right(ListeTextes.Items.Item(ListeTextes.Items.Count - 1), 2)) + 1, Chaines.Liste.C49())
+        Liste_Textes.SelectedItem = (TextBox_Prochain.Text)
+        If Liste_Textes.Items.Count <> 0 Then
+            TextBox_Prochain.Text = Chaines.Liste.C48() & Format(CInt(Strings.Right(Liste_Textes.Items.Item(Liste_Textes.Items.Count - 1), 2)) + 1, Chaines.Liste.C49())
         Else
-            TexteAlbum.Text = Chaines.Liste.C17()
+            TextBox_Prochain.Text = Chaines.Liste.C17()
         End If
 
     End Sub
 
-    Private Sub Bouton_SupprimeStrate_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    Private Sub Bouton_SupprimeStrate_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles TextBox_Prochain.MouseEnter
 
-        Bdd_AfficherVersion.TexteAlbum_Temp = TexteCommande.Text
-        TexteCommande.Text = Chaines.Liste.C50() & TexteAlbum.Text & Chaines.Liste.C51()
+        My.Forms.Collector.TexteAlbum_Temp = Label_ErreurTexte.Text
+        Label_ErreurTexte.Text = Chaines.Liste.C50() & TextBox_Prochain.Text & Chaines.Liste.C51()
 
     End Sub
 

@@ -51,6 +51,9 @@ Partial Public Class MiseEnPage
 
     Private m_Texte As String
 
+    ' Police de tous les contrôles de la fenêtre (InitializeComponent).
+    Private Const FONTETIQUETTE As String = "Microsoft Sans Serif"
+
 #End Region
 
 #Region " Constructeurs "
@@ -58,7 +61,7 @@ Partial Public Class MiseEnPage
     Public Sub New()
         MyBase.New()
 
-        Initialiser()
+        InitializeComponent()
 
     End Sub
 

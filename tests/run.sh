@@ -9,7 +9,7 @@ runner=$(dirname "$(find "$(dotnet nuget locals global-packages -l | sed 's/^[^:
 cp "$runner"/* "$out"/
 cd "$out"
 export MONO_IOMAP=all
-xvfb-run -a -s "-screen 0 1280x1024x24" mono xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
+xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
 rc=$?
 python3 - <<'PY'
 import xml.etree.ElementTree as ET

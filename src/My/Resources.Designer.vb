@@ -522,5 +522,325 @@ Namespace My
                 Return CType(obj, System.Drawing.Bitmap)
             End Get
         End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property btn_loupe() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("btn_loupe", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property byn() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("byn", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property fond_apercu() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("fond_apercu", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property librairie_vide() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("librairie_vide", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property annuaire_vide() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("annuaire_vide", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property parcourir() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("parcourir", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property plus() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("plus", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property premiere_page() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("premiere_page", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property bookmark() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("bookmark", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Apply() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Apply", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property fleche_haut() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("fleche_haut", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property fleche_bas() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("fleche_bas", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property fleche_gauche() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("fleche_gauche", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property fleche_droite() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("fleche_droite", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Button_Cancel_icon_modif() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Button_Cancel_icon_modif", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Image_CP01() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Image_CP01", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Image_CP02() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Image_CP02", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Image_Million() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Image_Million", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Image_P01() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Image_P01", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Image_P02() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Image_P02", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Image_Vide() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Image_Vide", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Image_intro_vide() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Image_intro_vide", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Pas_Dispo() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Pas_Dispo", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Pas_Image() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Pas_Image", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property Woman_Work_In_Progress_Graphic_small() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Woman_Work_In_Progress_Graphic_small", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property croix_rouge() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("croix_rouge", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property ficheneant() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("ficheneant", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property fullscreen_restore_32_pix() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("fullscreen_restore_32_pix", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property ir_green_i_image() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("ir_green_i_image", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property ir_red_image() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("ir_red_image", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property logo_slide_min() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("logo_slide_min", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        ''' <summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        ''' </summary>
+        Friend ReadOnly Property mystatic() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("mystatic", resourceCulture)
+                Return CType(obj, System.Drawing.Bitmap)
+            End Get
+        End Property
     End Module
 End Namespace
