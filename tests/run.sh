@@ -9,6 +9,9 @@ runner=$(dirname "$(find "$(dotnet nuget locals global-packages -l | sed 's/^[^:
 cp "$runner"/* "$out"/
 cd "$out"
 export MONO_IOMAP=all
+# The tests write the registry (kept by Mono under $HOME): each run gets its own.
+export HOME="$PWD/home"
+mkdir -p "$HOME"
 xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
 rc=$?
 python3 - <<'PY'
