@@ -607,9 +607,16 @@ Partial Public Class Collector
 
 #Region "Choix_Lot_Click"
 
-    Private Sub Choix_Lot_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPageBudget.Enter
+    ''' <summary>
+    ''' Runs when the Budget tab is selected. Wired to the tab change rather than TabPageBudget.Enter:
+    ''' Mono raises a TabPage's Enter again whenever the focus moves between two controls of the
+    ''' page, and each run would list every line again over a filtered list.
+    ''' </summary>
+    Private Sub Choix_Lot_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Onglets.SelectedIndexChanged
         Dim Commande_SQL As OleDb.OleDbCommand
         Dim Rs_BddTimbres As OleDb.OleDbDataReader
+
+        If Onglets.SelectedTab IsNot TabPageBudget Then Exit Sub
 
         If 뀭뀧 < 0 Then
             Onglets.SelectedIndex = 0

@@ -55,8 +55,7 @@ Partial Public Class Collector
 
                 If CptChamp = 5 Then
                     Dim ChampNUM As Object
-                    ChampNUM = DataGrid_Activités.CurrentCell.Value
-                    ChampNUM = ChampNUM.ToString.Replace(",", ".")     'Corriger avec virgule en point (,->.)
+                    ChampNUM = DataGrid_Activités.CurrentCell.Value     'Tel que saisi : GetDoubleSQL met le point de SQL
 
                     If IsNumeric(ChampNUM) Then
                     Else : ChampNUM = 0
@@ -85,8 +84,7 @@ Partial Public Class Collector
 
                 If CptChamp = 6 Then
                     Dim ChampNUM As Object
-                    ChampNUM = DataGrid_Activités.CurrentCell.Value
-                    ChampNUM = ChampNUM.ToString.Replace(",", ".")     'Corriger avec virgule en point (,->.)
+                    ChampNUM = DataGrid_Activités.CurrentCell.Value     'Tel que saisi : GetDoubleSQL met le point de SQL
 
                     If IsNumeric(ChampNUM) Then
                     Else : ChampNUM = 0
@@ -320,13 +318,23 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub PASSER_FACTURE_CLICK(ByVal sender As Object, ByVal e As EventArgs) Handles Bouton_Dépenses.Click
+    Private Sub PASSER_FACTURE_CLICK(ByVal sender As Object, ByVal e As EventArgs) Handles Bouton_Revenus.Click, Bouton_Dépenses.Click, Bouton_RechActiv.Click
 
         Dim SelectBddTimbres As OleDbCommand
         SelectBddTimbres = BddTimbres.CreateCommand
 
-        'Commande pour l'affichage des enregistrements
-        SelectBddTimbres.CommandText = AFFICHER_UNIQUEMENT_RETOUR
+        'Commande pour l'affichage des enregistrements : les revenus, les dépenses, ou les lignes
+        'dont l'activité, le produit ou l'observation contient le texte cherché
+        If sender Is Bouton_Dépenses Then
+            SelectBddTimbres.CommandText = AFFICHER_UNIQUEMENT_DEPENSES
+        ElseIf sender Is Bouton_RechActiv Then
+            SelectBddTimbres.CommandText = AFFICHER_RECHERCHE
+            SelectBddTimbres.Parameters.AddWithValue("Activite", "%" & TextBox_SaisieRechActiv.Text & "%")
+            SelectBddTimbres.Parameters.AddWithValue("Produit", "%" & TextBox_SaisieRechActiv.Text & "%")
+            SelectBddTimbres.Parameters.AddWithValue("Observation", "%" & TextBox_SaisieRechActiv.Text & "%")
+        Else
+            SelectBddTimbres.CommandText = AFFICHER_UNIQUEMENT_RETOUR
+        End If
 
         'Extracting the data into the DataTimbres object/variables
         Dim TimbresDonneesLu As OleDbDataReader

@@ -1163,6 +1163,9 @@ Partial Public Class Collector
         Me.TextBox_Pseudo = New System.Windows.Forms.TextBox()
         Me.Label_Téléchargement = New System.Windows.Forms.Label()
         Me.WebBrowser_PHILAWEB = New System.Windows.Forms.WebBrowser()
+        Me.Bouton_Revenus = New System.Windows.Forms.Button()
+        Me.TextBox_SaisieRechActiv = New System.Windows.Forms.TextBox()
+        Me.Bouton_RechActiv = New System.Windows.Forms.Button()
         Me.TextBox_Année = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteOblitere = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteNeuf = New System.Windows.Forms.TextBox()
@@ -1218,7 +1221,6 @@ Partial Public Class Collector
         Me.ToolStripMenu_Tous = New System.Windows.Forms.ToolStripMenuItem()
         Me.Bouton_Valider_Collection = New System.Windows.Forms.Button()
         Me.ModifierLePrixDAchatUnitaireToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.Bouton_RechActiv = New System.Windows.Forms.Button()
         Me.ComboBox_Qualité = New System.Windows.Forms.ComboBox()
         Me.Bouton_Valider_Dispoliste = New System.Windows.Forms.Button()
         Me.ComboBox_QualitéDispo = New System.Windows.Forms.ComboBox()
@@ -3703,8 +3705,8 @@ Partial Public Class Collector
         Me.DataGrid_Activités.Columns(4).HeaderText = "Observation"
         Me.DataGrid_Activités.Columns(5).HeaderText = "Cote"
         Me.DataGrid_Activités.Columns(6).HeaderText = "Prix"
-        Me.DataGrid_Activités.Location = New System.Drawing.Point(8, 8)
-        Me.DataGrid_Activités.Size = New System.Drawing.Size(700, 400)
+        Me.DataGrid_Activités.Location = New System.Drawing.Point(8, 60)
+        Me.DataGrid_Activités.Size = New System.Drawing.Size(700, 350)
         Me.DataGrid_Activités.Name = "DataGrid_Activités"
         Me.TabPageBudget.Controls.Add(Me.DataGrid_Activités)
         '
@@ -4142,6 +4144,9 @@ Partial Public Class Collector
         '
         Me.TexteTotaux.Multiline = True
         Me.TexteTotaux.ReadOnly = True
+        ' (issue 9) Its place and size come from the controls table, (8, 8) and 440 x 44, above the
+        ' grid: the five lines of totals scroll.
+        Me.TexteTotaux.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         '
         'TabPageAlbums
         '
@@ -5933,6 +5938,31 @@ Partial Public Class Collector
         CType(Me.Grille_Vente, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.List_images, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.Var_Img, System.ComponentModel.ISupportInitialize).EndInit()
+        '
+        'Bouton_Revenus : 42 PASSER_FACTURE_CLICK, the income lines
+        '
+        Me.Bouton_Revenus.UseVisualStyleBackColor = True
+        Me.Bouton_Revenus.Location = New System.Drawing.Point(8, 595)
+        Me.Bouton_Revenus.Size = New System.Drawing.Size(120, 23)
+        Me.Bouton_Revenus.Name = "Bouton_Revenus"
+        Me.Bouton_Revenus.Text = "Revenus"
+        Me.TabPageBudget.Controls.Add(Me.Bouton_Revenus)
+        '
+        'TextBox_SaisieRechActiv : text searched in the activity, product and remark of the lines
+        '
+        Me.TextBox_SaisieRechActiv.Location = New System.Drawing.Point(136, 596)
+        Me.TextBox_SaisieRechActiv.Size = New System.Drawing.Size(248, 20)
+        Me.TextBox_SaisieRechActiv.Name = "TextBox_SaisieRechActiv"
+        Me.TabPageBudget.Controls.Add(Me.TextBox_SaisieRechActiv)
+        '
+        'Bouton_RechActiv : 42 PASSER_FACTURE_CLICK, the lines that contain TextBox_SaisieRechActiv (disabled at close by 12)
+        '
+        Me.Bouton_RechActiv.UseVisualStyleBackColor = True
+        Me.Bouton_RechActiv.Location = New System.Drawing.Point(392, 595)
+        Me.Bouton_RechActiv.Size = New System.Drawing.Size(120, 23)
+        Me.Bouton_RechActiv.Name = "Bouton_RechActiv"
+        Me.Bouton_RechActiv.Text = "Rechercher"
+        Me.TabPageBudget.Controls.Add(Me.Bouton_RechActiv)
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"
@@ -6101,10 +6131,6 @@ Partial Public Class Collector
         Me.Bouton_Valider_Collection.Name = "Bouton_Valider_Collection"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Valider_Collection)
         Me.ModifierLePrixDAchatUnitaireToolStripMenuItem.Name = "ModifierLePrixDAchatUnitaireToolStripMenuItem"
-        Me.Bouton_RechActiv.Location = New System.Drawing.Point(900, 8)
-        Me.Bouton_RechActiv.Size = New System.Drawing.Size(120, 22)
-        Me.Bouton_RechActiv.Name = "Bouton_RechActiv"
-        Me.TabPageAccueil.Controls.Add(Me.Bouton_RechActiv)
         Me.ComboBox_Qualité.Location = New System.Drawing.Point(900, 580)
         Me.ComboBox_Qualité.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_Qualité.Name = "ComboBox_Qualité"

@@ -86,10 +86,15 @@ Module Module1
     Public Const DISPARAIS_SANS_LETTER As String = "Nouveau"
     Public Const TRAITE_PAR_LETTER As String = "Neuf"
 
-    ' Listes de la grille (Collector.42) : toutes les lignes (bouton Tout voir) ; les lignes dont
-    ' l'activité contient A_PAYER_LETTER (bouton Dépenses)
+    ' Listes de la grille (Collector.42) : toutes les lignes (bouton Tout voir) ; les revenus, lignes
+    ' dont l'activité contient A_PAYER_LETTER, que les totaux comptent au crédit (bouton Revenus) ;
+    ' les dépenses, lignes dont l'activité contient DISPARAIS_SANS_LETTER ou TRAITE_PAR_LETTER,
+    ' comptées au débit (bouton Dépenses) ; les lignes dont l'activité, le produit ou l'observation
+    ' contient le texte cherché, donné en paramètres (bouton Rechercher)
     Public Const AFFICHER_TOUT_SQL As String = CommandePaysGestion
     Public Const AFFICHER_UNIQUEMENT_RETOUR As String = "SELECT Clef, Type, Statut, Activite, Produit, Cote, Prix, Observation, DateActivite FROM Activites WHERE Activite LIKE '%" & A_PAYER_LETTER & "%' ORDER BY Clef"
+    Public Const AFFICHER_UNIQUEMENT_DEPENSES As String = "SELECT Clef, Type, Statut, Activite, Produit, Cote, Prix, Observation, DateActivite FROM Activites WHERE Activite LIKE '%" & DISPARAIS_SANS_LETTER & "%' OR Activite LIKE '%" & TRAITE_PAR_LETTER & "%' ORDER BY Clef"
+    Public Const AFFICHER_RECHERCHE As String = "SELECT Clef, Type, Statut, Activite, Produit, Cote, Prix, Observation, DateActivite FROM Activites WHERE Activite LIKE ? OR Produit LIKE ? OR Observation LIKE ? ORDER BY Clef"
 
     ''' <summary>Chaîne de connexion de la base des timbres (la même que celle du démarrage).</summary>
     Public ReadOnly Property ConnexionBddTimbres As String

@@ -1,0 +1,143 @@
+Imports System.IO
+
+''' <summary>
+''' L'onglet Budget : les lignes d'activité (ajout, listes et totaux, modification, suppression),
+''' les statistiques d'une année et le rangement des pièces jointes (Collector.64), les notes
+''' personnelles (Collector.43).
+''' </summary>
+Public Class BudgetTests
+
+    Public Sub New()
+        Donnees.Repartir()
+        ' Une connexion à Internet il y a trois jours : le démarrage passe la licence et ouvre la base.
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        If Directory.Exists(Path.Combine(Donnees.Dossier, "PJ")) Then Directory.Delete(Path.Combine(Donnees.Dossier, "PJ"), True)
+    End Sub
+
+    ''' <summary>Trois lignes : une dépense en mars, un revenu en mars, une dépense en avril 2024.</summary>
+    Private Shared Sub TroisLignes()
+        Donnees.Executer("INSERT INTO Activites (Clef, Type, Statut, Activite, Produit, Cote, Prix, Observation, DateActivite, Pays) VALUES " &
+                         "(1, '', 'R', 'Nouveau', 'France', 20, 15, 'Foire', '15/03/2024', 'A'), " &
+                         "(2, '', 'R', 'Divers', 'Classeur', 0, 30, 'Papeterie', '20/03/2024', 'A'), " &
+                         "(3, '', 'R', 'Neuf', 'Belgique', 8, 5, 'Bourse', '02/04/2024', 'A')")
+    End Sub
+
+    ''' <summary>La fenêtre démarrée, sur l'onglet Budget.</summary>
+    Private Shared Function OngletBudget() As Global.Collector.Collector
+        Dim f As New Global.Collector.Collector()
+        f.Show()
+        Application.DoEvents()
+        f.Onglets.SelectedTab = f.TabPageBudget
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>Les colonnes date à prix de chaque ligne de la grille, séparées par "|".</summary>
+    Private Shared Function Grille(f As Global.Collector.Collector) As String()
+        Return f.DataGrid_Activités.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", Enumerable.Range(1, 6).Select(Function(c) CStr(r.Cells(c).Value)))).ToArray()
+    End Function
+
+    Private Shared Function Lire(sql As String) As Object
+        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Donnees.Dossier, "Timbres.mdb"))
+            c.Open()
+            Using cmd = c.CreateCommand()
+                cmd.CommandText = sql
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    Private Shared Sub Saisir(f As Global.Collector.Collector, ligne As Integer, colonne As Integer, texte As String)
+        f.DataGrid_Activités.CurrentCell = f.DataGrid_Activités.Item(colonne, ligne)
+        f.DataGrid_Activités.BeginEdit(True)
+        f.DataGrid_Activités.EditingControl.Text = texte
+        f.DataGrid_Activités.EndEdit()
+    End Sub
+
+    <Fact>
+    Public Sub UneLigneAjouteeSAfficheDansLaGrilleAvecLesTotaux()
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            f.Calendrier.SetDate(New Date(2024, 3, 15))
+            f.ComboBox_Activités.Text = "Nouveau"
+            f.ComboBox_Produits.Text = "France"
+            f.TextBox_CoteActivité.Text = "12,50"
+            f.TextBox_Prix.Text = "10"
+            f.TextBox_ObsActivité.Text = "Foire"
+            f.Bouton_AjoutActivité.PerformClick()
+            Assert.Equal({"15/03/2024|Nouveau|France|Foire|" & FormatCurrency(12.5) & "|" & FormatCurrency(10)}, Grille(f))
+            Assert.Equal("15/03/2024", Lire("SELECT DateActivite FROM Activites WHERE Clef = 1 AND Statut = 'R' AND Cote = 12.5 AND Prix = 10"))
+            Assert.Contains("Cote Nouveau, Neuf : " & FormatCurrency(12.5), f.TexteTotaux.Text)
+            Assert.Contains("Prix Nouveau, Neuf : " & FormatCurrency(10), f.TexteTotaux.Text)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LesBoutonsListentToutLesRevenusOuLesDepensesAvecLeursTotaux()
+        TroisLignes()
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            Assert.Equal(3, f.DataGrid_Activités.RowCount)
+            f.Bouton_Revenus.PerformClick()
+            Assert.Equal({"20/03/2024|Divers|Classeur|Papeterie|" & FormatCurrency(0) & "|" & FormatCurrency(30)}, Grille(f))
+            Assert.Contains("Prix Divers : " & FormatCurrency(30), f.TexteTotaux.Text)
+            f.Bouton_Dépenses.PerformClick()
+            Assert.Equal({"Nouveau", "Neuf"}, f.DataGrid_Activités.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(2).Value)).ToArray())
+            Assert.Contains("Cote Nouveau, Neuf : " & FormatCurrency(28), f.TexteTotaux.Text)
+            ' Des dépenses sans revenu : l'écart des cotes est négatif, les totaux s'affichent en rouge.
+            Assert.Equal(System.Drawing.Color.Red, f.TexteTotaux.ForeColor)
+            f.Bouton_ToutVoir.PerformClick()
+            Assert.Equal(3, f.DataGrid_Activités.RowCount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaRechercheListeLesLignesQuiContiennentLeTexte()
+        TroisLignes()
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            f.TextBox_SaisieRechActiv.Text = "bourse"
+            f.Bouton_RechActiv.PerformClick()
+            Assert.Equal({"02/04/2024|Neuf|Belgique|Bourse|" & FormatCurrency(8) & "|" & FormatCurrency(5)}, Grille(f))
+            f.TextBox_SaisieRechActiv.Text = "l'"
+            f.Bouton_RechActiv.PerformClick()
+            Assert.Equal(0, f.DataGrid_Activités.RowCount)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UneCelluleModifieeEstEnregistree()
+        TroisLignes()
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            Saisir(f, 0, 3, "Monaco")
+            Saisir(f, 1, 6, "42,5")
+            Assert.Equal("Monaco", Lire("SELECT Produit FROM Activites WHERE Clef = 1"))
+            Assert.Equal(42.5, Lire("SELECT Prix FROM Activites WHERE Clef = 2"))
+            Assert.Equal(FormatCurrency(42.5), f.DataGrid_Activités.Item(6, 1).Value)
+            ' Un montant qui n'est pas un nombre est enregistré à 0.
+            Saisir(f, 0, 5, "beaucoup")
+            Assert.Equal(0.0, Lire("SELECT Cote FROM Activites WHERE Clef = 1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UneLigneEstModifieePuisSupprimee()
+        TroisLignes()
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            f.DataGrid_Activités.CurrentCell = f.DataGrid_Activités.Item(2, 2)
+            f.Calendrier.SetDate(New Date(2024, 5, 1))
+            f.ComboBox_Activités.Text = "Neuf"
+            f.ComboBox_Produits.Text = "Suisse"
+            f.TextBox_CoteActivité.Text = "9"
+            f.TextBox_Prix.Text = "7"
+            f.TextBox_ObsActivité.Text = "Vente"
+            f.Bouton_ModActivité.PerformClick()
+            Assert.Equal("01/05/2024|Neuf|Suisse|Vente|" & FormatCurrency(9) & "|" & FormatCurrency(7), Grille(f)(2))
+            Assert.Equal("Suisse", Lire("SELECT Produit FROM Activites WHERE Clef = 3 AND Observation = 'Vente' AND Cote = 9 AND Prix = 7 AND DateActivite = '01/05/2024'"))
+            f.DataGrid_Activités.CurrentCell = f.DataGrid_Activités.Item(2, 0)
+            f.Bouton_SupprActivité.PerformClick()
+            Assert.Equal(2L, Lire("SELECT COUNT(*) FROM Activites"))
+            Assert.Equal(0L, Lire("SELECT COUNT(*) FROM Activites WHERE Clef = 1"))
+            Assert.Equal(2, f.DataGrid_Activités.RowCount)
+        End Using
+    End Sub
+
+End Class
