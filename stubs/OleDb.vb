@@ -3,8 +3,8 @@
 ' framework's. Mono's System.Data.OleDb throws NotImplementedException (even in finalizers).
 ' The .mdb named by the Jet connection string's Data Source IS a SQLite database in this port.
 ' The given SQL is passed through; Traduire rewrites only the Jet forms (#dates#, &, "text",
-' DELETE *, @names, names such as 4Cat, and * ? in LIKE patterns), and Jet's InStr is supplied
-' as a SQLite function. Only what the program calls and what the Db* base classes require is here.
+' DELETE *, @names, names such as 4Cat, and * ? in LIKE patterns), and Jet's InStr, Year, Month
+' and MonthName are supplied as SQLite functions. Only what the program calls and what the Db* base classes require is here.
 
 Namespace Global.System.Data.OleDb
 
@@ -104,7 +104,12 @@ Namespace Global.System.Data.OleDb
                 Dim t(15) As Byte
                 If f.Length > 0 AndAlso (f.Read(t, 0, 16) < 16 OrElse Text.Encoding.ASCII.GetString(t, 0, 15) <> "SQLite format 3") Then Throw New OleDbException("Unrecognized database format '" & source & "'.")
             End Using
-            If Not sFonctions Then Global.Mono.Data.Sqlite.SqliteFunction.RegisterFunction(GetType(JetInStr)) : sFonctions = True
+            If Not sFonctions Then
+                For Each f As Type In {GetType(JetInStr), GetType(JetYear), GetType(JetMonth), GetType(JetMonthName)}
+                    Global.Mono.Data.Sqlite.SqliteFunction.RegisterFunction(f)
+                Next
+                sFonctions = True
+            End If
             Dim cs As New Global.Mono.Data.Sqlite.SqliteConnectionStringBuilder() With {.DataSource = fichier, .Version = 3, .FailIfMissing = True}
             Dim c As New Global.Mono.Data.Sqlite.SqliteConnection(cs.ToString())
             Try
@@ -740,6 +745,60 @@ Namespace Global.System.Data.OleDb
             Catch
                 Return DBNull.Value ' no exception may cross SQLite's native callback
             End Try
+        End Function
+    End Class
+
+    ' Jet's Year(date) and Month(date) in SQLite. A text argument is read as Jet reads it, as a date
+    ' in the current culture (the program sets fr-FR); Null when the argument is Null or no date.
+    <Global.Mono.Data.Sqlite.SqliteFunction(Name:="Year", Arguments:=1, FuncType:=Global.Mono.Data.Sqlite.FunctionType.Scalar)>
+    Friend NotInheritable Class JetYear
+        Inherits Global.Mono.Data.Sqlite.SqliteFunction
+
+        Friend Shared Function LireDate(a As Object, ByRef d As Date) As Boolean
+            If a Is Nothing OrElse TypeOf a Is DBNull Then Return False
+            If TypeOf a Is Date Then d = CDate(a) : Return True
+            Return Date.TryParse(Convert.ToString(a, Globalization.CultureInfo.InvariantCulture), Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.AllowWhiteSpaces, d)
+        End Function
+
+        Public Overrides Function Invoke(args As Object()) As Object
+            Dim d As Date
+            Try
+                If LireDate(args(0), d) Then Return CLng(d.Year)
+            Catch
+            End Try
+            Return DBNull.Value ' no exception may cross SQLite's native callback
+        End Function
+    End Class
+
+    <Global.Mono.Data.Sqlite.SqliteFunction(Name:="Month", Arguments:=1, FuncType:=Global.Mono.Data.Sqlite.FunctionType.Scalar)>
+    Friend NotInheritable Class JetMonth
+        Inherits Global.Mono.Data.Sqlite.SqliteFunction
+
+        Public Overrides Function Invoke(args As Object()) As Object
+            Dim d As Date
+            Try
+                If JetYear.LireDate(args(0), d) Then Return CLng(d.Month)
+            Catch
+            End Try
+            Return DBNull.Value
+        End Function
+    End Class
+
+    ' Jet's MonthName(month) in SQLite: the full month name of the current culture, as Jet gives it
+    ' ("mars" in French); Null when the argument is Null or not 1 to 12.
+    <Global.Mono.Data.Sqlite.SqliteFunction(Name:="MonthName", Arguments:=1, FuncType:=Global.Mono.Data.Sqlite.FunctionType.Scalar)>
+    Friend NotInheritable Class JetMonthName
+        Inherits Global.Mono.Data.Sqlite.SqliteFunction
+
+        Public Overrides Function Invoke(args As Object()) As Object
+            Try
+                If args(0) IsNot Nothing AndAlso Not TypeOf args(0) Is DBNull Then
+                    Dim n As Integer = Convert.ToInt32(args(0), Globalization.CultureInfo.InvariantCulture)
+                    If n >= 1 AndAlso n <= 12 Then Return Globalization.CultureInfo.CurrentCulture.DateTimeFormat.GetMonthName(n)
+                End If
+            Catch
+            End Try
+            Return DBNull.Value
         End Function
     End Class
 

@@ -140,4 +140,58 @@ Public Class BudgetTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LesStatistiquesDUnMoisSontCellesDesLignesDeCeMoisDeLAnnee()
+        TroisLignes()
+        Donnees.Executer("INSERT INTO Activites (Clef, Activite, Cote, Prix, DateActivite) VALUES (4, 'Neuf', 100, 100, '10/03/2023')")
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            f.Mois.SelectedItem = "Mars"
+            f.Annee.SelectedItem = "2024"
+            f.Bouton_Statistiques.PerformClick()
+            Assert.Equal("Année 2024 : 2 lignes d'activité.", f.NbTimbres.Text)
+            Assert.Equal("Cote des lignes de 2024 : " & FormatCurrency(20) & ".", f.TimbreV.Text)
+            Assert.Equal("2 lignes avec un prix, dont 1 avec une cote et 1 sans cote.", f.TimbresLoc.Text)
+            Assert.Equal("Cote des lignes avec un prix : " & FormatCurrency(20) & ", total des prix : " & FormatCurrency(45) & ".", f.ProdsV.Text)
+            Assert.Equal("Prix moyen d'une ligne : " & FormatCurrency(22.5) & ".", f.PanierMoyen.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SansAnneeLesStatistiquesDemandentDEnChoisirUne()
+        TroisLignes()
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            f.Mois.SelectedItem = "Mars"
+            f.Bouton_Statistiques.PerformClick()
+            Assert.Equal("Choisissez une année.", f.NbTimbres.Text)
+            Assert.Equal("", f.TimbreV.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LesPiecesJointesSansLigneDuMoisSontRangeesAPart()
+        TroisLignes()
+        Donnees.Executer("UPDATE Activites SET PieceJointe = 'Facture.pdf' WHERE Clef IN (1, 2)")
+        Dim Mars = Path.Combine(Donnees.Dossier, "PJ", "Mars")
+        Directory.CreateDirectory(Mars)
+        File.WriteAllText(Path.Combine(Mars, "Facture.pdf"), "f")
+        File.WriteAllText(Path.Combine(Mars, "Ancienne.pdf"), "a")
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            f.CmbPj.SelectedItem = "Mars"
+            f.Bouton_VoirPJ.PerformClick()
+            Assert.Equal({"2 pièce(s) jointe(s) trouvée(s).", "Pièces jointes enregistrées plusieurs fois :" & vbCrLf & "Facture.pdf"}, m.Textes)
+        End Using
+        Assert.True(File.Exists(Path.Combine(Mars, "Facture.pdf")))
+        Assert.False(File.Exists(Path.Combine(Mars, "Ancienne.pdf")))
+        Assert.True(File.Exists(Path.Combine(Donnees.Dossier, "PJ", "Orphelins_Mars", "Ancienne.pdf")))
+    End Sub
+
+    <Fact>
+    Public Sub SansPieceJointeLeRangementSArreteSurUnMessage()
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            f.CmbPj.SelectedItem = "Avril"
+            f.Bouton_VoirPJ.PerformClick()
+            Assert.Equal({"Aucune pièce jointe dans ce dossier."}, m.Textes)
+        End Using
+    End Sub
+
 End Class

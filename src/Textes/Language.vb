@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Textes de Collector.64 : Language.Item(n). Statistiques d'une année par mois ou par agent sur la
-''' table Activites (colonnes Mois, Agent, Annee, Cote, Prix, PieceJointe), nettoyage des pièces
+''' table Activites (le mois et l'année sont ceux de DateActivite, la date que l'onglet Budget écrit ;
+''' colonnes Agent, Cote, Prix, PieceJointe), nettoyage des pièces
 ''' jointes rangées sous Dossier_Appli\PJ\&lt;mois ou agent&gt;, adresse du serveur FTP (mêmes noms de
 ''' valeurs du registre que Collector.70) et textes d'aide. Classe partielle : d'autres fichiers
 ''' peuvent y ajouter leurs membres (Collector.56 lit Language.Data).
@@ -21,25 +22,26 @@ Partial Public NotInheritable Class Language
             Case 0 : Return ""
             Case 1 : Return "Choisissez une année."
 
-            ' Statistiques par mois : Item(n) & 'mois' & Item(3) & année & Item(4).
+            ' Statistiques par mois : Item(n) & 'mois' & Item(3) & année & Item(4). Le mois de la liste
+            ' (Janvier…) est comparé par LIKE, sans distinction de casse, au nom que donne MonthName.
             ' Lignes avec un prix.
-            Case 2 : Return "SELECT COUNT(*) FROM Activites WHERE Prix <> 0 AND Mois = "
-            Case 3 : Return " AND Annee = "
+            Case 2 : Return "SELECT COUNT(*) FROM Activites WHERE Prix <> 0 AND MonthName(Month(DateActivite)) LIKE "
+            Case 3 : Return " AND Year(DateActivite) = "
             Case 4 : Return ""
             ' Lignes avec un prix mais sans cote.
-            Case 5 : Return "SELECT COUNT(*) FROM Activites WHERE Prix <> 0 AND (Cote IS NULL OR Cote = 0) AND Mois = "
+            Case 5 : Return "SELECT COUNT(*) FROM Activites WHERE Prix <> 0 AND (Cote IS NULL OR Cote = 0) AND MonthName(Month(DateActivite)) LIKE "
             ' Cote de toutes les lignes.
-            Case 6 : Return "SELECT SUM(Cote) FROM Activites WHERE Mois = "
+            Case 6 : Return "SELECT SUM(Cote) FROM Activites WHERE MonthName(Month(DateActivite)) LIKE "
             ' Cote des lignes avec un prix.
-            Case 7 : Return "SELECT SUM(Cote) FROM Activites WHERE Prix <> 0 AND Mois = "
+            Case 7 : Return "SELECT SUM(Cote) FROM Activites WHERE Prix <> 0 AND MonthName(Month(DateActivite)) LIKE "
             ' Total des prix.
-            Case 8 : Return "SELECT SUM(Prix) FROM Activites WHERE Mois = "
+            Case 8 : Return "SELECT SUM(Prix) FROM Activites WHERE MonthName(Month(DateActivite)) LIKE "
             ' Nombre de lignes ; suivi de Item(109), nombre de lignes d'une pièce jointe.
-            Case 9 : Return "SELECT COUNT(*) FROM Activites WHERE Mois = "
+            Case 9 : Return "SELECT COUNT(*) FROM Activites WHERE MonthName(Month(DateActivite)) LIKE "
 
             ' Les mêmes par agent : Item(n) & 'agent' & Item(11) & année & Item(4).
             Case 10 : Return "SELECT COUNT(*) FROM Activites WHERE Prix <> 0 AND Agent = "
-            Case 11 : Return " AND Annee = "
+            Case 11 : Return " AND Year(DateActivite) = "
             Case 12 : Return "SELECT COUNT(*) FROM Activites WHERE Prix <> 0 AND (Cote IS NULL OR Cote = 0) AND Agent = "
             Case 13 : Return "SELECT SUM(Cote) FROM Activites WHERE Agent = "
             Case 14 : Return "SELECT SUM(Cote) FROM Activites WHERE Prix <> 0 AND Agent = "
@@ -87,13 +89,13 @@ Partial Public NotInheritable Class Language
             Case 106 : Return "Copie de "
             Case 107 : Return " - Copie"
             ' Ligne d'une pièce jointe pour un mois (108, 109) ou un agent (110, 111).
-            Case 108 : Return "SELECT Clef FROM Activites WHERE Mois = "
+            Case 108 : Return "SELECT Clef FROM Activites WHERE MonthName(Month(DateActivite)) LIKE "
             Case 109 : Return " AND PieceJointe = "
             Case 110 : Return "SELECT Clef FROM Activites WHERE Agent = "
             Case 111 : Return " AND PieceJointe = "
             ' Pièces jointes du choix, qu'il soit un mois ou un agent.
-            Case 112 : Return "SELECT DISTINCT PieceJointe FROM Activites WHERE "
-            Case 113 : Return " IN (Mois, Agent) AND PieceJointe IS NOT NULL AND PieceJointe <> ''"
+            Case 112 : Return "SELECT DISTINCT PieceJointe FROM (SELECT PieceJointe, MonthName(Month(DateActivite)) AS Choix FROM Activites UNION ALL SELECT PieceJointe, Agent FROM Activites) AS PJ WHERE Choix LIKE "
+            Case 113 : Return " AND PieceJointe IS NOT NULL AND PieceJointe <> ''"
             Case 114 : Return vbCrLf
             Case 115 : Return "Pièces jointes enregistrées plusieurs fois :"
 
