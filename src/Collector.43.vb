@@ -438,7 +438,12 @@ Partial Public Class Collector
         Next
     End Sub
 
-    Private Sub Bouton_Modifier_Click(sender As Object, e As EventArgs) Handles Bouton_Modifier.Click
+    ''' <summary>
+    ''' Gives the lot TexteNomLot to the stamps selected in ListeTimbres. Not a budget job, and not
+    ''' wired to Bouton_Modifier, whose Click is the catalogue's record change (Collector.24
+    ''' Valider_Modification): it is left for the lists of the searches to call.
+    ''' </summary>
+    Private Sub Bouton_Modifier_Click(sender As Object, e As EventArgs)
         Modifie_Champ_Sélection()
     End Sub
 

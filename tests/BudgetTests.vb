@@ -194,4 +194,25 @@ Public Class BudgetTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LesNotesSontEnregistreesDansLeurFichierEtRelues()
+        Using m As New Donnees.Messages()
+            Using f As New Global.Collector.Collector()
+                f.Show()
+                Application.DoEvents()
+                f.RichTextBox.Text = "Brouillon"
+                f.Bouton_Effacer.PerformClick()
+                Assert.Equal("", f.RichTextBox.Text)
+                f.RichTextBox.Text = "Acheter le bloc Europa"
+                f.Bouton_Enregistrer.PerformClick()
+                Assert.Contains("Acheter le bloc Europa", File.ReadAllText(Path.Combine(Donnees.Dossier, "Notes.rtf")))
+            End Using
+            Using f As New Global.Collector.Collector()
+                f.Show()
+                Application.DoEvents()
+                Assert.Equal("Acheter le bloc Europa", f.RichTextBox.Text.Trim())
+            End Using
+        End Using
+    End Sub
+
 End Class
