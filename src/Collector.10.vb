@@ -465,6 +465,8 @@ label2:
                 CheckedList_Utilisateurs.SetItemChecked(0, True)
                 CheckedList_Utilisateurs.SetSelected(0, True)
             End If
+            ' The user's name box, like the binder's above (the databases tab renames them).
+            TextBox_Utilisateur.Text = CheckedList_Utilisateurs.SelectedItem
 
             GoTo label3
 label1:
@@ -510,6 +512,8 @@ label3:
 
         ' This code runs after the licence part, even when that part threw.
         Test = Dossier_Appli & Trad.StockCar(460)
+        ' zf (Collector.12) is the same live database path for the databases tab (26, 27, 44, 48).
+        zf = Test
 
         WebBrowser1.Text = Dossier_Appli & "\PROSPECT\"
         Web_Moyen.Text = Dossier_Appli & Trad.StockCar(488)

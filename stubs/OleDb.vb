@@ -3,8 +3,9 @@
 ' framework's. Mono's System.Data.OleDb throws NotImplementedException (even in finalizers).
 ' The .mdb named by the Jet connection string's Data Source IS a SQLite database in this port.
 ' The given SQL is passed through; Traduire rewrites only the Jet forms (#dates#, &, "text",
-' DELETE *, @names, names such as 4Cat, and * ? in LIKE patterns), and Jet's InStr is supplied
-' as a SQLite function. Only what the program calls and what the Db* base classes require is here.
+' DELETE *, @names, names such as 4Cat, and * ? in LIKE patterns; SELECT … INTO and COUNTER in
+' CREATE TABLE: Tables), and Jet's InStr is supplied as a SQLite function. Only what the program
+' calls and what the Db* base classes require is here.
 
 Namespace Global.System.Data.OleDb
 
@@ -327,7 +328,7 @@ Namespace Global.System.Data.OleDb
             If mTexte.Trim() = "" Then Throw New InvalidOperationException(methode & ": CommandText property has not been initialized")
             mConn.VerifierTransaction(mTx, methode)
             Dim c As Global.Mono.Data.Sqlite.SqliteCommand = mConn.Interne.CreateCommand()
-            c.CommandText = Traduire(If(CommandType = CommandType.Text, mTexte, "SELECT * FROM [" & mTexte & "]"))
+            c.CommandText = Tables(Traduire(If(CommandType = CommandType.Text, mTexte, "SELECT * FROM [" & mTexte & "]")))
             c.CommandTimeout = CommandTimeout
             If mTx IsNot Nothing AndAlso mTx Is mConn.Tx Then c.Transaction = mTx.Interne
             For Each p As OleDbParameter In mParams
@@ -393,6 +394,17 @@ Namespace Global.System.Data.OleDb
         ' A date as Jet's #date# literals are written here: 'yyyy-MM-dd', with ' HH:mm:ss' when it has a time.
         Friend Shared Function TexteDate(d As Date) As String
             Return d.ToString(If(d.TimeOfDay = TimeSpan.Zero, "yyyy-MM-dd", "yyyy-MM-dd HH:mm:ss"), Globalization.CultureInfo.InvariantCulture)
+        End Function
+
+        ' Jet's statements that make a table, in SQLite's words: SELECT … INTO [t] FROM … → CREATE TABLE [t]
+        ' AS SELECT … FROM … (a make-table query), and COUNTER (AutoNumber) in CREATE TABLE → INTEGER, so
+        ' that "Id COUNTER PRIMARY KEY" numbers its rows as Jet does.
+        Private Shared Function Tables(sql As String) As String
+            Const O As Text.RegularExpressions.RegexOptions = Text.RegularExpressions.RegexOptions.IgnoreCase Or Text.RegularExpressions.RegexOptions.Singleline
+            Dim m As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(sql, "^\s*SELECT\s+(.+?)\s+INTO\s+(\[[^\]]+\]|\w+)\s+(FROM\b.*)$", O)
+            If m.Success Then Return "CREATE TABLE " & m.Groups(2).Value & " AS SELECT " & m.Groups(1).Value & " " & m.Groups(3).Value
+            If Text.RegularExpressions.Regex.IsMatch(sql, "^\s*CREATE\s+TABLE\b", O) Then Return Text.RegularExpressions.Regex.Replace(sql, "\bCOUNTER\b", "INTEGER", O)
+            Return sql
         End Function
 
         ' Rewrites the Jet forms of a SQL text for SQLite, outside quotes and [brackets]:

@@ -1,0 +1,91 @@
+Imports System.IO
+
+''' <summary>
+''' L'onglet des bases : les dix classeurs et les cinq utilisateurs (changement, renommage, fichier
+''' de configuration relu au démarrage suivant), la sauvegarde, le vidage, l'exportation de la
+''' sélection vers une base .mdb compactée et son importation.
+''' </summary>
+Public Class BasesTests
+
+    Public Sub New()
+        Donnees.Repartir()
+        For Each f In Directory.GetFiles(Donnees.Dossier, "Classeur*.mdb").Concat(Directory.GetFiles(Donnees.Dossier, "Export*.mdb"))
+            File.Delete(f)
+        Next
+        If Directory.Exists(Path.Combine(Donnees.Dossier, "Historique_Pays")) Then Directory.Delete(Path.Combine(Donnees.Dossier, "Historique_Pays"), True)
+    End Sub
+
+    ''' <summary>Démarre derrière la licence (une connexion il y a trois jours), la base ouverte.</summary>
+    Private Shared Function Demarrer() As Global.Collector.Collector
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Dim f As New Global.Collector.Collector()
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Private Shared Function Chemin(ByVal Fichier As String) As String
+        Return Path.Combine(Donnees.Dossier, Fichier)
+    End Function
+
+    ''' <summary>Les valeurs de la première colonne d'une requête sur une base du dossier.</summary>
+    Private Shared Function Lire(ByVal Fichier As String, ByVal Sql As String) As List(Of Object)
+        Dim Valeurs As New List(Of Object)
+        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Chemin(Fichier))
+            c.Open()
+            Using cmd = c.CreateCommand()
+                cmd.CommandText = Sql
+                Using r = cmd.ExecuteReader()
+                    While r.Read() : Valeurs.Add(r.GetValue(0)) : End While
+                End Using
+            End Using
+        End Using
+        Return Valeurs
+    End Function
+
+    Private Shared Sub Executer(ByVal Fichier As String, ByVal Sql As String)
+        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Chemin(Fichier))
+            c.Open()
+            Using cmd = c.CreateCommand()
+                cmd.CommandText = Sql
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Private Shared Function Elements(ByVal l As ListBox) As Object()
+        Return l.Items.Cast(Of Object).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub ChoisirUnAutreClasseurEchangeLaBaseEtLeDemarrageSuivantLeRetrouve()
+        ' Le classeur 3 a un timbre sans pays ni lot : choisir un pays ou un lot dans le catalogue
+        ' passe par les listes du catalogue (Collector.14, 16), hors de cet onglet.
+        File.Copy(Chemin("Timbres.mdb"), Chemin("Classeur2.mdb"))
+        Executer("Classeur2.mdb", "INSERT INTO Timbres (Numero) VALUES ('3-1')")
+        Donnees.Executer("INSERT INTO Timbres (Pays, Numero) VALUES ('France', '1-1')")
+        Using m As New Donnees.Messages()
+            Using f = Demarrer()
+                Assert.Equal({"France"}, Elements(f.Liste_Pays))
+                f.CheckedList_Collections.SelectedIndex = 2
+                Application.DoEvents()
+                Assert.Empty(f.Liste_Pays.Items)
+                Assert.Equal({"Classeur 3"}, f.CheckedList_Collections.CheckedItems.Cast(Of Object).ToArray())
+                Assert.Equal("Collector - Classeur : Classeur 3 - Utilisateur : Utilisateur 1", f.Text)
+                f.Close()
+            End Using
+            ' Le classeur quitté est gardé sous son numéro ; la base en service est celle du classeur
+            ' choisi, mise à niveau (B_Id devenu compteur).
+            Assert.Equal({"1-1"}, Lire("Classeur0.mdb", "SELECT Numero FROM Timbres"))
+            Assert.Equal({"3-1"}, Lire("Timbres.mdb", "SELECT Numero FROM Timbres"))
+            Assert.Equal({"INTEGER"}, Lire("Timbres.mdb", "SELECT type FROM pragma_table_info('Trans') WHERE name = 'B_Id'"))
+            Assert.Equal("Classeur 3", File.ReadAllLines(Chemin("Lots.xml"))(0))
+            Using f = Demarrer()
+                Assert.Equal({"Classeur 3"}, f.CheckedList_Collections.CheckedItems.Cast(Of Object).ToArray())
+                Assert.Equal("Collector - Classeur : Classeur 3 - Utilisateur : Utilisateur 1", f.Text)
+                Assert.Empty(f.Liste_Pays.Items)
+            End Using
+        End Using
+    End Sub
+
+End Class
