@@ -241,7 +241,9 @@ Partial Public Class Collector
                 CheckedList_Collections.Items(cpt2) = flot
                 Creer_Xml_Lots()
                 Nom_Classeur = TextBox_Bdd.Text
-                Me.Text = LABEL_FILE_2 + Nom_Classeur + LABEL_FILE_3 + Nom_Lot
+                ' The title takes the user's box as the switch does (Nom_Lot is set only by a user
+                ' rename).
+                Me.Text = LABEL_FILE_2 + Nom_Classeur + LABEL_FILE_3 + TextBox_Utilisateur.Text
                 Titre_Base.Text = CheckedList_Collections.SelectedItem + ENC + Chr(13) + Chr(10) + zf
             Else
                 If flot = FIELD_EMPTY Then flot = MSG_11
@@ -270,7 +272,9 @@ Partial Public Class Collector
             Next
             If Not mimeval And Nom_Lot <> FIELD_EMPTY Then
                 CheckedList_Utilisateurs.Items(cpt2) = Nom_Lot
-                Me.Text = LABEL_FILE_2 + Nom_Classeur + LABEL_FILE_3 + Nom_Lot
+                ' The title takes the binder's box as the switch does (Nom_Classeur is set only by a
+                ' binder rename).
+                Me.Text = LABEL_FILE_2 + TextBox_Bdd.Text + LABEL_FILE_3 + Nom_Lot
 
                 Creer_Xml_Lots()
             Else

@@ -88,4 +88,69 @@ Public Class BasesTests
         End Using
     End Sub
 
+    ''' <summary>L'onglet des bases, comme l'utilisateur l'ouvre.</summary>
+    Private Shared Sub OngletBases(ByVal f As Global.Collector.Collector)
+        f.Onglets.SelectedTab = f.TabPageImport
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Un clic sur une entrée de liste, comme la souris le donne.</summary>
+    Private Shared Sub Cliquer(ByVal l As ListBox, ByVal Index As Integer)
+        l.SelectedIndex = Index
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub UnClasseurRenommeGardeSonNomAuDemarrageSuivant()
+        Using m As New Donnees.Messages()
+            Using f = Demarrer()
+                OngletBases(f)
+                f.TextBox_Bdd.Text = "Timbres de France"
+                f.Bouton_Renommer_Bdd.PerformClick()
+                Assert.Equal("Timbres de France", f.CheckedList_Collections.Items(0))
+                Assert.Equal("Collector - Classeur : Timbres de France - Utilisateur : Utilisateur 1", f.Text)
+                f.Close()
+            End Using
+            Using f = Demarrer()
+                Assert.Equal({"Timbres de France"}, f.CheckedList_Collections.CheckedItems.Cast(Of Object).ToArray())
+                Assert.Equal("Collector - Classeur : Timbres de France - Utilisateur : Utilisateur 1", f.Text)
+            End Using
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LUtilisateurChoisiEtRenommeEstReluAuDemarrageSuivant()
+        Using m As New Donnees.Messages()
+            Using f = Demarrer()
+                OngletBases(f)
+                Cliquer(f.CheckedList_Utilisateurs, 2)
+                Assert.Equal({"Utilisateur 3"}, f.CheckedList_Utilisateurs.CheckedItems.Cast(Of Object).ToArray())
+                f.TextBox_Utilisateur.Text = "Marie"
+                f.Bouton_Renommer_Utilisateur.PerformClick()
+                Assert.Equal("Collector - Classeur : Classeur 1 - Utilisateur : Marie", f.Text)
+                f.Close()
+            End Using
+            Using f = Demarrer()
+                Assert.Equal({"Marie"}, f.CheckedList_Utilisateurs.CheckedItems.Cast(Of Object).ToArray())
+                Assert.Equal("Utilisateur 2", f.CheckedList_Utilisateurs.Items(1))
+                Assert.Equal("Collector - Classeur : Classeur 1 - Utilisateur : Marie", f.Text)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnNomDejaDonneAUnAutreClasseurEstRefuse()
+        Dim Avant = File.ReadAllText(Chemin("Lots.xml"))
+        Using m As New Donnees.Messages(), f = Demarrer()
+            OngletBases(f)
+            f.TextBox_Bdd.Text = "classeur 2"
+            f.Bouton_Renommer_Bdd.PerformClick()
+            Assert.Equal({Global.Collector.MSG_ERROR_18 & "classeur 2" & Global.Collector.MSG_ERROR_19}, m.Textes)
+            Assert.Equal("Classeur 1", f.TextBox_Bdd.Text)
+            Assert.Equal("Classeur 1", f.CheckedList_Collections.Items(0))
+        End Using
+        Assert.Equal(Avant, File.ReadAllText(Chemin("Lots.xml")))
+    End Sub
+
 End Class
