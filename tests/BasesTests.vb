@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Data
 
 ''' <summary>
 ''' L'onglet des bases : les dix classeurs et les cinq utilisateurs (changement, renommage, fichier
@@ -151,6 +152,60 @@ Public Class BasesTests
             Assert.Equal("Classeur 1", f.CheckedList_Collections.Items(0))
         End Using
         Assert.Equal(Avant, File.ReadAllText(Chemin("Lots.xml")))
+    End Sub
+
+    <Fact>
+    Public Sub LaSauvegardeCopieLaBaseDansLaCopieDuClasseur()
+        Donnees.Executer("INSERT INTO Timbres (Pays) VALUES ('France')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            OngletBases(f)
+            Assert.Equal(Global.Collector.Trad.StockCar(62), f.TextBox_Sauve.Text)
+            f.Bouton_Sauvegarde.PerformClick()
+            Assert.StartsWith("Sauvegarde du classeur 0 du ", f.TextBox_Sauve.Text)
+            Assert.Equal(ConnectionState.Open, f.BddTimbres.State)
+            Assert.True(f.Bouton_Restaurer.Enabled)
+        End Using
+        Assert.Equal({"France"}, Lire("Classeur0.mdb", "SELECT Pays FROM Timbres"))
+    End Sub
+
+    <Fact>
+    Public Sub ViderGardeLaBaseDansTimbresSavEtRepartDUneCollectionVide()
+        Donnees.Executer("INSERT INTO Timbres (Pays) VALUES ('France')")
+        Donnees.Executer("INSERT INTO LOTS (Pays, [Lot/Annee- jour], Choix_edition_sort) VALUES ('France', '1960', 1)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            OngletBases(f)
+            f.Bouton_Vider.PerformClick()
+            Application.DoEvents()
+            Assert.Empty(f.Liste_Pays.Items)
+            Assert.Equal(ConnectionState.Open, f.BddTimbres.State)
+        End Using
+        Assert.Equal({"France"}, Lire("Timbres.sav", "SELECT Pays FROM Timbres"))
+        Assert.Empty(Lire("Timbres.mdb", "SELECT Pays FROM Timbres"))
+        Assert.Empty(Lire("Timbres.mdb", "SELECT Pays FROM LOTS"))
+    End Sub
+
+    <Fact>
+    Public Sub UnDoubleClicSurUnNumeroSupprimeSesEntreesEtLHistoriqueDuPaysQuiNEnAPlus()
+        Donnees.Executer("INSERT INTO LOTS (Pays, [Lot/Annee- jour], Choix_edition_sort) VALUES ('France', '1960', 1), ('France', '1961', 1), ('Allemagne', '1950', 1)")
+        Directory.CreateDirectory(Chemin("Historique_Pays"))
+        File.WriteAllLines(Chemin("Historique_Pays/Historique_Pays0.txt"), {"FRANCE 1960", "ALLEMAGNE 1950"})
+        Using m As New Donnees.Messages(), f = Demarrer()
+            OngletBases(f)
+            ' Les listes de suppression telles qu'elles montrent la France et son numéro 1 (aucun
+            ' fichier ne garde le choix d'un pays dans ces listes : voir le rapport).
+            f.Choix_Pays = "France"
+            f.Choix_Pays_Collec.Items.AddRange({"Allemagne", "France"})
+            f.Choix_Pays_Collec.SelectedIndex = 1
+            f.Choix_edition_sort.Items.Add(1.0)
+            f.Choix_edition_sort.SelectedIndex = 0
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Choix_edition_sort, {EventArgs.Empty})
+            Assert.Equal({"Allemagne"}, Elements(f.Choix_Pays_Collec))
+            Assert.Equal("Allemagne", f.Choix_Pays)
+            Assert.Equal("1" & Global.Collector.APP_EDIT_archive_selectionnee, f.nbr_pays_lot_edit.Text)
+            Assert.Empty(m.Textes)
+        End Using
+        Assert.Equal({"Allemagne"}, Lire("Timbres.mdb", "SELECT Pays FROM LOTS"))
+        Assert.Equal({"ALLEMAGNE 1950"}, File.ReadAllLines(Chemin("Historique_Pays/Historique_Pays0.txt")))
     End Sub
 
 End Class
