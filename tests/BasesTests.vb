@@ -10,7 +10,7 @@ Public Class BasesTests
 
     Public Sub New()
         Donnees.Repartir()
-        For Each f In Directory.GetFiles(Donnees.Dossier, "Classeur*.mdb").Concat(Directory.GetFiles(Donnees.Dossier, "Export*.mdb"))
+        For Each f In Directory.GetFiles(Donnees.Dossier, "Classeur*.mdb").Concat(Directory.GetFiles(Donnees.Dossier, "France_*.mdb"))
             File.Delete(f)
         Next
         If Directory.Exists(Path.Combine(Donnees.Dossier, "Historique_Pays")) Then Directory.Delete(Path.Combine(Donnees.Dossier, "Historique_Pays"), True)
@@ -206,6 +206,81 @@ Public Class BasesTests
         End Using
         Assert.Equal({"Allemagne"}, Lire("Timbres.mdb", "SELECT Pays FROM LOTS"))
         Assert.Equal({"ALLEMAGNE 1950"}, File.ReadAllLines(Chemin("Historique_Pays/Historique_Pays0.txt")))
+    End Sub
+
+    ''' <summary>
+    ''' Valide la boîte d'enregistrement ou d'ouverture de fichier dès qu'elle s'ouvre (bouton
+    ''' Enregistrer ou Ouvrir, sur le nom qu'elle propose ou qu'on lui donne) : sous Mono elle est
+    ''' modale, comme les boîtes de message.
+    ''' </summary>
+    Private NotInheritable Class Fichiers
+        Implements IDisposable
+        Private ReadOnly Nom As String
+        Private WithEvents Minuterie As New Timer With {.Interval = 50}
+        Public Sub New(Optional ByVal Nom As String = Nothing)
+            Me.Nom = Nom
+            Minuterie.Start()
+        End Sub
+        Private Sub Minuterie_Tick(sender As Object, e As EventArgs) Handles Minuterie.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                If f.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm" Then
+                    If Nom IsNot Nothing Then f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Nom
+                    f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
+                End If
+            Next
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Minuterie.Stop()
+        End Sub
+    End Class
+
+    ''' <summary>La sélection courante telle qu'une recherche la laisse (Collector.16, 20 : zp).</summary>
+    Private Shared Sub Selection(ByVal f As Global.Collector.Collector, ByVal Pays As String)
+        f.ListBox_Pays_Lots.Items.AddRange({"Belgique", "France"})
+        f.ListBox_Pays_Lots.SelectedItem = Pays
+        GetType(Global.Collector.Collector).GetField("zp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, Global.Collector.uSQL.uAllFields & "Pays = '" & Pays & "' ORDER BY Numero")
+    End Sub
+
+    <Fact>
+    Public Sub LExportationEcritLaSelectionDansUneNouvelleBaseCompactee()
+        Donnees.Executer("INSERT INTO Timbres (Pays, Numero, Prix, OBS) VALUES ('France', '12', 3.5, 'Bord de feuille'), ('France', '13', 1, NULL), ('Belgique', '1', 2, NULL)")
+        Dim Nom As String
+        Using m As New Donnees.Messages(), d As New Fichiers(), f = Demarrer()
+            ' Le nom proposé : le pays, le type d'exportation et la date du jour.
+            Nom = "France_Collection_" & FormatDateTime(Today, DateFormat.ShortDate).Replace("/", "_")
+            OngletBases(f)
+            Selection(f, "France")
+            f.Bouton_Exportmdb.PerformClick()
+            Assert.EndsWith(Nom & ".mdb", f.SaveFileDialog1.FileName)
+            ' Garder Page et Position, garder Prix et OBS : oui aux deux questions.
+            Assert.Equal({Global.Outil.Textes.MsgGarderColonnes1, Global.Outil.Textes.MsgGarderColonnes2}, m.Textes)
+            Assert.Equal(ConnectionState.Open, f.BddTimbres.State)
+        End Using
+        ' La copie de la base perd ses timbres : elle garde la table exportée, nommée comme le fichier.
+        Assert.Equal({Nom}, Lire(Nom & ".mdb", "SELECT name FROM sqlite_master WHERE name IN ('Timbres', 'LotsTimbres', '" & Nom & "')"))
+        Assert.Equal({"12", "13"}, Lire(Nom & ".mdb", "SELECT Numero FROM [" & Nom & "] ORDER BY Numero"))
+        Assert.Equal({"Bord de feuille"}, Lire(Nom & ".mdb", "SELECT OBS FROM [" & Nom & "] WHERE OBS IS NOT NULL"))
+        Assert.Equal(New Object() {0L}, Lire(Nom & ".mdb", "PRAGMA freelist_count"))
+        Assert.False(File.Exists(Chemin("Export_Temp.mdb")))
+    End Sub
+
+    <Fact>
+    Public Sub UnAutreTypeDExportationQueLePremierRetireLesPrixEtLesObservations()
+        Donnees.Executer("INSERT INTO Timbres (Pays, Numero, Prix, OBS) VALUES ('France', '12', 3.5, 'Bord de feuille')")
+        Dim Nom As String
+        Using m As New Donnees.Messages(), d As New Fichiers(), f = Demarrer()
+            Nom = "France_Mancoliste_" & FormatDateTime(Today, DateFormat.ShortDate).Replace("/", "_")
+            OngletBases(f)
+            Selection(f, "France")
+            f.ComboBox_Filtrer_Exporter_MC.SelectedIndex = 1
+            f.Bouton_Exportmdb.PerformClick()
+            Assert.Equal({Global.Outil.Textes.MsgGarderColonnes1}, m.Textes)
+        End Using
+        Dim Colonnes = Lire(Nom & ".mdb", "SELECT name FROM pragma_table_info('" & Nom & "')")
+        Assert.Contains("Numero", Colonnes)
+        Assert.Contains("Page", Colonnes)
+        Assert.DoesNotContain("Prix", Colonnes)
+        Assert.DoesNotContain("OBS", Colonnes)
     End Sub
 
 End Class

@@ -106,7 +106,7 @@ Namespace Global.Outil
         Public Const ReqCritereB As String = "Lot = "
         Public Const ReqExport1 As String = "SELECT * INTO ["
         Public Const ReqExport2 As String = "]"
-        ''' <summary>La copie de la base ne garde que la table exportée.</summary>
+        ''' <summary>La copie de la base perd le catalogue (Timbres) et la table des lots ; la table exportée y reste.</summary>
         Public Const ReqExportSuite1 As String = "DROP TABLE Timbres"
         Public Const ReqExportSuite2 As String = "DROP TABLE LotsTimbres"
         Public Const ReqSupprColonne As String = "ALTER TABLE ["
