@@ -15,7 +15,9 @@ Partial Public Class Collector
 
     '网站更改 Modification d'un site
     '============================
-    Private Sub ModifierSite(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) 'обновлени BHI
+    ' The restore button (disabled while this runs, as a backup or a reset enables it): the binder's
+    ' saved copy is put back in service (the same steps as Collector.48's switch, on hidden strings).
+    Private Sub ModifierSite(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Bouton_Restaurer.Click 'обновлени BHI
         Dim strSaveMSI As String
         strSaveMSI = a.f.뀫
         ' With no sender, strSaveMSI keeps its default for the final check.

@@ -283,4 +283,29 @@ Public Class BasesTests
         Assert.DoesNotContain("OBS", Colonnes)
     End Sub
 
+    <Fact>
+    Public Sub UnClasseurJamaisSauvegardeRepartDeLEtatInitial()
+        Donnees.Executer("INSERT INTO Timbres (Pays, Numero) VALUES ('France', '1-1')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.CheckedList_Collections.SelectedIndex = 5
+            Application.DoEvents()
+            Assert.Empty(f.Liste_Pays.Items)
+            Assert.Equal(Global.Collector.Trad.StockCar(62), f.TextBox_Sauve.Text)
+        End Using
+        Assert.Equal({"1-1"}, Lire("Classeur0.mdb", "SELECT Numero FROM Timbres"))
+        Assert.Empty(Lire("Timbres.mdb", "SELECT Numero FROM Timbres"))
+    End Sub
+
+    <Fact>
+    Public Sub LaCopieDuClasseurRecoitLaTableLOTSQuandElleNeLaPasEncore()
+        ' Une base reçue sans la table des lots : la copie du classeur la reçoit, ses entrées numérotées.
+        Donnees.Executer("DROP TABLE LOTS")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            OngletBases(f)
+            f.Bouton_Sauvegarde.PerformClick()
+        End Using
+        Executer("Classeur0.mdb", "INSERT INTO LOTS (Pays) VALUES ('France')")
+        Assert.Equal(New Object() {1L}, Lire("Classeur0.mdb", "SELECT Id FROM LOTS"))
+    End Sub
+
 End Class
