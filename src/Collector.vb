@@ -1175,6 +1175,8 @@ Partial Public Class Collector
         Me.tbRotation = New System.Windows.Forms.TrackBar()
         Me.TrackBar_Pinceau = New System.Windows.Forms.TrackBar()
         Me.tbCompression = New System.Windows.Forms.TrackBar()
+        Me.Bouton_Texte = New System.Windows.Forms.Button()
+        Me.Bouton_Préface = New System.Windows.Forms.Button()
         Me.TextBox_Année = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteOblitere = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteNeuf = New System.Windows.Forms.TextBox()
@@ -1226,7 +1228,6 @@ Partial Public Class Collector
         Me.ToolStripMenu_Neuf2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenu_Oblitéré2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.Bouton_Texte = New System.Windows.Forms.Button()
         Me.ToolStripMenu_Tous = New System.Windows.Forms.ToolStripMenuItem()
         Me.Bouton_Valider_Collection = New System.Windows.Forms.Button()
         Me.ModifierLePrixDAchatUnitaireToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -1241,7 +1242,6 @@ Partial Public Class Collector
         Me.Collections = New System.Windows.Forms.TabPage()
         Me.CheckBox_LongPays = New System.Windows.Forms.CheckBox()
         Me.TextBox_NbPages = New System.Windows.Forms.TextBox()
-        Me.Bouton_Préface = New System.Windows.Forms.Button()
         Me.Bouton_RechercheBDD = New System.Windows.Forms.Button()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.Label1 = New System.Windows.Forms.Label()
@@ -2148,28 +2148,28 @@ Partial Public Class Collector
         '
         'Bouton_Sauvegarde
         '
-        Me.Bouton_Sauvegarde.Location = New System.Drawing.Point(8, 42)
+        Me.Bouton_Sauvegarde.Location = New System.Drawing.Point(8, 520)
         Me.Bouton_Sauvegarde.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Sauvegarde.Name = "Bouton_Sauvegarde"
         Me.Bouton_Sauvegarde.Text = "Sauvegarder"
         '
         'Bouton_Restaurer
         '
-        Me.Bouton_Restaurer.Location = New System.Drawing.Point(238, 42)
+        Me.Bouton_Restaurer.Location = New System.Drawing.Point(238, 520)
         Me.Bouton_Restaurer.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Restaurer.Name = "Bouton_Restaurer"
         Me.Bouton_Restaurer.Text = "Restaurer"
         '
         'Bouton_ImportBdd
         '
-        Me.Bouton_ImportBdd.Location = New System.Drawing.Point(468, 42)
+        Me.Bouton_ImportBdd.Location = New System.Drawing.Point(468, 520)
         Me.Bouton_ImportBdd.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_ImportBdd.Name = "Bouton_ImportBdd"
         Me.Bouton_ImportBdd.Text = "Importer"
         '
         'Bouton_Exportmdb
         '
-        Me.Bouton_Exportmdb.Location = New System.Drawing.Point(698, 42)
+        Me.Bouton_Exportmdb.Location = New System.Drawing.Point(698, 520)
         Me.Bouton_Exportmdb.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Exportmdb.Name = "Bouton_Exportmdb"
         Me.Bouton_Exportmdb.Text = "Exporter"
@@ -6051,6 +6051,24 @@ Partial Public Class Collector
         'size line that follows measures the file's image (Mono otherwise shows a placeholder first)
         '
         Me.pbNewImage.WaitOnLoad = True
+        '
+        'Bouton_Texte : 40 CollerTexte_Click, opens or hides the page-layout window (MiseEnPage)
+        '
+        Me.Bouton_Texte.UseVisualStyleBackColor = True
+        Me.Bouton_Texte.Location = New System.Drawing.Point(8, 272)
+        Me.Bouton_Texte.Size = New System.Drawing.Size(110, 24)
+        Me.Bouton_Texte.Name = "Bouton_Texte"
+        Me.Bouton_Texte.Text = "Texte"
+        Me.TabPageAlbums.Controls.Add(Me.Bouton_Texte)
+        '
+        'Bouton_Préface : 62 Ouvre_Edition, the first text of the page (disabled by the window while the title page is listed)
+        '
+        Me.Bouton_Préface.UseVisualStyleBackColor = True
+        Me.Bouton_Préface.Location = New System.Drawing.Point(122, 272)
+        Me.Bouton_Préface.Size = New System.Drawing.Size(110, 24)
+        Me.Bouton_Préface.Name = "Bouton_Préface"
+        Me.Bouton_Préface.Text = "Préface"
+        Me.TabPageAlbums.Controls.Add(Me.Bouton_Préface)
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"
@@ -6209,10 +6227,6 @@ Partial Public Class Collector
         Me.Label4.Size = New System.Drawing.Size(120, 22)
         Me.Label4.Name = "Label4"
         Me.TabPageAlbums.Controls.Add(Me.Label4)
-        Me.Bouton_Texte.Location = New System.Drawing.Point(900, 34)
-        Me.Bouton_Texte.Size = New System.Drawing.Size(120, 22)
-        Me.Bouton_Texte.Name = "Bouton_Texte"
-        Me.TabPageAlbums.Controls.Add(Me.Bouton_Texte)
         Me.ToolStripMenu_Tous.Name = "ToolStripMenu_Tous"
         Me.Bouton_Valider_Collection.Location = New System.Drawing.Point(900, 320)
         Me.Bouton_Valider_Collection.Size = New System.Drawing.Size(120, 22)
@@ -6255,23 +6269,19 @@ Partial Public Class Collector
         Me.TextBox_NbPages.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_NbPages.Name = "TextBox_NbPages"
         Me.TabPageRecherches.Controls.Add(Me.TextBox_NbPages)
-        Me.Bouton_Préface.Location = New System.Drawing.Point(900, 34)
-        Me.Bouton_Préface.Size = New System.Drawing.Size(120, 22)
-        Me.Bouton_Préface.Name = "Bouton_Préface"
-        Me.TabPageRecherches.Controls.Add(Me.Bouton_Préface)
-        Me.Bouton_RechercheBDD.Location = New System.Drawing.Point(900, 60)
+        Me.Bouton_RechercheBDD.Location = New System.Drawing.Point(900, 34)
         Me.Bouton_RechercheBDD.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_RechercheBDD.Name = "Bouton_RechercheBDD"
         Me.TabPageRecherches.Controls.Add(Me.Bouton_RechercheBDD)
-        Me.PictureBox1.Location = New System.Drawing.Point(900, 60)
+        Me.PictureBox1.Location = New System.Drawing.Point(900, 34)
         Me.PictureBox1.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox1.Name = "PictureBox1"
         Me.TabPageAlbums.Controls.Add(Me.PictureBox1)
-        Me.Label1.Location = New System.Drawing.Point(900, 86)
+        Me.Label1.Location = New System.Drawing.Point(900, 60)
         Me.Label1.Size = New System.Drawing.Size(120, 22)
         Me.Label1.Name = "Label1"
         Me.TabPageAlbums.Controls.Add(Me.Label1)
-        Me.Label9.Location = New System.Drawing.Point(900, 112)
+        Me.Label9.Location = New System.Drawing.Point(900, 86)
         Me.Label9.Size = New System.Drawing.Size(120, 22)
         Me.Label9.Name = "Label9"
         Me.TabPageAlbums.Controls.Add(Me.Label9)
@@ -6299,19 +6309,19 @@ Partial Public Class Collector
         Me.ComboBox_Thème.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_Thème.Name = "ComboBox_Thème"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_Thème)
-        Me.PictureBox_Possession.Location = New System.Drawing.Point(900, 138)
+        Me.PictureBox_Possession.Location = New System.Drawing.Point(900, 112)
         Me.PictureBox_Possession.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox_Possession.Name = "PictureBox_Possession"
         Me.TabPageAlbums.Controls.Add(Me.PictureBox_Possession)
-        Me.Label_Photo.Location = New System.Drawing.Point(900, 86)
+        Me.Label_Photo.Location = New System.Drawing.Point(900, 60)
         Me.Label_Photo.Size = New System.Drawing.Size(120, 22)
         Me.Label_Photo.Name = "Label_Photo"
         Me.TabPageRecherches.Controls.Add(Me.Label_Photo)
-        Me.Panel_Zoom.Location = New System.Drawing.Point(900, 112)
+        Me.Panel_Zoom.Location = New System.Drawing.Point(900, 86)
         Me.Panel_Zoom.Size = New System.Drawing.Size(120, 22)
         Me.Panel_Zoom.Name = "Panel_Zoom"
         Me.TabPageRecherches.Controls.Add(Me.Panel_Zoom)
-        Me.PictureBox_Pochette.Location = New System.Drawing.Point(900, 138)
+        Me.PictureBox_Pochette.Location = New System.Drawing.Point(900, 112)
         Me.PictureBox_Pochette.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox_Pochette.Name = "PictureBox_Pochette"
         Me.TabPageRecherches.Controls.Add(Me.PictureBox_Pochette)
@@ -6323,7 +6333,7 @@ Partial Public Class Collector
         Me.Bouton_Image1.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Image1.Name = "Bouton_Image1"
         Me.TabPageImport.Controls.Add(Me.Bouton_Image1)
-        Me.Bouton_Chemin_Image.Location = New System.Drawing.Point(900, 164)
+        Me.Bouton_Chemin_Image.Location = New System.Drawing.Point(900, 138)
         Me.Bouton_Chemin_Image.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Chemin_Image.Name = "Bouton_Chemin_Image"
         Me.TabPageAlbums.Controls.Add(Me.Bouton_Chemin_Image)
@@ -6404,11 +6414,11 @@ Partial Public Class Collector
         Me.CheckBox_SérieManco.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_SérieManco.Name = "CheckBox_SérieManco"
         Me.TabPageCatalogue.Controls.Add(Me.CheckBox_SérieManco)
-        Me.Label19.Location = New System.Drawing.Point(900, 190)
+        Me.Label19.Location = New System.Drawing.Point(900, 164)
         Me.Label19.Size = New System.Drawing.Size(120, 22)
         Me.Label19.Name = "Label19"
         Me.TabPageAlbums.Controls.Add(Me.Label19)
-        Me.TextBox_DimensionsProposées.Location = New System.Drawing.Point(900, 164)
+        Me.TextBox_DimensionsProposées.Location = New System.Drawing.Point(900, 138)
         Me.TextBox_DimensionsProposées.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_DimensionsProposées.Name = "TextBox_DimensionsProposées"
         Me.TabPageRecherches.Controls.Add(Me.TextBox_DimensionsProposées)
@@ -6475,67 +6485,67 @@ Partial Public Class Collector
         Me.ListBox_Articles_Obs32.Size = New System.Drawing.Size(120, 22)
         Me.ListBox_Articles_Obs32.Name = "ListBox_Articles_Obs32"
         Me.TabPage_Timbre.Controls.Add(Me.ListBox_Articles_Obs32)
-        Me.B_SortProprietes_ALT.Location = New System.Drawing.Point(900, 216)
+        Me.B_SortProprietes_ALT.Location = New System.Drawing.Point(900, 190)
         Me.B_SortProprietes_ALT.Size = New System.Drawing.Size(120, 22)
         Me.B_SortProprietes_ALT.Name = "B_SortProprietes_ALT"
         Me.TabPageAlbums.Controls.Add(Me.B_SortProprietes_ALT)
-        Me.Button_ChoixSetup.Location = New System.Drawing.Point(900, 242)
+        Me.Button_ChoixSetup.Location = New System.Drawing.Point(900, 216)
         Me.Button_ChoixSetup.Size = New System.Drawing.Size(120, 22)
         Me.Button_ChoixSetup.Name = "Button_ChoixSetup"
         Me.TabPageAlbums.Controls.Add(Me.Button_ChoixSetup)
-        Me.Label2.Location = New System.Drawing.Point(900, 268)
+        Me.Label2.Location = New System.Drawing.Point(900, 242)
         Me.Label2.Size = New System.Drawing.Size(120, 22)
         Me.Label2.Name = "Label2"
         Me.TabPageAlbums.Controls.Add(Me.Label2)
-        Me.Label3.Location = New System.Drawing.Point(900, 294)
+        Me.Label3.Location = New System.Drawing.Point(900, 268)
         Me.Label3.Size = New System.Drawing.Size(120, 22)
         Me.Label3.Name = "Label3"
         Me.TabPageAlbums.Controls.Add(Me.Label3)
-        Me.Label5.Location = New System.Drawing.Point(900, 320)
+        Me.Label5.Location = New System.Drawing.Point(900, 294)
         Me.Label5.Size = New System.Drawing.Size(120, 22)
         Me.Label5.Name = "Label5"
         Me.TabPageAlbums.Controls.Add(Me.Label5)
-        Me.Label11.Location = New System.Drawing.Point(900, 346)
+        Me.Label11.Location = New System.Drawing.Point(900, 320)
         Me.Label11.Size = New System.Drawing.Size(120, 22)
         Me.Label11.Name = "Label11"
         Me.TabPageAlbums.Controls.Add(Me.Label11)
-        Me.Label2_3.Location = New System.Drawing.Point(900, 372)
+        Me.Label2_3.Location = New System.Drawing.Point(900, 346)
         Me.Label2_3.Size = New System.Drawing.Size(120, 22)
         Me.Label2_3.Name = "Label2_3"
         Me.TabPageAlbums.Controls.Add(Me.Label2_3)
-        Me.Label2_4.Location = New System.Drawing.Point(900, 398)
+        Me.Label2_4.Location = New System.Drawing.Point(900, 372)
         Me.Label2_4.Size = New System.Drawing.Size(120, 22)
         Me.Label2_4.Name = "Label2_4"
         Me.TabPageAlbums.Controls.Add(Me.Label2_4)
-        Me.Label3_3.Location = New System.Drawing.Point(900, 424)
+        Me.Label3_3.Location = New System.Drawing.Point(900, 398)
         Me.Label3_3.Size = New System.Drawing.Size(120, 22)
         Me.Label3_3.Name = "Label3_3"
         Me.TabPageAlbums.Controls.Add(Me.Label3_3)
-        Me.Label3_4.Location = New System.Drawing.Point(900, 450)
+        Me.Label3_4.Location = New System.Drawing.Point(900, 424)
         Me.Label3_4.Size = New System.Drawing.Size(120, 22)
         Me.Label3_4.Name = "Label3_4"
         Me.TabPageAlbums.Controls.Add(Me.Label3_4)
-        Me.Label5_3.Location = New System.Drawing.Point(900, 476)
+        Me.Label5_3.Location = New System.Drawing.Point(900, 450)
         Me.Label5_3.Size = New System.Drawing.Size(120, 22)
         Me.Label5_3.Name = "Label5_3"
         Me.TabPageAlbums.Controls.Add(Me.Label5_3)
-        Me.Label6_3.Location = New System.Drawing.Point(900, 502)
+        Me.Label6_3.Location = New System.Drawing.Point(900, 476)
         Me.Label6_3.Size = New System.Drawing.Size(120, 22)
         Me.Label6_3.Name = "Label6_3"
         Me.TabPageAlbums.Controls.Add(Me.Label6_3)
-        Me.Label6_4.Location = New System.Drawing.Point(900, 528)
+        Me.Label6_4.Location = New System.Drawing.Point(900, 502)
         Me.Label6_4.Size = New System.Drawing.Size(120, 22)
         Me.Label6_4.Name = "Label6_4"
         Me.TabPageAlbums.Controls.Add(Me.Label6_4)
-        Me.Label6_5.Location = New System.Drawing.Point(900, 554)
+        Me.Label6_5.Location = New System.Drawing.Point(900, 528)
         Me.Label6_5.Size = New System.Drawing.Size(120, 22)
         Me.Label6_5.Name = "Label6_5"
         Me.TabPageAlbums.Controls.Add(Me.Label6_5)
-        Me.Label18_3.Location = New System.Drawing.Point(900, 580)
+        Me.Label18_3.Location = New System.Drawing.Point(900, 554)
         Me.Label18_3.Size = New System.Drawing.Size(120, 22)
         Me.Label18_3.Name = "Label18_3"
         Me.TabPageAlbums.Controls.Add(Me.Label18_3)
-        Me.PJ잠금TBTX.Location = New System.Drawing.Point(900, 606)
+        Me.PJ잠금TBTX.Location = New System.Drawing.Point(900, 580)
         Me.PJ잠금TBTX.Size = New System.Drawing.Size(120, 22)
         Me.PJ잠금TBTX.Name = "PJ잠금TBTX"
         Me.TabPageAlbums.Controls.Add(Me.PJ잠금TBTX)
