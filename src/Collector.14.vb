@@ -16,7 +16,7 @@ Partial Public Class Collector
 
 #Region " Sélection par pays puis lot par timbre "
 
-    Private Sub Pays_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Liste_Pays.SelectedIndexChanged
+    Private Sub Pays_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
         뀭뀚 = False
         뀭꿑 = 0

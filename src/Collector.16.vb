@@ -140,40 +140,60 @@ Partial Public Class Collector
         Detail_30 = False
     End Sub
 
-    Private Sub Choix_Lots_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Liste_Lots_Thèmes.SelectedIndexChanged
+    Private Sub Choix_Lots_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Liste_Lots_Thèmes.SelectedIndexChanged, Liste_Pays.SelectedIndexChanged
+        ' A country picked in Liste_Pays comes here too: its twin in Collector.14
+        ' (Pays_SelectedIndexChanged) builds every query from hidden texts. The lot choice is
+        ' cleared, and each query below takes its Pays branch.
+        If sender Is Liste_Pays Then
+            If Liste_Pays.SelectedIndex = -1 Then Exit Sub
+            Choix_Pays = Liste_Pays.SelectedItem
+            Liste_Lots_Thèmes.ClearSelected()
+        End If
         Detail_30 = False
         Debrayage_30 = 0
         Choix_Lot = Liste_Lots_Thèmes.SelectedItem
         Ancien_Pays_Lot2 = Liste_Lots_Thèmes.SelectedIndex
         Initialise_Controles()
 
-        If Choix_Lot <> "" Then
-            Liste_Pays.ClearSelected()
-            ' Choix_Pays is emptied here, so each query below always takes its Lot branch.
-            Choix_Pays = ""
+        If Choix_Lot <> "" Or sender Is Liste_Pays Then
+            If Choix_Lot <> "" Then
+                Liste_Pays.ClearSelected()
+                ' Choix_Pays is emptied here, so each query below takes its Lot branch.
+                Choix_Pays = ""
 
-            ' A lot containing "T." that is not exactly T.N or T.P leaves Orientation_30 and the
-            ' display mode as they were.
-            If InStr(Choix_Lot, "T.") = 0 Then
+                ' A lot containing "T." that is not exactly T.N or T.P leaves Orientation_30 and the
+                ' display mode as they were.
+                If InStr(Choix_Lot, "T.") = 0 Then
+                    Orientation_30 = "Standard"
+                    Changer_Type_Affichage("Standard")
+                End If
+                If Choix_Lot = "T.N" Then
+                    Orientation_30 = "Special_TN"
+                    Changer_Type_Affichage("Special_TN")
+                End If
+                If Choix_Lot = "T.P" Then
+                    Orientation_30 = "Special_TP"
+                    Changer_Type_Affichage("Special_TP")
+                End If
+            Else
                 Orientation_30 = "Standard"
                 Changer_Type_Affichage("Standard")
-            End If
-            If Choix_Lot = "T.N" Then
-                Orientation_30 = "Special_TN"
-                Changer_Type_Affichage("Special_TN")
-            End If
-            If Choix_Lot = "T.P" Then
-                Orientation_30 = "Special_TP"
-                Changer_Type_Affichage("Special_TP")
+                ComboBox_Pays.Text = Choix_Pays
             End If
 
             ComboBox_Lots.Text = Choix_Lot
 
             'Utilisation de la base BddTimbres pour renseigner les listes
             Dim Cmd_Lot As OleDbCommand = BddTimbres.CreateCommand
-            ' Every row returned carries the same value Choix_Lot, so Liste_Années gets one entry
-            ' per stamp of the lot and its count is the number of stamps.
-            Cmd_Lot.CommandText = "SELECT Lot FROM Timbres " & "WHERE Lot=" + GetStringSQL(Choix_Lot) + " ORDER BY Lot "
+            ' The years of the country or of the lot, once each: Collector.14 and the reloads of
+            ' Collector.24 and 67 select a stamp's year in Liste_Années.
+            If Choix_Pays <> "" Then
+                Cmd_Lot.CommandText = "SELECT DISTINCT Année FROM Timbres WHERE Pays = ? ORDER BY Année"
+                Cmd_Lot.Parameters.AddWithValue("@Pays", Choix_Pays)
+            End If
+            If Choix_Lot <> "" Then
+                Cmd_Lot.CommandText = "SELECT DISTINCT Année FROM Timbres " & "WHERE Lot=" + GetStringSQL(Choix_Lot) + " ORDER BY Année "
+            End If
             Dim Data_Lot As OleDbDataReader = Cmd_Lot.ExecuteReader()
 
             Liste_Années.Items.Clear()

@@ -8,6 +8,13 @@ Partial Public Class Collector
 
 #Region "BddTimbres"
 
+    ' Le bouton Ajouter de la fiche : le timbre saisi est ajouté, puis les listes des pays et des
+    ' lots de la fiche sont relues.
+    Private Sub Bouton_Ajouter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Bouton_Ajouter.Click
+        AjoutTimbre()
+        If Erreur = 0 Then RafraichissementBDD_Pays()
+    End Sub
+
     Private Sub AjoutTimbre()
         Label_ListeTimbresInfoOrigine.ForeColor = System.Drawing.Color.OrangeRed
         Label_ListeTimbresInfoOrigine.Font = New Font(Label_ListeTimbresInfoOrigine.Font, FontStyle.Bold)

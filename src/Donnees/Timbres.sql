@@ -39,6 +39,34 @@ CREATE TABLE Timbres (
 );
 CREATE TABLE LotsTimbres (LOT_TI_Numero TEXT(16), LOT_TI_Pays TEXT(100), LOT_TI_Lots TEXT(100), LOT_TI_Annees TEXT(30));
 CREATE TABLE LOTS (Id INTEGER PRIMARY KEY, Pays TEXT(100), [Lot/Annee- jour] TEXT(100), Choix_edition_sort DOUBLE);
+-- Ajout d'un timbre par la fiche (Collector.29) : la table et les colonnes que ses requêtes nomment.
+CREATE TABLE BddTimbres (
+    Timbre_ID INTEGER PRIMARY KEY,
+    Symbol TEXT(16),
+    Annee INTEGER,
+    Denomination TEXT(128),
+    AutreDesc TEXT(512),
+    ValeurFaciale DOUBLE,
+    CoteMonetaire DOUBLE,
+    TypeCote INTEGER,
+    DegreeCote INTEGER,
+    Type INTEGER,
+    Entier TEXT(512),
+    Pays TEXT(100),
+    DateEmission TEXT(30),
+    DateSurcharge TEXT(30),
+    Numerisation DOUBLE,
+    ObservationSurcharge TEXT(50),
+    NumeroYvert TEXT(50),
+    NumeroYT TEXT(100),
+    NumeroMichel TEXT(255),
+    Autres TEXT(100),
+    Administration TEXT(100),
+    Statut TEXT(10),
+    AdministrationAnnexe TEXT(100),
+    Etat TEXT(10),
+    CheminImage TEXT(255)
+);
 CREATE TABLE tblChoixBDD (Reference TEXT(100), Critere TEXT(100), Valeur TEXT(255), Item TEXT(255));
 -- Budget : activités, achats et ventes.
 CREATE TABLE Activites (
