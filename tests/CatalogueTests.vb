@@ -58,4 +58,36 @@ Public Class CatalogueTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AjouterUnTimbrePrendLaCleSuivanteEtRelitLesListesDeLaFiche()
+        Donnees.Executer("INSERT INTO BddTimbres (Timbre_ID, Symbol, Annee, Pays, Administration) VALUES (4, '7', 1950, 'Belgique', NULL)")
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            f.ComboBox_Pays.Text = "France"
+            f.ComboBox_Lots.Text = "Europa"
+            f.TextBox_Année.Text = "1975"
+            f.TextBox_Numero_Timbre.Text = "1830"
+            f.TextBox_CoteNeuf.Text = "2.5"
+            f.Bouton_Ajouter.PerformClick()
+            Assert.Equal("5|1830|1975|France|Europa|2.5", Lire("SELECT Timbre_ID || '|' || Symbol || '|' || Annee || '|' || Pays || '|' || Administration || '|' || ValeurFaciale FROM BddTimbres WHERE Symbol = '1830'"))
+            Assert.Equal({"Belgique", "France"}, Textes(f.ComboBox_Pays.Items).OrderBy(Function(p) p).ToArray())
+            Assert.Equal({"Europa"}, Textes(f.ComboBox_Lots.Items))
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnTimbreSansAnneeValableNEstPasAjoute()
+        Using f = Ouvrir()
+            f.ComboBox_Pays.Text = "France"
+            f.TextBox_Année.Text = "1750"
+            f.TextBox_Numero_Timbre.Text = "1830"
+            f.Bouton_Ajouter.PerformClick()
+            ' The message goes to the information line, then the focus to the year, whose Enter
+            ' handler (Collector.25) writes its hint there in place of the message.
+            Assert.Same(f.TextBox_Année, f.ActiveControl)
+            Assert.Equal(0L, Lire("SELECT COUNT(*) FROM BddTimbres"))
+            Assert.Empty(f.ComboBox_Pays.Items)
+        End Using
+    End Sub
+
 End Class
