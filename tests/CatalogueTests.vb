@@ -90,4 +90,35 @@ Public Class CatalogueTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LeDessinateurQuitteSEnregistreSurLesTimbresDeLAnneeChoisie()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            f.Liste_Pays.SelectedItem = "France"
+            ' The year's stamps come from Collector.14, whose query is made of hidden texts only:
+            ' it fails, and the year stays selected.
+            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Années.SelectedIndex = 0)
+            f.TextBox_Année.Text = "1960"
+            f.ActiveControl = f.ComboBox_Dessinateur
+            f.ComboBox_Dessinateur.Text = "Dulac"
+            f.ActiveControl = f.TextBox_Numero_Timbre
+            Assert.Equal("12:Dulac,13:Dulac,14:-", Lire("SELECT group_concat(Numero || ':' || IFNULL(Dessinateur, '-')) FROM Timbres WHERE Pays = 'France'"))
+            Assert.Contains("Dulac", Textes(f.ComboBox_Dessinateur.Items))
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UneAnneeQuiNEstPasUnNombreArreteLEnregistrement()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            f.Liste_Pays.SelectedItem = "France"
+            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Années.SelectedIndex = 0)
+            f.TextBox_Année.Text = "mil"
+            f.ActiveControl = f.ComboBox_Dessinateur
+            f.ComboBox_Dessinateur.Text = "Dulac"
+            f.ActiveControl = f.TextBox_Numero_Timbre
+            Assert.Equal({Global.Collector.Ressources.Chaines.Msg_Champ_Non_Numerique()}, m.Textes)
+            Assert.Equal(0L, Lire("SELECT COUNT(*) FROM Timbres WHERE Dessinateur IS NOT NULL"))
+        End Using
+    End Sub
+
 End Class
