@@ -121,4 +121,15 @@ Public Class CatalogueTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LeBoutonModifierSurvoleAnnonceCeQueLaModificationAffectera()
+        ' The criteria labels keep their "#" (none): no code writes them.
+        Using f = Ouvrir()
+            f.ActiveControl = f.TextBox_Description
+            GetType(Control).GetMethod("OnMouseEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Bouton_Modifier, {EventArgs.Empty})
+            Assert.Equal("La modification affectera : ", f.Label_ListeTimbresInfoOrigine.Text)
+            Assert.Equal("TextBox_Description", f.Composant_Actif)
+        End Using
+    End Sub
+
 End Class
