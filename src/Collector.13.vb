@@ -82,10 +82,9 @@ Partial Public Class Collector
 
         If Not Evènement_Automatique Then
 
-            ' The index read from ComboBox_Pays is used in ListBox_Pays_Lots, so both combos must
-            ' list the same items in the same order.
+            ' The retained country is the one chosen in ComboBox_Pays.
             If ComboBox_Pays.SelectedIndex <> -1 Then
-                Pays_Retenu = ListBox_Pays_Lots.Items(ComboBox_Pays.SelectedIndex)
+                Pays_Retenu = ComboBox_Pays.Items(ComboBox_Pays.SelectedIndex)
             End If
 
             'Vérifier que le pays retenu est toujours disponible dans la liste
@@ -133,7 +132,7 @@ Partial Public Class Collector
             'Sinon, redéfinir avec le premier pays de la liste des pays ou de la liste des séries
 
             If ComboBox_Pays.SelectedIndex <> -1 Then
-                Pays_Retenu = ListBox_Pays_Lots.Items(ComboBox_Pays.SelectedIndex)
+                Pays_Retenu = ComboBox_Pays.Items(ComboBox_Pays.SelectedIndex)
 
             ElseIf ListBox_Années.SelectedIndex <> 0 Then
                 ' Equal country and series choices mean the chosen entry is a series; the first

@@ -132,4 +132,20 @@ Public Class CatalogueTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaListeDesPaysEtLotsDesRecherchesSuitLePaysChoisi()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            ' The record's country list is read from the added stamps (Collector.29).
+            f.ComboBox_Pays.Text = "France"
+            f.TextBox_Année.Text = "1975"
+            f.TextBox_Numero_Timbre.Text = "1830"
+            f.Bouton_Ajouter.PerformClick()
+            f.Liste_Pays.SelectedItem = "France"
+            Assert.Equal({"Belgique", "France", "Italie", "Europa"}, Textes(f.ListBox_Pays_Lots.Items))
+            Assert.Equal("France", f.ListBox_Pays_Lots.SelectedItem)
+            Assert.Equal("4" & Global.Collector.DicoRM.GetString("_pays_trouvé_p"), f.LabelPays_Trouvés.Text)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
 End Class
