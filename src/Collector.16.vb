@@ -185,8 +185,8 @@ Partial Public Class Collector
 
             'Utilisation de la base BddTimbres pour renseigner les listes
             Dim Cmd_Lot As OleDbCommand = BddTimbres.CreateCommand
-            ' The years of the country or of the lot, once each: Collector.14 and the reloads of
-            ' Collector.24 and 67 select a stamp's year in Liste_Années.
+            ' The years of the country or of the lot, once each: Collector.14 reads the chosen year
+            ' (zx) from Liste_Années to list its stamps.
             If Choix_Pays <> "" Then
                 Cmd_Lot.CommandText = "SELECT DISTINCT Année FROM Timbres WHERE Pays = ? ORDER BY Année"
                 Cmd_Lot.Parameters.AddWithValue("@Pays", Choix_Pays)
