@@ -2,7 +2,8 @@ Imports System.IO
 
 ''' <summary>
 ''' Le catalogue : le choix d'un pays ou d'un lot et de ses années, l'ajout d'un timbre par la fiche,
-''' l'enregistrement du champ quitté, l'aperçu du bouton Modifier et le suivi de l'onglet des albums.
+''' l'enregistrement du champ quitté, l'aperçu du bouton Modifier et la liste des pays et lots des
+''' recherches qui suit le choix du catalogue.
 ''' </summary>
 Public Class CatalogueTests
 
