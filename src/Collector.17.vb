@@ -115,6 +115,9 @@ Partial Public Class Collector
                     ListBox_Années.Focus()
                 End If
                 Bouton_Rechercher.Enabled = True
+                ' Nothing below acts on these indexes (the year list and the query chain are the
+                ' simple types'), so the criteria search ends here.
+                Exit Sub
             Else
                 Texte_NumeroLot.BackColor = Color.WhiteSmoke : Texte_NumeroLot.Enabled = False
                 Bouton_ImpRecherche.Enabled = True

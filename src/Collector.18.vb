@@ -32,7 +32,12 @@ Partial Public Class Collector
 
     End Sub
 
-    Private Sub GridTimbres_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGrid_Listes.CellValueChanged
+    ' Saves the cell the user has just edited, once the edit ends. CellValueChanged would also
+    ' fire for every value the code writes: each cell Lire_Timbres_Recherche fills (its reader
+    ' open on BddTimbres, which this handler disposes), the cells this handler rewrites itself
+    ' (column 13 below, so it would call itself again) and the counts the grid menu changes
+    ' inside its own transaction; nothing here tells those apart from an edit.
+    Private Sub GridTimbres_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGrid_Listes.CellEndEdit
         Dim Cde_Timbres As OleDbCommand
         Dim Tot_Timbres As Object
         Dim Cout_Unitaire As Object

@@ -228,8 +228,9 @@ Partial Public Class Collector
         If ListBox_Recherches.SelectedIndex > 16 And ListBox_Recherches.SelectedIndex < 31 Then
             Texte2 = " étiquette type " & Texte_NumeroLot.Text & ")"
         End If
-        ' Texte2 is empty outside indices 17–30, so the placeholder is simply removed.
-        TextBox_Résultat.Text = TextBox_Résultat.Text.Replace("(N°s utilisés)", Texte2) & ": " & DataGrid_Listes.RowCount
+        ' Texte2 is empty outside indices 17–30, so the placeholder is simply removed. The tab
+        ' parts the title from the figures, where the exports cut Texte_Temp2.
+        TextBox_Résultat.Text = TextBox_Résultat.Text.Replace("(N°s utilisés)", Texte2) & ":" & vbTab & DataGrid_Listes.RowCount
         TextBox_Résultat.Text += ", pour une valeur faciale de " & FormatCurrency(TimbreID, 2, TriState.UseDefault, TriState.True, TriState.True)
         TextBox_Résultat.Text += " et un prix unitaire de " & FormatCurrency(VF, 2, TriState.UseDefault, TriState.True, TriState.True)
         If ListBox_Recherches.SelectedIndex = 9 Then

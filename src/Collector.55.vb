@@ -220,9 +220,10 @@ Partial Public Class Collector
             SaveFileDialog1.FileName = Grille_Save.FileName + ".txt"
         End If
         ' deb keeps the folder with its trailing backslash. For "C:\Exp\Fr-ance;Lot.txt", fin ends
-        ' as "France Lot" and the export goes to "C:\Exp\France Lot.txt".
-        deb = Mid(SaveFileDialog1.FileName, 1, InStrRev(SaveFileDialog1.FileName, "\"))
-        fin = Mid(SaveFileDialog1.FileName, InStrRev(SaveFileDialog1.FileName, "\") + 1, Len(SaveFileDialog1.FileName))
+        ' as "France Lot" and the export goes to "C:\Exp\France Lot.txt". The dialog gives the
+        ' system's own separator ("\" on Windows, "/" under Mono on Linux).
+        deb = Mid(SaveFileDialog1.FileName, 1, InStrRev(SaveFileDialog1.FileName, IO.Path.DirectorySeparatorChar))
+        fin = Mid(SaveFileDialog1.FileName, InStrRev(SaveFileDialog1.FileName, IO.Path.DirectorySeparatorChar) + 1, Len(SaveFileDialog1.FileName))
         fin = fin.Replace(".txt", "")
         fin = fin.Replace(".TXT", "")
         fin = fin.Replace(".", "")

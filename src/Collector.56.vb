@@ -555,8 +555,9 @@ Partial Public Class Collector
                     Next
             End Select
 
+            ' The heading and totals are rebuilt from the rows left visible.
             If ComboBox_Filtrer_Recherche.SelectedIndex <> -1 Then
-                Affiche_Lots()
+                INDICATEURS()
             End If
 
             Cursor = Cursors.Default

@@ -216,6 +216,13 @@ Partial Public Class Collector
         Dec = number_in_hexa
     End Function
 
+    ' The print button of the search tab (Collector.17 enables it with each search): the heading
+    ' kept in Texte_Temp2 and the visible rows of the result grid as an HTML page, shown in the
+    ' preview browser, whose print preview prints it as Collector.40 prints the album pages.
+    Private Sub Bouton_ImpRecherche_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Bouton_ImpRecherche.Click
+        WebBrowser_Aperçu.Navigate(New Uri(CStr(GenerateHtmlChercher(Texte_Temp2, DataGrid_Listes))))
+    End Sub
+
     Function GenerateHtmlChercher(ByVal sTitre1 As String, ByVal dgv As DataGridView)
 
         Dim sTitre As Object

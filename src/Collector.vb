@@ -1163,6 +1163,9 @@ Partial Public Class Collector
         Me.TextBox_Pseudo = New System.Windows.Forms.TextBox()
         Me.Label_Téléchargement = New System.Windows.Forms.Label()
         Me.WebBrowser_PHILAWEB = New System.Windows.Forms.WebBrowser()
+        Me.Bouton_Revenus = New System.Windows.Forms.Button()
+        Me.TextBox_SaisieRechActiv = New System.Windows.Forms.TextBox()
+        Me.Bouton_RechActiv = New System.Windows.Forms.Button()
         Me.TextBox_Année = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteOblitere = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteNeuf = New System.Windows.Forms.TextBox()
@@ -1218,7 +1221,6 @@ Partial Public Class Collector
         Me.ToolStripMenu_Tous = New System.Windows.Forms.ToolStripMenuItem()
         Me.Bouton_Valider_Collection = New System.Windows.Forms.Button()
         Me.ModifierLePrixDAchatUnitaireToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.Bouton_RechActiv = New System.Windows.Forms.Button()
         Me.ComboBox_Qualité = New System.Windows.Forms.ComboBox()
         Me.Bouton_Valider_Dispoliste = New System.Windows.Forms.Button()
         Me.ComboBox_QualitéDispo = New System.Windows.Forms.ComboBox()
@@ -2457,6 +2459,11 @@ Partial Public Class Collector
         Me.ListBox_Recherches.Location = New System.Drawing.Point(8, 456)
         Me.ListBox_Recherches.Name = "ListBox_Recherches"
         Me.ListBox_Recherches.Size = New System.Drawing.Size(440, 160)
+        ' The 40 search types "NN - text" (Collector.17 cuts the 5 characters "NN - "). Types 15 and
+        ' 17 to 30 are Collector.20's readable criteria (uSQL), their texts carry the marker
+        ' "(N°s utilisés)" that the headings replace by the criterion; the other types are built
+        ' by Collector.17 on hidden strings, so their captions are neutral.
+        Me.ListBox_Recherches.Items.AddRange(New Object() {"00 - Recherche 00", "01 - Recherche 01", "02 - Recherche 02", "03 - Recherche 03", "04 - Recherche 04", "05 - Recherche 05", "06 - Recherche 06", "07 - Recherche 07", "08 - Recherche 08", "09 - Recherche 09", "10 - Recherche 10", "11 - Recherche 11", "12 - Recherche 12", "13 - Recherche 13", "14 - Recherche 14", "15 - Par dessinateur (N°s utilisés)", "16 - Recherche 16", "17 - Numéro égal au critère (N°s utilisés)", "18 - Numéro supérieur au critère (N°s utilisés)", "19 - Émis avant la date (N°s utilisés)", "20 - Cote neuf voisine de (N°s utilisés)", "21 - Cote oblitéré voisine de (N°s utilisés)", "22 - Nombre de timbres égal à (N°s utilisés)", "23 - Dentelure supérieure à (N°s utilisés)", "24 - Dentelure inférieure à (N°s utilisés)", "25 - Valeur et couleur (N°s utilisés)", "26 - À partir de la page (N°s utilisés)", "27 - Jusqu'à la page (N°s utilisés)", "28 - Liste de numéros (N°s utilisés)", "29 - Émis le (N°s utilisés)", "30 - Émis après le (N°s utilisés)", "31 - Recherche 31", "32 - Recherche 32", "33 - Recherche 33", "34 - Recherche 34", "35 - Recherche 35", "36 - Recherche 36", "37 - Recherche 37", "38 - Recherche 38", "39 - Recherche 39"})
         Me.TabPageRecherches.Controls.Add(Me.ListBox_Recherches)
         Me.TextBox_Résultat.Location = New System.Drawing.Point(8, 28)
         Me.TextBox_Résultat.Name = "TextBox_Résultat"
@@ -2467,6 +2474,9 @@ Partial Public Class Collector
         Me.ComboBox_Filtrer_Recherche.Location = New System.Drawing.Point(456, 456)
         Me.ComboBox_Filtrer_Recherche.Name = "ComboBox_Filtrer_Recherche"
         Me.ComboBox_Filtrer_Recherche.Size = New System.Drawing.Size(200, 21)
+        ' The 13 count filters of Collector.56 Button_Filtre_Click (index 0 shows every row; 1 to 12
+        ' read column 11, mint, and column 12, used).
+        Me.ComboBox_Filtrer_Recherche.Items.AddRange(New Object() {"Tous les timbres", "Ni neuf ni oblitéré", "Pas à la fois neuf et oblitéré", "Sans neuf", "Sans oblitéré", "Neufs et oblitérés", "Neufs ou oblitérés", "Avec neufs", "Avec oblitérés", "Neufs et oblitérés en double", "Neufs ou oblitérés en double", "Neufs en double", "Oblitérés en double"})
         Me.TabPageRecherches.Controls.Add(Me.ComboBox_Filtrer_Recherche)
         Me.ComboBox_Texte_Saisi.Enabled = False
         Me.ComboBox_Texte_Saisi.Location = New System.Drawing.Point(456, 484)
@@ -2492,34 +2502,24 @@ Partial Public Class Collector
         Me.Année.ReadOnly = True
         Me.ValeurCouleur.HeaderText = "Valeur et couleur"
         Me.ValeurCouleur.Name = "ValeurCouleur"
-        Me.ValeurCouleur.ReadOnly = True
         Me.Description.HeaderText = "Description"
         Me.Description.Name = "Description"
-        Me.Description.ReadOnly = True
         Me.CoteNeuf.HeaderText = "Cote neuf"
         Me.CoteNeuf.Name = "CoteNeuf"
-        Me.CoteNeuf.ReadOnly = True
         Me.CoteOblitere.HeaderText = "Cote oblitéré"
         Me.CoteOblitere.Name = "CoteOblitere"
-        Me.CoteOblitere.ReadOnly = True
         Me.Prix.HeaderText = "Prix"
         Me.Prix.Name = "Prix"
-        Me.Prix.ReadOnly = True
         Me.Page.HeaderText = "Page"
         Me.Page.Name = "Page"
-        Me.Page.ReadOnly = True
         Me.Position.HeaderText = "Position"
         Me.Position.Name = "Position"
-        Me.Position.ReadOnly = True
         Me.Pochette.HeaderText = "Pochette"
         Me.Pochette.Name = "Pochette"
-        Me.Pochette.ReadOnly = True
         Me.NombreTotal.HeaderText = "Neufs"
         Me.NombreTotal.Name = "NombreTotal"
-        Me.NombreTotal.ReadOnly = True
         Me.NombreOblitere.HeaderText = "Oblitérés"
         Me.NombreOblitere.Name = "NombreOblitere"
-        Me.NombreOblitere.ReadOnly = True
         Me.Valeur.HeaderText = "Valeur"
         Me.Valeur.Name = "Valeur"
         Me.Valeur.ReadOnly = True
@@ -2531,19 +2531,20 @@ Partial Public Class Collector
         Me.Achat.ReadOnly = True
         Me.Vente.HeaderText = "Vente"
         Me.Vente.Name = "Vente"
-        Me.Vente.ReadOnly = True
         Me.Pays.HeaderText = "Pays"
         Me.Pays.Name = "Pays"
         Me.Pays.ReadOnly = True
         Me.OBS.HeaderText = "Observations"
         Me.OBS.Name = "OBS"
-        Me.OBS.ReadOnly = True
         Me.Photo_Rechercher.HeaderText = "Image"
         Me.Photo_Rechercher.Name = "Photo_Rechercher"
         Me.Photo_Rechercher.ReadOnly = True
         Me.Lot.HeaderText = "Lot"
         Me.Lot.Name = "Lot"
         Me.Lot.ReadOnly = True
+        ' Columns 3 to 12, 16 and 18 are the ones Collector.21 unlocks on each row it adds (the only
+        ' rows there are): they are left writable here, since a cell unlocked in a read-only column
+        ' stays read-only under Mono (.NET unlocks the column instead).
         Me.DataGrid_Listes.AllowUserToAddRows = False
         Me.DataGrid_Listes.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Clef, Me.Numero_Timbre, Me.Année, Me.ValeurCouleur, Me.Description, Me.CoteNeuf, Me.CoteOblitere, Me.Prix, Me.Page, Me.Position, Me.Pochette, Me.NombreTotal, Me.NombreOblitere, Me.Valeur, Me.Série, Me.Achat, Me.Vente, Me.Pays, Me.OBS, Me.Photo_Rechercher, Me.Lot})
         ' --- (with the other New statements) controls of this group
@@ -4285,24 +4286,28 @@ Partial Public Class Collector
         Me.Critere1.Location = New System.Drawing.Point(1100, 8)
         Me.Critere1.Size = New System.Drawing.Size(200, 16)
         Me.Critere1.Name = "Critere1"
+        Me.Critere1.Text = "#"
         '
         'Critere2
         '
         Me.Critere2.Location = New System.Drawing.Point(1100, 30)
         Me.Critere2.Size = New System.Drawing.Size(200, 16)
         Me.Critere2.Name = "Critere2"
+        Me.Critere2.Text = "#"
         '
         'Critere3
         '
         Me.Critere3.Location = New System.Drawing.Point(1100, 52)
         Me.Critere3.Size = New System.Drawing.Size(200, 16)
         Me.Critere3.Name = "Critere3"
+        Me.Critere3.Text = "#"
         '
         'Recherche_type
         '
         Me.Recherche_type.Location = New System.Drawing.Point(1100, 74)
         Me.Recherche_type.Size = New System.Drawing.Size(200, 16)
         Me.Recherche_type.Name = "Recherche_type"
+        Me.Recherche_type.Text = "#"
         '
         'combo_item
         '
@@ -5933,6 +5938,31 @@ Partial Public Class Collector
         CType(Me.Grille_Vente, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.List_images, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.Var_Img, System.ComponentModel.ISupportInitialize).EndInit()
+        '
+        'Bouton_Revenus : 42 PASSER_FACTURE_CLICK, the income lines
+        '
+        Me.Bouton_Revenus.UseVisualStyleBackColor = True
+        Me.Bouton_Revenus.Location = New System.Drawing.Point(8, 595)
+        Me.Bouton_Revenus.Size = New System.Drawing.Size(120, 23)
+        Me.Bouton_Revenus.Name = "Bouton_Revenus"
+        Me.Bouton_Revenus.Text = "Revenus"
+        Me.TabPageBudget.Controls.Add(Me.Bouton_Revenus)
+        '
+        'TextBox_SaisieRechActiv : text searched in the activity, product and remark of the lines
+        '
+        Me.TextBox_SaisieRechActiv.Location = New System.Drawing.Point(136, 596)
+        Me.TextBox_SaisieRechActiv.Size = New System.Drawing.Size(248, 20)
+        Me.TextBox_SaisieRechActiv.Name = "TextBox_SaisieRechActiv"
+        Me.TabPageBudget.Controls.Add(Me.TextBox_SaisieRechActiv)
+        '
+        'Bouton_RechActiv : 42 PASSER_FACTURE_CLICK, the lines that contain TextBox_SaisieRechActiv (disabled at close by 12)
+        '
+        Me.Bouton_RechActiv.UseVisualStyleBackColor = True
+        Me.Bouton_RechActiv.Location = New System.Drawing.Point(392, 595)
+        Me.Bouton_RechActiv.Size = New System.Drawing.Size(120, 23)
+        Me.Bouton_RechActiv.Name = "Bouton_RechActiv"
+        Me.Bouton_RechActiv.Text = "Rechercher"
+        Me.TabPageBudget.Controls.Add(Me.Bouton_RechActiv)
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"
@@ -6101,10 +6131,6 @@ Partial Public Class Collector
         Me.Bouton_Valider_Collection.Name = "Bouton_Valider_Collection"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Valider_Collection)
         Me.ModifierLePrixDAchatUnitaireToolStripMenuItem.Name = "ModifierLePrixDAchatUnitaireToolStripMenuItem"
-        Me.Bouton_RechActiv.Location = New System.Drawing.Point(900, 8)
-        Me.Bouton_RechActiv.Size = New System.Drawing.Size(120, 22)
-        Me.Bouton_RechActiv.Name = "Bouton_RechActiv"
-        Me.TabPageAccueil.Controls.Add(Me.Bouton_RechActiv)
         Me.ComboBox_Qualité.Location = New System.Drawing.Point(900, 580)
         Me.ComboBox_Qualité.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_Qualité.Name = "ComboBox_Qualité"

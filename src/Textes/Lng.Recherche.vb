@@ -19,7 +19,9 @@ Partial Public NotInheritable Class Lng
     Public Const INDICATOR_WHERE_COUNTRY As String = "(dessinateur : "
     Public Const INDICATOR_WHERE_LOT As String = "(critère : "
     Public Const INDICATOR_END_WHERE As String = ")"
-    Public Const INDICATOR_NUMBER_AWB As String = " : "
+    ' Avant le nombre de lignes ; la tabulation sépare le titre du détail : les exports
+    ' (Collector.55, 61 et 70) relisent le résumé coupé à la tabulation.
+    Public Const INDICATOR_NUMBER_AWB As String = " :" & vbTab
     Public Const INDICATOR_COLLECT_AMOUNT As String = " références - cotes neuf : "
     Public Const INDICATOR_COLLECTED_FUNDS As String = ", cotes oblitéré : "
     ' Quantités : total (neufs, oblitérés), puis références possédées en neuf et en oblitéré.

@@ -48,10 +48,12 @@ Namespace My
             Friend Const String141 As String = "\fiche_presentation_recherche.htm"
             Friend Const String779 As String = "<!doctype html>"
             Friend Const String442 As String = "<html><head><meta charset=""utf-8""><title>Recherche</title></head><body><div class=""titre"">"
-            ' Titre : "&" échappé, une ligne par partie, la première partie porte le nombre de timbres.
+            ' Titre : "&" échappé, coupé à la tabulation comme dans les autres exports du résumé
+            ' (Collector.55 et 61) ; une ligne par partie après le titre, la première commence par le
+            ' nombre de timbres.
             Friend Const String882 As String = "&"
             Friend Const String866 As String = "&amp;"
-            Friend Const String602 As String = vbCrLf
+            Friend Const String602 As String = vbTab
             Friend Const String617 As String = "<br>"
             Friend Const String635 As String = "<h2>"
             Friend Const String625 As String = " timbre(s)</h2>"

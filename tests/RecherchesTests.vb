@@ -1,0 +1,287 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Drawing
+
+''' <summary>
+''' L'onglet des recherches : les recherches par critère (types 15 et 17 à 30, Collector.20), la
+''' grille des résultats avec ses images et son résumé, la modification d'une case, le +1/−1 du menu
+''' de la grille, le filtre sur les neufs et oblitérés, et les exports (Excel, texte, page HTML).
+''' </summary>
+Public Class RecherchesTests
+
+    Private ReadOnly Images As String = Path.Combine(Donnees.Dossier, "Images")
+
+    Public Sub New()
+        Donnees.Repartir()
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        If Directory.Exists(Images) Then Directory.Delete(Images, True)
+        ' France : 12 (2 neufs, 1 oblitéré), 13 (aucun) ; Belgique : 7 (1 neuf).
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Lot, Numero, Année, DateTimbre, ValeurCouleur, Description, CoteNeuf, CoteOblitere, NombreTotal, NombreOblitere, Dessinateur, Dentelure) VALUES " &
+                         "(1, 'France', 'Europa', '12', 1990, '1990-05-05', '1F rouge', 'Marianne', 2, 1, 3, 1, 'Durand', '13'), " &
+                         "(2, 'France', 'Europa', '13', 1991, '1991-06-06', '2F bleu', 'Cérès', 4, 2, 0, 0, 'Dupont', '14'), " &
+                         "(3, 'Belgique', NULL, '7', 1990, '1990-05-05', '5c', 'Lion', 1, 1, 1, 0, 'Durand', '13')")
+    End Sub
+
+    ''' <summary>
+    ''' Le démarrage derrière la licence, l'onglet des recherches, la France choisie avec tous ses
+    ''' lots (ListBox_Pays_Lots rempli comme Collector.13 le fait : les pays puis les lots).
+    ''' </summary>
+    Private Shared Function Ouvrir() As Global.Collector.Collector
+        Dim f As New Global.Collector.Collector()
+        f.Show()
+        Application.DoEvents()
+        For Each x In f.Liste_Pays.Items : f.ListBox_Pays_Lots.Items.Add(x) : Next
+        For Each x In f.Liste_Lots_Thèmes.Items : f.ListBox_Pays_Lots.Items.Add(x) : Next
+        f.Onglets.SelectedIndex = 4
+        Application.DoEvents()
+        f.ListBox_Pays_Lots.SelectedIndex = f.ListBox_Pays_Lots.Items.IndexOf("France")
+        Cliquer(f.ListBox_Pays_Lots)
+        f.ListBox_Années.ClearSelected()
+        f.ListBox_Années.SelectedIndex = 0
+        Return f
+    End Function
+
+    ''' <summary>Choisit un type de recherche, saisit le critère et clique sur Rechercher.</summary>
+    Private Shared Sub Chercher(ByVal f As Global.Collector.Collector, ByVal Type As Integer, ByVal Critere As String)
+        f.ListBox_Recherches.SelectedIndex = Type
+        f.Texte_NumeroLot.Text = Critere
+        f.Bouton_Rechercher.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Numeros(ByVal f As Global.Collector.Collector) As String()
+        Return f.DataGrid_Listes.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) CStr(r.Cells(1).Value)).ToArray()
+    End Function
+
+    Private Shared Function Lire(ByVal Sql As String) As Object
+        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Donnees.Dossier, "Timbres.mdb"))
+            c.Open()
+            Using cmd = c.CreateCommand()
+                cmd.CommandText = Sql
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+    ''' <summary>Un clic de l'utilisateur sur un contrôle (son événement Click).</summary>
+    Private Shared Sub Cliquer(ByVal c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>L'utilisateur clique sur une case de la grille, en remplace le texte et valide.</summary>
+    Private Shared Sub Saisir(ByVal f As Global.Collector.Collector, ByVal Colonne As Integer, ByVal Ligne As Integer, ByVal Texte As String)
+        Dim Case_ = f.DataGrid_Listes.GetCellDisplayRectangle(Colonne, Ligne, False)
+        Dim Souris As New MouseEventArgs(MouseButtons.Left, 1, Case_.X + 5, Case_.Y + 5, 0)
+        For Each Evenement In {"OnMouseDown", "OnMouseUp"}
+            GetType(DataGridView).GetMethod(Evenement, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.DataGrid_Listes, New Object() {Souris})
+        Next
+        Assert.True(f.DataGrid_Listes.BeginEdit(True))
+        f.DataGrid_Listes.EditingControl.Text = Texte
+        Assert.True(f.DataGrid_Listes.EndEdit())
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub UnTypeDeRechercheRemplitLaGrilleSesImagesEtSonResume()
+        Directory.CreateDirectory(Path.Combine(Images, "France"))
+        Using b As New Bitmap(40, 20)
+            b.Save(Path.Combine(Images, "France", "12.jpg"), Imaging.ImageFormat.Jpeg)
+        End Using
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Assert.Equal(40, f.ListBox_Recherches.Items.Count)
+            f.CheckBox_Affichage_Images.Checked = True
+            f.CheckBox_Images_Selection.Checked = True
+            Chercher(f, 17, "1*")
+            Assert.Equal({"12", "13"}, Numeros(f))
+            Assert.True(f.DataGrid_Listes.Columns(19).Visible)
+            ' L'image du 12 réduite à la case (100 × 64 au plus), celle qui remplace l'image absente du 13.
+            Assert.Equal(New Size(100, 50), CType(f.DataGrid_Listes.Item(19, 0).Value, Image).Size)
+            Assert.Equal(New Size(64, 64), CType(f.DataGrid_Listes.Item(19, 1).Value, Image).Size)
+            Assert.Equal(2D, f.DataGrid_Listes.Item(11, 0).Value)
+            Assert.Equal(5D, f.DataGrid_Listes.Item(13, 0).Value)
+            Assert.StartsWith(" France - Tous les Lots - Numéro égal au critère (N°s utilisés):" & vbTab & "2 - Cotations en ", f.TextBox_Résultat.Text)
+            Assert.Equal(f.TextBox_Résultat.Text, f.Texte_Temp2)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData(18, "12", "13")>
+    <InlineData(20, "2", "12")>
+    <InlineData(22, "0", "13")>
+    <InlineData(23, "13", "13")>
+    <InlineData(24, "14", "12")>
+    <InlineData(25, "1F RÔUGÉ", "12")>
+    <InlineData(28, "13"",""7"",""12", "12|13")>
+    <InlineData(29, "05/05/1990", "12")>
+    <InlineData(30, "05/05/1990", "13")>
+    Public Sub LesRecherchesParCritereComparentLeCritereSaisi(ByVal Type As Integer, ByVal Critere As String, ByVal Attendus As String)
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, Type, Critere)
+            Assert.Equal(Attendus.Split("|"c), Numeros(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SansCritereLaRechercheAttendLaSaisie()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "")
+            Assert.Equal(0, f.DataGrid_Listes.RowCount)
+            Assert.True(f.Texte_NumeroLot.Enabled)
+            Assert.True(f.Bouton_Rechercher.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UneCaseModifieeEstEnregistree()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "12")
+            Saisir(f, 3, 0, "1F vermillon")
+            Assert.Equal("1F vermillon", Lire("SELECT ValeurCouleur FROM Timbres WHERE Clef = 1"))
+            ' Les neufs (colonne 11) : le total devient neufs + oblitérés, la valeur est recalculée.
+            Saisir(f, 11, 0, "4")
+            Assert.Equal(5L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(1L, Lire("SELECT NombreOblitere FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(9D, f.DataGrid_Listes.Item(13, 0).Value)
+            Assert.Contains(":" & vbTab & "1 références", f.TextBox_Résultat.Text)
+            ' Une taille de pochette hors des limites (300 × 300 au plus) est effacée.
+            Saisir(f, 9, 0, "365x25")
+            Assert.IsType(Of DBNull)(Lire("SELECT Position FROM Timbres WHERE Clef = 1"))
+            Assert.Equal("2F bleu", Lire("SELECT ValeurCouleur FROM Timbres WHERE Clef = 2"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnNeufOuUnOblitereDePlusSurLaLigne()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            f.DataGrid_Listes.CurrentCell = f.DataGrid_Listes.Item(1, 1)
+            f.ToolStripGrille_AjoutNeuf.PerformClick()
+            f.ToolStripGrille_AjoutOblit.PerformClick()
+            Assert.Equal(2L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 2"))
+            Assert.Equal(1L, Lire("SELECT NombreOblitere FROM Timbres WHERE Clef = 2"))
+            Assert.Equal(3L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(1D, f.DataGrid_Listes.Item(11, 1).Value)
+            Assert.Equal(1D, f.DataGrid_Listes.Item(12, 1).Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeFiltreGardeLesLignesSelonLesNeufsEtOblitereEtRefaitLeResume()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            f.ComboBox_Filtrer_Recherche.SelectedIndex = 3
+            f.Button_Filtre.PerformClick()
+            Assert.Equal({"13"}, Numeros(f))
+            Assert.Contains(":" & vbTab & "1 références", f.TextBox_Résultat.Text)
+            f.ComboBox_Filtrer_Recherche.SelectedIndex = 0
+            f.Button_Filtre.PerformClick()
+            Assert.Equal({"12", "13"}, Numeros(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PlusEtMoinsUnSurToutesLesLignesAffichees()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            ' Seul le 12 a des neufs : le filtre cache le 13, que le +1 ne touche donc pas.
+            f.ComboBox_Filtrer_Recherche.SelectedIndex = 7
+            f.Button_Filtre.PerformClick()
+            f.ToolStripGrille_NeufTous.PerformClick()
+            Assert.Equal(4L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(0L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 2"))
+            ' La grille est relue : toutes les lignes, les neufs à jour.
+            Assert.Equal({"12", "13"}, Numeros(f))
+            Assert.Equal(3D, f.DataGrid_Listes.Item(11, 0).Value)
+            f.ToolStripGrille_OblitTous.PerformClick()
+            f.ToolStripGrille_SoustraireOblitTous.PerformClick()
+            f.ToolStripGrille_SoustraireOblitTous.PerformClick()
+            f.ToolStripGrille_SoustraireNeufTous.PerformClick()
+            ' 12 : 3 neufs + 1 oblitéré → +1 − 2 oblitérés (jamais sous zéro) → 2 neufs, 0 oblitéré.
+            Assert.Equal(2L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(0L, Lire("SELECT NombreOblitere FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(0L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 2"))
+            Assert.Equal(0L, Lire("SELECT NombreOblitere FROM Timbres WHERE Clef = 2"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LExportExcelEcritLesLignesAfficheesEtLesTotaux()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            f.ComboBox_Filtrer_Recherche.SelectedIndex = 7
+            f.Button_Filtre.PerformClick()
+            f.Bouton_Exportxls.PerformClick()
+            Dim Xml = File.ReadAllText(Microsoft.Office.Interop.Excel.ApplicationClass.DernierFichier)
+            Assert.Contains("ss:Name=""FRANCE""", Xml)
+            Assert.Contains(">12</Data>", Xml)
+            Assert.DoesNotContain(">13</Data>", Xml)
+            Assert.Contains("1 références", Xml)
+            Assert.Contains("ss:Formula=", Xml)
+            Assert.True(f.DataGrid_Listes.Enabled)
+            Assert.Equal(1, m.Textes.Count)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LExportTexteEcritLeResumeEtLesLignesAffichees()
+        Dim Fichier = Path.Combine(Donnees.Dossier, "Export recherche.txt")
+        If File.Exists(Fichier) Then File.Delete(Fichier)
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            Using d As New Dialogue(f.SaveFileDialog1, Fichier)
+                f.Bouton_Exportcsv.PerformClick()
+            End Using
+            Dim Lignes = File.ReadAllLines(Fichier)
+            Assert.StartsWith("2 - Cotations en ", Lignes(0))
+            Assert.Contains(Lignes, Function(l) l.StartsWith("France</td>Europa</td>12</td>1990</td>1F rouge</td>Marianne</td>"))
+            Assert.Contains(Lignes, Function(l) l.StartsWith("France</td>Europa</td>13</td>"))
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LImpressionEcritUnePageHtmlDesLignesAffichees()
+        Dim Page = Path.Combine(Donnees.Dossier, "fiche_presentation_recherche.htm")
+        If File.Exists(Page) Then File.Delete(Page)
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            f.ComboBox_Filtrer_Recherche.SelectedIndex = 3
+            f.Button_Filtre.PerformClick()
+            f.Bouton_ImpRecherche.PerformClick()
+            Dim Html = File.ReadAllText(Page)
+            Assert.Contains("<h2>1 références", Html)
+            Assert.Contains(">13</td>", Html)
+            Assert.DoesNotContain(">12</td>", Html)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Répond à la boîte d'enregistrement de Mono dès qu'elle s'ouvre : le nom de fichier saisi, puis
+    ''' le bouton Enregistrer.
+    ''' </summary>
+    Private Class Dialogue
+        Implements IDisposable
+        Private WithEvents Minuterie As New Timer With {.Interval = 100}
+        Private ReadOnly Boite As FileDialog, Fichier As String
+        Public Sub New(ByVal Boite As FileDialog, ByVal Fichier As String)
+            Me.Boite = Boite : Me.Fichier = Fichier
+            Minuterie.Start()
+        End Sub
+        Private Function Champ(ByVal Nom As String) As Object
+            Return GetType(FileDialog).GetField(Nom, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Boite)
+        End Function
+        Private Sub Minuterie_Tick(sender As Object, e As EventArgs) Handles Minuterie.Tick
+            Dim Nom = CType(Champ("fileNameComboBox"), ComboBox)
+            If Nom IsNot Nothing AndAlso Nom.FindForm() IsNot Nothing AndAlso Nom.FindForm().Visible Then
+                Minuterie.Stop()
+                Nom.Text = Fichier
+                CType(Champ("openSaveButton"), Button).PerformClick()
+            End If
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Minuterie.Stop()
+        End Sub
+    End Class
+
+End Class
