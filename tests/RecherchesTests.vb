@@ -81,12 +81,17 @@ Public Class RecherchesTests
         Application.DoEvents()
     End Sub
 
-    <Fact>
-    Public Sub UnTypeDeRechercheRemplitLaGrilleSesImagesEtSonResume()
+    ''' <summary>L'image du timbre 12 de France, 40 × 20.</summary>
+    Private Sub ImageDu12()
         Directory.CreateDirectory(Path.Combine(Images, "France"))
         Using b As New Bitmap(40, 20)
             b.Save(Path.Combine(Images, "France", "12.jpg"), Imaging.ImageFormat.Jpeg)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnTypeDeRechercheRemplitLaGrilleSesImagesEtSonResume()
+        ImageDu12()
         Using m As New Donnees.Messages(), f = Ouvrir()
             Assert.Equal(40, f.ListBox_Recherches.Items.Count)
             f.CheckBox_Affichage_Images.Checked = True
@@ -206,7 +211,8 @@ Public Class RecherchesTests
     End Sub
 
     <Fact>
-    Public Sub LExportExcelEcritLesLignesAfficheesEtLesTotaux()
+    Public Sub LExportExcelEcritLesLignesAfficheesLeursImagesEtLesTotaux()
+        ImageDu12()
         Using m As New Donnees.Messages(), f = Ouvrir()
             Chercher(f, 17, "1*")
             f.ComboBox_Filtrer_Recherche.SelectedIndex = 7
@@ -216,8 +222,12 @@ Public Class RecherchesTests
             Assert.Contains("ss:Name=""FRANCE""", Xml)
             Assert.Contains(">12</Data>", Xml)
             Assert.DoesNotContain(">13</Data>", Xml)
-            Assert.Contains("1 références", Xml)
-            Assert.Contains("ss:Formula=", Xml)
+            ' Le titre, le résumé coupé à la tabulation, une image réduite par ligne, la ligne des totaux.
+            Assert.Contains("> FRANCE - Tous les Lots (timbres : 1)</Data>", Xml)
+            Assert.Contains("> 1 références - cotes neuf : ", Xml)
+            Assert.Equal(1, File.ReadAllLines(Path.ChangeExtension(Microsoft.Office.Interop.Excel.ApplicationClass.DernierFichier, ".images.txt")).Length)
+            Assert.DoesNotContain("Image absente", Xml)
+            Assert.Contains("ss:Formula=""=SUM(R[-1]C:R[-1]C)""", Xml)
             Assert.True(f.DataGrid_Listes.Enabled)
             Assert.Equal(1, m.Textes.Count)
         End Using

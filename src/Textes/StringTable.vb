@@ -356,8 +356,10 @@ Public NotInheritable Class StringTable
         Return "\Logo.jpg"
     End Function
 
+    ' La vignette est écrite par GDI+ (Bitmap.Save), qui ne passe pas par MONO_IOMAP : le
+    ' séparateur est celui du système ("\" sous Windows).
     Public Shared Function ThumbnailFile() As String
-        Return "\Vignette_Excel.jpg"
+        Return IO.Path.DirectorySeparatorChar & "Vignette_Excel.jpg"
     End Function
 
     Public Shared Function ImageFolder() As String
