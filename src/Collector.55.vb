@@ -321,7 +321,10 @@ Partial Public Class Collector
         DataGrid_Listes.Enabled = True
         DataGrid_Listes.Visible = True
     End Sub
-    Private Sub Btn_Rest_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    ' A new choice of years: after the search runs again (Collector.16), the heading is kept in
+    ' Texte_Temp2 and TextBox_Résultat shows the reference of the choice (a click on it brings the
+    ' heading back, Collector.62).
+    Private Sub Btn_Rest_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles ListBox_Années.SelectedIndexChanged
         ' Texte_Temp2 takes the title as it was before this click rebuilds it, and the export
         ' reads it from there.
         Texte_Temp2 = TextBox_Résultat.Text

@@ -19,7 +19,9 @@ Partial Public Class Collector
 
     Private 뀭꿶 As Integer
 
-    Private Sub Liste_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ListBox_Années.SelectedIndexChanged
+    ' Runs on hidden strings; ListBox_Années is wired to its readable twin, Collector.55's
+    ' Btn_Rest_Click.
+    Private Sub Liste_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
         'Retient la référence en mémoire dans la chaine globale texte temporaire2
         Texte_Temp2 = TextBox_Résultat.Text
 

@@ -110,6 +110,20 @@ Public Class RecherchesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UnAutreChoixDAnneesRelanceLaRechercheEtAfficheSaReference()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            f.ListBox_Années.SelectedIndex = 1
+            ' Les deux lignes du lot Europa : la recherche relancée, son résumé gardé pour les exports.
+            Assert.Equal({"12", "13"}, Numeros(f))
+            Assert.StartsWith(" France - Tous les Lots - Numéro égal au critère (N°s utilisés):" & vbTab & "2 - ", f.Texte_Temp2)
+            Assert.Equal("Pays France Tous les Lots Numéro égal au critère (N°s utilisés) - " & vbTab & "_VD_" & Donnees.Dossier & "\Collecteur_Files_Coll", f.TextBox_Résultat.Text)
+            GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.TextBox_Résultat, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
+            Assert.Equal(f.Texte_Temp2, f.TextBox_Résultat.Text)
+        End Using
+    End Sub
+
     <Theory>
     <InlineData(18, "12", "13")>
     <InlineData(20, "2", "12")>
