@@ -220,9 +220,10 @@ Partial Public Class Collector
             SaveFileDialog1.FileName = Grille_Save.FileName + ".txt"
         End If
         ' deb keeps the folder with its trailing backslash. For "C:\Exp\Fr-ance;Lot.txt", fin ends
-        ' as "France Lot" and the export goes to "C:\Exp\France Lot.txt".
-        deb = Mid(SaveFileDialog1.FileName, 1, InStrRev(SaveFileDialog1.FileName, "\"))
-        fin = Mid(SaveFileDialog1.FileName, InStrRev(SaveFileDialog1.FileName, "\") + 1, Len(SaveFileDialog1.FileName))
+        ' as "France Lot" and the export goes to "C:\Exp\France Lot.txt". The dialog gives the
+        ' system's own separator ("\" on Windows, "/" under Mono on Linux).
+        deb = Mid(SaveFileDialog1.FileName, 1, InStrRev(SaveFileDialog1.FileName, IO.Path.DirectorySeparatorChar))
+        fin = Mid(SaveFileDialog1.FileName, InStrRev(SaveFileDialog1.FileName, IO.Path.DirectorySeparatorChar) + 1, Len(SaveFileDialog1.FileName))
         fin = fin.Replace(".txt", "")
         fin = fin.Replace(".TXT", "")
         fin = fin.Replace(".", "")
@@ -320,7 +321,10 @@ Partial Public Class Collector
         DataGrid_Listes.Enabled = True
         DataGrid_Listes.Visible = True
     End Sub
-    Private Sub Btn_Rest_Click(ByVal e As Object, ByVal o As System.EventArgs)
+    ' A new choice of years: after the search runs again (Collector.16), the heading is kept in
+    ' Texte_Temp2 and TextBox_Résultat shows the reference of the choice (a click on it brings the
+    ' heading back, Collector.62).
+    Private Sub Btn_Rest_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles ListBox_Années.SelectedIndexChanged
         ' Texte_Temp2 takes the title as it was before this click rebuilds it, and the export
         ' reads it from there.
         Texte_Temp2 = TextBox_Résultat.Text
