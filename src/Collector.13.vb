@@ -283,9 +283,11 @@ Partial Public Class Collector
 
     ''' <summary>
     ''' Empties the album country, year and binder combos and points all four previews at the
-    ''' resource address; ComboBoxAlbum_Série is left as is.
+    ''' resource address; ComboBoxAlbum_Série is left as is. The emptied lists are reloaded at the
+    ''' next entry in the albums tab.
     ''' </summary>
     Private Sub Actualiser_Locale_Albums()
+        Recherche_Modifiée = True
         ListBox_PaysAlbum.Items.Clear()
         ListBox_AnnéesAlbum.Items.Clear()
         ListBox_AnnéesAlbum.Items.Clear()

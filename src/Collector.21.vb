@@ -435,6 +435,23 @@ Partial Public Class Collector
             TextBox_Nombre_Pays_Lots_Choisis.Text = "Aucun pays choisi"
         End If
 
+        ' The album pages of the country or lot: the pages its stamps are placed on, which
+        ' GenerateHtmlPage draws (Collector.35 reads a country's page by Pays, a lot's by Lot).
+        Dim Commande_Pages As OleDbCommand = BddTimbres.CreateCommand
+        If Liste_Pays.Items.IndexOf(Choix_Pays_Lots) <> -1 Then
+            Commande_Pages.CommandText = "SELECT DISTINCT Page FROM Timbres WHERE Pays = ? AND Page IS NOT NULL ORDER BY Page"
+        Else
+            Commande_Pages.CommandText = "SELECT DISTINCT Page FROM Timbres WHERE Lot = ? AND Page IS NOT NULL ORDER BY Page"
+        End If
+        Commande_Pages.Parameters.AddWithValue("Choix", CStr(ListBox_PaysAlbum.SelectedItem))
+        ListBox_PagesAlbum.Items.Clear()
+        With Commande_Pages.ExecuteReader
+            While .Read
+                ListBox_PagesAlbum.Items.Add(.GetValue(0))
+            End While
+            .Close()
+        End With
+
 
         Dim Adresse_Site As Object = dfzr_SiteInternet
 

@@ -62,17 +62,19 @@ Partial Public Class Collector
 
         WQuerypushcmd = BddTimbres.CreateCommand()
 
+        ' Each reader below is read up to its fifth column (the description of the image, then
+        ' the position of the stamp on the page).
         ' These tests run in order and a later match overrides an earlier one. Lot wins over
         ' Classeur, and "Liktor" or "Scott" always filter on Lot. When none match, CommandText is
         ' left unset.
         If Me.Liste_Pays.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) <> -1 Then _
-            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Classeur = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3, Description FROM Timbres WHERE Classeur = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
         If Me.Liste_Lots_Thèmes.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) <> -1 Then _
-            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3, Description FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
         If Me.ListBox_PaysAlbum.SelectedItem = "Liktor" Or Me.ListBox_PaysAlbum.SelectedItem = "Scott" Then _
-            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3 FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+            WQuerypushcmd.CommandText = "SELECT Nom_Image, txt_1, txt_2 , txt_3, Description FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
         WQuerypushreader = WQuerypushcmd.ExecuteReader()
 
@@ -112,13 +114,13 @@ Partial Public Class Collector
 
         Dim WReqPurge As OleDb.OleDbCommand = BddTimbres.CreateCommand()
         If Me.Liste_Pays.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) <> -1 Then _
-            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Classeur = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider, Position FROM Timbres WHERE Classeur = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
         If Me.Liste_Lots_Thèmes.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) <> -1 Then _
-            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider, Position FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
         If Me.ListBox_PaysAlbum.SelectedItem = "Liktor" Or Me.ListBox_PaysAlbum.SelectedItem = "Scott" Then _
-            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider  FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
+            WReqPurge.CommandText = "SELECT Clef, Lot, Nom_Image, Valider, Position FROM Timbres WHERE Lot = " + GetStringSQL(Me.ListBox_PaysAlbum.Text) + " AND Page = " + GetStringSQL(Trim(Me.ListBox_PagesAlbum.Text)) + " Order By Nom_Image"
 
         Dim WRdxPurge As OleDb.OleDbDataReader = WReqPurge.ExecuteReader()
         Me.ComboBoxListArticles.Items.Clear()
@@ -131,7 +133,7 @@ Partial Public Class Collector
                 Nom_Num = WRdxPurge.GetValue(2)
             End If
 
-            Me.ComboBoxListArticles.Items.Add(WRdxPurge.GetString(0))
+            Me.ComboBoxListArticles.Items.Add(WRdxPurge.GetValue(0))
 
             Clef_Timbre(CInt(Counter), 0) = WRdxPurge.GetValue(1)
             Clef_Timbre(CInt(Counter), 1) = WRdxPurge.GetValue(3)

@@ -161,7 +161,9 @@ Partial Public Class Collector
                 BddTimbres.Close()
             End Try
 
-            BddTimbres = New OleDbConnection(a.f.꿢뀑())
+            ' The connection string is the program's one (the same as Collector.35's, joined from
+            ' a.f.꿢뀑), so the database stays open for the other views.
+            BddTimbres = New OleDbConnection(Constantes.Connexion_Timbres)
             BddTimbres.Open()
         End Using
 

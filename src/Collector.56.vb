@@ -624,7 +624,9 @@ Partial Public Class Collector
     End Sub
 
     Private Sub DataGridView_Cases_Verifier(ByVal e As Object, ByVal o As EventArgs) Handles DataGrid_Listes.EnabledChanged
-        If DataGrid_Listes.Enabled = False Then
+        ' Under Mono a modal dialog disables the form and, with it, the grid: only the grid's own
+        ' disabling counts.
+        If DataGrid_Listes.Enabled = False And Enabled Then
             ' A disabled case grid sends the view to tab 2.
             TabControl_Albums.SelectedIndex = 2
         End If

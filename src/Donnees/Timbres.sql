@@ -60,7 +60,12 @@ CREATE TABLE Activites (
 CREATE TABLE PointsAlbum (Clef INTEGER PRIMARY KEY, Nom TEXT(100), Position TEXT(20), Style TEXT(100), Texte TEXT(255), TypeTexte TEXT(10), RecherchePays TEXT(100), Etat TEXT(10), RechercheLot TEXT(100), Page TEXT(20), Pays TEXT(100), lotalbum TEXT(100));
 CREATE TABLE TIMBRE (Nom TEXT(100), Clef INTEGER, Position TEXT(20), Taille TEXT(20), RecherchePays TEXT(100), Pays TEXT(100), RechercheLot TEXT(100), lotalbum TEXT(100));
 CREATE TABLE Albums (Type_Album TEXT(50));
-CREATE TABLE CatalogueEmissionTimbres (ANNEE INTEGER, PAYS_LANGUE_FR TEXT(100), PAYS_LANGUE_EN TEXT(100), Q TEXT(1), CD1_PAYS_CODE TEXT(10), CD5_TIMBRE_NO TEXT(16));
+-- Listing d'une année (Collector.36, SELECT * lu par position) : 0 numéro (nom de l'image), 1 année,
+-- 2 pays (dossier des images), 3 position, 4 valeur « a - b » (a > 0), 5 page, 6 nombre, 7 description,
+-- 8 couleur, 9 clé, 10 et 11 cotes neuf et oblitéré, 12 observation, 13 album, 14 impression,
+-- 15 dentelure, 16 nombre oblitéré, 17 valeur ; puis le pays en anglais, la marque de collection
+-- (Q : 'O' ou 'N') et les clés de tri.
+CREATE TABLE CatalogueEmissionTimbres (NUMERO TEXT(16), ANNEE INTEGER, PAYS_LANGUE_FR TEXT(100), POSITION TEXT(20), VALEUR TEXT(30), PAGE TEXT(20), NOMBRE INTEGER, DESCRIPTION TEXT(512), COULEUR TEXT(128), CLE INTEGER, COTE_NEUF DOUBLE, COTE_OBLITERE DOUBLE, OBSERVATION TEXT(512), ALBUM TEXT(100), IMPRESSION TEXT(50), DENTELURE TEXT(50), NOMBRE_OBLITERE INTEGER, PRIX DOUBLE, PAYS_LANGUE_EN TEXT(100), Q TEXT(1), CD1_PAYS_CODE TEXT(10), CD5_TIMBRE_NO TEXT(16));
 -- Tables relues par la mise à niveau du démarrage (Collector.10) : B_Id passe de GUID à Counter.
 CREATE TABLE Trans (B_Id GUID, B_Libelle TEXT(255));
 CREATE TABLE Trans_CV (TB_Id INTEGER, TB_PARENT_IMAGE GUID);

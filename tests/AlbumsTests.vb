@@ -1,0 +1,241 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' L'onglet des albums : la page virtuelle d'un pays ou d'un lot et ses options, le listing d'une
+''' année, le diaporama et le plein écran, la taille du cadre, la police et le filigrane, l'aperçu
+''' avant impression, la liste des pages.
+''' </summary>
+Public Class AlbumsTests
+
+    Private Shared ReadOnly Page As String = Path.Combine(Donnees.Dossier, "Album.htm")
+    Private Shared ReadOnly Listing As String = Path.Combine(Donnees.Dossier, "Site Web", "listing.txt")
+    Private Shared ReadOnly Filigranes As String() = {"Filigrane.gif", "Filigrane_vert.gif", "Filigrane_rouge.gif"}
+
+    Public Sub New()
+        Donnees.Repartir()
+        For Each f In {Page, Listing}.Concat(Filigranes.Select(Function(n) Path.Combine(Donnees.Dossier, "Images", n)))
+            If File.Exists(f) Then File.Delete(f)
+        Next
+        ' Une connexion à Internet il y a trois jours : la base s'ouvre au démarrage.
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Donnees.Executer("INSERT INTO Timbres (Pays, Lot, Numero, Année, Page, Position, Taille, NombreTotal, NombreOblitere, Description) VALUES " &
+                         "('France', NULL, '0001', 1960, '1', '20-30', '25-30', 1, 0, 'Marianne'), ('France', NULL, '0002', 1960, '2', '60-30', '25-30', 1, 1, 'Semeuse')")
+    End Sub
+
+    ''' <summary>Démarre le programme et ouvre l'onglet des albums, comme un clic sur l'onglet.</summary>
+    Private Shared Function Demarrer() As Global.Collector.Collector
+        Dim f As New Global.Collector.Collector()
+        f.Show()
+        Application.DoEvents()
+        f.Onglets.SelectedIndex = 3
+        Application.DoEvents()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub LaPageDUnPaysSAfficheEtSesOptionsLaRedessinent()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Assert.Equal({"France"}, f.ListBox_PaysAlbum.Items.Cast(Of Object).ToArray())
+            Assert.Equal({"1", "2"}, f.ListBox_PagesAlbum.Items.Cast(Of Object).ToArray())
+            f.ListBox_PagesAlbum.SelectedIndex = 1
+            ' Le cadre de 180 x 260 mm ; ni numéro de page, ni titre.
+            Dim Html = File.ReadAllText(Page)
+            Assert.Contains("width: 180px; height: 1px;", Html)
+            Assert.DoesNotContain(""">2</font></div>", Html)
+            Assert.DoesNotContain("<b>FRANCE</b>", Html)
+            f.cbPage.Checked = True
+            Assert.Contains(""">2</font></div>", File.ReadAllText(Page))
+            f.cbTitre.Checked = True
+            Assert.Contains("<b>FRANCE</b>", File.ReadAllText(Page))
+            f.cbGrille.Checked = True
+            Assert.Contains("Images/Grille.gif", File.ReadAllText(Page))
+            f.TrackBar1.Value = 20
+            Assert.Contains("width: 360px; height: 1px;", File.ReadAllText(Page))
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AvantLOuvertureDeLaBaseUneOptionNeRedessineRien()
+        ' Sans connexion récente, le démarrage s'arrête à la licence : la base n'est pas ouverte.
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), "")
+        Using m As New Donnees.Messages(), f As New Global.Collector.Collector()
+            f.Show()
+            Application.DoEvents()
+            f.cbTitre.Checked = True
+            f.cbNumerotation.Checked = True
+            Assert.False(File.Exists(Page))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaPageDUnLotListeSesImagesEtSonNumeroSuivant()
+        Donnees.Executer("INSERT INTO Timbres (Pays, Lot, Numero, Année, Page, Position, Taille, NombreTotal, Nom_Image, txt_1, Description) VALUES " &
+                         "('Belgique', 'Europa', '0100', 1970, '3', '20-30', '25-30', 1, 'europa_01.jpg', 'Europa 01', 'Fleurs')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PaysAlbum.SelectedItem = "Europa"
+            Assert.Equal({"3"}, f.ListBox_PagesAlbum.Items.Cast(Of Object).ToArray())
+            f.cbPage.Checked = True
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            Assert.Equal({"Europa 01"}, f.List_Timbres.Items.Cast(Of Object).ToArray())
+            Assert.Equal("N° 002", f.LabelCompt.Text)
+            Assert.Equal("europa_01.jpg - page n° 3 - 1 image", f.Lbl_Nom_Image.Text)
+            Assert.True(f.ButtonEnregistrer__TextDescriMini.Enabled)
+            Assert.Contains(""">3</font></div>", File.ReadAllText(Page))
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeListingDUneAnneeSEcritDansLeSiteWeb()
+        Donnees.Executer("INSERT INTO LotsTimbres VALUES ('1960', 'France', 'Europa', 'Année 1960')")
+        Donnees.Executer("INSERT INTO CatalogueEmissionTimbres (NUMERO, ANNEE, PAYS_LANGUE_FR, VALEUR, NOMBRE, DESCRIPTION, COULEUR, CLE, COTE_NEUF, COTE_OBLITERE, NOMBRE_OBLITERE, PRIX, Q) VALUES ('0001', 1960, 'France', '1 - 2', 2, 'Marianne', 'rouge', 1, 2, 1, 1, 1.5, 'O')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Assert.Equal({"1960"}, f.ListBox_AnnéesAlbum.Items.Cast(Of Object).ToArray())
+            f.ListBox_AnnéesAlbum.SelectedIndex = 0
+            f.cbPhotos.Checked = True
+            f.TabControl_Albums.SelectedIndex = 1
+            Dim Html = File.ReadAllText(Listing)
+            Assert.Contains("FRANCE - 1960 - 1 timbre", Html)
+            Assert.Contains("Pays : France - Année : 1960 - N° 0001<br />Marianne<br />rouge", Html)
+            ' La photo du timbre manque : celle d'un timbre sans image la remplace.
+            Assert.Contains("<img src=""../Images/Pas_Image.jpg""", Html)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaGalerieDApercuLaisseLaBaseOuverte()
+        Donnees.Executer("INSERT INTO LotsTimbres VALUES ('1960', 'France', 'Europa', 'Année 1960')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_AnnéesAlbum.SelectedIndex = 0
+            ' Ses requêtes, son fichier et son HTML sont des textes cachés : la galerie n'a pas de
+            ' nom de fichier où s'écrire.
+            Assert.Throws(Of UnauthorizedAccessException)(Sub() f.TabControl_Albums.SelectedIndex = 2)
+            Assert.Equal(ConnectionState.Open, f.BddTimbres.State)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeDiaporamaFeuilletteLesPagesEtLePleinEcranLeTermine()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.cbPage.Checked = True
+            f.Timer_3s.Interval = 50
+            f.TrackBar_Durée.Value = 1
+            f.Bouton_Feuilleter.PerformClick()
+            Assert.True(f.WebBrowser_Diaporama.Visible)
+            Assert.False(f.TabControl_Albums.Visible)
+            Assert.True(f.Bouton_Pleinecran.Visible)
+            Dim Fin = Now.AddSeconds(10)
+            While f.ListBox_PagesAlbum.SelectedIndex <> 1 And Now < Fin
+                Application.DoEvents()
+            End While
+            ' Une page toutes les demi-durées : 1 s donne 500 ms.
+            Assert.Equal(500, f.Timer_3s.Interval)
+            Assert.Contains(""">2</font></div>", File.ReadAllText(Page))
+            f.Bouton_Pleinecran.PerformClick()
+            Assert.Equal(FormBorderStyle.FixedToolWindow, f.FormBorderStyle)
+            Assert.False(f.GroupBox1.Visible)
+            f.Bouton_Pleinecran.PerformClick()
+            Assert.Equal(FormBorderStyle.Sizable, f.FormBorderStyle)
+            Assert.False(f.Timer_3s.Enabled)
+            Assert.False(f.WebBrowser_Diaporama.Visible)
+            Assert.True(f.TabControl_Albums.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaTailleDuCadreEstGardeeDansLeRegistre()
+        Using m As New Donnees.Messages()
+            Using f = Demarrer()
+                f.ListBox_PagesAlbum.SelectedIndex = 0
+                f.ComboBox_Cadre.SelectedIndex = 8
+                Assert.Equal(200, CInt(Donnees.LireRegistre("Width_Cadre")))
+                Assert.Equal(289, CInt(Donnees.LireRegistre("Height_Cadre")))
+                Assert.Contains("width: 200px; height: 1px;", File.ReadAllText(Page))
+                ' Sans cadre : le cadre extérieur disparaît.
+                f.ComboBox_Cadre.SelectedIndex = 10
+                Assert.False(f.cbCadreExt.Checked)
+                Assert.DoesNotContain("height: 1px;", File.ReadAllText(Page))
+            End Using
+            Using f = Demarrer()
+                Assert.Equal(8, f.ComboBox_Cadre.SelectedIndex)
+                Assert.Equal(200, f.LCadre)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaPoliceChoisieEstGardeeEtEcriteDansLaPage()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ComboBox_Polices.SelectedItem = "Verdana"
+            GetType(ComboBox).GetMethod("OnDropDownClosed", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ComboBox_Polices, {EventArgs.Empty})
+            Assert.Equal("Verdana", Donnees.LireRegistre("Police"))
+            f.cbPage.Checked = True
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            Assert.Contains("<font face=""Verdana""", File.ReadAllText(Page))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeFiligraneChoisiRemplaceLesAutresEtFondLaPage()
+        Dim Choisi = Path.Combine(Donnees.Dossier, "home", "Filigrane_vert.gif")
+        Directory.CreateDirectory(Path.GetDirectoryName(Choisi))
+        File.Copy(Path.Combine(Donnees.Dossier, "Images", "Grille.gif"), Choisi, True)
+        File.Copy(Choisi, Path.Combine(Donnees.Dossier, "Images", "Filigrane.gif"))
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            ' La grille ôtée, le filigrane la remplace.
+            f.cbGrille.Checked = True
+            f.cbGrille.Checked = False
+            Assert.True(f.cbPhiligrane.Checked)
+            Assert.Contains("Images/Filigrane.gif", File.ReadAllText(Page))
+            Using New ChoixFichier(f.OpenFileDialog1, Choisi)
+                f.Bouton_Choix_Philigrane.PerformClick()
+            End Using
+            Assert.True(File.Exists(Path.Combine(Donnees.Dossier, "Images", "Filigrane_vert.gif")))
+            Assert.False(File.Exists(Path.Combine(Donnees.Dossier, "Images", "Filigrane.gif")))
+            Assert.Contains("Images/Filigrane_vert.gif", File.ReadAllText(Page))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LApercuAvantImpressionPoseLesMargesPuisButeSurMono()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            ' Le WebBrowser de Mono n'a pas d'aperçu avant impression.
+            Assert.Throws(Of NotImplementedException)(Sub() f.Bouton_ImpPage.PerformClick())
+            Assert.Equal("0.5", Donnees.LireRegistre("margin_top"))
+            Assert.Equal("0.5", Donnees.LireRegistre("margin_right"))
+            Assert.Equal("", Donnees.LireRegistre("header"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Répond à la boîte de choix de fichier de Mono dès qu'elle s'ouvre : le nom du fichier est
+    ''' tapé dans sa zone, puis son bouton Ouvrir est cliqué.
+    ''' </summary>
+    Private Class ChoixFichier
+        Implements IDisposable
+        Private ReadOnly Dialogue As FileDialog
+        Private ReadOnly Chemin As String
+        Private WithEvents Minuterie As New Timer With {.Interval = 50}
+        Public Sub New(ByVal Dialogue As FileDialog, ByVal Chemin As String)
+            Me.Dialogue = Dialogue
+            Me.Chemin = Chemin
+            Minuterie.Start()
+        End Sub
+        Private Sub Minuterie_Tick(sender As Object, e As EventArgs) Handles Minuterie.Tick
+            Dim Fenetre = CType(GetType(CommonDialog).GetField("form", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialogue), Form)
+            If Fenetre Is Nothing OrElse Not Fenetre.Visible Then Exit Sub
+            Minuterie.Stop()
+            CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialogue), ComboBox).Text = Chemin
+            CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialogue), Button).PerformClick()
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Minuterie.Stop()
+        End Sub
+    End Class
+
+End Class
