@@ -3372,20 +3372,20 @@ Partial Public Class Collector
         '
         'ListBox_PagesAlbum
         '
-        Me.ListBox_PagesAlbum.Location = New System.Drawing.Point(8, 8)
-        Me.ListBox_PagesAlbum.Size = New System.Drawing.Size(200, 120)
+        Me.ListBox_PagesAlbum.Location = New System.Drawing.Point(8, 34)
+        Me.ListBox_PagesAlbum.Size = New System.Drawing.Size(200, 100)
         Me.ListBox_PagesAlbum.Name = "ListBox_PagesAlbum"
         '
         'ListBox_PaysAlbum
         '
-        Me.ListBox_PaysAlbum.Location = New System.Drawing.Point(238, 8)
-        Me.ListBox_PaysAlbum.Size = New System.Drawing.Size(200, 120)
+        Me.ListBox_PaysAlbum.Location = New System.Drawing.Point(238, 34)
+        Me.ListBox_PaysAlbum.Size = New System.Drawing.Size(200, 100)
         Me.ListBox_PaysAlbum.Name = "ListBox_PaysAlbum"
         '
         'ListBox_AnnéesAlbum
         '
-        Me.ListBox_AnnéesAlbum.Location = New System.Drawing.Point(468, 8)
-        Me.ListBox_AnnéesAlbum.Size = New System.Drawing.Size(200, 120)
+        Me.ListBox_AnnéesAlbum.Location = New System.Drawing.Point(468, 34)
+        Me.ListBox_AnnéesAlbum.Size = New System.Drawing.Size(200, 100)
         Me.ListBox_AnnéesAlbum.Name = "ListBox_AnnéesAlbum"
         '
         'TrackBar1
@@ -6076,6 +6076,13 @@ Partial Public Class Collector
         Me.Liste_Timbres2.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         Me.ListBox_Dispoliste.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         Me.ListBox_Mancoliste.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
+        ' Collector.51 tells the list to remove from by the text of the menu item clicked.
+        Me.SupprimerDeLaCollectionToolStripMenuItem.Text = Collector.résEtg.Code_Langue(782)
+        ' The 6th character of a stamp's state is the index of its condition in these lists
+        ' (Collector.15 and 52): the digits 0 to 9.
+        Me.ComboBox_Qualité.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
+        Me.ComboBox_QualitéDispo.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
+        Me.ComboBox_QualitéManco.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"

@@ -14,7 +14,9 @@ Public Class RecherchesTests
     Public Sub New()
         Donnees.Repartir()
         Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
-        If Directory.Exists(Images) Then Directory.Delete(Images, True)
+        For Each Nom_Pays As String In New String() {"France", "Belgique"}
+            If Directory.Exists(Path.Combine(Images, Nom_Pays)) Then Directory.Delete(Path.Combine(Images, Nom_Pays), True)
+        Next
         ' France : 12 (2 neufs, 1 oblitéré), 13 (aucun) ; Belgique : 7 (1 neuf).
         Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Lot, Numero, Année, DateTimbre, ValeurCouleur, Description, CoteNeuf, CoteOblitere, NombreTotal, NombreOblitere, Dessinateur, Dentelure) VALUES " &
                          "(1, 'France', 'Europa', '12', 1990, '1990-05-05', '1F rouge', 'Marianne', 2, 1, 3, 1, 'Durand', '13'), " &
