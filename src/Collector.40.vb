@@ -657,13 +657,13 @@ Partial Public Class Collector
 
                 If (Liste_Pays.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
 
-                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RecherchePays=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR Pays=" + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
+                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RecherchePays=" + GetStringSQL(ListBox_PaysAlbum.Text) + " AND Pays=" + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
 
                 End If
 
                 If (Liste_Lots_Thèmes.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
 
-                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR lotalbum=" _
+                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " AND lotalbum=" _
                     + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
 
                 End If
@@ -672,7 +672,7 @@ Partial Public Class Collector
                 ' chosen above. If none of the three tests match, CommandText stays empty.
                 If (ListBox_PaysAlbum.SelectedItem = "Albums & autres" Or ListBox_PaysAlbum.SelectedItem = "Hab & textes") Then
 
-                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR lotalbum=" _
+                    F4.CommandText = "SELECT * FROM PointsAlbum WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " AND lotalbum=" _
                     + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
 
 
@@ -731,20 +731,20 @@ Partial Public Class Collector
 
                 If (Liste_Pays.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
 
-                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RecherchePays=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR Pays=" + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
+                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RecherchePays=" + GetStringSQL(ListBox_PaysAlbum.Text) + " AND Pays=" + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
 
                 End If
 
                 If (Liste_Lots_Thèmes.Items.IndexOf(SauvePaysLotAlbum) <> -1) Then
 
-                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR lotalbum=" _
+                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " AND lotalbum=" _
                     + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
 
                 End If
 
                 If (ListBox_PaysAlbum.SelectedItem = "Albums & autres" Or ListBox_PaysAlbum.SelectedItem = "Hab & textes") Then
 
-                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " OR lotalbum=" _
+                    F0.CommandText = "SELECT * FROM TIMBRE WHERE (RechercheLot=" + GetStringSQL(ListBox_PaysAlbum.Text) + " AND lotalbum=" _
                     + GetStringSQL(Trim(ListBox_PagesAlbum.Text)) + ");"
 
 
@@ -777,13 +777,15 @@ Partial Public Class Collector
                 If (My.Forms.MiseEnPage.Liste_Textes.Items.Count <> 0) Then
 
                     ' Takes the last two characters of the last text name as a number and adds
-                    ' one, so a last item ending in "07" gives "Copie #8". Anything that is not
-                    ' numeric there throws InvalidCastException.
-                    My.Forms.MiseEnPage.TextBox_Prochain.Text = "Copie #" & Format(CInt(VB.Right(My.Forms.MiseEnPage.Liste_Textes.Items(My.Forms.MiseEnPage.Liste_Textes.Items.Count - 1), 2)) + 1, "0")
+                    ' one, so a last item ending in "07" gives "Texte 08": the name the page-layout
+                    ' window gives its texts ("Texte " and two digits), whose last two characters
+                    ' it reads back the same way. Anything that is not numeric there throws
+                    ' InvalidCastException.
+                    My.Forms.MiseEnPage.TextBox_Prochain.Text = "Texte " & Format(CInt(VB.Right(My.Forms.MiseEnPage.Liste_Textes.Items(My.Forms.MiseEnPage.Liste_Textes.Items.Count - 1), 2)) + 1, "00")
 
                 Else
 
-                    My.Forms.MiseEnPage.TextBox_Prochain.Text = "Copie #0"
+                    My.Forms.MiseEnPage.TextBox_Prochain.Text = "Texte 00"
 
                 End If
 

@@ -57,8 +57,15 @@ CREATE TABLE Activites (
     PieceJointe TEXT(255)
 );
 -- Albums : textes et pochettes placés sur les pages (fenêtre de mise en page).
-CREATE TABLE PointsAlbum (Clef INTEGER PRIMARY KEY, Nom TEXT(100), Position TEXT(20), Style TEXT(100), Texte TEXT(255), TypeTexte TEXT(10), RecherchePays TEXT(100), Etat TEXT(10), RechercheLot TEXT(100), Page TEXT(20), Pays TEXT(100), lotalbum TEXT(100));
-CREATE TABLE TIMBRE (Nom TEXT(100), Clef INTEGER, Position TEXT(20), Taille TEXT(20), RecherchePays TEXT(100), Pays TEXT(100), RechercheLot TEXT(100), lotalbum TEXT(100));
+-- Pays et lotalbum : la page du texte, sous les noms que Collector.40 lit pour un album de pays
+-- et pour un album de lot (colonnes calculées sur Page, que la mise en page écrit).
+CREATE TABLE PointsAlbum (Clef INTEGER PRIMARY KEY, Nom TEXT(100), Position TEXT(20), Style TEXT(100), Texte TEXT(255), TypeTexte TEXT(10), RecherchePays TEXT(100), Etat TEXT(10), RechercheLot TEXT(100), Page TEXT(20), Pays TEXT(20) AS (Page), lotalbum TEXT(20) AS (Page));
+-- TIMBRE : les pochettes des pages d'album, c'est-à-dire les timbres du catalogue placés sur une
+-- page (colonnes lues par Collector.40 : 0 nom, 1 clef, 2 position « x-y », 3 taille « l-h » ;
+-- album de pays : RecherchePays et Pays = la page ; album de lot : RechercheLot et lotalbum = la
+-- page). La position que la mise en page enregistre va dans Timbres, que l'album dessine.
+CREATE VIEW TIMBRE AS SELECT IFNULL(Numero, '') AS Nom, Clef, IFNULL(Position, '') AS Position, IFNULL(Taille, '') AS Taille, Pays AS RecherchePays, Page AS Pays, Lot AS RechercheLot, Page AS lotalbum FROM Timbres;
+CREATE TRIGGER TIMBRE_Position INSTEAD OF UPDATE OF Position ON TIMBRE BEGIN UPDATE Timbres SET Position = NEW.Position WHERE Clef = OLD.Clef; END;
 CREATE TABLE Albums (Type_Album TEXT(50));
 CREATE TABLE CatalogueEmissionTimbres (ANNEE INTEGER, PAYS_LANGUE_FR TEXT(100), PAYS_LANGUE_EN TEXT(100), Q TEXT(1), CD1_PAYS_CODE TEXT(10), CD5_TIMBRE_NO TEXT(16));
 -- Tables relues par la mise à niveau du démarrage (Collector.10) : B_Id passe de GUID à Counter.
