@@ -244,7 +244,9 @@ Partial Public Class Collector
                                 BddTimbres.Close()
                             End Try
                         End Using
-                        BddTimbres = New OleDbConnection(a.f.꿢뀑())
+                        ' The program's connection string, as in the same block of Collector.35
+                        ' (joined from a.f.꿢뀑), so the database stays open after the update.
+                        BddTimbres = New OleDbConnection(Constantes.Connexion_Timbres)
                         BddTimbres.Open()
                     End If
                 Next
@@ -292,7 +294,9 @@ Partial Public Class Collector
                                 BddTimbres.Close()
                             End Try
                         End Using
-                        BddTimbres = New OleDbConnection(a.f.꿢뀑())
+                        ' The program's connection string, as in the same block of Collector.35
+                        ' (joined from a.f.꿢뀑), so the database stays open after the update.
+                        BddTimbres = New OleDbConnection(Constantes.Connexion_Timbres)
                         BddTimbres.Open()
                     End If
                 Next

@@ -186,14 +186,20 @@ Partial Public Class MiseEnPage
 					RqLocal.Close()
 					Liste_Textes.ClearSelected()
 					Liste_Textes.SelectedIndex = MonSelectedIndex(I_Principale)
-					' This string is built the same way as in the insert branch below: size, a
-					' dash, one marker per checked mode, then the colour code. Both must stay
-					' identical.
-					Dim Chaine_Info As String = ComboBox_Taille.SelectedItem + Constantes.Form_Mep_Tiret
+					' This string is built the same way as in the insert branch below, and as
+					' the window's other writers (MiseEnPage.4 and .6) build a text's style: size,
+					' the size tag, one marker per checked mode, the colour code, the tag again and
+					' the alignment code last (MiseEnPage.3 reads the size before the tag and the
+					' alignment from the last character). Both must stay identical.
+					Dim Chaine_Info As String = ComboBox_Taille.SelectedItem + Constantes.Form_Mep_Px
 					If cbGras.Checked = True Then Chaine_Info &= Constantes.Form_Mep_Stamp
 					If cbItalique.Checked = True Then Chaine_Info &= Constantes.Form_Mep_0
 					If cbSouligné.Checked = True Then Chaine_Info &= Constantes.Form_Mep_Ms
 					Chaine_Info += My.Forms.Collector.WriteCouleur(ListBox_Couleur.SelectedItem)
+					Chaine_Info &= Constantes.Form_Mep_Px
+					If cbGauche.Checked = True Then Chaine_Info &= Constantes.Form_Mep_AlignG
+					If cbCentre.Checked = True Then Chaine_Info &= Constantes.Form_Mep_AlignC
+					If cbDroite.Checked = True Then Chaine_Info &= Constantes.Form_Mep_AlignD
 					' Using disposes the shared BddTimbres connection when the block ends. That is
 					' why a fresh connection is opened after each pass of the loop.
 					Using My.Forms.Collector.BddTimbres
@@ -233,11 +239,15 @@ Partial Public Class MiseEnPage
 					If My.Forms.Collector.ListBox_PaysAlbum.SelectedItem = Constantes.Form_Mep_ClassPays Or My.Forms.Collector.ListBox_PaysAlbum.SelectedItem = Constantes.Form_FRM_inv_mode_clas Then
 						My.Forms.Collector.Champ(2) = Constantes.Form_Mep_Champ2_TypeCatalogue
 					End If
-					Dim Chaine_Info As String = ComboBox_Taille.SelectedItem + Constantes.Form_Mep_Tiret
+					Dim Chaine_Info As String = ComboBox_Taille.SelectedItem + Constantes.Form_Mep_Px
 					If cbGras.Checked = True Then Chaine_Info &= Constantes.Form_Mep_Stamp
 					If cbItalique.Checked = True Then Chaine_Info &= Constantes.Form_Mep_0
 					If cbSouligné.Checked = True Then Chaine_Info &= Constantes.Form_Mep_Ms
 					Chaine_Info += My.Forms.Collector.WriteCouleur(ListBox_Couleur.SelectedItem)
+					Chaine_Info &= Constantes.Form_Mep_Px
+					If cbGauche.Checked = True Then Chaine_Info &= Constantes.Form_Mep_AlignG
+					If cbCentre.Checked = True Then Chaine_Info &= Constantes.Form_Mep_AlignC
+					If cbDroite.Checked = True Then Chaine_Info &= Constantes.Form_Mep_AlignD
 					My.Forms.Collector.Champ(3) = My.Forms.Collector.GetStringSQL(Chaine_Info)
 					My.Forms.Collector.Champ(4) = My.Forms.Collector.GetStringSQL(TextBox_Texte.Text)
 					If My.Forms.Collector.Liste_Pays.Items.IndexOf(My.Forms.Collector.ListBox_PaysAlbum.SelectedItem) <> -1 Then

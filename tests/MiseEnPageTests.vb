@@ -42,6 +42,7 @@ Public Class MiseEnPageTests
             Next
         End Using
         f.Onglets.SelectedIndex = 3
+        f.ComboBoxClasseurAlbums.SelectedIndex = 0
         f.ListBox_PaysAlbum.Items.Add("France")
         f.ListBox_PaysAlbum.SelectedItem = "France"
         f.ListBox_PagesAlbum.Items.AddRange(New Object() {"1", "2"})
@@ -72,6 +73,31 @@ Public Class MiseEnPageTests
         End Using
     End Function
 
+    ''' <summary>
+    ''' La fenêtre devient la fenêtre active, comme quand on clique dessus (sous Xvfb, sans
+    ''' gestionnaire de fenêtres, Activate ne l'annonce pas).
+    ''' </summary>
+    Private Shared Sub Activer(ByVal Fenetre As Form)
+        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Fenetre, New Object() {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' L'état où la fenêtre active laisse le bouton « Texte » (MiseEnPage_Activated : CptTextes = -1),
+    ''' où « Appliquer » enregistre. Sous Xvfb, sans gestionnaire de fenêtres, la fenêtre n'est jamais
+    ''' activée, et son activation commence par relire la page web (Récup_POCHETTES, Récup_TEXTES), qui
+    ''' ne tourne que sur des textes cachés : les tests des modifications partent donc de cet état.
+    ''' </summary>
+    Private Sub Activee()
+        f.CptTextes = -1
+    End Sub
+
+    ''' <summary>Un clic sur une image de la fenêtre (les flèches, l'alignement, la répartition).</summary>
+    Private Shared Sub Cliquer(ByVal Image As PictureBox)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Image, New Object() {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
     Private Shared Function Elements(ByVal l As ListBox) As String()
         Return l.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray()
     End Function
@@ -99,6 +125,9 @@ Public Class MiseEnPageTests
         Assert.Equal("80-50", p.TextBox_XYTexte.Text)
         Assert.Equal("30-20", p.TextBox_LHTexte.Text)
         Assert.False(p.TextBox_Texte.Enabled)
+        ' A second click hides it.
+        f.Bouton_Texte.PerformClick()
+        Assert.False(p.Visible)
     End Sub
 
     ' 1. Fermer la fenêtre garde le dernier texte, le pas, la taille, la couleur et la position.
@@ -124,6 +153,205 @@ Public Class MiseEnPageTests
         Assert.Equal("14", p.ComboBox_Taille.SelectedItem)
         Assert.Equal("Bleu", p.ListBox_Couleur.SelectedItem)
         Assert.Equal(New Drawing.Point(30, 40), p.Location)
+    End Sub
+
+    ' 2. Ajouter un texte : il prend le nom proposé, 5 mm sous le texte choisi, et la page est redessinée.
+    <Fact>
+    Public Sub AjouterUnTexteLEnregistreSurLaPage()
+        Demarrer()
+        Dim p = Ouvrir()
+        Dim Album = Path.Combine(Donnees.Dossier, "Album.htm")
+        If File.Exists(Album) Then File.Delete(Album)
+        p.Bouton_AjoutTexte.PerformClick()
+        Assert.Equal("1|Texte 00|10-10|France|1 / 2|Texte 01|10-15|France|1", Lire("SELECT Clef, Nom, Position, RecherchePays, Page FROM PointsAlbum ORDER BY Clef"))
+        Assert.Equal({"Texte 00", "Texte 01"}, Elements(p.Liste_Textes))
+        Assert.Equal("Texte 01", p.Liste_Textes.SelectedItem)
+        Assert.Equal("Texte 02", p.TextBox_Prochain.Text)
+        Assert.True(File.Exists(Album))
+    End Sub
+
+    ' 2. Le premier texte d'une page vide, que le bouton de la préface (Collector.62) demande.
+    <Fact>
+    Public Sub LePremierTexteDUnePageVideSAjouteParLaPreface()
+        Demarrer("2")
+        f.Bouton_Préface.Enabled = True
+        f.Bouton_Préface.PerformClick()
+        Application.DoEvents()
+        Dim p = Global.Collector.My.MyProject.Forms.MiseEnPage
+        Assert.True(p.Visible)
+        Assert.Equal("2|Texte 00|10-10|France|2", Lire("SELECT Clef, Nom, Position, RecherchePays, Page FROM PointsAlbum WHERE Page = '2'"))
+        Assert.Equal("Texte 01", p.TextBox_Prochain.Text)
+        Assert.False(f.Bouton_Préface.Enabled)
+    End Sub
+
+    ' 2. Supprimer le texte choisi.
+    <Fact>
+    Public Sub SupprimerLeTexteChoisi()
+        Donnees.Executer("INSERT INTO PointsAlbum (Clef, Nom, Position, Style, Texte, RecherchePays, Page) VALUES (2, 'Texte 01', '10-40', '10px#000000pxG', 'Deux', 'France', '1')")
+        Demarrer()
+        Dim p = Ouvrir()
+        p.Liste_Textes.ClearSelected()
+        p.Liste_Textes.SelectedIndex = 1
+        p.Bouton_SupTexte.PerformClick()
+        Assert.Equal("1|Texte 00", Lire("SELECT Clef, Nom FROM PointsAlbum"))
+        Assert.Equal({"Texte 00"}, Elements(p.Liste_Textes))
+        Assert.Equal("Texte 00", p.Liste_Textes.SelectedItem)
+        Assert.Equal("Texte 01", p.TextBox_Prochain.Text)
+    End Sub
+
+    ' 2. Copier les textes choisis sur la page suivante : ajoutés, ou mis à jour s'ils y sont déjà.
+    <Fact>
+    Public Sub CopierLesTextesChoisisSurLaPageSuivante()
+        Donnees.Executer("INSERT INTO PointsAlbum (Clef, Nom, Position, Style, Texte, RecherchePays, Page) VALUES (2, 'Texte 01', '10-40', '10px#000000pxG', 'Deux', 'France', '1'), (3, 'Texte 01', '50-50', '8px#000000pxG', 'Ancien', 'France', '2')")
+        Demarrer()
+        Dim p = Ouvrir()
+        p.Liste_Textes.ClearSelected()
+        p.Liste_Textes.SetSelected(0, True)
+        p.Liste_Textes.SetSelected(1, True)
+        p.Bouton_CopieTexte.PerformClick()
+        Assert.Equal("3|Texte 01|10-40|Deux|2 / 4|Texte 00|10-10|Bonjour|2", Lire("SELECT Clef, Nom, Position, Texte, Page FROM PointsAlbum WHERE Page = '2' ORDER BY Clef"))
+        Assert.Equal("12pxGras#008000pxC", Lire("SELECT Style FROM PointsAlbum WHERE Clef = 4"))
+    End Sub
+
+    ' 3. Modifier le texte choisi : position, contenu, taille, styles, couleur et alignement.
+    <Fact>
+    Public Sub AppliquerEnregistreLeTexteChoisi()
+        Demarrer()
+        Dim p = Ouvrir()
+        Activee()
+        Dim Album = Path.Combine(Donnees.Dossier, "Album.htm")
+        If File.Exists(Album) Then File.Delete(Album)
+        p.TextBox_XYTexte.Text = "30-40"
+        p.TextBox_Texte.Text = "Salut"
+        p.ComboBox_Taille.SelectedItem = "14"
+        p.cbGras.Checked = False
+        p.cbItalique.Checked = True
+        p.cbSouligné.Checked = True
+        p.ListBox_Couleur.SelectedItem = "Bleu"
+        p.cbDroite.Checked = True
+        Assert.False(p.cbCentre.Checked)
+        p.Bouton_ModTexte.PerformClick()
+        Assert.Equal("30-40|14pxItaliqueSouligné#1E90FFpxD|Salut", Lire("SELECT Position, Style, Texte FROM PointsAlbum WHERE Clef = 1"))
+        Assert.True(File.Exists(Album))
+        p.Liste_Textes.ClearSelected()
+        p.Liste_Textes.SelectedIndex = 0
+        Assert.Equal("30-40", p.TextBox_XYTexte.Text)
+        Assert.Equal("Salut", p.TextBox_Texte.Text)
+        Assert.Equal("14", p.ComboBox_Taille.SelectedItem)
+        Assert.Equal("Bleu", p.ListBox_Couleur.SelectedItem)
+        Assert.True(p.cbDroite.Checked)
+        Assert.True(p.cbItalique.Checked)
+        Assert.False(p.cbGras.Checked)
+    End Sub
+
+    ' 3. Une position tapée puis Entrée : hors de la page A4 elle est refusée, dans la page enregistrée.
+    <Fact>
+    Public Sub UnePositionTapeeEstVerifieeAvantDEtreEnregistree()
+        Demarrer()
+        Dim p = Ouvrir()
+        Activee()
+        Dim Entree = GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        p.TextBox_XYTexte.Text = "250-10"
+        Entree.Invoke(p.TextBox_XYTexte, New Object() {New KeyPressEventArgs(ChrW(13))})
+        Assert.Equal(Global.Collector.Textes_MiseEnPage3.WRONG_DIMENSION_Fixing_, p.Label_ErreurTexte.Text)
+        Assert.Equal("10-10", Lire("SELECT Position FROM PointsAlbum WHERE Clef = 1"))
+        p.TextBox_XYTexte.Text = "25.7-60"
+        Entree.Invoke(p.TextBox_XYTexte, New Object() {New KeyPressEventArgs(ChrW(13))})
+        Assert.Equal("25-60", Lire("SELECT Position FROM PointsAlbum WHERE Clef = 1"))
+    End Sub
+
+    ' 3. La position d'une pochette, enregistrée dans le timbre que l'album dessine.
+    <Fact>
+    Public Sub AppliquerEnregistreLaPositionDeLaPochetteChoisie()
+        Demarrer()
+        Dim p = Ouvrir()
+        Activee()
+        p.Liste_Timbres_Page.SelectedIndex = 1
+        p.TextBox_XYTexte.Text = "90-60"
+        p.Bouton_ModTexte.PerformClick()
+        Assert.Equal("90-60", Lire("SELECT Position FROM Timbres WHERE Clef = 8"))
+        Assert.Equal("90-60", f.Clef_Timbre(2, 1))
+    End Sub
+
+    ' 4. Les flèches déplacent les éléments choisis du pas choisi.
+    <Fact>
+    Public Sub LesFlechesDeplacentDuPas()
+        Demarrer()
+        Dim p = Ouvrir()
+        Activee()
+        p.ComboBox_Pas.SelectedItem = "5"
+        Cliquer(p.PictureBas)
+        Cliquer(p.PictureDroite)
+        Assert.Equal("15-15", Lire("SELECT Position FROM PointsAlbum WHERE Clef = 1"))
+        p.Liste_Timbres_Page.SetSelected(0, True)
+        p.Liste_Timbres_Page.SetSelected(1, True)
+        p.ComboBox_Pas.SelectedItem = "10"
+        Cliquer(p.PictureHaut)
+        Cliquer(p.PictureGauche)
+        Assert.Equal("10-20 / 70-40", Lire("SELECT Position FROM Timbres WHERE Clef IN (7, 8) ORDER BY Clef"))
+        Assert.Equal(2, p.Liste_Timbres_Page.SelectedItems.Count)
+    End Sub
+
+    ' 4. Les flèches ne sortent pas de la page.
+    <Fact>
+    Public Sub LesFlechesNeSortentPasDeLaPage()
+        Demarrer()
+        Dim p = Ouvrir()
+        Activee()
+        p.ComboBox_Pas.SelectedItem = "20"
+        Cliquer(p.PictureHaut)
+        Assert.Equal("10-10", Lire("SELECT Position FROM PointsAlbum WHERE Clef = 1"))
+    End Sub
+
+    ' 4. Aligner les hauts, les gauches, les droites et les bas des pochettes choisies.
+    <Fact>
+    Public Sub AlignerLesPochettesChoisies()
+        Demarrer()
+        Dim p = Ouvrir()
+        Activee()
+        p.Liste_Timbres_Page.SetSelected(0, True)
+        p.Liste_Timbres_Page.SetSelected(1, True)
+        ' FR-001 at 20-30 (40 x 30), FR-002 at 80-50 (30 x 20).
+        Cliquer(p.PictureAlignHaut)
+        Assert.Equal("20-30 / 80-30", Lire("SELECT Position FROM Timbres WHERE Clef IN (7, 8) ORDER BY Clef"))
+        Cliquer(p.PictureAlignBas)
+        Assert.Equal("20-30 / 80-40", Lire("SELECT Position FROM Timbres WHERE Clef IN (7, 8) ORDER BY Clef"))
+        Cliquer(p.PictureAlignDroite)
+        Assert.Equal("70-30 / 80-40", Lire("SELECT Position FROM Timbres WHERE Clef IN (7, 8) ORDER BY Clef"))
+        Cliquer(p.PictureAlignGauche)
+        Assert.Equal("70-30 / 70-40", Lire("SELECT Position FROM Timbres WHERE Clef IN (7, 8) ORDER BY Clef"))
+    End Sub
+
+    ' 4. Répartir les pochettes choisies dans le cadre, en largeur puis en hauteur.
+    <Fact>
+    Public Sub RepartirLesPochettesDansLeCadre()
+        Demarrer()
+        Dim p = Ouvrir()
+        Activee()
+        p.Liste_Timbres_Page.SetSelected(0, True)
+        p.Liste_Timbres_Page.SetSelected(1, True)
+        Dim L = f.LCadre, H = f.HCadre
+        Dim x1 = CInt((210 - L - 24) / 2 + (L + 24) / 3 - 40 / 2), x2 = CInt((210 - L - 24) / 2 + 2 * (L + 24) / 3 - 30 / 2)
+        Cliquer(p.PictureAlignCentre)
+        Assert.Equal(x1 & "-30 / " & x2 & "-50", Lire("SELECT Position FROM Timbres WHERE Clef IN (7, 8) ORDER BY Clef"))
+        Dim y1 = CInt((290 - H - 24) / 2 + (H + 24) / 3 - 30 / 2), y2 = CInt((290 - H - 24) / 2 + 2 * (H + 24) / 3 - 20 / 2)
+        Cliquer(p.PictureAlignVertical)
+        Assert.Equal(x1 & "-" & y1 & " / " & x2 & "-" & y2, Lire("SELECT Position FROM Timbres WHERE Clef IN (7, 8) ORDER BY Clef"))
+    End Sub
+
+    ' 5. L'activation de la fenêtre relit les positions déplacées dans la page web de l'album.
+    ' Sous Mono la page web n'a pas de document, et cette relecture (Collector.62) ne tourne que sur
+    ' des textes cachés : elle laisse la base ouverte et intacte, et rend « Appliquer » actif.
+    <Fact>
+    Public Sub LActivationRelitLaPageWebEtLaisseLaBaseIntacte()
+        Demarrer()
+        Dim p = Ouvrir()
+        Assert.Equal(1, f.CptTextes)
+        Activer(p)
+        Assert.Equal(-1, f.CptTextes)
+        Assert.Equal(ConnectionState.Open, f.BddTimbres.State)
+        Assert.Equal("10-10", Lire("SELECT Position FROM PointsAlbum WHERE Clef = 1"))
+        Assert.Equal("20-30 / 80-50", Lire("SELECT Position FROM Timbres WHERE Clef IN (7, 8) ORDER BY Clef"))
     End Sub
 
 End Class

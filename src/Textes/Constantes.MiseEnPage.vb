@@ -12,10 +12,16 @@ Partial Public NotInheritable Class Constantes
     ''' <summary>Séparateur du pas, de la taille et de la couleur mémorisés (StatusMEP), relu par Collector.40.</summary>
     Public Const Form_Mep_Tiret As String = " - "
 
+    ''' <summary>Marque qui suit la taille de la police dans le style, et précède le code d'alignement.</summary>
+    Public Const Form_Mep_Px As String = "px"
     ' Marques de style : gras, italique, souligné.
     Public Const Form_Mep_Stamp As String = "Gras"
     Public Const Form_Mep_0 As String = "Italique"
     Public Const Form_Mep_Ms As String = "Souligné"
+    ' Codes d'alignement, dernier caractère du style : gauche, centré, droite.
+    Public Const Form_Mep_AlignG As String = "G"
+    Public Const Form_Mep_AlignC As String = "C"
+    Public Const Form_Mep_AlignD As String = "D"
 
     ' Suppression d'un texte.
     Public Const Form_Mep_QRY_Recup_Texte As String = "DELETE FROM PointsAlbum WHERE Clef = "
