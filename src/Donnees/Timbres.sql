@@ -62,8 +62,9 @@ CREATE TABLE Activites (
 CREATE TABLE PointsAlbum (Clef INTEGER PRIMARY KEY, Nom TEXT(100), Position TEXT(20), Style TEXT(100), Texte TEXT(255), TypeTexte TEXT(10), RecherchePays TEXT(100), Etat TEXT(10), RechercheLot TEXT(100), Page TEXT(20), Pays TEXT(20) AS (Page), lotalbum TEXT(20) AS (Page));
 -- TIMBRE : les pochettes des pages d'album, c'est-à-dire les timbres du catalogue placés sur une
 -- page (colonnes lues par Collector.40 : 0 nom, 1 clef, 2 position « x-y », 3 taille « l-h » ;
--- album de pays : RecherchePays et Pays = la page ; album de lot : RechercheLot et lotalbum = la
--- page). La position que la mise en page enregistre va dans Timbres, que l'album dessine.
+-- album de pays : RecherchePays = le pays, Pays = la page ; album de lot : RechercheLot = le lot,
+-- lotalbum = la page). La position que la mise en page enregistre va dans Timbres, que l'album
+-- dessine.
 CREATE VIEW TIMBRE AS SELECT IFNULL(Numero, '') AS Nom, Clef, IFNULL(Position, '') AS Position, IFNULL(Taille, '') AS Taille, Pays AS RecherchePays, Page AS Pays, Lot AS RechercheLot, Page AS lotalbum FROM Timbres;
 CREATE TRIGGER TIMBRE_Position INSTEAD OF UPDATE OF Position ON TIMBRE BEGIN UPDATE Timbres SET Position = NEW.Position WHERE Clef = OLD.Clef; END;
 CREATE TABLE Albums (Type_Album TEXT(50));
