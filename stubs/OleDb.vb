@@ -357,6 +357,24 @@ Namespace Global.System.Data.OleDb
         Public Overrides Function ExecuteNonQuery() As Integer
             Using c As Global.Mono.Data.Sqlite.SqliteCommand = Preparer("ExecuteNonQuery")
                 Try
+                    ' Jet keeps working after a table is dropped under a saved query; SQLite refuses
+                    ' later schema changes while a view names a missing table: its views go with it.
+                    Dim t As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(c.CommandText, "^\s*DROP\s+TABLE\s+\[?([^\]\s;]+)", Text.RegularExpressions.RegexOptions.IgnoreCase)
+                    If t.Success Then
+                        Dim Vues As New List(Of String)
+                        Using v As Global.Mono.Data.Sqlite.SqliteCommand = c.Connection.CreateCommand()
+                            v.CommandText = "SELECT name FROM sqlite_master WHERE type = 'view' AND sql LIKE '%' || ? || '%'"
+                            v.Parameters.Add(New Global.Mono.Data.Sqlite.SqliteParameter With {.Value = t.Groups(1).Value})
+                            Using r = v.ExecuteReader()
+                                While r.Read() : Vues.Add(r.GetString(0)) : End While
+                            End Using
+                            For Each Vue In Vues
+                                v.Parameters.Clear()
+                                v.CommandText = "DROP VIEW [" & Vue & "]"
+                                v.ExecuteNonQuery()
+                            Next
+                        End Using
+                    End If
                     Return c.ExecuteNonQuery()
                 Catch ex As Global.Mono.Data.Sqlite.SqliteException
                     Throw New OleDbException(ex.Message, ex)
