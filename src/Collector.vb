@@ -7320,7 +7320,7 @@ Partial Public Class Collector
     Public StatusMEP As String
     Public DeplacerWeb As Boolean
     Public Host_Name_ftp As String
-    Public Site_ftp As String
+    Public Site_ftp As String = Outils.Parametres.GetSiteFtp()
 
     Public SauvePaysLotAlbum As String
     ''' <summary>

@@ -9,6 +9,11 @@ Namespace Global.Outils
         Private Sub New()
         End Sub
 
+        ''' <summary>Adresse du serveur FTP de partage et de mises à jour (réglage SiteFtp), sans "/" final.</summary>
+        Public Shared Function GetSiteFtp() As String
+            Return Global.Collector.My.Settings.SiteFtp
+        End Function
+
         ''' <summary>Dossier du serveur FTP de partage et de mises à jour (réglage DossierFtp).</summary>
         Public Shared Function GetDossierFtp() As String
             Return Global.Collector.My.Settings.DossierFtp

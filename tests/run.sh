@@ -9,11 +9,17 @@ runner=$(dirname "$(find "$(dotnet nuget locals global-packages -l | sed 's/^[^:
 cp "$runner"/* "$out"/
 cd "$out"
 export MONO_IOMAP=all
+# The sharing tests talk to a local FTP server standing in for the maker's (README).
+rm -rf ftp && cp -r ../../../../stubs/serveur_ftp ftp
+/usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -w -d ftp >/dev/null 2>&1 &
+ftp_pid=$!
+sleep 1
 # The tests write the registry (kept by Mono under $HOME): each run gets its own.
 export HOME="$PWD/home"
 mkdir -p "$HOME"
 xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
 rc=$?
+kill $ftp_pid 2>/dev/null
 python3 - <<'PY'
 import xml.etree.ElementTree as ET
 try:

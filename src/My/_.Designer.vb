@@ -75,6 +75,15 @@ Namespace My
                 Return CType(Me("NomFichier"),String)
             End Get
         End Property
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("ftp://127.0.0.1:2121")>  _
+        Public ReadOnly Property SiteFtp() As String
+            Get
+                Return CType(Me("SiteFtp"),String)
+            End Get
+        End Property
+
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(), _

@@ -8,7 +8,11 @@ Namespace My
         ' Chaine_Url_Fichier & code & Chaine_XmlZip, le code.xlm que Collector.65 envoie), archive
         ' téléchargée, dossier où elle est décompressée, liste qu'elle contient (code.csv) et
         ' fichier XML lu ensuite, tous sous le dossier du programme.
-        Friend Const Chaine_Url_Serveur As String = "ftp://127.0.0.1"
+        Friend ReadOnly Property Chaine_Url_Serveur As String
+            Get
+                Return Global.Outils.Parametres.GetSiteFtp()
+            End Get
+        End Property
         Friend Const Chaine_Url_Fichier As String = "/Collector/"
         Friend Const Chaine_XmlZip As String = ".xlm"
         Friend Const Chaine_1_3 As String = "\Reception.zip"
