@@ -103,7 +103,7 @@ Partial Public Class Collector
 
             Dim size_Mo As Double = CDbl(Split(CStr(DataGridView_BddImages.Item(11, DataGridView_BddImages.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_14(), -1, CompareMethod.Binary)(0)) / (1024 * 1024)
 
-            ProgressBar_Partage.Maximum = Int((size_Mo * 10)) + 1
+            ProgressBarFTP.Maximum = Int((size_Mo * 10)) + 1
 
             Install_corrigerUrls()
 
@@ -472,7 +472,7 @@ Partial Public Class Collector
             COMLocation = Dossier_Appli & Chaines.Textes.Texte_09()
             MMLocation = Chaines.Textes.Texte_01()
             NomDoc = Chaines.Textes.Texte_01()
-            lblProgInfo.Text = Chaines.Textes.Texte_01()
+            lblnb1ma.Text = Chaines.Textes.Texte_01()
 
             Dim ftp As Object = New PPWebFunction(Site_ftp, CStr(Dossier_ftp), stringUserMdp(0), stringUserMdp(1))
 
@@ -489,7 +489,9 @@ Partial Public Class Collector
 
                 If Not DLEncours.Text = Chaines.Textes.Texte_18() Then
 
-                    Do Until lblProgInfo.Text = Chaines.Textes.Texte_15()
+                    ' FtpClient_DownloadFileCompleted (Collector.63) writes its done text in
+                    ' lblnb1ma, whether the download succeeded or failed.
+                    Do Until lblnb1ma.Text = Chaines.Textes.Texte_15()
 
                         System.Windows.Forms.Application.DoEvents()
                         Me.Cursor = Cursors.WaitCursor

@@ -525,7 +525,9 @@ Partial Public Class Collector
         ProgressBarFTP.Value = 0
 
         Dim area_temporaire As String = Replace_all_characters(ComboBox_Area.Text.ToLower)
-        Dim nom_fichier_photo As String = ComboBox_Area.Text.ToLower
+        ' The country as the base spells it: it names the photo folder (\Images\France), and the
+        ' file system is case-sensitive under Mono; the LIKE of the photo queries ignores case.
+        Dim nom_fichier_photo As String = ComboBox_Area.Text
         Dim nom_photo As String = ComboBox_Area.Text
         ' source_libelle here is the value left by the last processed row.
         If noxml_timbre = True Then area_temporaire = source_libelle

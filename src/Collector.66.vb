@@ -305,7 +305,12 @@ Partial Public Class Collector
             ' zc may already be closed here, and closing it again does nothing.
             If zc IsNot Nothing Then zc.Close()
             Label_Patienter.Visible = False
-            MsgBox(a.f.뀔꿚(), MsgBoxStyle.Exclamation, a.f.뀔뀢())
+            ' Silent mode (e Is Nothing, the check made at start) shows no dialog, this error
+            ' included: the lists' and journal's names are hidden texts (empty), so at start the
+            ' check always ends here when the server answers.
+            If Not (IsNothing(e)) Then
+                MsgBox(a.f.뀔꿚(), MsgBoxStyle.Exclamation, a.f.뀔뀢())
+            End If
             If IO.File.Exists(myFile_arti) Then
                 IO.File.Delete(myFile_arti)
             End If

@@ -326,6 +326,10 @@ Public Class PPWebFunction
         Dim sPathName As String
         sPathName = sLocalFileName
 
+        ' The downloads folder under the program's folder (sRepLocal), where the update packages
+        ' land, is made on the first download.
+        If Not Directory.Exists(sRepLocal) Then Directory.CreateDirectory(sRepLocal)
+
         ' Existing files whose lowercased path contains the zip marker are replaced without
         ' asking. Other existing files trigger the prompt below.
         If File.Exists(sPathName) And InStr(sPathName.ToLower(), Lng.L("zip")) Then

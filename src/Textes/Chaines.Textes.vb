@@ -82,8 +82,8 @@ Namespace Chaines
 
         ''' <summary>
         ''' Texte de fin de téléchargement : celui qu'écrit FtpClient_DownloadFileCompleted
-        ''' (Collector.63) dans lblProgInfo, un texte caché gardé tel quel ; l'attente de
-        ''' Install_corrigerUrls finit quand ils sont égaux.
+        ''' (Collector.63) dans lblnb1ma, un texte caché gardé tel quel ; l'attente de
+        ''' Install_corrigerUrls, sur lblnb1ma, finit quand ils sont égaux.
         ''' </summary>
         Public Shared Function Texte_15() As String
             Return "245973"

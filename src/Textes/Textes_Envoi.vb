@@ -21,18 +21,21 @@ Module Textes_Envoi
 
     ' Fichiers : la liste (Dossier_Appli & d_char2 & code & ".csv"), la base de son entrée dans
     ' l'archive, le dossier de préparation des photos et le dossier distant (sous Site_ftp).
+    ' Les photos réduites sont écrites par GDI+ (Bitmap.Save), qui ne passe pas par MONO_IOMAP :
+    ' le dossier de préparation et ses sous-dossiers prennent le séparateur du système ("\" sous
+    ' Windows).
     Public Const d_char2 As String = "\"
     Public Const d_char41154 As String = "\"
-    Public Const d_char41146 As String = "\Envoi\"
+    Public ReadOnly d_char2025 As String = IO.Path.DirectorySeparatorChar
+    Public ReadOnly d_char41146 As String = d_char2025 & "Envoi" & d_char2025
     Public Const d_char60009 As String = ""
-    Public Const d_char2025 As String = "\"
-    Public Const d_char41175 As String = d_char2025 & d_char60009
+    Public ReadOnly d_char41175 As String = d_char2025 & d_char60009
     Public Const d_char41170 As String = "/Collector/"
 
     ' Photos : dossier des images, préfixe et fins des deux fichiers d'un timbre.
     Public Const d_char2842 As String = "\Images\"
     Public Const d_char49714 As String = ""
-    Public Const d_char41174 As String = d_char2025 & d_char49714
+    Public ReadOnly d_char41174 As String = d_char2025 & d_char49714
     Public Const d_char3115 As String = ".jpg"
     Public Const d_char3245 As String = "_m.jpg"
     ' Identifiants : séparateur de « pays;année;numéro » et liaison des parties.
