@@ -129,7 +129,7 @@ Partial Public Class Collector
                 Texte_Temp3 = Chaines.Textes.Texte_01()
                 If Not DLEncours.Text = Chaines.Textes.Texte_18() Then
 
-                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_19()
+                    TextBox_InfoPartage.Text = Chaines.Textes.Texte_19()
 
                     DLEncours.Text = Chaines.Textes.Texte_01()
 
@@ -270,12 +270,12 @@ Partial Public Class Collector
                     TextWriter.Close()
 
                 Else
-                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_26()
+                    TextBox_InfoPartage.Text = Chaines.Textes.Texte_26()
                     GoTo 4
 
                 End If
 
-                Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
+                Texte_Temp3 = TextBox_InfoPartage.Text
                 DataGridView_BddImages.Item(10, CInt(Num_ligne_Lot)).Value = Chaines.Textes.Texte_27()
                 Nb_ImagesTotal_Corrigees = Nb_ImagesTotal_Corrigees - String_Dossiers_MM.Length + i1
                 If Not (Nb_ImagesTotal_Corrigees = 0) Then
@@ -314,15 +314,15 @@ Partial Public Class Collector
 
                 If Not DLEncours.Text = Chaines.Textes.Texte_18() Then
 
-                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_31()
+                    TextBox_InfoPartage.Text = Chaines.Textes.Texte_31()
 
                     DLEncours.Text = Chaines.Textes.Texte_01()
                 Else
-                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_26()
+                    TextBox_InfoPartage.Text = Chaines.Textes.Texte_26()
 
                     GoTo 4
                 End If
-                Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
+                Texte_Temp3 = TextBox_InfoPartage.Text
 
                 EnregistrerModif()
                 Verifications()
@@ -344,10 +344,10 @@ Partial Public Class Collector
                 Texte_Temp3 = Chaines.Textes.Texte_01()
                 If Nb_Images > 0 Then
 
-                    Label_ListeTimbresInfoOrigine.Text = Trim(Str(Nb_Images)) & Chaines.Textes.Texte_35() & Trim(Str(Nb_ImagesTotal)) & Chaines.Textes.Texte_36() & Dossier_Appli & Chaines.Textes.Texte_37()
+                    TextBox_InfoPartage.Text = Trim(Str(Nb_Images)) & Chaines.Textes.Texte_35() & Trim(Str(Nb_ImagesTotal)) & Chaines.Textes.Texte_36() & Dossier_Appli & Chaines.Textes.Texte_37()
 
                 Else
-                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_38() & Dossier_Appli & Chaines.Textes.Texte_39()
+                    TextBox_InfoPartage.Text = Chaines.Textes.Texte_38() & Dossier_Appli & Chaines.Textes.Texte_39()
                 End If
 
                 deja_traite = Pays_Images
@@ -355,7 +355,7 @@ Partial Public Class Collector
                 Choix_Lot = Chaines.Textes.Texte_01()
                 DataGridView_BddImages.Refresh()
 
-                Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
+                Texte_Temp3 = TextBox_InfoPartage.Text
 
                 Onglets.Enabled = True
                 Finished = True
@@ -370,14 +370,14 @@ Partial Public Class Collector
 
                 Texte_Temp3 = Chaines.Textes.Texte_01()
                 If DLEncours.Text = Chaines.Textes.Texte_18() Then
-                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_26()
+                    TextBox_InfoPartage.Text = Chaines.Textes.Texte_26()
                     MsgBox(Chaines.Textes.Texte_26(), MsgBoxStyle.Information, Chaines.Textes.Texte_41())
                     DLEncours.Text = Chaines.Textes.Texte_01()
                     Me.Cursor = Cursors.Default
                     GoTo 4
                 End If
 
-                Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
+                Texte_Temp3 = TextBox_InfoPartage.Text
                 Me.Cursor = Cursors.Default
 
                 If Not InStr(CStr(DataGridView_BddImages.Item(7, DataGridView_BddImages.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_42()) = 0 Then
@@ -405,7 +405,7 @@ Partial Public Class Collector
                 WebBrowser_PHILAWEB.Navigate(New System.Uri(Chaines.Textes.Texte_44()))
                 Texte_Temp3 = Chaines.Textes.Texte_01()
                 If DLEncours.Text = Chaines.Textes.Texte_18() Then
-                    Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_26()
+                    TextBox_InfoPartage.Text = Chaines.Textes.Texte_26()
                     MsgBox(Chaines.Textes.Texte_26(), MsgBoxStyle.Information, Chaines.Textes.Texte_41())
                     DLEncours.Text = Chaines.Textes.Texte_01()
 
@@ -413,8 +413,8 @@ Partial Public Class Collector
                 Else
 
                     If Not InStr(CStr(DataGridView_BddImages.Item(7, DataGridView_BddImages.CurrentCell.RowIndex).Value), Chaines.Textes.Texte_45()) = 0 Then
-                        Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_46() & Dossier_Appli & Chaines.Textes.Texte_47()
-                        Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
+                        TextBox_InfoPartage.Text = Chaines.Textes.Texte_46() & Dossier_Appli & Chaines.Textes.Texte_47()
+                        Texte_Temp3 = TextBox_InfoPartage.Text
                     End If
 
                     If MsgBox(Chaines.Textes.Texte_48(), vbYesNo, Chaines.Textes.Texte_49()) = MsgBoxResult.Yes Then
@@ -447,7 +447,7 @@ Partial Public Class Collector
             Onglets.Enabled = True
             DataGridView_BddImages.Visible = True
             Label_ExportMC.Visible = False
-            Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
+            Texte_Temp3 = TextBox_InfoPartage.Text
 
             Me.Cursor = Cursors.Default
             URL_A_Afficher = Chaines.Textes.Texte_01()
@@ -513,7 +513,7 @@ Partial Public Class Collector
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
-            Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_52()
+            TextBox_InfoPartage.Text = Chaines.Textes.Texte_52()
             Erreur = 1
         End Try
 
@@ -523,18 +523,18 @@ Partial Public Class Collector
 
         If Not InStr(Lab_Statut.Text, Chaines.Textes.Texte_53()) <> 0 Then
 
-            Label_ListeTimbresInfoOrigine.Text = Chaines.Textes.Texte_54()
+            TextBox_InfoPartage.Text = Chaines.Textes.Texte_54()
 
             Btn_Aide.Enabled = False
             Exit Sub
 
         End If
 
-        Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
-        Label_ListeTimbresInfoOrigine.Font = New System.Drawing.Font(Lab_Titre.Font, System.Drawing.FontStyle.Regular)
+        Texte_Temp3 = TextBox_InfoPartage.Text
+        TextBox_InfoPartage.Font = New System.Drawing.Font(Lab_Titre.Font, System.Drawing.FontStyle.Regular)
 
-        Label_ListeTimbresInfoOrigine.ForeColor = Color.Black
-        Label_ListeTimbresInfoOrigine.Text = ToolTip_Aide.GetToolTip(CType(sender, Control)).Replace(Chaines.Textes.Texte_55(), Chaines.Textes.Texte_01())
+        TextBox_InfoPartage.ForeColor = Color.Black
+        TextBox_InfoPartage.Text = ToolTip_Aide.GetToolTip(CType(sender, Control)).Replace(Chaines.Textes.Texte_55(), Chaines.Textes.Texte_01())
     End Sub
 
     ''' <summary>

@@ -22,41 +22,41 @@ Partial Public Class Collector
     Private Sub Aide_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If InStr(Lab_Statut.Text, "") = 0 Then
-            Label_ListeTimbresInfoOrigine.Font = New Font(Lab_Titre.Font, FontStyle.Bold)
-            Label_ListeTimbresInfoOrigine.ForeColor = Color.Red
+            TextBox_InfoPartage.Font = New Font(Lab_Titre.Font, FontStyle.Bold)
+            TextBox_InfoPartage.ForeColor = Color.Red
             Texte_Temp3 = ""
             Btn_Aide.Enabled = False
             Exit Sub
         End If
 
-        Texte_Temp3 = Label_ListeTimbresInfoOrigine.Text
-        Label_ListeTimbresInfoOrigine.Font = New Font(Lab_Titre.Font, FontStyle.Regular)
-        Label_ListeTimbresInfoOrigine.ForeColor = Color.Black
-        Label_ListeTimbresInfoOrigine.Text = ToolTip_Aide.GetToolTip(sender).Replace("", "")
+        Texte_Temp3 = TextBox_InfoPartage.Text
+        TextBox_InfoPartage.Font = New Font(Lab_Titre.Font, FontStyle.Regular)
+        TextBox_InfoPartage.ForeColor = Color.Black
+        TextBox_InfoPartage.Text = ToolTip_Aide.GetToolTip(sender).Replace("", "")
 
         If DataGridView_BddImages.RowCount <> 0 Then
             If InStr(DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value, "") <> 0 Then
-                Label_ListeTimbresInfoOrigine.Text = "" + DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value + "" + Dossier_Appli + ""
+                TextBox_InfoPartage.Text = "" + DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value + "" + Dossier_Appli + ""
                 Exit Sub
             End If
 
             If InStr(DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value, "") <> 0 Then
-                Label_ListeTimbresInfoOrigine.Text = "" + DataGridView_BddImages.Item(7, DataGridView_BddImages.CurrentCell.RowIndex).Value + "" + Dossier_Appli + ""
+                TextBox_InfoPartage.Text = "" + DataGridView_BddImages.Item(7, DataGridView_BddImages.CurrentCell.RowIndex).Value + "" + Dossier_Appli + ""
                 Exit Sub
             End If
 
             If InStr(DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value, "") <> 0 Then
-                Label_ListeTimbresInfoOrigine.Text = "" + DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value + Chr(13)
+                TextBox_InfoPartage.Text = "" + DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value + Chr(13)
                 Exit Sub
             End If
 
             If InStr(DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value, "") <> 0 Then
-                Label_ListeTimbresInfoOrigine.Text = "" + DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value + ""
+                TextBox_InfoPartage.Text = "" + DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value + ""
                 Exit Sub
             End If
 
             If InStr(DataGridView_BddImages.Item(1, DataGridView_BddImages.CurrentCell.RowIndex).Value, "") <> 0 Then
-                Label_ListeTimbresInfoOrigine.Text = "" + DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value + ""
+                TextBox_InfoPartage.Text = "" + DataGridView_BddImages.Item(9, DataGridView_BddImages.CurrentCell.RowIndex).Value + ""
             End If
         End If
 

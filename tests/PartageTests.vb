@@ -130,7 +130,7 @@ Public Class PartageTests
             ChoisirLaMiseAJour(f, "France.zip")
             f.Bouton_Install_Pays.PerformClick()
             Assert.True(File.Exists(Path.Combine(Donnees.Dossier, "Images", "France", "12.jpg")))
-            Assert.StartsWith("1 images installées sur 1 dans ", f.Label_ListeTimbresInfoOrigine.Text)
+            Assert.StartsWith("1 images installées sur 1 dans ", f.TextBox_InfoPartage.Text)
             ' Un document : téléchargé, puis proposé à l'affichage.
             ChoisirLaMiseAJour(f, "Notice.htm")
             f.Bouton_Install_Pays.PerformClick()
@@ -179,8 +179,8 @@ Public Class PartageTests
         Using f = Demarrer()
             Dim Survol = GetType(Control).GetMethod("OnMouseEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Survol.Invoke(f.Bouton_Recevoir, {EventArgs.Empty})
-            Assert.Equal(f.ToolTip_Aide.GetToolTip(f.Bouton_Recevoir), f.Label_ListeTimbresInfoOrigine.Text)
-            Assert.NotEmpty(f.Label_ListeTimbresInfoOrigine.Text)
+            Assert.Equal(f.ToolTip_Aide.GetToolTip(f.Bouton_Recevoir), f.TextBox_InfoPartage.Text)
+            Assert.NotEmpty(f.TextBox_InfoPartage.Text)
         End Using
     End Sub
 
@@ -234,7 +234,7 @@ Public Class PartageTests
             f.Bouton_Install_Pays.PerformClick()
             Assert.Equal({Global.Collector.Chaines.Textes.Texte_10()}, m.Textes)
             Assert.Equal(0, f.DataGridView_BddImages.RowCount)
-            Assert.False(Directory.Exists(Path.Combine(Donnees.Dossier, "Telechargements")) AndAlso File.Exists(Path.Combine(Donnees.Dossier, "Telechargements", "France.lot")))
+            Assert.False(File.Exists(Path.Combine(Donnees.Dossier, "Telechargements", "France.lot")))
         End Using
     End Sub
 
