@@ -14,7 +14,8 @@ Public Class PartageTests
     Public Sub New()
         Donnees.Repartir()
         Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
-        For Each d In {"Telechargements", "Images", "Envoi", "Reception"}
+        ' Le dossier Images livré reste : seul celui du pays des essais repart de rien.
+        For Each d In {"Telechargements", Path.Combine("Images", "France"), "Envoi", "Reception"}
             If Directory.Exists(Path.Combine(Donnees.Dossier, d)) Then Directory.Delete(Path.Combine(Donnees.Dossier, d), True)
         Next
         For Each f In Directory.GetFiles(Donnees.Dossier, "Journal*.txt")
