@@ -18,7 +18,7 @@ Public Class PartageTests
         For Each d In {"Telechargements", Path.Combine("Images", "France"), "Envoi", "Reception"}
             If Directory.Exists(Path.Combine(Donnees.Dossier, d)) Then Directory.Delete(Path.Combine(Donnees.Dossier, d), True)
         Next
-        For Each f In Directory.GetFiles(Donnees.Dossier, "Journal*.txt")
+        For Each f In Directory.GetFiles(Donnees.Dossier, "Journal*.txt").Concat(Directory.GetFiles(Serveur, "*.xlm"))
             File.Delete(f)
         Next
     End Sub
@@ -37,7 +37,7 @@ Public Class PartageTests
         Return f
     End Function
 
-    ''' <summary>Le texte de chaque entrée d'une archive zip.</summary>
+    ''' <summary>Le contenu de chaque entrée d'une archive zip, par nom.</summary>
     Private Shared Function Entrees(ByVal Archive As String) As Dictionary(Of String, Byte())
         Dim Resultat As New Dictionary(Of String, Byte())
         Using z As New ZipFile(Archive)
