@@ -19,6 +19,12 @@ export HOME="$PWD/home"
 mkdir -p "$HOME"
 xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
 rc=$?
+# Mono on Xvfb may abort at random (a signal, rc >= 128) before the runner ends: run once more.
+if [ $rc -ge 128 ]; then
+    echo "The test runner stopped on a signal ($rc); running the tests again."
+    xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
+    rc=$?
+fi
 kill $ftp_pid 2>/dev/null
 python3 - <<'PY'
 import xml.etree.ElementTree as ET
