@@ -373,9 +373,10 @@ Partial Public Class Collector
         GrImage.Dispose() 'permettre la prise par le picturebox
     End Sub
 
-    Private Sub SB_ModifGros_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TrackBar_Pinceau.ValueChanged, tbRotation.ValueChanged
-        ' Both sliders come here: a brush-size or a rotation change restores the image and turns
-        ' it again by the rotation slider's angle.
+    Private Sub SB_ModifGros_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TrackBar_Pinceau.ValueChanged, tbRotation.Scroll
+        ' Both sliders come here: a brush-size change or a move of the rotation slider by the
+        ' user restores the image and turns it again by the rotation slider's angle. (The code's
+        ' own resets of the rotation slider to 0, after a click or a quarter turn, keep the image.)
         'mettre à jour image
         pbNewImage.Image = ImageSansYeuxRouges
         ' The slider value is divided by ten to give the angle in degrees: 25 gives 2.5°.
@@ -446,9 +447,9 @@ Partial Public Class Collector
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then     'résultat ok de l'ouverture de fenêtre 
             ImageImportFichierSource = OpenFileDialog1.FileName 'on prend le fichier image sélectionné pour import
             lbFileName.Text = ImageImportFichierSource 'afficher le chemin d'accès de l'image originale dans une textbox
-            ' Keeps everything before the last backslash as the next start folder:
-            ' "C:\Photos\a.jpg" gives "C:\Photos".
-            If lbFileName.Text.Length > 3 Then Dossier_Import_Retoucher = Mid(lbFileName.Text, 1, InStrRev(lbFileName.Text, "\") - 1)
+            ' Keeps everything before the last separator as the next start folder:
+            ' "C:\Photos\a.jpg" gives "C:\Photos" ("/" under Mono: the dialog gives "/" paths).
+            If lbFileName.Text.Length > 3 Then Dossier_Import_Retoucher = Mid(lbFileName.Text, 1, InStrRev(lbFileName.Text, IO.Path.DirectorySeparatorChar) - 1)
 
             Dim fs As New FileStream(ImageImportFichierSource, FileMode.Open)  'ouvrir le fichier image
             Dim sizeFile As Long
@@ -456,7 +457,6 @@ Partial Public Class Collector
             pbImage.Image = System.Drawing.Image.FromStream(fs)
             ' The length is read while the stream is still open.
             sizeFile = fs.Length
-            pbImage.ImageLocation = ImageImportFichierSource 'on prend le fichier image sélectionné pour import
             fs.Close()
             ' The horizontal resolution is rounded up to a whole DPI.
             DPI = System.Math.Ceiling(pbImage.Image.HorizontalResolution)
@@ -469,6 +469,9 @@ Partial Public Class Collector
             ' Ko".
             Label_DimScan.Text = aa.Width & "x" & aa.Height & " pixels " & DPI & " DPI " & (25.4 * aa.Width / DPI).ToString("0.0") & "x" & (25.4 * aa.Height / DPI).ToString("0.0") & "mm; " & Format((sizeFile / 1024), "0") & " Ko"
             aa.Dispose()
+            ' Set last: Mono shows a placeholder while it loads the file again (it would be measured
+            ' above); the load's end copies the image into pbNewImage (Collector.58).
+            pbImage.ImageLocation = ImageImportFichierSource 'on prend le fichier image sélectionné pour import
         End If
     End Sub
 

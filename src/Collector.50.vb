@@ -234,15 +234,16 @@ Partial Public Class Collector
                 ' If a scan found no bound, the matching side falls back to the full image edge.
                 If xMin = 1000 Then xMin = 0
                 If yMin = 1000 Then yMin = 0
-                If xMax = 0 Then xMax = ImageSansYeuxRouges.Width
-                If yMax = 0 Then yMax = ImageSansYeuxRouges.Height
-                ' Example: xMin 40 and xMax 560 give a crop width of 520.
-                Dim destRect = New RectangleF(xMin, yMin, xMax - xMin, yMax - yMin)
+                If xMax = 0 Then xMax = ImageSansYeuxRouges.Width - 1
+                If yMax = 0 Then yMax = ImageSansYeuxRouges.Height - 1
+                ' The bounds are the first and last kept pixels, both inside the crop. Example: xMin
+                ' 40 and xMax 559 give a crop width of 520.
+                Dim destRect = New RectangleF(xMin, yMin, xMax - xMin + 1, yMax - yMin + 1)
                 Dim destImage As Bitmap = ImageSansYeuxRouges.Clone(destRect, Imaging.PixelFormat.Format32bppRgb)
 
                 Dim FW, FH As Integer
-                FW = xMax - xMin
-                FH = yMax - yMin
+                FW = xMax - xMin + 1
+                FH = yMax - yMin + 1
 
                 ' The canvas is filled with ColorSup first, so it shows wherever the drawn crop
                 ' does not cover.

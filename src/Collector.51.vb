@@ -21,8 +21,9 @@ Partial Public Class Collector
     Dim Catalogue_Changé As Boolean
     Dim Chemin_FTP As String
 
-    Private Sub Verif_Photo_Dossier(ByVal e As Object, ByVal o As EventArgs)
-        If InStr(Emplacement_Photo.Text, Collector.résEtg.Code_Langue(116)) = Nothing Then
+    Private Sub Verif_Photo_Dossier(ByVal e As Object, ByVal o As EventArgs) Handles bSave.Click
+        ' Web_Autre shows the program's photo folder (Collector.10).
+        If InStr(Web_Autre.Text, Collector.résEtg.Code_Langue(116)) = Nothing Then
             MsgBox(Collector.résEtg.Code_Langue(118), MsgBoxStyle.Information, Collector.résEtg.Code_Langue(117))
             Exit Sub
         End If
@@ -89,7 +90,8 @@ Partial Public Class Collector
 
                 End If
                 Dim Petite_Photo As String = pbImage.ImageLocation.ToLower.Replace(Collector.résEtg.Code_Langue(125), Collector.résEtg.Code_Langue(126))
-                If System.IO.File.Exists(Petite_Photo) Then System.IO.File.Delete(Petite_Photo)
+                ' Only the small copy goes: a photo whose name has no big-photo part is kept.
+                If System.IO.File.Exists(Petite_Photo) And Petite_Photo <> pbImage.ImageLocation.ToLower Then System.IO.File.Delete(Petite_Photo)
                 Dim Image_Future As New Bitmap(Palette_Créateur.Image)
                 Label_DimScan.Text = Image_Future.Width & Collector.résEtg.Code_Langue(850) & Image_Future.Height & Collector.résEtg.Code_Langue(851) & Dimension_Photo & Collector.résEtg.Code_Langue(888) & (25.4 * Image_Future.Width / Dimension_Photo).ToString(Collector.résEtg.Code_Langue(847)) & Collector.résEtg.Code_Langue(850) & (25.4 * Image_Future.Height / Dimension_Photo).ToString(Collector.résEtg.Code_Langue(847)) & Collector.résEtg.Code_Langue(859) & Format((Taille_Photo / 1024), Collector.résEtg.Code_Langue(848)) & Collector.résEtg.Code_Langue(860)
                 Image_Future.Dispose()

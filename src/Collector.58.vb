@@ -20,18 +20,19 @@ Imports System.Net.Mime
 Imports System.Windows.Forms.TreeNode
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
-    Dim Vue_Maximale As Boolean
     Dim dssimag As Image
     Dim Prcsr As Graphics
     Dim Twain_Dev As Integer
-    Dim Img_Curr As Object
     Dim MasterBitmap As Bitmap
-    Dim Zoom_Coef As Double
     Dim PctW As Double
     Dim Vignette_Taille As Double
     Public PingPhila As Boolean
 #Region "Evènements aux réduction/ agrandissement de la form ou à la sélection d'un onglet"
-    Private Sub pb_vignette_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbImage.SizeChanged
+    ''' <summary>
+    ''' Runs when pbImage has loaded the file its ImageLocation names (an import, Collector.49): the
+    ''' image goes into pbNewImage for retouching, with its size line.
+    ''' </summary>
+    Private Sub pb_vignette_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pbImage.LoadCompleted
         Try
             ' A negative thumbnail size or a disabled Panel1 only switches tabs, and no image is
             ' loaded.
@@ -53,12 +54,17 @@ Partial Public Class Collector
             taille_tamp = stream.Length()
             stream.Close()
             Me.pbNewImage.ImageLocation = Im
-            Me.Img_Curr = Im
+            ' Chemin_Photo: the path that the save (Collector.51) proposes and compares with.
+            Me.Chemin_Photo = Im
 
             ' Physical size is pixels × 25.4 / dpi. For example, 600 pixels at 300 dpi gives 50.8
             ' mm. The dpi is rounded up first, so a 299.5 dpi file is treated as 300.
             PctW = Math.Ceiling(Me.pbNewImage.Image.HorizontalResolution)
-            Me.Vue_Maximale = True
+            ' An image is there to retouch (Collector.49): the quarter turn needs it, and the
+            ' rotation and the mouse leaving the picture start again from the imported image.
+            Me.ImagePrise = True
+            Me.ImageSansYeuxRouges = New Bitmap(Me.pbNewImage.Image)
+            Me.ImageImport = New Bitmap(Me.pbNewImage.Image)
             ' The copy is only used to read the dimensions and is disposed right after.
             Dim img As New Bitmap(Me.pbNewImage.Image)
             Me.Label_DimScan.Text = CStr(img.Width) & " X " & CStr(img.Height) & " pixels, " & CStr(PctW) & " dpi, " & (25.4 * (img.Width) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " X " & (25.4 * (img.Height) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " mm" & ", " & Format(taille_tamp / 1024, "#,### Ko") & Chaine_Lettrine("꿛뀑")
@@ -76,11 +82,11 @@ Partial Public Class Collector
     End Sub
 
     ''' <summary>
-    ''' Zoom_Coef is the smaller of the two box/image ratios, so the whole image fits both ways. For
+    ''' zoom is the smaller of the two box/image ratios, so the whole image fits both ways. For
     ''' example, an 800×400 image in a 400×300 box gives 0.75 vertically and 0.5 horizontally, so
     ''' 0.5 is kept.
     ''' </summary>
-    Private Sub Pb_Etiq_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles pbNewImage.SizeChanged '-->pour calculer le Zoom_Coef
+    Private Sub Pb_Etiq_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles pbNewImage.SizeChanged '-->pour calculer le zoom
         If Not IsNothing(Me.pbNewImage.Image) Then
 
             Dim o_Bmp As Bitmap = Me.pbNewImage.Image.Clone
@@ -91,8 +97,8 @@ Partial Public Class Collector
             Dim largeur_Panel = Me.pbNewImage.Width
             Dim Facteur_Zoom_Vertical = Hauteur_Panel / o_Image_Height
             Dim Facteur_Zoom_Horizontal = largeur_Panel / o_Image_width
-            Me.Zoom_Coef = Facteur_Zoom_Vertical
-            If Facteur_Zoom_Horizontal < Facteur_Zoom_Vertical Then Me.Zoom_Coef = Facteur_Zoom_Horizontal
+            Me.zoom = Facteur_Zoom_Vertical
+            If Facteur_Zoom_Horizontal < Facteur_Zoom_Vertical Then Me.zoom = Facteur_Zoom_Horizontal
             o_Bmp.Dispose()
         End If
     End Sub
@@ -130,8 +136,10 @@ Partial Public Class Collector
             Dim img As New Bitmap(Me.pbNewImage.Image)
             ' Unlike the thumbnail path, this label always ends with a fixed 96 dpi note.
             Me.Label_DimScan.Text = CStr(img.Width) & " X " & CStr(img.Height) & " pixels, " & CStr(PctW) & " dpi, " & (25.4 * (img.Width) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " X " & (25.4 * (img.Height) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " mm" & ", " & Format(taille_tamp / 1024, "#,### Ko") & " - 96 dpi"
-            ' Img_Curr points to the fixed temp file, not to the path the scanner returned.
-            Me.Img_Curr = Dossier_Appli & "\temp\ImagettesPhila.JPG"
+            ' Chemin_Photo points to the fixed temp file, not to the path the scanner returned.
+            Me.Chemin_Photo = Dossier_Appli & "\temp\ImagettesPhila.JPG"
+            Me.ImageSansYeuxRouges = New Bitmap(Me.pbNewImage.Image)
+            Me.ImageImport = New Bitmap(Me.pbNewImage.Image)
 
         End If
         Me.BringToFront()

@@ -67,7 +67,9 @@ Partial Public Class Collector
         TextBox_Résultat.Text = Texte_Temp2
     End Sub
 
-    Private Sub Enregistrer_Image_Click(ByVal sender As Object, ByVal e As EventArgs) Handles bSave.Click
+    ' The save of the retouched image runs on hidden texts here (file name, label pieces): the
+    ' button runs its readable copy, Collector.51's Verif_Photo_Dossier.
+    Private Sub Enregistrer_Image_Click(ByVal sender As Object, ByVal e As EventArgs)
         Enregistre_Image()
     End Sub
     Private Sub Enregistre_Image()

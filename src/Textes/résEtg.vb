@@ -28,9 +28,10 @@ Partial Public Class Collector
                 Case 126 : Return "_min.jpg"
                 Case 130 : Return "Photo"
                 Case 249 : Return "image/jpeg"
-                ' Texte de la résolution (« Résolution : 300 DPI ») et ligne des dimensions.
-                Case 889 : Return "Résolution :"
-                Case 890 : Return "DPI"
+                ' Texte de la résolution (« 300 dpi », « Image : 300 dpi » : Collector.58, .33) et
+                ' ligne des dimensions.
+                Case 889 : Return "Image : "
+                Case 890 : Return "dpi"
                 Case 847, 848 : Return "0.0"
                 Case 850 : Return " x "
                 Case 851 : Return " pixels - "

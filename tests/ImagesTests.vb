@@ -1,0 +1,225 @@
+Imports System.Drawing
+Imports System.Drawing.Imaging
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' L'onglet de retouche d'images (ouvrir, recadrer, encadrer, tourner, yeux rouges, réglages,
+''' enregistrer), le scanner et les photos d'un timbre.
+''' </summary>
+Public Class ImagesTests
+    Implements IDisposable
+
+    Private ReadOnly Dossier As String = Path.Combine(Donnees.Dossier, "ImagesTests")
+
+    Public Sub New()
+        Donnees.Repartir()
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        If Directory.Exists(Dossier) Then Directory.Delete(Dossier, True)
+        Directory.CreateDirectory(Dossier)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Une image de test : un fond noir et, à Marge pixels des bords, un rectangle clair.
+    ''' </summary>
+    Private Function Image_Test(ByVal Nom As String, ByVal Largeur As Integer, ByVal Hauteur As Integer, ByVal Marge As Integer, Optional ByVal Format As ImageFormat = Nothing) As String
+        Dim Chemin = Path.Combine(Dossier, Nom)
+        Using b As New Bitmap(Largeur, Hauteur)
+            b.SetResolution(300, 300)
+            Using g = Graphics.FromImage(b)
+                g.Clear(Color.Black)
+                g.FillRectangle(New SolidBrush(Color.FromArgb(220, 180, 120)), Marge, Marge, Largeur - 2 * Marge, Hauteur - 2 * Marge)
+            End Using
+            b.Save(Chemin, If(Format, ImageFormat.Png))
+        End Using
+        Return Chemin
+    End Function
+
+    ''' <summary>Fait tourner la boucle des messages jusqu'à ce que la condition soit vraie.</summary>
+    Private Shared Sub Attendre(ByVal Condition As Func(Of Boolean))
+        Dim Fin = Now.AddSeconds(10)
+        Do Until Condition() OrElse Now > Fin
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
+    ''' Répond à la boîte de fichier que le programme ouvre (modale sous Mono) : y écrit le chemin
+    ''' et la valide.
+    ''' </summary>
+    Private Class Dialogue
+        Implements IDisposable
+        Private ReadOnly Boite As FileDialog
+        Private ReadOnly Chemin As String
+        Private WithEvents Minuterie As New Timer With {.Interval = 50}
+        Public Sub New(ByVal Boite As FileDialog, ByVal Chemin As String)
+            Me.Boite = Boite : Me.Chemin = Chemin
+            Minuterie.Start()
+        End Sub
+        Private Function Champ(ByVal Nom As String) As Object
+            Return GetType(FileDialog).GetField(Nom, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Boite)
+        End Function
+        Private Sub Minuterie_Tick(sender As Object, e As EventArgs) Handles Minuterie.Tick
+            Dim Fenetre As Form = Champ("form")
+            If Fenetre IsNot Nothing AndAlso Fenetre.Visible Then
+                Minuterie.Stop()
+                CType(Champ("fileNameComboBox"), ComboBox).Text = Chemin
+                CType(Champ("openSaveButton"), Button).PerformClick()
+            End If
+        End Sub
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Minuterie.Stop()
+        End Sub
+    End Class
+
+    Private Shared Function Demarrer() As Global.Collector.Collector
+        Dim f As New Global.Collector.Collector()
+        f.Show()
+        Application.DoEvents()
+        f.Onglets.SelectedTab = f.TabPageRetoucher
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ''' <summary>Ouvre l'image par le bouton de l'onglet, comme l'utilisateur.</summary>
+    Private Shared Sub Ouvrir(ByVal f As Global.Collector.Collector, ByVal Chemin As String)
+        Using d As New Dialogue(f.OpenFileDialog1, Chemin)
+            f.bSelectImage.PerformClick()
+        End Using
+        Attendre(Function() f.pbNewImage.Image IsNot Nothing AndAlso f.pbImage.ImageLocation = Chemin)
+    End Sub
+
+    ''' <summary>Un clic de l'utilisateur sur l'image retouchée (enfoncer, cliquer, relâcher).</summary>
+    Private Shared Sub Cliquer(ByVal f As Global.Collector.Collector, ByVal X As Integer, ByVal Y As Integer)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, X, Y, 0)
+        For Each Nom In {"OnMouseDown", "OnMouseClick", "OnMouseUp"}
+            GetType(Control).GetMethod(Nom, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.pbNewImage, {e})
+        Next
+    End Sub
+
+    Private Shared Function Image_Retouchee(ByVal f As Global.Collector.Collector) As Bitmap
+        Return CType(f.pbNewImage.Image, Bitmap)
+    End Function
+
+    <Fact>
+    Public Sub OuvrirUneImageMontreSaTailleEnPixelsDpiMmEtKo()
+        Dim Chemin = Image_Test("timbre.png", 600, 400, 20)
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Ouvrir(f, Chemin)
+            Assert.Equal(Chemin, f.lbFileName.Text)
+            Assert.Equal(New Size(600, 400), f.pbNewImage.Image.Size)
+            Assert.Equal("96 DPI", f.ComboBox_DPI.Text)
+            Assert.Equal("96 dpi", f.Label_Résolution.Text)
+            Assert.StartsWith("600 X 400 pixels, 96 dpi, " & (158.75).ToString() & " X " & (105.8).ToString(), f.Label_DimScan.Text)
+            Assert.EndsWith(Format(New FileInfo(Chemin).Length / 1024, "#,### Ko"), f.Label_DimScan.Text)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RecadrerOteLeBordSombreSelonLaTolerance()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Ouvrir(f, Image_Test("bord.png", 200, 150, 20))
+            f.tbTolerance.Text = "30"
+            f.bRecadrer.PerformClick()
+            Assert.Equal(New Size(160, 110), f.pbNewImage.Image.Size)
+            Assert.Equal(Color.FromArgb(220, 180, 120).ToArgb(), Image_Retouchee(f).GetPixel(0, 0).ToArgb())
+            Assert.Equal("Image modifiée : 160x110 pixels 96 DPI " & (42.3).ToString("0.0") & "x" & (29.1).ToString("0.0") & "mm", f.Label_ImgRetouchée.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeCadreNoirAjouteLaMargeChoisieAutour()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Ouvrir(f, Image_Test("clair.png", 200, 150, 0))
+            f.tbMarge.Text = "15"
+            f.bNoicir.PerformClick()
+            Assert.Equal(New Size(230, 180), f.pbNewImage.Image.Size)
+            Assert.Equal(Color.Black.ToArgb(), Image_Retouchee(f).GetPixel(14, 90).ToArgb())
+            Assert.Equal(Color.FromArgb(220, 180, 120).ToArgb(), Image_Retouchee(f).GetPixel(15, 90).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaBarreDeRotationTourneLImageEtLeQuartDeTourEchangeSesCotes()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Ouvrir(f, Image_Test("clair.png", 200, 150, 0))
+            f.tbRotation.Value = 100
+            GetType(TrackBar).GetMethod("OnScroll", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.tbRotation, {EventArgs.Empty})
+            ' 10 degrees about the centre: the corners come out black, the centre stays.
+            Assert.Equal(New Size(200, 150), f.pbNewImage.Image.Size)
+            Assert.Equal(Color.Black.ToArgb(), Image_Retouchee(f).GetPixel(2, 2).ToArgb())
+            Assert.Equal(Color.FromArgb(220, 180, 120).ToArgb(), Image_Retouchee(f).GetPixel(100, 75).ToArgb())
+            f.b90.PerformClick()
+            Assert.Equal(New Size(150, 200), f.pbNewImage.Image.Size)
+            Assert.Equal(0, f.tbRotation.Value)
+            Assert.Equal("Image modifiée : 150x200 pixels 96 DPI " & (39.7).ToString("0.0") & "x" & (52.9).ToString("0.0") & "mm", f.Label_ImgRetouchée.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnClicSurLImagePeintUnRondContreLesYeuxRouges()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Ouvrir(f, Image_Test("clair.png", 200, 150, 0))
+            f.TrackBar_Pinceau.Value = 40
+            Cliquer(f, f.pbNewImage.Width \ 2, f.pbNewImage.Height \ 2)
+            ' The round is painted just above the pointer, here at the middle of the image.
+            Assert.Equal(Color.Black.ToArgb(), Image_Retouchee(f).GetPixel(100, 70).ToArgb())
+            Assert.Equal(Color.FromArgb(220, 180, 120).ToArgb(), Image_Retouchee(f).GetPixel(10, 140).ToArgb())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EnregistrerEcritUnJpegALaCompressionChoisie()
+        Dim Cible = Path.Combine(Dossier, "retouche.jpg")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Dim Original = Path.Combine(Dossier, "degrade.png")
+            Using b As New Bitmap(200, 150)
+                For x = 0 To 199 : For y = 0 To 149 : b.SetPixel(x, y, Color.FromArgb(x, y, (x * y) Mod 256)) : Next : Next
+                b.Save(Original, ImageFormat.Png)
+            End Using
+            Ouvrir(f, Original)
+            f.tbCompression.Value = 90
+            Using d As New Dialogue(f.SaveFileDialog1, Cible)
+                f.bSave.PerformClick()
+            End Using
+            Assert.True(File.Exists(Cible))
+            Dim Fort = New FileInfo(Cible).Length
+            File.Delete(Cible)
+            f.tbCompression.Value = 10
+            Using d As New Dialogue(f.SaveFileDialog1, Cible)
+                f.bSave.PerformClick()
+            End Using
+            Using i = Image.FromFile(Cible)
+                Assert.Equal(ImageFormat.Jpeg.Guid, i.RawFormat.Guid)
+                Assert.Equal(New Size(200, 150), i.Size)
+            End Using
+            Assert.True(New FileInfo(Cible).Length < Fort)
+            Assert.True(File.Exists(Original))
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeScannerDonneUneImageQuOnRetouche()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Bouton_Scanner.PerformClick()
+            Assert.True(File.Exists(f.lbFileName.Text))
+            Assert.Equal(New Size(120, 90), f.pbNewImage.Image.Size)
+            Assert.Equal("300 dpi", f.Label_Résolution.Text)
+            Assert.StartsWith("120 X 90 pixels, 300 dpi, " & (10.16).ToString() & " X " & (7.62).ToString() & " mm, ", f.Label_DimScan.Text)
+            f.ComboBox_DPI.Text = "300 DPI"
+            f.tbTolerance.Text = "30"
+            f.bRecadrer.PerformClick()
+            Assert.Equal(New Size(100, 70), f.pbNewImage.Image.Size)
+            File.Delete(f.lbFileName.Text)
+        End Using
+    End Sub
+
+End Class
