@@ -6083,6 +6083,10 @@ Partial Public Class Collector
         Me.ComboBox_Qualité.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
         Me.ComboBox_QualitéDispo.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
         Me.ComboBox_QualitéManco.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
+        ' The rates the value of the chosen entries (54) is computed at, by index: 0 the prices read
+        ' in each stamp's description, then 100 %, 2/3, 50 %, 1/3, 10 % and nothing of the ratings.
+        Me.ToolStripComboBox1.Items.AddRange(New Object() {"Prix de la description", "100 %", "66 %", "50 %", "33 %", "10 %", "0 %"})
+        Me.ToolStripComboBox2.Items.AddRange(New Object() {"Prix de la description", "100 %", "66 %", "50 %", "33 %", "10 %", "0 %"})
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"
