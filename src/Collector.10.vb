@@ -732,6 +732,8 @@ label3:
         Liste_Lots_Thèmes.Items.Clear()
         Liste_Années.Items.Clear()
         Liste_Timbres.Items.Clear()
+        ' The stamps' keys go with them, so a later lookup by key finds no stale index.
+        ListBox_Clés_Timbres.Items.Clear()
         Dim Commande As OleDbCommand = BddTimbres.CreateCommand()
         Commande.CommandText = "SELECT DISTINCT Pays FROM Timbres WHERE Pays IS NOT NULL ORDER BY Pays"
         Dim Lecteur As OleDbDataReader = Commande.ExecuteReader()

@@ -26,9 +26,10 @@ Public NotInheritable Class Langue
     Public Const Type_de_collection As String = "Mancoliste"
     Public Const Type_de_timbre As String = "Dispoliste"
 
-    ' Les deux lots particuliers : la Mancoliste (timbres manquants) et la Dispoliste (doubles).
-    Public Const Manque As String = "Mancoliste"
-    Public Const Substitution As String = "Dispoliste"
+    ' Les deux lots particuliers (valeur de la colonne Lot, comme Collector.16) : T.P la Mancoliste
+    ' (timbres manquants), T.N la Dispoliste (doubles).
+    Public Const Manque As String = "T.P"
+    Public Const Substitution As String = "T.N"
     Public Const Manques As String = "Timbres manquants du lot"
     Public Const Substitutions As String = "Doubles du lot"
 

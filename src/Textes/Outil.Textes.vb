@@ -18,9 +18,12 @@ Namespace Global.Outil
         Public Const MarqueurInfo As String = " non renseigné"
         Public Const MarqueurRemarque As String = " non renseigné"
         Public Const MarqueurType As String = "Exporter : "
-        ''' <summary>Noms des deux listes particulières (lots Dispoliste et Mancoliste).</summary>
-        Public Const ModeDoubles As String = "Dispoliste"
-        Public Const ModeManquants As String = "Mancoliste"
+        ''' <summary>
+        ''' Noms des deux lots particuliers (colonne Lot, comme Collector.16) : T.N la Dispoliste
+        ''' (doubles), T.P la Mancoliste (manquants).
+        ''' </summary>
+        Public Const ModeDoubles As String = "T.N"
+        Public Const ModeManquants As String = "T.P"
         Public Const NomPropriete As String = "Name"
         Public Const PageVide As String = "about:blank"
         ''' <summary>F2 ouvre la cellule en édition, Ctrl+A en sélectionne le texte.</summary>
@@ -40,9 +43,9 @@ Namespace Global.Outil
         Public Const EtatDefaut As String = "0000000000"
         Public Const MarqueNeuf As String = "1"
         Public Const MarqueOblit As String = "2"
-        Public Const ReqStockPays1 As String = "SELECT Clef FROM Timbres WHERE NombreTotal > 0 AND (Lot IS NULL OR Lot NOT IN ('Mancoliste', 'Dispoliste')) AND Pays = "
+        Public Const ReqStockPays1 As String = "SELECT Clef FROM Timbres WHERE NombreTotal > 0 AND (Lot IS NULL OR Lot NOT IN ('T.P', 'T.N')) AND Pays = "
         Public Const ReqStockPays2 As String = " AND Année = '"
-        Public Const ReqStockCollec As String = "SELECT Clef FROM Timbres WHERE NombreTotal > 0 AND (Lot IS NULL OR Lot NOT IN ('Mancoliste', 'Dispoliste')) AND Année = '"
+        Public Const ReqStockCollec As String = "SELECT Clef FROM Timbres WHERE NombreTotal > 0 AND (Lot IS NULL OR Lot NOT IN ('T.P', 'T.N')) AND Année = '"
         Public Const ReqStockNom As String = "' AND Numero = "
         Public Const FinCritere As String = ";"
         ''' <summary>État du timbre par sa clef (lu avant la première mise en collection).</summary>

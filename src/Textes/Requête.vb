@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Requêtes des statistiques d'un pays ou d'un lot (Collector.30), sur la table Timbres. Les
 ''' morceaux se lisent « début + GetStringSQL(pays ou lot) + fin ». Les lignes des deux lots
-''' particuliers (Mancoliste, Dispoliste) doublent des timbres du catalogue : les comptes par pays
+''' particuliers (T.P la Mancoliste, T.N la Dispoliste) doublent des timbres du catalogue : les comptes par pays
 ''' et les comptes globaux les écartent. Un timbre est en collection quand NombreTotal > 0 (sa
 ''' valeur est dans Prix) ; le premier caractère « C » de Etat marque une série.
 ''' </summary>
@@ -10,7 +10,7 @@ Public NotInheritable Class Requête
     Private Sub New()
     End Sub
 
-    Private Const HorsListes As String = "(Lot IS NULL OR Lot NOT IN ('Mancoliste', 'Dispoliste'))"
+    Private Const HorsListes As String = "(Lot IS NULL OR Lot NOT IN ('T.P', 'T.N'))"
     Private Const Série As String = "Etat LIKE 'C%'"
     Private Const Cote As String = "SUM(CoteNeuf * (NombreTotal - NombreOblitere) + CoteOblitere * NombreOblitere)"
 
