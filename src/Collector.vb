@@ -1163,6 +1163,20 @@ Partial Public Class Collector
         Me.TextBox_Pseudo = New System.Windows.Forms.TextBox()
         Me.Label_Téléchargement = New System.Windows.Forms.Label()
         Me.WebBrowser_PHILAWEB = New System.Windows.Forms.WebBrowser()
+        Me.Bouton_Revenus = New System.Windows.Forms.Button()
+        Me.TextBox_SaisieRechActiv = New System.Windows.Forms.TextBox()
+        Me.Bouton_RechActiv = New System.Windows.Forms.Button()
+        Me.ComboBox_Filtrer_Exporter_MC = New System.Windows.Forms.ComboBox()
+        Me.bSelectImage = New System.Windows.Forms.Button()
+        Me.bSave = New System.Windows.Forms.Button()
+        Me.b90 = New System.Windows.Forms.Button()
+        Me.bRecadrer = New System.Windows.Forms.Button()
+        Me.CheckBox_RetAuto = New System.Windows.Forms.CheckBox()
+        Me.tbRotation = New System.Windows.Forms.TrackBar()
+        Me.TrackBar_Pinceau = New System.Windows.Forms.TrackBar()
+        Me.tbCompression = New System.Windows.Forms.TrackBar()
+        Me.Bouton_Texte = New System.Windows.Forms.Button()
+        Me.Bouton_Préface = New System.Windows.Forms.Button()
         Me.TextBox_Année = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteOblitere = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteNeuf = New System.Windows.Forms.TextBox()
@@ -1214,11 +1228,9 @@ Partial Public Class Collector
         Me.ToolStripMenu_Neuf2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenu_Oblitéré2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.Label4 = New System.Windows.Forms.Label()
-        Me.Bouton_Texte = New System.Windows.Forms.Button()
         Me.ToolStripMenu_Tous = New System.Windows.Forms.ToolStripMenuItem()
         Me.Bouton_Valider_Collection = New System.Windows.Forms.Button()
         Me.ModifierLePrixDAchatUnitaireToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.Bouton_RechActiv = New System.Windows.Forms.Button()
         Me.ComboBox_Qualité = New System.Windows.Forms.ComboBox()
         Me.Bouton_Valider_Dispoliste = New System.Windows.Forms.Button()
         Me.ComboBox_QualitéDispo = New System.Windows.Forms.ComboBox()
@@ -1228,17 +1240,8 @@ Partial Public Class Collector
         Me.ComboBox_NbTotal2 = New System.Windows.Forms.ComboBox()
         Me.Base = New System.Windows.Forms.TabPage()
         Me.Collections = New System.Windows.Forms.TabPage()
-        Me.bSelectImage = New System.Windows.Forms.Button()
-        Me.bSave = New System.Windows.Forms.Button()
-        Me.tbRotation = New System.Windows.Forms.TrackBar()
-        Me.bRecadrer = New System.Windows.Forms.Button()
-        Me.b90 = New System.Windows.Forms.Button()
-        Me.tbCompression = New System.Windows.Forms.TrackBar()
-        Me.TrackBar_Pinceau = New System.Windows.Forms.TrackBar()
-        Me.CheckBox_RetAuto = New System.Windows.Forms.CheckBox()
         Me.CheckBox_LongPays = New System.Windows.Forms.CheckBox()
         Me.TextBox_NbPages = New System.Windows.Forms.TextBox()
-        Me.Bouton_Préface = New System.Windows.Forms.Button()
         Me.Bouton_RechercheBDD = New System.Windows.Forms.Button()
         Me.PictureBox1 = New System.Windows.Forms.PictureBox()
         Me.Label1 = New System.Windows.Forms.Label()
@@ -1299,7 +1302,6 @@ Partial Public Class Collector
         Me.DéplacerLesDoublesOblVersLaDispolisteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PictureBox_Avatar = New System.Windows.Forms.PictureBox()
         Me.Label_Compte = New System.Windows.Forms.Label()
-        Me.ComboBox_Filtrer_Exporter_MC = New System.Windows.Forms.ComboBox()
         Me.ListBox_Catalogues = New System.Windows.Forms.ListBox()
         Me.ListBox_Articles_Obs32 = New System.Windows.Forms.ListBox()
         Me.B_SortProprietes_ALT = New System.Windows.Forms.DataGridView()
@@ -2146,28 +2148,28 @@ Partial Public Class Collector
         '
         'Bouton_Sauvegarde
         '
-        Me.Bouton_Sauvegarde.Location = New System.Drawing.Point(8, 42)
+        Me.Bouton_Sauvegarde.Location = New System.Drawing.Point(8, 520)
         Me.Bouton_Sauvegarde.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Sauvegarde.Name = "Bouton_Sauvegarde"
         Me.Bouton_Sauvegarde.Text = "Sauvegarder"
         '
         'Bouton_Restaurer
         '
-        Me.Bouton_Restaurer.Location = New System.Drawing.Point(238, 42)
+        Me.Bouton_Restaurer.Location = New System.Drawing.Point(238, 520)
         Me.Bouton_Restaurer.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Restaurer.Name = "Bouton_Restaurer"
         Me.Bouton_Restaurer.Text = "Restaurer"
         '
         'Bouton_ImportBdd
         '
-        Me.Bouton_ImportBdd.Location = New System.Drawing.Point(468, 42)
+        Me.Bouton_ImportBdd.Location = New System.Drawing.Point(468, 520)
         Me.Bouton_ImportBdd.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_ImportBdd.Name = "Bouton_ImportBdd"
         Me.Bouton_ImportBdd.Text = "Importer"
         '
         'Bouton_Exportmdb
         '
-        Me.Bouton_Exportmdb.Location = New System.Drawing.Point(698, 42)
+        Me.Bouton_Exportmdb.Location = New System.Drawing.Point(698, 520)
         Me.Bouton_Exportmdb.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Exportmdb.Name = "Bouton_Exportmdb"
         Me.Bouton_Exportmdb.Text = "Exporter"
@@ -2457,6 +2459,11 @@ Partial Public Class Collector
         Me.ListBox_Recherches.Location = New System.Drawing.Point(8, 456)
         Me.ListBox_Recherches.Name = "ListBox_Recherches"
         Me.ListBox_Recherches.Size = New System.Drawing.Size(440, 160)
+        ' The 40 search types "NN - text" (Collector.17 cuts the 5 characters "NN - "). Types 15 and
+        ' 17 to 30 are Collector.20's readable criteria (uSQL), their texts carry the marker
+        ' "(N°s utilisés)" that the headings replace by the criterion; the other types are built
+        ' by Collector.17 on hidden strings, so their captions are neutral.
+        Me.ListBox_Recherches.Items.AddRange(New Object() {"00 - Recherche 00", "01 - Recherche 01", "02 - Recherche 02", "03 - Recherche 03", "04 - Recherche 04", "05 - Recherche 05", "06 - Recherche 06", "07 - Recherche 07", "08 - Recherche 08", "09 - Recherche 09", "10 - Recherche 10", "11 - Recherche 11", "12 - Recherche 12", "13 - Recherche 13", "14 - Recherche 14", "15 - Par dessinateur (N°s utilisés)", "16 - Recherche 16", "17 - Numéro égal au critère (N°s utilisés)", "18 - Numéro supérieur au critère (N°s utilisés)", "19 - Émis avant la date (N°s utilisés)", "20 - Cote neuf voisine de (N°s utilisés)", "21 - Cote oblitéré voisine de (N°s utilisés)", "22 - Nombre de timbres égal à (N°s utilisés)", "23 - Dentelure supérieure à (N°s utilisés)", "24 - Dentelure inférieure à (N°s utilisés)", "25 - Valeur et couleur (N°s utilisés)", "26 - À partir de la page (N°s utilisés)", "27 - Jusqu'à la page (N°s utilisés)", "28 - Liste de numéros (N°s utilisés)", "29 - Émis le (N°s utilisés)", "30 - Émis après le (N°s utilisés)", "31 - Recherche 31", "32 - Recherche 32", "33 - Recherche 33", "34 - Recherche 34", "35 - Recherche 35", "36 - Recherche 36", "37 - Recherche 37", "38 - Recherche 38", "39 - Recherche 39"})
         Me.TabPageRecherches.Controls.Add(Me.ListBox_Recherches)
         Me.TextBox_Résultat.Location = New System.Drawing.Point(8, 28)
         Me.TextBox_Résultat.Name = "TextBox_Résultat"
@@ -2467,6 +2474,9 @@ Partial Public Class Collector
         Me.ComboBox_Filtrer_Recherche.Location = New System.Drawing.Point(456, 456)
         Me.ComboBox_Filtrer_Recherche.Name = "ComboBox_Filtrer_Recherche"
         Me.ComboBox_Filtrer_Recherche.Size = New System.Drawing.Size(200, 21)
+        ' The 13 count filters of Collector.56 Button_Filtre_Click (index 0 shows every row; 1 to 12
+        ' read column 11, mint, and column 12, used).
+        Me.ComboBox_Filtrer_Recherche.Items.AddRange(New Object() {"Tous les timbres", "Ni neuf ni oblitéré", "Pas à la fois neuf et oblitéré", "Sans neuf", "Sans oblitéré", "Neufs et oblitérés", "Neufs ou oblitérés", "Avec neufs", "Avec oblitérés", "Neufs et oblitérés en double", "Neufs ou oblitérés en double", "Neufs en double", "Oblitérés en double"})
         Me.TabPageRecherches.Controls.Add(Me.ComboBox_Filtrer_Recherche)
         Me.ComboBox_Texte_Saisi.Enabled = False
         Me.ComboBox_Texte_Saisi.Location = New System.Drawing.Point(456, 484)
@@ -2492,34 +2502,24 @@ Partial Public Class Collector
         Me.Année.ReadOnly = True
         Me.ValeurCouleur.HeaderText = "Valeur et couleur"
         Me.ValeurCouleur.Name = "ValeurCouleur"
-        Me.ValeurCouleur.ReadOnly = True
         Me.Description.HeaderText = "Description"
         Me.Description.Name = "Description"
-        Me.Description.ReadOnly = True
         Me.CoteNeuf.HeaderText = "Cote neuf"
         Me.CoteNeuf.Name = "CoteNeuf"
-        Me.CoteNeuf.ReadOnly = True
         Me.CoteOblitere.HeaderText = "Cote oblitéré"
         Me.CoteOblitere.Name = "CoteOblitere"
-        Me.CoteOblitere.ReadOnly = True
         Me.Prix.HeaderText = "Prix"
         Me.Prix.Name = "Prix"
-        Me.Prix.ReadOnly = True
         Me.Page.HeaderText = "Page"
         Me.Page.Name = "Page"
-        Me.Page.ReadOnly = True
         Me.Position.HeaderText = "Position"
         Me.Position.Name = "Position"
-        Me.Position.ReadOnly = True
         Me.Pochette.HeaderText = "Pochette"
         Me.Pochette.Name = "Pochette"
-        Me.Pochette.ReadOnly = True
         Me.NombreTotal.HeaderText = "Neufs"
         Me.NombreTotal.Name = "NombreTotal"
-        Me.NombreTotal.ReadOnly = True
         Me.NombreOblitere.HeaderText = "Oblitérés"
         Me.NombreOblitere.Name = "NombreOblitere"
-        Me.NombreOblitere.ReadOnly = True
         Me.Valeur.HeaderText = "Valeur"
         Me.Valeur.Name = "Valeur"
         Me.Valeur.ReadOnly = True
@@ -2531,19 +2531,20 @@ Partial Public Class Collector
         Me.Achat.ReadOnly = True
         Me.Vente.HeaderText = "Vente"
         Me.Vente.Name = "Vente"
-        Me.Vente.ReadOnly = True
         Me.Pays.HeaderText = "Pays"
         Me.Pays.Name = "Pays"
         Me.Pays.ReadOnly = True
         Me.OBS.HeaderText = "Observations"
         Me.OBS.Name = "OBS"
-        Me.OBS.ReadOnly = True
         Me.Photo_Rechercher.HeaderText = "Image"
         Me.Photo_Rechercher.Name = "Photo_Rechercher"
         Me.Photo_Rechercher.ReadOnly = True
         Me.Lot.HeaderText = "Lot"
         Me.Lot.Name = "Lot"
         Me.Lot.ReadOnly = True
+        ' Columns 3 to 12, 16 and 18 are the ones Collector.21 unlocks on each row it adds (the only
+        ' rows there are): they are left writable here, since a cell unlocked in a read-only column
+        ' stays read-only under Mono (.NET unlocks the column instead).
         Me.DataGrid_Listes.AllowUserToAddRows = False
         Me.DataGrid_Listes.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Clef, Me.Numero_Timbre, Me.Année, Me.ValeurCouleur, Me.Description, Me.CoteNeuf, Me.CoteOblitere, Me.Prix, Me.Page, Me.Position, Me.Pochette, Me.NombreTotal, Me.NombreOblitere, Me.Valeur, Me.Série, Me.Achat, Me.Vente, Me.Pays, Me.OBS, Me.Photo_Rechercher, Me.Lot})
         ' --- (with the other New statements) controls of this group
@@ -3703,8 +3704,8 @@ Partial Public Class Collector
         Me.DataGrid_Activités.Columns(4).HeaderText = "Observation"
         Me.DataGrid_Activités.Columns(5).HeaderText = "Cote"
         Me.DataGrid_Activités.Columns(6).HeaderText = "Prix"
-        Me.DataGrid_Activités.Location = New System.Drawing.Point(8, 8)
-        Me.DataGrid_Activités.Size = New System.Drawing.Size(700, 400)
+        Me.DataGrid_Activités.Location = New System.Drawing.Point(8, 60)
+        Me.DataGrid_Activités.Size = New System.Drawing.Size(700, 350)
         Me.DataGrid_Activités.Name = "DataGrid_Activités"
         Me.TabPageBudget.Controls.Add(Me.DataGrid_Activités)
         '
@@ -4142,6 +4143,9 @@ Partial Public Class Collector
         '
         Me.TexteTotaux.Multiline = True
         Me.TexteTotaux.ReadOnly = True
+        ' (issue 9) Its place and size come from the controls table, (8, 8) and 440 x 44, above the
+        ' grid: the five lines of totals scroll.
+        Me.TexteTotaux.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         '
         'TabPageAlbums
         '
@@ -4285,24 +4289,28 @@ Partial Public Class Collector
         Me.Critere1.Location = New System.Drawing.Point(1100, 8)
         Me.Critere1.Size = New System.Drawing.Size(200, 16)
         Me.Critere1.Name = "Critere1"
+        Me.Critere1.Text = "#"
         '
         'Critere2
         '
         Me.Critere2.Location = New System.Drawing.Point(1100, 30)
         Me.Critere2.Size = New System.Drawing.Size(200, 16)
         Me.Critere2.Name = "Critere2"
+        Me.Critere2.Text = "#"
         '
         'Critere3
         '
         Me.Critere3.Location = New System.Drawing.Point(1100, 52)
         Me.Critere3.Size = New System.Drawing.Size(200, 16)
         Me.Critere3.Name = "Critere3"
+        Me.Critere3.Text = "#"
         '
         'Recherche_type
         '
         Me.Recherche_type.Location = New System.Drawing.Point(1100, 74)
         Me.Recherche_type.Size = New System.Drawing.Size(200, 16)
         Me.Recherche_type.Name = "Recherche_type"
+        Me.Recherche_type.Text = "#"
         '
         'combo_item
         '
@@ -5558,7 +5566,7 @@ Partial Public Class Collector
         Me.Bouton_VoirPJ.Name = "Bouton_VoirPJ"
         Me.Bouton_VoirPJ.Text = "Pièces jointes"
 ' 6. Retouch tab (controls of Collector.50 and .58; Collector.49 and .62 use them too): original
-'    image on the left (AutoSize, so loading a new image raises its SizeChanged, which copies it
+'    image on the left (AutoSize; the end of the load of its ImageLocation, LoadCompleted, copies it
 '    into pbNewImage with its size label: pb_vignette_SizeChanged), retouched image on the right.
         Me.TabPageRetoucher.Controls.Add(Me.SplitContainer1)
         Me.TabPageRetoucher.Controls.Add(Me.lbFileName)
@@ -5933,6 +5941,141 @@ Partial Public Class Collector
         CType(Me.Grille_Vente, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.List_images, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.Var_Img, System.ComponentModel.ISupportInitialize).EndInit()
+        '
+        'Bouton_Revenus : 42 PASSER_FACTURE_CLICK, the income lines
+        '
+        Me.Bouton_Revenus.UseVisualStyleBackColor = True
+        Me.Bouton_Revenus.Location = New System.Drawing.Point(8, 595)
+        Me.Bouton_Revenus.Size = New System.Drawing.Size(120, 23)
+        Me.Bouton_Revenus.Name = "Bouton_Revenus"
+        Me.Bouton_Revenus.Text = "Revenus"
+        Me.TabPageBudget.Controls.Add(Me.Bouton_Revenus)
+        '
+        'TextBox_SaisieRechActiv : text searched in the activity, product and remark of the lines
+        '
+        Me.TextBox_SaisieRechActiv.Location = New System.Drawing.Point(136, 596)
+        Me.TextBox_SaisieRechActiv.Size = New System.Drawing.Size(248, 20)
+        Me.TextBox_SaisieRechActiv.Name = "TextBox_SaisieRechActiv"
+        Me.TabPageBudget.Controls.Add(Me.TextBox_SaisieRechActiv)
+        '
+        'Bouton_RechActiv : 42 PASSER_FACTURE_CLICK, the lines that contain TextBox_SaisieRechActiv (disabled at close by 12)
+        '
+        Me.Bouton_RechActiv.UseVisualStyleBackColor = True
+        Me.Bouton_RechActiv.Location = New System.Drawing.Point(392, 595)
+        Me.Bouton_RechActiv.Size = New System.Drawing.Size(120, 23)
+        Me.Bouton_RechActiv.Name = "Bouton_RechActiv"
+        Me.Bouton_RechActiv.Text = "Rechercher"
+        Me.TabPageBudget.Controls.Add(Me.Bouton_RechActiv)
+        '
+        'ComboBox_Filtrer_Exporter_MC : 44 Btn_Exporter_Click, the export type
+        '
+        Me.ComboBox_Filtrer_Exporter_MC.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.ComboBox_Filtrer_Exporter_MC.Items.AddRange(New Object() {"Exporter : Collection", "Exporter : Mancoliste", "Exporter : Dispoliste"})
+        Me.ComboBox_Filtrer_Exporter_MC.SelectedIndex = 0
+        Me.ComboBox_Filtrer_Exporter_MC.Location = New System.Drawing.Point(698, 144)
+        Me.ComboBox_Filtrer_Exporter_MC.Size = New System.Drawing.Size(200, 22)
+        Me.ComboBox_Filtrer_Exporter_MC.Name = "ComboBox_Filtrer_Exporter_MC"
+        Me.TabPageImport.Controls.Add(Me.ComboBox_Filtrer_Exporter_MC)
+        Me.TabPageRetoucher.Controls.Add(Me.bSelectImage)
+        Me.TabPageRetoucher.Controls.Add(Me.bSave)
+        Me.TabPageRetoucher.Controls.Add(Me.b90)
+        Me.TabPageRetoucher.Controls.Add(Me.bRecadrer)
+        Me.TabPageRetoucher.Controls.Add(Me.CheckBox_RetAuto)
+        Me.TabPageRetoucher.Controls.Add(Me.tbRotation)
+        Me.TabPageRetoucher.Controls.Add(Me.TrackBar_Pinceau)
+        Me.TabPageRetoucher.Controls.Add(Me.tbCompression)
+        '
+        'bSelectImage : opens an image to retouch (Collector.49 Btn_Importer_Click)
+        '
+        Me.bSelectImage.Location = New System.Drawing.Point(616, 8)
+        Me.bSelectImage.Size = New System.Drawing.Size(120, 22)
+        Me.bSelectImage.Name = "bSelectImage"
+        Me.bSelectImage.Text = "Ouvrir une image..."
+        '
+        'bSave : saves the retouched image as JPEG at tbCompression's quality
+        '
+        Me.bSave.Location = New System.Drawing.Point(744, 8)
+        Me.bSave.Size = New System.Drawing.Size(120, 22)
+        Me.bSave.Name = "bSave"
+        Me.bSave.Text = "Enregistrer..."
+        '
+        'b90 : turns the retouched image a quarter turn
+        '
+        Me.b90.Location = New System.Drawing.Point(872, 8)
+        Me.b90.Size = New System.Drawing.Size(136, 22)
+        Me.b90.Name = "b90"
+        Me.b90.Text = "Rotation 90°"
+        '
+        'bRecadrer : crops the dark border (tbTolerance)
+        '
+        Me.bRecadrer.Location = New System.Drawing.Point(616, 32)
+        Me.bRecadrer.Size = New System.Drawing.Size(120, 22)
+        Me.bRecadrer.Name = "bRecadrer"
+        Me.bRecadrer.Text = "Recadrer"
+        '
+        'CheckBox_RetAuto : frame, crop and frame again after each mouse release on the image
+        '
+        Me.CheckBox_RetAuto.Location = New System.Drawing.Point(744, 32)
+        Me.CheckBox_RetAuto.Size = New System.Drawing.Size(264, 22)
+        Me.CheckBox_RetAuto.Name = "CheckBox_RetAuto"
+        Me.CheckBox_RetAuto.Text = "Cadre et recadrage au relâcher"
+        '
+        'tbRotation : rotation in tenths of a degree
+        '
+        Me.tbRotation.Minimum = -150
+        Me.tbRotation.Maximum = 150
+        Me.tbRotation.TickFrequency = 10
+        Me.tbRotation.Location = New System.Drawing.Point(8, 590)
+        Me.tbRotation.Size = New System.Drawing.Size(300, 45)
+        Me.tbRotation.Name = "tbRotation"
+        '
+        'TrackBar_Pinceau : red-eye brush size (the circle is 8 + value pixels wide on screen)
+        '
+        Me.TrackBar_Pinceau.Maximum = 40
+        Me.TrackBar_Pinceau.Value = 12
+        Me.TrackBar_Pinceau.TickFrequency = 5
+        Me.TrackBar_Pinceau.Location = New System.Drawing.Point(316, 590)
+        Me.TrackBar_Pinceau.Size = New System.Drawing.Size(200, 45)
+        Me.TrackBar_Pinceau.Name = "TrackBar_Pinceau"
+        '
+        'tbCompression : JPEG quality of the saved image (0 to 100)
+        '
+        Me.tbCompression.Maximum = 100
+        Me.tbCompression.Value = 80
+        Me.tbCompression.TickFrequency = 10
+        Me.tbCompression.Location = New System.Drawing.Point(616, 590)
+        Me.tbCompression.Size = New System.Drawing.Size(264, 45)
+        Me.tbCompression.Name = "tbCompression"
+        '
+        'pbNewImage : an ImageLocation given by the code (an import, a scan) is loaded at once, so the
+        'size line that follows measures the file's image (Mono otherwise shows a placeholder first)
+        '
+        Me.pbNewImage.WaitOnLoad = True
+        '
+        'Bouton_Texte : 40 CollerTexte_Click, opens or hides the page-layout window (MiseEnPage)
+        '
+        Me.Bouton_Texte.UseVisualStyleBackColor = True
+        Me.Bouton_Texte.Location = New System.Drawing.Point(8, 272)
+        Me.Bouton_Texte.Size = New System.Drawing.Size(110, 24)
+        Me.Bouton_Texte.Name = "Bouton_Texte"
+        Me.Bouton_Texte.Text = "Texte"
+        Me.TabPageAlbums.Controls.Add(Me.Bouton_Texte)
+        '
+        'Bouton_Préface : 62 Ouvre_Edition, the first text of the page (disabled by the window while the title page is listed)
+        '
+        Me.Bouton_Préface.UseVisualStyleBackColor = True
+        Me.Bouton_Préface.Location = New System.Drawing.Point(122, 272)
+        Me.Bouton_Préface.Size = New System.Drawing.Size(110, 24)
+        Me.Bouton_Préface.Name = "Bouton_Préface"
+        Me.Bouton_Préface.Text = "Préface"
+        Me.TabPageAlbums.Controls.Add(Me.Bouton_Préface)
+        ' The code reads the selected stamps, years and list entries through SelectedItems and
+        ' SelectedIndices: several may be chosen at once (catalogue lists and the three lists).
+        Me.Liste_Années.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
+        Me.Liste_Timbres.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
+        Me.Liste_Timbres2.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
+        Me.ListBox_Dispoliste.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
+        Me.ListBox_Mancoliste.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"
@@ -6091,20 +6234,12 @@ Partial Public Class Collector
         Me.Label4.Size = New System.Drawing.Size(120, 22)
         Me.Label4.Name = "Label4"
         Me.TabPageAlbums.Controls.Add(Me.Label4)
-        Me.Bouton_Texte.Location = New System.Drawing.Point(900, 34)
-        Me.Bouton_Texte.Size = New System.Drawing.Size(120, 22)
-        Me.Bouton_Texte.Name = "Bouton_Texte"
-        Me.TabPageAlbums.Controls.Add(Me.Bouton_Texte)
         Me.ToolStripMenu_Tous.Name = "ToolStripMenu_Tous"
         Me.Bouton_Valider_Collection.Location = New System.Drawing.Point(900, 320)
         Me.Bouton_Valider_Collection.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Valider_Collection.Name = "Bouton_Valider_Collection"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Valider_Collection)
         Me.ModifierLePrixDAchatUnitaireToolStripMenuItem.Name = "ModifierLePrixDAchatUnitaireToolStripMenuItem"
-        Me.Bouton_RechActiv.Location = New System.Drawing.Point(900, 8)
-        Me.Bouton_RechActiv.Size = New System.Drawing.Size(120, 22)
-        Me.Bouton_RechActiv.Name = "Bouton_RechActiv"
-        Me.TabPageAccueil.Controls.Add(Me.Bouton_RechActiv)
         Me.ComboBox_Qualité.Location = New System.Drawing.Point(900, 580)
         Me.ComboBox_Qualité.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_Qualité.Name = "ComboBox_Qualité"
@@ -6133,63 +6268,27 @@ Partial Public Class Collector
         Me.ComboBox_NbTotal2.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_NbTotal2.Name = "ComboBox_NbTotal2"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_NbTotal2)
-        Me.bSelectImage.Location = New System.Drawing.Point(900, 8)
-        Me.bSelectImage.Size = New System.Drawing.Size(120, 22)
-        Me.bSelectImage.Name = "bSelectImage"
-        Me.TabPageRetoucher.Controls.Add(Me.bSelectImage)
-        Me.bSave.Location = New System.Drawing.Point(900, 8)
-        Me.bSave.Size = New System.Drawing.Size(120, 22)
-        Me.bSave.Name = "bSave"
-        Me.TabPageRecherches.Controls.Add(Me.bSave)
-        Me.tbRotation.Location = New System.Drawing.Point(900, 34)
-        Me.tbRotation.Size = New System.Drawing.Size(120, 22)
-        Me.tbRotation.Name = "tbRotation"
-        Me.TabPageRetoucher.Controls.Add(Me.tbRotation)
-        Me.bRecadrer.Location = New System.Drawing.Point(900, 60)
-        Me.bRecadrer.Size = New System.Drawing.Size(120, 22)
-        Me.bRecadrer.Name = "bRecadrer"
-        Me.TabPageRetoucher.Controls.Add(Me.bRecadrer)
-        Me.b90.Location = New System.Drawing.Point(900, 86)
-        Me.b90.Size = New System.Drawing.Size(120, 22)
-        Me.b90.Name = "b90"
-        Me.TabPageRetoucher.Controls.Add(Me.b90)
-        Me.tbCompression.Location = New System.Drawing.Point(900, 372)
-        Me.tbCompression.Size = New System.Drawing.Size(120, 22)
-        Me.tbCompression.Name = "tbCompression"
-        Me.TabPage_Timbre.Controls.Add(Me.tbCompression)
-        Me.TrackBar_Pinceau.Location = New System.Drawing.Point(900, 112)
-        Me.TrackBar_Pinceau.Size = New System.Drawing.Size(120, 22)
-        Me.TrackBar_Pinceau.Name = "TrackBar_Pinceau"
-        Me.TabPageRetoucher.Controls.Add(Me.TrackBar_Pinceau)
-        Me.CheckBox_RetAuto.Location = New System.Drawing.Point(900, 138)
-        Me.CheckBox_RetAuto.Size = New System.Drawing.Size(120, 22)
-        Me.CheckBox_RetAuto.Name = "CheckBox_RetAuto"
-        Me.TabPageRetoucher.Controls.Add(Me.CheckBox_RetAuto)
         Me.CheckBox_LongPays.Location = New System.Drawing.Point(1030, 86)
         Me.CheckBox_LongPays.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_LongPays.Name = "CheckBox_LongPays"
         Me.TabPageCatalogue.Controls.Add(Me.CheckBox_LongPays)
-        Me.TextBox_NbPages.Location = New System.Drawing.Point(900, 34)
+        Me.TextBox_NbPages.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_NbPages.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_NbPages.Name = "TextBox_NbPages"
         Me.TabPageRecherches.Controls.Add(Me.TextBox_NbPages)
-        Me.Bouton_Préface.Location = New System.Drawing.Point(900, 60)
-        Me.Bouton_Préface.Size = New System.Drawing.Size(120, 22)
-        Me.Bouton_Préface.Name = "Bouton_Préface"
-        Me.TabPageRecherches.Controls.Add(Me.Bouton_Préface)
-        Me.Bouton_RechercheBDD.Location = New System.Drawing.Point(900, 86)
+        Me.Bouton_RechercheBDD.Location = New System.Drawing.Point(900, 34)
         Me.Bouton_RechercheBDD.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_RechercheBDD.Name = "Bouton_RechercheBDD"
         Me.TabPageRecherches.Controls.Add(Me.Bouton_RechercheBDD)
-        Me.PictureBox1.Location = New System.Drawing.Point(900, 60)
+        Me.PictureBox1.Location = New System.Drawing.Point(900, 34)
         Me.PictureBox1.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox1.Name = "PictureBox1"
         Me.TabPageAlbums.Controls.Add(Me.PictureBox1)
-        Me.Label1.Location = New System.Drawing.Point(900, 86)
+        Me.Label1.Location = New System.Drawing.Point(900, 60)
         Me.Label1.Size = New System.Drawing.Size(120, 22)
         Me.Label1.Name = "Label1"
         Me.TabPageAlbums.Controls.Add(Me.Label1)
-        Me.Label9.Location = New System.Drawing.Point(900, 112)
+        Me.Label9.Location = New System.Drawing.Point(900, 86)
         Me.Label9.Size = New System.Drawing.Size(120, 22)
         Me.Label9.Name = "Label9"
         Me.TabPageAlbums.Controls.Add(Me.Label9)
@@ -6197,7 +6296,7 @@ Partial Public Class Collector
         Me.TabControl_Fiche.Size = New System.Drawing.Size(120, 22)
         Me.TabControl_Fiche.Name = "TabControl_Fiche"
         Me.TabPageCatalogue.Controls.Add(Me.TabControl_Fiche)
-        Me.Bouton_Appliquer.Location = New System.Drawing.Point(900, 398)
+        Me.Bouton_Appliquer.Location = New System.Drawing.Point(900, 372)
         Me.Bouton_Appliquer.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Appliquer.Name = "Bouton_Appliquer"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Appliquer)
@@ -6217,19 +6316,19 @@ Partial Public Class Collector
         Me.ComboBox_Thème.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_Thème.Name = "ComboBox_Thème"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_Thème)
-        Me.PictureBox_Possession.Location = New System.Drawing.Point(900, 138)
+        Me.PictureBox_Possession.Location = New System.Drawing.Point(900, 112)
         Me.PictureBox_Possession.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox_Possession.Name = "PictureBox_Possession"
         Me.TabPageAlbums.Controls.Add(Me.PictureBox_Possession)
-        Me.Label_Photo.Location = New System.Drawing.Point(900, 112)
+        Me.Label_Photo.Location = New System.Drawing.Point(900, 60)
         Me.Label_Photo.Size = New System.Drawing.Size(120, 22)
         Me.Label_Photo.Name = "Label_Photo"
         Me.TabPageRecherches.Controls.Add(Me.Label_Photo)
-        Me.Panel_Zoom.Location = New System.Drawing.Point(900, 138)
+        Me.Panel_Zoom.Location = New System.Drawing.Point(900, 86)
         Me.Panel_Zoom.Size = New System.Drawing.Size(120, 22)
         Me.Panel_Zoom.Name = "Panel_Zoom"
         Me.TabPageRecherches.Controls.Add(Me.Panel_Zoom)
-        Me.PictureBox_Pochette.Location = New System.Drawing.Point(900, 164)
+        Me.PictureBox_Pochette.Location = New System.Drawing.Point(900, 112)
         Me.PictureBox_Pochette.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox_Pochette.Name = "PictureBox_Pochette"
         Me.TabPageRecherches.Controls.Add(Me.PictureBox_Pochette)
@@ -6241,7 +6340,7 @@ Partial Public Class Collector
         Me.Bouton_Image1.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Image1.Name = "Bouton_Image1"
         Me.TabPageImport.Controls.Add(Me.Bouton_Image1)
-        Me.Bouton_Chemin_Image.Location = New System.Drawing.Point(900, 164)
+        Me.Bouton_Chemin_Image.Location = New System.Drawing.Point(900, 138)
         Me.Bouton_Chemin_Image.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Chemin_Image.Name = "Bouton_Chemin_Image"
         Me.TabPageAlbums.Controls.Add(Me.Bouton_Chemin_Image)
@@ -6250,7 +6349,7 @@ Partial Public Class Collector
         Me.Label_Collec_Manco_Dispo.Name = "Label_Collec_Manco_Dispo"
         Me.TabPageCatalogue.Controls.Add(Me.Label_Collec_Manco_Dispo)
         Me.SupprimerDeLaCollectionToolStripMenuItem.Name = "SupprimerDeLaCollectionToolStripMenuItem"
-        Me.Label_Pourcent_Collection.Location = New System.Drawing.Point(900, 424)
+        Me.Label_Pourcent_Collection.Location = New System.Drawing.Point(900, 398)
         Me.Label_Pourcent_Collection.Size = New System.Drawing.Size(120, 22)
         Me.Label_Pourcent_Collection.Name = "Label_Pourcent_Collection"
         Me.TabPage_Timbre.Controls.Add(Me.Label_Pourcent_Collection)
@@ -6282,11 +6381,11 @@ Partial Public Class Collector
         Me.TextBox_Qualité_Sauve1.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Qualité_Sauve1.Name = "TextBox_Qualité_Sauve1"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_Qualité_Sauve1)
-        Me.Label_Pourcent_Dispoliste.Location = New System.Drawing.Point(900, 450)
+        Me.Label_Pourcent_Dispoliste.Location = New System.Drawing.Point(900, 424)
         Me.Label_Pourcent_Dispoliste.Size = New System.Drawing.Size(120, 22)
         Me.Label_Pourcent_Dispoliste.Name = "Label_Pourcent_Dispoliste"
         Me.TabPage_Timbre.Controls.Add(Me.Label_Pourcent_Dispoliste)
-        Me.Label_Pourcent_Mancoliste.Location = New System.Drawing.Point(900, 476)
+        Me.Label_Pourcent_Mancoliste.Location = New System.Drawing.Point(900, 450)
         Me.Label_Pourcent_Mancoliste.Size = New System.Drawing.Size(120, 22)
         Me.Label_Pourcent_Mancoliste.Name = "Label_Pourcent_Mancoliste"
         Me.TabPage_Timbre.Controls.Add(Me.Label_Pourcent_Mancoliste)
@@ -6294,19 +6393,19 @@ Partial Public Class Collector
         Me.CheckBox_Série.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_Série.Name = "CheckBox_Série"
         Me.TabPageCatalogue.Controls.Add(Me.CheckBox_Série)
-        Me.Label_EtatPays.Location = New System.Drawing.Point(900, 502)
+        Me.Label_EtatPays.Location = New System.Drawing.Point(900, 476)
         Me.Label_EtatPays.Size = New System.Drawing.Size(120, 22)
         Me.Label_EtatPays.Name = "Label_EtatPays"
         Me.TabPage_Timbre.Controls.Add(Me.Label_EtatPays)
-        Me.Label_Titre_Pays.Location = New System.Drawing.Point(900, 528)
+        Me.Label_Titre_Pays.Location = New System.Drawing.Point(900, 502)
         Me.Label_Titre_Pays.Size = New System.Drawing.Size(120, 22)
         Me.Label_Titre_Pays.Name = "Label_Titre_Pays"
         Me.TabPage_Timbre.Controls.Add(Me.Label_Titre_Pays)
-        Me.Label_Nb_Images.Location = New System.Drawing.Point(900, 554)
+        Me.Label_Nb_Images.Location = New System.Drawing.Point(900, 528)
         Me.Label_Nb_Images.Size = New System.Drawing.Size(120, 22)
         Me.Label_Nb_Images.Name = "Label_Nb_Images"
         Me.TabPage_Timbre.Controls.Add(Me.Label_Nb_Images)
-        Me.Label_NbTimbres_Pays.Location = New System.Drawing.Point(900, 580)
+        Me.Label_NbTimbres_Pays.Location = New System.Drawing.Point(900, 554)
         Me.Label_NbTimbres_Pays.Size = New System.Drawing.Size(120, 22)
         Me.Label_NbTimbres_Pays.Name = "Label_NbTimbres_Pays"
         Me.TabPage_Timbre.Controls.Add(Me.Label_NbTimbres_Pays)
@@ -6322,15 +6421,15 @@ Partial Public Class Collector
         Me.CheckBox_SérieManco.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_SérieManco.Name = "CheckBox_SérieManco"
         Me.TabPageCatalogue.Controls.Add(Me.CheckBox_SérieManco)
-        Me.Label19.Location = New System.Drawing.Point(900, 190)
+        Me.Label19.Location = New System.Drawing.Point(900, 164)
         Me.Label19.Size = New System.Drawing.Size(120, 22)
         Me.Label19.Name = "Label19"
         Me.TabPageAlbums.Controls.Add(Me.Label19)
-        Me.TextBox_DimensionsProposées.Location = New System.Drawing.Point(900, 190)
+        Me.TextBox_DimensionsProposées.Location = New System.Drawing.Point(900, 138)
         Me.TextBox_DimensionsProposées.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_DimensionsProposées.Name = "TextBox_DimensionsProposées"
         Me.TabPageRecherches.Controls.Add(Me.TextBox_DimensionsProposées)
-        Me.Panel_CMD.Location = New System.Drawing.Point(900, 164)
+        Me.Panel_CMD.Location = New System.Drawing.Point(900, 8)
         Me.Panel_CMD.Size = New System.Drawing.Size(120, 22)
         Me.Panel_CMD.Name = "Panel_CMD"
         Me.TabPageRetoucher.Controls.Add(Me.Panel_CMD)
@@ -6346,7 +6445,7 @@ Partial Public Class Collector
         Me.Bouton_C.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_C.Name = "Bouton_C"
         Me.TabPageCatalogue.Controls.Add(Me.Bouton_C)
-        Me.Bouton_Précédent.Location = New System.Drawing.Point(900, 606)
+        Me.Bouton_Précédent.Location = New System.Drawing.Point(900, 580)
         Me.Bouton_Précédent.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Précédent.Name = "Bouton_Précédent"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Précédent)
@@ -6365,99 +6464,95 @@ Partial Public Class Collector
         Me.EnleverUnTimbreNeufNToolStripMenuItem.Name = "EnleverUnTimbreNeufNToolStripMenuItem"
         Me.SoustraireUnTimbreOblitéréOblToolStripMenuItem.Name = "SoustraireUnTimbreOblitéréOblToolStripMenuItem"
         Me.ToolStripMenu_Inverser.Name = "ToolStripMenu_Inverser"
-        Me.CheckBox_Rech_Photos.Location = New System.Drawing.Point(900, 632)
+        Me.CheckBox_Rech_Photos.Location = New System.Drawing.Point(900, 606)
         Me.CheckBox_Rech_Photos.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_Rech_Photos.Name = "CheckBox_Rech_Photos"
         Me.TabPage_Timbre.Controls.Add(Me.CheckBox_Rech_Photos)
         Me.AffecterLesPrixÀLaCollectionToolStripMenuItem.Name = "AffecterLesPrixÀLaCollectionToolStripMenuItem"
         Me.ToolStripMenuItem36.Name = "ToolStripMenuItem36"
-        Me.CheckBox_Rechercher.Location = New System.Drawing.Point(1030, 8)
+        Me.CheckBox_Rechercher.Location = New System.Drawing.Point(900, 632)
         Me.CheckBox_Rechercher.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_Rechercher.Name = "CheckBox_Rechercher"
         Me.TabPage_Timbre.Controls.Add(Me.CheckBox_Rechercher)
         Me.DéplacerLesDoublesNVersLaDispolisteToolStripMenuItem.Name = "DéplacerLesDoublesNVersLaDispolisteToolStripMenuItem"
         Me.DéplacerLesDoublesOblVersLaDispolisteToolStripMenuItem.Name = "DéplacerLesDoublesOblVersLaDispolisteToolStripMenuItem"
-        Me.PictureBox_Avatar.Location = New System.Drawing.Point(1030, 34)
+        Me.PictureBox_Avatar.Location = New System.Drawing.Point(1030, 8)
         Me.PictureBox_Avatar.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox_Avatar.Name = "PictureBox_Avatar"
         Me.TabPage_Timbre.Controls.Add(Me.PictureBox_Avatar)
-        Me.Label_Compte.Location = New System.Drawing.Point(1030, 60)
+        Me.Label_Compte.Location = New System.Drawing.Point(1030, 34)
         Me.Label_Compte.Size = New System.Drawing.Size(120, 22)
         Me.Label_Compte.Name = "Label_Compte"
         Me.TabPage_Timbre.Controls.Add(Me.Label_Compte)
-        Me.ComboBox_Filtrer_Exporter_MC.Location = New System.Drawing.Point(1030, 86)
-        Me.ComboBox_Filtrer_Exporter_MC.Size = New System.Drawing.Size(120, 22)
-        Me.ComboBox_Filtrer_Exporter_MC.Name = "ComboBox_Filtrer_Exporter_MC"
-        Me.TabPage_Timbre.Controls.Add(Me.ComboBox_Filtrer_Exporter_MC)
-        Me.ListBox_Catalogues.Location = New System.Drawing.Point(1030, 112)
+        Me.ListBox_Catalogues.Location = New System.Drawing.Point(1030, 60)
         Me.ListBox_Catalogues.Size = New System.Drawing.Size(120, 22)
         Me.ListBox_Catalogues.Name = "ListBox_Catalogues"
         Me.TabPage_Timbre.Controls.Add(Me.ListBox_Catalogues)
-        Me.ListBox_Articles_Obs32.Location = New System.Drawing.Point(1030, 138)
+        Me.ListBox_Articles_Obs32.Location = New System.Drawing.Point(1030, 86)
         Me.ListBox_Articles_Obs32.Size = New System.Drawing.Size(120, 22)
         Me.ListBox_Articles_Obs32.Name = "ListBox_Articles_Obs32"
         Me.TabPage_Timbre.Controls.Add(Me.ListBox_Articles_Obs32)
-        Me.B_SortProprietes_ALT.Location = New System.Drawing.Point(900, 216)
+        Me.B_SortProprietes_ALT.Location = New System.Drawing.Point(900, 190)
         Me.B_SortProprietes_ALT.Size = New System.Drawing.Size(120, 22)
         Me.B_SortProprietes_ALT.Name = "B_SortProprietes_ALT"
         Me.TabPageAlbums.Controls.Add(Me.B_SortProprietes_ALT)
-        Me.Button_ChoixSetup.Location = New System.Drawing.Point(900, 242)
+        Me.Button_ChoixSetup.Location = New System.Drawing.Point(900, 216)
         Me.Button_ChoixSetup.Size = New System.Drawing.Size(120, 22)
         Me.Button_ChoixSetup.Name = "Button_ChoixSetup"
         Me.TabPageAlbums.Controls.Add(Me.Button_ChoixSetup)
-        Me.Label2.Location = New System.Drawing.Point(900, 268)
+        Me.Label2.Location = New System.Drawing.Point(900, 242)
         Me.Label2.Size = New System.Drawing.Size(120, 22)
         Me.Label2.Name = "Label2"
         Me.TabPageAlbums.Controls.Add(Me.Label2)
-        Me.Label3.Location = New System.Drawing.Point(900, 294)
+        Me.Label3.Location = New System.Drawing.Point(900, 268)
         Me.Label3.Size = New System.Drawing.Size(120, 22)
         Me.Label3.Name = "Label3"
         Me.TabPageAlbums.Controls.Add(Me.Label3)
-        Me.Label5.Location = New System.Drawing.Point(900, 320)
+        Me.Label5.Location = New System.Drawing.Point(900, 294)
         Me.Label5.Size = New System.Drawing.Size(120, 22)
         Me.Label5.Name = "Label5"
         Me.TabPageAlbums.Controls.Add(Me.Label5)
-        Me.Label11.Location = New System.Drawing.Point(900, 346)
+        Me.Label11.Location = New System.Drawing.Point(900, 320)
         Me.Label11.Size = New System.Drawing.Size(120, 22)
         Me.Label11.Name = "Label11"
         Me.TabPageAlbums.Controls.Add(Me.Label11)
-        Me.Label2_3.Location = New System.Drawing.Point(900, 372)
+        Me.Label2_3.Location = New System.Drawing.Point(900, 346)
         Me.Label2_3.Size = New System.Drawing.Size(120, 22)
         Me.Label2_3.Name = "Label2_3"
         Me.TabPageAlbums.Controls.Add(Me.Label2_3)
-        Me.Label2_4.Location = New System.Drawing.Point(900, 398)
+        Me.Label2_4.Location = New System.Drawing.Point(900, 372)
         Me.Label2_4.Size = New System.Drawing.Size(120, 22)
         Me.Label2_4.Name = "Label2_4"
         Me.TabPageAlbums.Controls.Add(Me.Label2_4)
-        Me.Label3_3.Location = New System.Drawing.Point(900, 424)
+        Me.Label3_3.Location = New System.Drawing.Point(900, 398)
         Me.Label3_3.Size = New System.Drawing.Size(120, 22)
         Me.Label3_3.Name = "Label3_3"
         Me.TabPageAlbums.Controls.Add(Me.Label3_3)
-        Me.Label3_4.Location = New System.Drawing.Point(900, 450)
+        Me.Label3_4.Location = New System.Drawing.Point(900, 424)
         Me.Label3_4.Size = New System.Drawing.Size(120, 22)
         Me.Label3_4.Name = "Label3_4"
         Me.TabPageAlbums.Controls.Add(Me.Label3_4)
-        Me.Label5_3.Location = New System.Drawing.Point(900, 476)
+        Me.Label5_3.Location = New System.Drawing.Point(900, 450)
         Me.Label5_3.Size = New System.Drawing.Size(120, 22)
         Me.Label5_3.Name = "Label5_3"
         Me.TabPageAlbums.Controls.Add(Me.Label5_3)
-        Me.Label6_3.Location = New System.Drawing.Point(900, 502)
+        Me.Label6_3.Location = New System.Drawing.Point(900, 476)
         Me.Label6_3.Size = New System.Drawing.Size(120, 22)
         Me.Label6_3.Name = "Label6_3"
         Me.TabPageAlbums.Controls.Add(Me.Label6_3)
-        Me.Label6_4.Location = New System.Drawing.Point(900, 528)
+        Me.Label6_4.Location = New System.Drawing.Point(900, 502)
         Me.Label6_4.Size = New System.Drawing.Size(120, 22)
         Me.Label6_4.Name = "Label6_4"
         Me.TabPageAlbums.Controls.Add(Me.Label6_4)
-        Me.Label6_5.Location = New System.Drawing.Point(900, 554)
+        Me.Label6_5.Location = New System.Drawing.Point(900, 528)
         Me.Label6_5.Size = New System.Drawing.Size(120, 22)
         Me.Label6_5.Name = "Label6_5"
         Me.TabPageAlbums.Controls.Add(Me.Label6_5)
-        Me.Label18_3.Location = New System.Drawing.Point(900, 580)
+        Me.Label18_3.Location = New System.Drawing.Point(900, 554)
         Me.Label18_3.Size = New System.Drawing.Size(120, 22)
         Me.Label18_3.Name = "Label18_3"
         Me.TabPageAlbums.Controls.Add(Me.Label18_3)
-        Me.PJ잠금TBTX.Location = New System.Drawing.Point(900, 606)
+        Me.PJ잠금TBTX.Location = New System.Drawing.Point(900, 580)
         Me.PJ잠금TBTX.Size = New System.Drawing.Size(120, 22)
         Me.PJ잠금TBTX.Name = "PJ잠금TBTX"
         Me.TabPageAlbums.Controls.Add(Me.PJ잠금TBTX)

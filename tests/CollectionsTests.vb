@@ -20,6 +20,9 @@ Public Class CollectionsTests
         ' La fiche du timbre choisi (Collector.15, le catalogue) tient sur des chaînes cachées : elle
         ' est tenue à l'écart comme pendant ses propres resélections.
         Poser(f, "Dezoom", True)
+        ' Le rafraîchissement d'une année du catalogue (Collector.14) aussi : les tests remplissent
+        ' les listes comme il le fait.
+        Poser(f, "꿍끀", True)
         Return f
     End Function
 
@@ -52,13 +55,27 @@ Public Class CollectionsTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' Les timbres d'une liste (Collection, Mancoliste ou Dispoliste) tels que le catalogue les
+    ''' affiche pour l'année choisie : les numéros, leurs clefs, et le tableau des clefs de la liste.
+    ''' </summary>
+    Private Shared Sub Liste(f As Global.Collector.Collector, Numeros As ListBox, Cles As ListBox, Tableau As String, ParamArray Clefs() As Long)
+        If f.Liste_Années.Items.Count = 0 Then f.Liste_Années.Items.Add("2000") : f.Liste_Années.SelectedIndex = 0
+        Dim t(Clefs.Length) As Object
+        For i = 0 To Clefs.Length - 1
+            Numeros.Items.Add(CStr(Lire("SELECT Numero FROM Timbres WHERE Clef = " & Clefs(i))))
+            Cles.Items.Add(Clefs(i))
+            t(i) = Clefs(i)
+        Next
+        Poser(f, Tableau, t)
+    End Sub
+
     <Fact>
     Public Sub AjouterUnNeufPuisUnOblitereAuxTimbresChoisis()
         ' Une Dispoliste existe déjà : la liste des lots n'est pas rechargée après l'ajout.
         Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot) VALUES (1, 'France', '10', 2000, NULL), (2, 'France', '11', 2000, NULL), (3, 'France', '12', 2000, NULL), (4, 'France', '9', 1999, 'T.N')")
         Using m As New Donnees.Messages(), f = Demarrer()
             Catalogue(f, "France", "2000", "10", "11", "12")
-            f.Liste_Timbres.SelectionMode = SelectionMode.MultiExtended
             f.Liste_Timbres.SetSelected(0, True)
             f.Liste_Timbres.SetSelected(2, True)
             f.ToolStripMenu_AjoutNeuf.PerformClick()
@@ -72,6 +89,24 @@ Public Class CollectionsTests
             Assert.Equal(2L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 3"))
             Assert.Equal(1L, Lire("SELECT NombreOblitere FROM Timbres WHERE Clef = 3"))
             Assert.Equal("2", Mid(CStr(Lire("SELECT Etat FROM Timbres WHERE Clef = 3")), 6, 1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RetirerUnNeufPuisUnOblitereDeLaCollection()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, NombreTotal, NombreOblitere, Etat, Prix) VALUES (1, 'France', '10', 2000, 3, 1, '0000010000', 5), (2, 'France', '11', 2000, 1, 1, '0000020000', 2)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1, 2)
+            f.Liste_Timbres2.SetSelected(0, True)
+            f.EnleverUnTimbreNeufNToolStripMenuItem.PerformClick()
+            ' 3 dont 1 oblitéré, moins un neuf : 2 dont 1 oblitéré.
+            Assert.Equal(2L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(1L, Lire("SELECT NombreOblitere FROM Timbres WHERE Clef = 1"))
+            f.Liste_Timbres2.ClearSelected()
+            f.Liste_Timbres2.SetSelected(1, True)
+            f.SoustraireUnTimbreOblitéréOblToolStripMenuItem.PerformClick()
+            ' Le dernier exemplaire retiré : plus rien, chiffre d'état 0, prix 0.
+            Assert.Equal("0:0:0000000000:0", Lire("SELECT NombreTotal || ':' || NombreOblitere || ':' || Etat || ':' || CAST(Prix AS INTEGER) FROM Timbres WHERE Clef = 2"))
         End Using
     End Sub
 
