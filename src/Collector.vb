@@ -1918,175 +1918,175 @@ Partial Public Class Collector
         '
         'Liste_Lots_Thèmes
         '
-        Me.Liste_Lots_Thèmes.Location = New System.Drawing.Point(238, 8)
+        Me.Liste_Lots_Thèmes.Location = New System.Drawing.Point(216, 8)
         Me.Liste_Lots_Thèmes.Size = New System.Drawing.Size(200, 160)
         Me.Liste_Lots_Thèmes.Name = "Liste_Lots_Thèmes"
         '
         'Liste_Années
         '
-        Me.Liste_Années.Location = New System.Drawing.Point(468, 8)
+        Me.Liste_Années.Location = New System.Drawing.Point(424, 8)
         Me.Liste_Années.Size = New System.Drawing.Size(200, 160)
         Me.Liste_Années.Name = "Liste_Années"
         '
         'Liste_Timbres
         '
-        Me.Liste_Timbres.Location = New System.Drawing.Point(698, 8)
+        Me.Liste_Timbres.Location = New System.Drawing.Point(632, 8)
         Me.Liste_Timbres.Size = New System.Drawing.Size(200, 160)
         Me.Liste_Timbres.Name = "Liste_Timbres"
         '
         'Liste_Timbres2
         '
-        Me.Liste_Timbres2.Location = New System.Drawing.Point(8, 42)
+        Me.Liste_Timbres2.Location = New System.Drawing.Point(632, 8)
         Me.Liste_Timbres2.Size = New System.Drawing.Size(200, 160)
         Me.Liste_Timbres2.Name = "Liste_Timbres2"
         '
         'ListBox_Dispoliste
         '
-        Me.ListBox_Dispoliste.Location = New System.Drawing.Point(238, 42)
+        Me.ListBox_Dispoliste.Location = New System.Drawing.Point(632, 8)
         Me.ListBox_Dispoliste.Size = New System.Drawing.Size(200, 160)
         Me.ListBox_Dispoliste.Name = "ListBox_Dispoliste"
         '
         'ListBox_Mancoliste
         '
-        Me.ListBox_Mancoliste.Location = New System.Drawing.Point(468, 42)
+        Me.ListBox_Mancoliste.Location = New System.Drawing.Point(632, 8)
         Me.ListBox_Mancoliste.Size = New System.Drawing.Size(200, 160)
         Me.ListBox_Mancoliste.Name = "ListBox_Mancoliste"
         '
         'ListBox_Clés_Timbres
         '
-        Me.ListBox_Clés_Timbres.Location = New System.Drawing.Point(698, 42)
+        Me.ListBox_Clés_Timbres.Location = New System.Drawing.Point(8, 176)
         Me.ListBox_Clés_Timbres.Size = New System.Drawing.Size(200, 22)
         Me.ListBox_Clés_Timbres.Name = "ListBox_Clés_Timbres"
         Me.ListBox_Clés_Timbres.Visible = False
         '
         'ListBox_Clés_Collection
         '
-        Me.ListBox_Clés_Collection.Location = New System.Drawing.Point(8, 76)
+        Me.ListBox_Clés_Collection.Location = New System.Drawing.Point(238, 176)
         Me.ListBox_Clés_Collection.Size = New System.Drawing.Size(200, 22)
         Me.ListBox_Clés_Collection.Name = "ListBox_Clés_Collection"
         Me.ListBox_Clés_Collection.Visible = False
         '
         'ListBox_Clés_Dispoliste
         '
-        Me.ListBox_Clés_Dispoliste.Location = New System.Drawing.Point(238, 76)
+        Me.ListBox_Clés_Dispoliste.Location = New System.Drawing.Point(468, 176)
         Me.ListBox_Clés_Dispoliste.Size = New System.Drawing.Size(200, 22)
         Me.ListBox_Clés_Dispoliste.Name = "ListBox_Clés_Dispoliste"
         Me.ListBox_Clés_Dispoliste.Visible = False
         '
         'ListBox_Clés_Mancoliste
         '
-        Me.ListBox_Clés_Mancoliste.Location = New System.Drawing.Point(468, 76)
+        Me.ListBox_Clés_Mancoliste.Location = New System.Drawing.Point(698, 176)
         Me.ListBox_Clés_Mancoliste.Size = New System.Drawing.Size(200, 22)
         Me.ListBox_Clés_Mancoliste.Name = "ListBox_Clés_Mancoliste"
         Me.ListBox_Clés_Mancoliste.Visible = False
         '
         'TextBox_Nb_Pays
         '
-        Me.TextBox_Nb_Pays.Location = New System.Drawing.Point(698, 76)
+        Me.TextBox_Nb_Pays.Location = New System.Drawing.Point(8, 210)
         Me.TextBox_Nb_Pays.Size = New System.Drawing.Size(200, 22)
         Me.TextBox_Nb_Pays.Name = "TextBox_Nb_Pays"
         Me.TextBox_Nb_Pays.ReadOnly = True
         '
         'TextBox_Nb_Lots
         '
-        Me.TextBox_Nb_Lots.Location = New System.Drawing.Point(8, 110)
+        Me.TextBox_Nb_Lots.Location = New System.Drawing.Point(238, 210)
         Me.TextBox_Nb_Lots.Size = New System.Drawing.Size(200, 22)
         Me.TextBox_Nb_Lots.Name = "TextBox_Nb_Lots"
         Me.TextBox_Nb_Lots.ReadOnly = True
         '
         'TextBox_Nb_Années
         '
-        Me.TextBox_Nb_Années.Location = New System.Drawing.Point(238, 110)
+        Me.TextBox_Nb_Années.Location = New System.Drawing.Point(468, 210)
         Me.TextBox_Nb_Années.Size = New System.Drawing.Size(200, 22)
         Me.TextBox_Nb_Années.Name = "TextBox_Nb_Années"
         Me.TextBox_Nb_Années.ReadOnly = True
         '
         'TextBox_Nb_Timbres
         '
-        Me.TextBox_Nb_Timbres.Location = New System.Drawing.Point(468, 110)
+        Me.TextBox_Nb_Timbres.Location = New System.Drawing.Point(698, 210)
         Me.TextBox_Nb_Timbres.Size = New System.Drawing.Size(200, 22)
         Me.TextBox_Nb_Timbres.Name = "TextBox_Nb_Timbres"
         Me.TextBox_Nb_Timbres.ReadOnly = True
         '
         'ComboBox_Dentelure
         '
-        Me.ComboBox_Dentelure.Location = New System.Drawing.Point(698, 110)
+        Me.ComboBox_Dentelure.Location = New System.Drawing.Point(8, 244)
         Me.ComboBox_Dentelure.Size = New System.Drawing.Size(200, 22)
         Me.ComboBox_Dentelure.Name = "ComboBox_Dentelure"
         '
         'ComboBox_Impression
         '
-        Me.ComboBox_Impression.Location = New System.Drawing.Point(8, 144)
+        Me.ComboBox_Impression.Location = New System.Drawing.Point(238, 244)
         Me.ComboBox_Impression.Size = New System.Drawing.Size(200, 22)
         Me.ComboBox_Impression.Name = "ComboBox_Impression"
         '
         'ComboBox_Graveur
         '
-        Me.ComboBox_Graveur.Location = New System.Drawing.Point(238, 144)
+        Me.ComboBox_Graveur.Location = New System.Drawing.Point(468, 244)
         Me.ComboBox_Graveur.Size = New System.Drawing.Size(200, 22)
         Me.ComboBox_Graveur.Name = "ComboBox_Graveur"
         '
         'ComboBox_Dessinateur
         '
-        Me.ComboBox_Dessinateur.Location = New System.Drawing.Point(468, 144)
+        Me.ComboBox_Dessinateur.Location = New System.Drawing.Point(698, 244)
         Me.ComboBox_Dessinateur.Size = New System.Drawing.Size(200, 22)
         Me.ComboBox_Dessinateur.Name = "ComboBox_Dessinateur"
         '
         'Langue_Gravures
         '
-        Me.Langue_Gravures.Location = New System.Drawing.Point(698, 144)
+        Me.Langue_Gravures.Location = New System.Drawing.Point(8, 278)
         Me.Langue_Gravures.Size = New System.Drawing.Size(200, 22)
         Me.Langue_Gravures.Name = "Langue_Gravures"
         Me.Langue_Gravures.Items.AddRange(New Object() {"Français", "English"})
         '
         'Bloc_Gravures
         '
-        Me.Bloc_Gravures.Location = New System.Drawing.Point(8, 178)
+        Me.Bloc_Gravures.Location = New System.Drawing.Point(238, 278)
         Me.Bloc_Gravures.Size = New System.Drawing.Size(200, 22)
         Me.Bloc_Gravures.Name = "Bloc_Gravures"
         '
         'Label_Album
         '
-        Me.Label_Album.Location = New System.Drawing.Point(238, 178)
+        Me.Label_Album.Location = New System.Drawing.Point(468, 278)
         Me.Label_Album.Size = New System.Drawing.Size(200, 22)
         Me.Label_Album.Name = "Label_Album"
         '
         'Check_All_Value_Click
         '
-        Me.Check_All_Value_Click.Location = New System.Drawing.Point(468, 178)
+        Me.Check_All_Value_Click.Location = New System.Drawing.Point(698, 278)
         Me.Check_All_Value_Click.Size = New System.Drawing.Size(200, 22)
         Me.Check_All_Value_Click.Name = "Check_All_Value_Click"
         Me.Check_All_Value_Click.Text = "Toutes les valeurs"
         '
         'Recup_Ciel
         '
-        Me.Recup_Ciel.Location = New System.Drawing.Point(698, 178)
+        Me.Recup_Ciel.Location = New System.Drawing.Point(8, 312)
         Me.Recup_Ciel.Size = New System.Drawing.Size(200, 22)
         Me.Recup_Ciel.Name = "Recup_Ciel"
         '
         'AperçuFondEcran
         '
-        Me.AperçuFondEcran.Location = New System.Drawing.Point(8, 212)
+        Me.AperçuFondEcran.Location = New System.Drawing.Point(238, 312)
         Me.AperçuFondEcran.Size = New System.Drawing.Size(200, 22)
         Me.AperçuFondEcran.Name = "AperçuFondEcran"
         '
         'Bouton_Ajouter
         '
-        Me.Bouton_Ajouter.Location = New System.Drawing.Point(238, 212)
+        Me.Bouton_Ajouter.Location = New System.Drawing.Point(468, 312)
         Me.Bouton_Ajouter.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Ajouter.Name = "Bouton_Ajouter"
         Me.Bouton_Ajouter.Text = "Ajouter"
         '
         'Bouton_Modifier
         '
-        Me.Bouton_Modifier.Location = New System.Drawing.Point(468, 212)
+        Me.Bouton_Modifier.Location = New System.Drawing.Point(698, 312)
         Me.Bouton_Modifier.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Modifier.Name = "Bouton_Modifier"
         Me.Bouton_Modifier.Text = "Modifier"
         '
         'Bouton_Supprimer
         '
-        Me.Bouton_Supprimer.Location = New System.Drawing.Point(698, 212)
+        Me.Bouton_Supprimer.Location = New System.Drawing.Point(8, 346)
         Me.Bouton_Supprimer.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Supprimer.Name = "Bouton_Supprimer"
         Me.Bouton_Supprimer.Text = "Supprimer"
@@ -2100,21 +2100,21 @@ Partial Public Class Collector
         '
         'WebBrowser1
         '
-        Me.WebBrowser1.Location = New System.Drawing.Point(698, 144)
+        Me.WebBrowser1.Location = New System.Drawing.Point(8, 144)
         Me.WebBrowser1.Size = New System.Drawing.Size(200, 22)
         Me.WebBrowser1.Name = "WebBrowser1"
         Me.WebBrowser1.ReadOnly = True
         '
         'Bouton_Rechercher
         '
-        Me.Bouton_Rechercher.Location = New System.Drawing.Point(8, 8)
+        Me.Bouton_Rechercher.Location = New System.Drawing.Point(8, 458)
         Me.Bouton_Rechercher.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Rechercher.Name = "Bouton_Rechercher"
         Me.Bouton_Rechercher.Text = "Rechercher"
         '
         'Bouton_Exportxls
         '
-        Me.Bouton_Exportxls.Location = New System.Drawing.Point(238, 8)
+        Me.Bouton_Exportxls.Location = New System.Drawing.Point(238, 458)
         Me.Bouton_Exportxls.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Exportxls.Name = "Bouton_Exportxls"
         Me.Bouton_Exportxls.Text = "Exporter"
@@ -2197,99 +2197,99 @@ Partial Public Class Collector
         '
         'Label_ListeTimbresInfoOrigine
         '
-        Me.Label_ListeTimbresInfoOrigine.Location = New System.Drawing.Point(8, 246)
+        Me.Label_ListeTimbresInfoOrigine.Location = New System.Drawing.Point(238, 346)
         Me.Label_ListeTimbresInfoOrigine.Size = New System.Drawing.Size(440, 22)
         Me.Label_ListeTimbresInfoOrigine.Name = "Label_ListeTimbresInfoOrigine"
         '
         'Commentaire3TB
         '
-        Me.Commentaire3TB.Location = New System.Drawing.Point(238, 246)
+        Me.Commentaire3TB.Location = New System.Drawing.Point(468, 346)
         Me.Commentaire3TB.Size = New System.Drawing.Size(200, 22)
         Me.Commentaire3TB.Name = "Commentaire3TB"
         '
         'Nombre_Lot
         '
-        Me.Nombre_Lot.Location = New System.Drawing.Point(468, 246)
+        Me.Nombre_Lot.Location = New System.Drawing.Point(698, 346)
         Me.Nombre_Lot.Size = New System.Drawing.Size(200, 22)
         Me.Nombre_Lot.Name = "Nombre_Lot"
         '
         'Nombre_Timbre
         '
-        Me.Nombre_Timbre.Location = New System.Drawing.Point(698, 246)
+        Me.Nombre_Timbre.Location = New System.Drawing.Point(8, 380)
         Me.Nombre_Timbre.Size = New System.Drawing.Size(200, 22)
         Me.Nombre_Timbre.Name = "Nombre_Timbre"
         '
         'Total_Timbre
         '
-        Me.Total_Timbre.Location = New System.Drawing.Point(8, 280)
+        Me.Total_Timbre.Location = New System.Drawing.Point(238, 380)
         Me.Total_Timbre.Size = New System.Drawing.Size(200, 22)
         Me.Total_Timbre.Name = "Total_Timbre"
         '
         'Lots_Pays
         '
-        Me.Lots_Pays.Location = New System.Drawing.Point(238, 280)
+        Me.Lots_Pays.Location = New System.Drawing.Point(468, 380)
         Me.Lots_Pays.Size = New System.Drawing.Size(200, 22)
         Me.Lots_Pays.Name = "Lots_Pays"
         '
         'Lot_Desc
         '
-        Me.Lot_Desc.Location = New System.Drawing.Point(468, 280)
+        Me.Lot_Desc.Location = New System.Drawing.Point(698, 380)
         Me.Lot_Desc.Size = New System.Drawing.Size(200, 22)
         Me.Lot_Desc.Name = "Lot_Desc"
         '
         'Dates
         '
-        Me.Dates.Location = New System.Drawing.Point(698, 280)
+        Me.Dates.Location = New System.Drawing.Point(8, 414)
         Me.Dates.Size = New System.Drawing.Size(200, 22)
         Me.Dates.Name = "Dates"
         '
         'codeLot
         '
-        Me.codeLot.Location = New System.Drawing.Point(8, 314)
+        Me.codeLot.Location = New System.Drawing.Point(238, 414)
         Me.codeLot.Size = New System.Drawing.Size(200, 22)
         Me.codeLot.Name = "codeLot"
         '
         'historiquePays
         '
-        Me.historiquePays.Location = New System.Drawing.Point(238, 314)
+        Me.historiquePays.Location = New System.Drawing.Point(468, 414)
         Me.historiquePays.Size = New System.Drawing.Size(200, 22)
         Me.historiquePays.Name = "historiquePays"
         '
         'Historique_Filtre
         '
-        Me.Historique_Filtre.Location = New System.Drawing.Point(468, 314)
+        Me.Historique_Filtre.Location = New System.Drawing.Point(698, 414)
         Me.Historique_Filtre.Size = New System.Drawing.Size(200, 22)
         Me.Historique_Filtre.Name = "Historique_Filtre"
         Me.Historique_Filtre.Text = "Historique"
         '
         'Cadre_Historique
         '
-        Me.Cadre_Historique.Location = New System.Drawing.Point(698, 314)
+        Me.Cadre_Historique.Location = New System.Drawing.Point(8, 448)
         Me.Cadre_Historique.Size = New System.Drawing.Size(200, 22)
         Me.Cadre_Historique.Name = "Cadre_Historique"
         '
         'Btn_Annul_Depot
         '
-        Me.Btn_Annul_Depot.Location = New System.Drawing.Point(468, 8)
+        Me.Btn_Annul_Depot.Location = New System.Drawing.Point(468, 458)
         Me.Btn_Annul_Depot.Size = New System.Drawing.Size(200, 22)
         Me.Btn_Annul_Depot.Name = "Btn_Annul_Depot"
         Me.Btn_Annul_Depot.Text = "Annuler"
         '
         'Texte_NumeroLot
         '
-        Me.Texte_NumeroLot.Location = New System.Drawing.Point(698, 8)
+        Me.Texte_NumeroLot.Location = New System.Drawing.Point(698, 458)
         Me.Texte_NumeroLot.Size = New System.Drawing.Size(200, 22)
         Me.Texte_NumeroLot.Name = "Texte_NumeroLot"
         '
         '뀀뀊
         '
-        Me.뀀뀊.Location = New System.Drawing.Point(8, 178)
+        Me.뀀뀊.Location = New System.Drawing.Point(238, 144)
         Me.뀀뀊.Size = New System.Drawing.Size(200, 22)
         Me.뀀뀊.Name = "뀀뀊"
         '
         '뀩뀘
         '
-        Me.뀩뀘.Location = New System.Drawing.Point(238, 178)
+        Me.뀩뀘.Location = New System.Drawing.Point(468, 144)
         Me.뀩뀘.Size = New System.Drawing.Size(200, 22)
         Me.뀩뀘.Name = "뀩뀘"
         '
@@ -2342,19 +2342,19 @@ Partial Public Class Collector
         '
         'Commentaire2TB
         '
-        Me.Commentaire2TB.Location = New System.Drawing.Point(8, 348)
+        Me.Commentaire2TB.Location = New System.Drawing.Point(238, 448)
         Me.Commentaire2TB.Size = New System.Drawing.Size(200, 22)
         Me.Commentaire2TB.Name = "Commentaire2TB"
         '
         'CommentateurTB
         '
-        Me.CommentateurTB.Location = New System.Drawing.Point(238, 348)
+        Me.CommentateurTB.Location = New System.Drawing.Point(468, 448)
         Me.CommentateurTB.Size = New System.Drawing.Size(200, 22)
         Me.CommentateurTB.Name = "CommentateurTB"
         '
         'GroupBox_Appréciateur
         '
-        Me.GroupBox_Appréciateur.Location = New System.Drawing.Point(468, 348)
+        Me.GroupBox_Appréciateur.Location = New System.Drawing.Point(698, 448)
         Me.GroupBox_Appréciateur.Size = New System.Drawing.Size(200, 22)
         Me.GroupBox_Appréciateur.Name = "GroupBox_Appréciateur"
         '
@@ -6076,6 +6076,8 @@ Partial Public Class Collector
         Me.Liste_Timbres2.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         Me.ListBox_Dispoliste.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         Me.ListBox_Mancoliste.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
+        ' Collector.51 tells the list to remove from by the text of the menu item clicked.
+        Me.SupprimerDeLaCollectionToolStripMenuItem.Text = Collector.résEtg.Code_Langue(782)
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"

@@ -110,4 +110,18 @@ Public Class CollectionsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SupprimerDesTimbresDeLaCollection()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, NombreTotal, NombreOblitere, Etat, Prix) VALUES (1, 'France', '10', 2000, 3, 1, 'C000010000', 5), (2, 'France', '11', 2000, 1, 0, '0000010000', 2)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1, 2)
+            f.Liste_Timbres2.SetSelected(0, True)
+            f.SupprimerDeLaCollectionToolStripMenuItem.PerformClick()
+            ' Le timbre reste au catalogue, sans exemplaire ni valeur, chiffre d'état 0.
+            Assert.Equal("0:0:C000000000:0", Lire("SELECT NombreTotal || ':' || NombreOblitere || ':' || Etat || ':' || CAST(Prix AS INTEGER) FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(1L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 2"))
+            Assert.Equal({"11"}, f.Liste_Timbres2.Items.Cast(Of Object).ToArray())
+        End Using
+    End Sub
+
 End Class

@@ -61,8 +61,8 @@ Partial Public Class Collector
                 ' Index précédent d'une liste : -1 et -2 (aucun) deviennent 0.
                 Case 833 : Return "-2"
                 Case 841 : Return "-1"
-                ' Marque des lots particuliers.
-                Case 707 : Return "*"
+                ' Début du nom des deux lots particuliers (T.N la Dispoliste, T.P la Mancoliste).
+                Case 707 : Return "T."
                 Case 867 : Return "\Collection.html"
                 ' Bulles d'aide et changements en attente.
                 Case 135 : Return "Aide : "
