@@ -6078,6 +6078,11 @@ Partial Public Class Collector
         Me.ListBox_Mancoliste.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         ' Collector.51 tells the list to remove from by the text of the menu item clicked.
         Me.SupprimerDeLaCollectionToolStripMenuItem.Text = Collector.résEtg.Code_Langue(782)
+        ' The 6th character of a stamp's state is the index of its condition in these lists
+        ' (Collector.15 and 52): the digits 0 to 9.
+        Me.ComboBox_Qualité.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
+        Me.ComboBox_QualitéDispo.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
+        Me.ComboBox_QualitéManco.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"

@@ -124,4 +124,49 @@ Public Class CollectionsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LePanneauDeLaCollectionEnregistrePrixQuantitesEtatEtMontreLePourcentage()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, CoteNeuf, CoteOblitere, NombreTotal, NombreOblitere, Etat, Prix) VALUES (1, 'France', '10', 2000, 4, 2, 1, 0, '0000010000', 0)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Catalogue(f, "France", "2000", "10")
+            f.Liste_Timbres.SetSelected(0, True)
+            ' La fiche du timbre choisi (Collector.15) garde sa clef et remplit le panneau.
+            Poser(f, "IdVignette", 1L)
+            f.TextBox_Qualité_Sauve.Text = "0000010000"
+            f.TextBox_CoteNeuf.Text = "4"
+            f.TextBox_CoteOblitere.Text = "2"
+            f.Onglets.SelectedIndex = 1
+            f.TextBox_Valeur.Focus()
+            f.TextBox_Valeur.Text = "15"
+            f.ComboBox_NbNeuf.Text = "2"
+            f.ComboBox_NbOblitere.Text = "1"
+            f.ComboBox_Qualité.SelectedIndex = 3
+            f.CheckBox_Série.Checked = True
+            f.ComboBox_NbNeuf.Focus()
+            ' 15 pour 2 neufs à 4 et 1 oblitéré à 2 : 150 % de la cote.
+            Assert.Equal("(150%)", f.Label_Pourcent_Collection.Text)
+            f.Onglets.SelectedIndex = 2
+            f.Bouton_Valider_Collection.PerformClick()
+            Assert.Equal("15:3:1:C000030000", Lire("SELECT CAST(Prix AS INTEGER) || ':' || NombreTotal || ':' || NombreOblitere || ':' || Etat FROM Timbres WHERE Clef = 1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UneLigneDeLaDispolisteSansExemplaireEstSupprimee()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot, NombreTotal, NombreOblitere) VALUES (1, 'France', '10', 2000, NULL, 2, 0), (2, 'France', '10', 2000, 'T.N', 1, 0)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Catalogue(f, "France", "2000", "10")
+            f.Liste_Timbres.SetSelected(0, True)
+            Liste(f, f.ListBox_Dispoliste, f.ListBox_Clés_Dispoliste, "뀭뀄", 2)
+            ' La fiche de la ligne choisie (Collector.15) garde sa clef.
+            Poser(f, "IdLotEVT", 2L)
+            f.ComboBox_NbNeuf2.Text = "0"
+            f.ComboBox_NbOblitere2.Text = "0"
+            f.Onglets.SelectedIndex = 2
+            f.Bouton_Valider_Dispoliste.PerformClick()
+            Assert.Equal(0L, Lire("SELECT COUNT(*) FROM Timbres WHERE Lot = 'T.N'"))
+            Assert.Equal(2L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 1"))
+        End Using
+    End Sub
+
 End Class

@@ -65,3 +65,13 @@ CREATE TABLE CatalogueEmissionTimbres (ANNEE INTEGER, PAYS_LANGUE_FR TEXT(100), 
 CREATE TABLE Trans (B_Id GUID, B_Libelle TEXT(255));
 CREATE TABLE Trans_CV (TB_Id INTEGER, TB_PARENT_IMAGE GUID);
 CREATE TABLE Images_Timbres (IT_Id INTEGER, IT_Trans_Id GUID);
+-- Panneaux de la Collection et de la Dispoliste (Collector.52) : une ligne de la liste vue par ses
+-- champs du panneau. N_Specimen la clef, Emission le prix, EX le nombre d'exemplaires (oblitérés
+-- compris), EC les oblitérés, Nom_Dico_Val l'état ; le panneau écrit dans Timbres.
+CREATE VIEW Specimen AS SELECT Clef AS N_Specimen, Prix AS Emission, NombreTotal AS EX, NombreOblitere AS EC, Etat AS Nom_Dico_Val FROM Timbres;
+CREATE TRIGGER Specimen_Modifier INSTEAD OF UPDATE ON Specimen BEGIN
+    UPDATE Timbres SET Prix = NEW.Emission, NombreTotal = NEW.EX, NombreOblitere = NEW.EC, Etat = NEW.Nom_Dico_Val WHERE Clef = OLD.N_Specimen;
+END;
+CREATE TRIGGER Specimen_Supprimer INSTEAD OF DELETE ON Specimen BEGIN
+    DELETE FROM Timbres WHERE Clef = OLD.N_Specimen;
+END;
