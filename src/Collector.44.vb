@@ -348,6 +348,10 @@ Partial Public Class Collector
                 ' Failures of these follow-up statements are ignored, so the export goes on
                 ' without them.
                 Try
+                    ' The view over Timbres goes first: a copy keeping a view of a dropped table
+                    ' refuses the column drops below.
+                    Commande.CommandText = Outil.Textes.ReqExportSuite0
+                    Commande.ExecuteNonQuery()
                     Commande.CommandText = Outil.Textes.ReqExportSuite1
                     Commande.ExecuteNonQuery()
                     Commande.CommandText = Outil.Textes.ReqExportSuite2
