@@ -110,10 +110,10 @@ Namespace Global.Outil
         Public Const ReqExport1 As String = "SELECT * INTO ["
         Public Const ReqExport2 As String = "]"
         ''' <summary>La copie de la base ne garde que la table exportée.</summary>
-        ''' <summary>La vue des panneaux (Specimen, Collector.52) sur le catalogue.</summary>
-        Public Const ReqExportSuite0 As String = "DROP VIEW Specimen"
         Public Const ReqExportSuite1 As String = "DROP TABLE Timbres"
         Public Const ReqExportSuite2 As String = "DROP TABLE LotsTimbres"
+        ' La vue des panneaux (Specimen, Collector.52) sur le catalogue, retirée de la copie d'abord.
+        Public Const ReqExportSuite0 As String = "DROP VIEW Specimen"
         Public Const ReqSupprColonne As String = "ALTER TABLE ["
         Public Const ReqSupprColonne2 As String = "ALTER TABLE ["
         Public Const ReqColonne1 As String = "] DROP COLUMN Page"
