@@ -60,7 +60,7 @@ Public Class CollectionsTests
     ''' affiche pour l'année choisie : les numéros, leurs clefs, et le tableau des clefs de la liste.
     ''' </summary>
     Private Shared Sub Liste(f As Global.Collector.Collector, Numeros As ListBox, Cles As ListBox, Tableau As String, ParamArray Clefs() As Long)
-        If f.Liste_Années.Items.Count = 0 Then f.Liste_Années.Items.Add("2000") : f.Liste_Années.SelectedIndex = 0
+        Annee(f)
         Dim t(Clefs.Length) As Object
         For i = 0 To Clefs.Length - 1
             Numeros.Items.Add(CStr(Lire("SELECT Numero FROM Timbres WHERE Clef = " & Clefs(i))))
@@ -68,6 +68,15 @@ Public Class CollectionsTests
             t(i) = Clefs(i)
         Next
         Poser(f, Tableau, t)
+    End Sub
+
+    ''' <summary>
+    ''' L'année choisie. Les traitements par année la resélectionnent, et Collector.14 relit alors ses
+    ''' timbres par une requête cachée ; une année au texte vide le laisse ne rien faire, et les
+    ''' listes gardent ce que le test y a mis.
+    ''' </summary>
+    Private Shared Sub Annee(f As Global.Collector.Collector)
+        If f.Liste_Années.Items.Count = 0 Then f.Liste_Années.Items.Add("") : f.Liste_Années.SelectedIndex = 0
     End Sub
 
     <Fact>
@@ -166,6 +175,21 @@ Public Class CollectionsTests
             f.Bouton_Valider_Dispoliste.PerformClick()
             Assert.Equal(0L, Lire("SELECT COUNT(*) FROM Timbres WHERE Lot = 'T.N'"))
             Assert.Equal(2L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 1"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LesDoublesDeLaCollectionPassentDansLaDispoliste()
+        ' Le timbre 1 a 3 exemplaires dont 1 oblitéré, le timbre 2 un seul ; le timbre 3 a déjà une
+        ' ligne dans la Dispoliste (clef 4).
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot, NombreTotal, NombreOblitere) VALUES (1, 'France', '10', 2000, NULL, 3, 1), (2, 'France', '11', 2000, NULL, 1, 0), (3, 'France', '12', 2000, NULL, 2, 2), (4, 'France', '12', 2000, 'T.N', 1, 0)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1, 2, 3)
+            Liste(f, f.ListBox_Dispoliste, f.ListBox_Clés_Dispoliste, "뀭뀄", 4)
+            f.DANSLADISPOLISTEToolStripMenuItem.PerformClick()
+            ' Chaque timbre garde un exemplaire, neuf de préférence.
+            Assert.Equal("1:1:0,2:1:0,3:1:1", Lire("SELECT group_concat(Clef || ':' || NombreTotal || ':' || NombreOblitere) FROM Timbres WHERE Lot IS NULL"))
+            Assert.Equal("10:2:1,12:2:1", Lire("SELECT group_concat(Numero || ':' || NombreTotal || ':' || NombreOblitere) FROM (SELECT * FROM Timbres WHERE Lot = 'T.N' ORDER BY Numero)"))
         End Using
     End Sub
 
