@@ -193,4 +193,28 @@ Public Class CollectionsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LesOblitteresEnTropPassentDansLaDispoliste()
+        ' 5 exemplaires dont 3 oblitérés : 2 oblitérés passent dans la Dispoliste.
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot, NombreTotal, NombreOblitere) VALUES (1, 'France', '10', 2000, NULL, 5, 3), (2, 'France', '9', 1999, 'T.N', 1, 0)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1)
+            f.DéplacerLesDoublesOblVersLaDispolisteToolStripMenuItem.PerformClick()
+            Assert.Equal("3:1", Lire("SELECT NombreTotal || ':' || NombreOblitere FROM Timbres WHERE Clef = 1"))
+            Assert.Equal("2:2", Lire("SELECT NombreTotal || ':' || NombreOblitere FROM Timbres WHERE Lot = 'T.N' AND Numero = '10'"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LesNeufsEnTropPassentDansLaDispoliste()
+        ' 6 exemplaires dont 2 oblitérés : 3 des 4 neufs passent dans la Dispoliste.
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot, NombreTotal, NombreOblitere) VALUES (1, 'France', '10', 2000, NULL, 6, 2), (2, 'France', '9', 1999, 'T.N', 1, 0)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1)
+            f.DéplacerLesDoublesNVersLaDispolisteToolStripMenuItem.PerformClick()
+            Assert.Equal("3:2", Lire("SELECT NombreTotal || ':' || NombreOblitere FROM Timbres WHERE Clef = 1"))
+            Assert.Equal("3:0", Lire("SELECT NombreTotal || ':' || NombreOblitere FROM Timbres WHERE Lot = 'T.N' AND Numero = '10'"))
+        End Using
+    End Sub
+
 End Class
