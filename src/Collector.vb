@@ -3372,20 +3372,20 @@ Partial Public Class Collector
         '
         'ListBox_PagesAlbum
         '
-        Me.ListBox_PagesAlbum.Location = New System.Drawing.Point(8, 8)
-        Me.ListBox_PagesAlbum.Size = New System.Drawing.Size(200, 120)
+        Me.ListBox_PagesAlbum.Location = New System.Drawing.Point(8, 34)
+        Me.ListBox_PagesAlbum.Size = New System.Drawing.Size(200, 100)
         Me.ListBox_PagesAlbum.Name = "ListBox_PagesAlbum"
         '
         'ListBox_PaysAlbum
         '
-        Me.ListBox_PaysAlbum.Location = New System.Drawing.Point(238, 8)
-        Me.ListBox_PaysAlbum.Size = New System.Drawing.Size(200, 120)
+        Me.ListBox_PaysAlbum.Location = New System.Drawing.Point(238, 34)
+        Me.ListBox_PaysAlbum.Size = New System.Drawing.Size(200, 100)
         Me.ListBox_PaysAlbum.Name = "ListBox_PaysAlbum"
         '
         'ListBox_AnnéesAlbum
         '
-        Me.ListBox_AnnéesAlbum.Location = New System.Drawing.Point(468, 8)
-        Me.ListBox_AnnéesAlbum.Size = New System.Drawing.Size(200, 120)
+        Me.ListBox_AnnéesAlbum.Location = New System.Drawing.Point(468, 34)
+        Me.ListBox_AnnéesAlbum.Size = New System.Drawing.Size(200, 100)
         Me.ListBox_AnnéesAlbum.Name = "ListBox_AnnéesAlbum"
         '
         'TrackBar1
@@ -6083,6 +6083,10 @@ Partial Public Class Collector
         Me.ComboBox_Qualité.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
         Me.ComboBox_QualitéDispo.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
         Me.ComboBox_QualitéManco.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
+        ' The rates the value of the chosen entries (54) is computed at, by index: 0 the prices read
+        ' in each stamp's description, then 100 %, 2/3, 50 %, 1/3, 10 % and nothing of the ratings.
+        Me.ToolStripComboBox1.Items.AddRange(New Object() {"Prix de la description", "100 %", "66 %", "50 %", "33 %", "10 %", "0 %"})
+        Me.ToolStripComboBox2.Items.AddRange(New Object() {"Prix de la description", "100 %", "66 %", "50 %", "33 %", "10 %", "0 %"})
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"

@@ -217,4 +217,23 @@ Public Class CollectionsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaValeurDesTimbresChoisisSuitLeTauxOuLePrixDeLaDescription()
+        ' 3 neufs cotés 2 et 2 oblitérés cotés 1,5 ; puis 4 exemplaires à « 50c ».
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, CoteNeuf, CoteOblitere, NombreTotal, NombreOblitere, ValeurCouleur) VALUES (1, 'France', '10', 2000, 2, 1.5, 5, 2, 'rouge'), (2, 'France', '11', 2000, 9, 9, 4, 1, '50c bleu')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1, 2)
+            f.Liste_Timbres2.SetSelected(0, True)
+            f.ToolStripComboBox1.SelectedIndex = 3
+            f.AffecterLesPrixÀLaCollectionToolStripMenuItem.PerformClick()
+            ' (3 × 2 + 2 × 1,5) à 50 %.
+            Assert.Equal(4.5, Lire("SELECT Prix FROM Timbres WHERE Clef = 1"))
+            f.Liste_Timbres2.ClearSelected()
+            f.Liste_Timbres2.SetSelected(1, True)
+            f.ToolStripComboBox1.SelectedIndex = 0
+            f.AffecterLesPrixÀLaCollectionToolStripMenuItem.PerformClick()
+            Assert.Equal(2.0, Lire("SELECT Prix FROM Timbres WHERE Clef = 2"))
+        End Using
+    End Sub
+
 End Class
