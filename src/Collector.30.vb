@@ -25,9 +25,10 @@ Partial Public Class Collector
 
     ''' <summary>
     ''' Refreshes the photo count and the count and rating labels for the chosen country or lot,
-    ''' then calls Mise_à_jour_des_nouveaux_objets.
+    ''' then calls Mise_à_jour_des_nouveaux_objets. Runs as the Collections page, which shows these
+    ''' labels, is entered.
     ''' </summary>
-    Private Sub Trier_les_Objets_Sélectionnés()
+    Private Sub Trier_les_Objets_Sélectionnés() Handles TabPage_Timbre.Enter
 
         Dim Quantité_de_pays As OleDbCommand
         Dim Reconstituer_Objets_Sélectionnés As OleDbCommand

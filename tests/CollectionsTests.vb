@@ -236,4 +236,24 @@ Public Class CollectionsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaPageDesCollectionsMontreLesStatistiquesDuPaysChoisi()
+        ' 3 timbres de France au catalogue, 2 en collection dont une série ; une ligne de la
+        ' Dispoliste n'est pas comptée.
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot, NombreTotal, Etat) VALUES (1, 'France', '10', 2000, NULL, 1, 'C000010000'), (2, 'France', '11', 2000, NULL, 2, '0000010000'), (3, 'France', '12', 2000, NULL, 0, 'C000000000'), (4, 'France', '10', 2000, 'T.N', 1, '0000010000'), (5, 'Belgique', '1', 2000, NULL, 1, '0000010000')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            ' Le pays choisi au catalogue.
+            Try
+                f.Liste_Pays.SelectedItem = "France"
+            Catch ex As Exception
+                ' Sur cette branche, la liste des années du pays (Collector.14) tient sur des chaînes cachées.
+            End Try
+            f.Onglets.SelectedIndex = 2
+            f.ActiveControl = f.Bouton_Valider_Collection
+            Assert.Equal("Pays : France", f.Label_Titre_Pays.Text)
+            Assert.Equal("Sélection France : 3 timbres", f.Label_NbTimbres_Pays.Text)
+            Assert.Equal("Séries : 2 au catalogue, 1 en collection.", f.Label_EtatPays.Text)
+        End Using
+    End Sub
+
 End Class
