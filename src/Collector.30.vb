@@ -690,9 +690,10 @@ Partial Public Class Collector
 
     ''' <summary>
     ''' Valeur decides which list is read and which handler follows. A value matching none of the
-    ''' three cases only sets the two flags.
+    ''' three cases only sets the two flags. Runs as the series box of an entry's panel is clicked:
+    ''' the chosen entries of the active list change their series mark.
     ''' </summary>
-    Private Sub Check_Catalogue_Click(ByVal Expéditeur As Object, ByVal E As System.EventArgs)
+    Private Sub Check_Catalogue_Click(ByVal Expéditeur As Object, ByVal E As System.EventArgs) Handles CheckBox_Série.Click, CheckBox_SérieManco.Click, CheckBox_SérieDispo.Click
 
         Dim NuméroDeIndice As Integer
         Dim ValeurMémorisée As Object

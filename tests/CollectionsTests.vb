@@ -256,4 +256,17 @@ Public Class CollectionsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaCaseSerieMarqueLesEntreesChoisiesDeLaCollection()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, NombreTotal, Etat) VALUES (1, 'France', '10', 2000, 1, '0000010000'), (2, 'France', '11', 2000, 1, 'C000010000'), (3, 'France', '12', 2000, 1, '0000010000')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1, 2, 3)
+            f.Liste_Timbres2.SetSelected(0, True)
+            f.Liste_Timbres2.SetSelected(1, True)
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.CheckBox_Série, {EventArgs.Empty})
+            ' La marque de série (1er caractère de l'état) s'inverse sur les entrées choisies.
+            Assert.Equal("C000010000,0000010000,0000010000", Lire("SELECT group_concat(Etat) FROM (SELECT Etat FROM Timbres ORDER BY Clef)"))
+        End Using
+    End Sub
+
 End Class
