@@ -269,4 +269,26 @@ Public Class CollectionsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LeNomDeLUtilisateurSeSaisitSurSonEtiquette()
+        Using f = Demarrer()
+            ' La boîte de saisie (InputBox) reçoit le nom, puis OK.
+            Dim t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each g As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If g IsNot f AndAlso g.Controls.OfType(Of TextBox).Any() Then
+                                           g.Controls.OfType(Of TextBox).First().Text = "  Jean de la Fontaine et ses fables  "
+                                           g.Controls.OfType(Of Button).First().PerformClick()
+                                       End If
+                                   Next
+                               End Sub
+            t.Start()
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Label_Compte, {EventArgs.Empty})
+            t.Stop()
+            ' Sans les espaces autour, limité à 20 caractères.
+            Assert.Equal("Jean de la Fontaine ", f.Label_Compte.Text)
+            Assert.Equal("Jean de la Fontaine ", f.TextBox_Pseudo.Text)
+        End Using
+    End Sub
+
 End Class
