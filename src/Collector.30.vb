@@ -25,9 +25,10 @@ Partial Public Class Collector
 
     ''' <summary>
     ''' Refreshes the photo count and the count and rating labels for the chosen country or lot,
-    ''' then calls Mise_à_jour_des_nouveaux_objets.
+    ''' then calls Mise_à_jour_des_nouveaux_objets. Runs as the Collections page, which shows these
+    ''' labels, is entered.
     ''' </summary>
-    Private Sub Trier_les_Objets_Sélectionnés()
+    Private Sub Trier_les_Objets_Sélectionnés() Handles TabPage_Timbre.Enter
 
         Dim Quantité_de_pays As OleDbCommand
         Dim Reconstituer_Objets_Sélectionnés As OleDbCommand
@@ -689,9 +690,10 @@ Partial Public Class Collector
 
     ''' <summary>
     ''' Valeur decides which list is read and which handler follows. A value matching none of the
-    ''' three cases only sets the two flags.
+    ''' three cases only sets the two flags. Runs as the series box of an entry's panel is clicked:
+    ''' the chosen entries of the active list change their series mark.
     ''' </summary>
-    Private Sub Check_Catalogue_Click(ByVal Expéditeur As Object, ByVal E As System.EventArgs)
+    Private Sub Check_Catalogue_Click(ByVal Expéditeur As Object, ByVal E As System.EventArgs) Handles CheckBox_Série.Click, CheckBox_SérieManco.Click, CheckBox_SérieDispo.Click
 
         Dim NuméroDeIndice As Integer
         Dim ValeurMémorisée As Object
