@@ -575,10 +575,10 @@ Partial Public Class Collector
 
     ''' <summary>
     ''' Affiche dans la grille des recherches les timbres du lot spécial choisi : la Mancoliste pour
-    ''' le type 9 (T.P), la Dispoliste pour le type 10 (T.N).
+    ''' le type 9 (lot T.P), la Dispoliste pour le type 10 (lot T.N).
     ''' </summary>
     Private Sub Affiche_Lots()
-        Dim Lot_Spécial As String = If(id_30 = 9, "Mancoliste", "Dispoliste")
+        Dim Lot_Spécial As String = If(id_30 = 9, "T.P", "T.N")
         zp = uSQL.uAllFields & uSQL.uAndNotLike & GetStringSQL(Lot_Spécial) & " ORDER BY Numero"
         Lire_Timbres_Recherche()
     End Sub
