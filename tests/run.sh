@@ -19,12 +19,14 @@ export HOME="$PWD/home"
 mkdir -p "$HOME"
 xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
 rc=$?
-# Mono on Xvfb may abort at random (a signal, rc >= 128) before the runner ends: run once more.
-if [ $rc -ge 128 ]; then
+# Mono on Xvfb may abort at random (libgdiplus in a finalizer: a signal, rc >= 128) before the
+# runner ends: run the tests again, twice at most.
+for essai in 2 3; do
+    [ $rc -ge 128 ] || break
     echo "The test runner stopped on a signal ($rc); running the tests again."
     xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
     rc=$?
-fi
+done
 kill $ftp_pid 2>/dev/null
 python3 - <<'PY'
 import xml.etree.ElementTree as ET
