@@ -165,6 +165,9 @@ Partial Public Class Collector
 
         ' Setting SelectedIndex may raise that list's own selection handler.
         If Me.List_Timbres.Items.Count > 0 Then
+            ' The photo of the selected stamp is kept in the folder of its country, under its
+            ' number (txt_3): Images\<pays>\<numero>.jpg, where the album finds it.
+            Chemin_Destination = Dossier_Appli & dfzr_Images & Trim(Me.ListBox_PaysAlbum.Text) & dfzr_slash & Textes(1, 3) & dfzr_suffixeImageCodifiee
             Me.List_Timbres.SelectedIndex = 0
         ElseIf Me.ComboBoxListArticles.Items.Count > 0 Then
             Me.ComboBoxListArticles.SelectedIndex = 0
@@ -580,13 +583,66 @@ Partial Public Class Collector
 
     ' Save the descriptions of one image, of several images, or of a loose number; a failure
     ' sets Erreur = 1. Erreur_Enregistrement shows the outcome.
+    ' One image: the texts of the three boxes go to the page's selected image (its Nom_Image);
+    ' with no image selected, to every image of the page (none on a blank page).
     Private Sub Enregistrer_Seule_Image()
+        Dim Condition As String = Colonne_Album() & " = ? AND Page = ?"
+        Dim Valeurs As New List(Of Object) From {Trim(Me.ListBox_PaysAlbum.Text), Trim(Me.ListBox_PagesAlbum.Text)}
+        If Me.List_Timbres.SelectedIndex <> -1 Then
+            Condition &= " AND Nom_Image = ?"
+            Valeurs.Add(Textes(Me.List_Timbres.SelectedIndex + 1, 0))
+        End If
+        Call Enreg_Textes(Trim(Me.TextBox_TexteDescrMini_1.Text), Trim(Me.TextBox_TexteDescrMini_2.Text), Trim(Me.TextBox_TexteDescrMini_3.Text), Condition, Valeurs)
     End Sub
 
+    ' Several images: the stamps selected in the catalogue list (numbers of the chosen country)
+    ' that stand on this page.
     Private Sub Enreg_Multi_Image(ByVal Pays As String, ByVal Lot As String, ByVal Numero As String)
+        For Each Numero_Timbre As Object In Me.Liste_Timbres.SelectedItems
+            Call Enreg_Textes(Pays, Lot, Numero, "Pays = ? AND Numero = ? AND Page = ?", New List(Of Object) From {CStr(Me.Liste_Pays.SelectedItem), CStr(Numero_Timbre), Trim(Me.ListBox_PagesAlbum.Text)})
+            If Erreur = 1 Then Exit Sub
+        Next
     End Sub
 
+    ' A loose number: the stamp of that country and number on this page takes the lot too.
     Private Sub Enreg_Num_Avulse(ByVal Pays As String, ByVal Lot As String, ByVal Numero As String)
+        Try
+            Dim Commande As OleDb.OleDbCommand = BddTimbres.CreateCommand()
+            Commande.CommandText = "UPDATE Timbres SET Lot = ? WHERE Pays = ? AND Numero = ? AND Page = ?"
+            Commande.Parameters.AddWithValue("Lot", Lot)
+            Commande.Parameters.AddWithValue("Pays", Pays)
+            Commande.Parameters.AddWithValue("Numero", Numero)
+            Commande.Parameters.AddWithValue("Page", Trim(Me.ListBox_PagesAlbum.Text))
+            Commande.ExecuteNonQuery()
+        Catch ex As Exception
+            Erreur = 1
+            Exit Sub
+        End Try
+        Call Enreg_Textes(Pays, Lot, Numero, "Pays = ? AND Numero = ? AND Page = ?", New List(Of Object) From {Pays, Numero, Trim(Me.ListBox_PagesAlbum.Text)})
+    End Sub
+
+    ' The album's rows are those of its binder (a country) or of its lot, as the page's queries read.
+    Private Function Colonne_Album() As String
+        If Me.Liste_Pays.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) <> -1 And Me.Liste_Lots_Thèmes.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) = -1 Then Return "Classeur"
+        Return "Lot"
+    End Function
+
+    ' Writes the country, lot and number texts (txt_1, txt_2, txt_3) on the rows of Timbres
+    ' matching the condition; a failure sets Erreur = 1.
+    Private Sub Enreg_Textes(ByVal Pays As String, ByVal Lot As String, ByVal Numero As String, ByVal Condition As String, ByVal Valeurs As List(Of Object))
+        Try
+            Dim Commande As OleDb.OleDbCommand = BddTimbres.CreateCommand()
+            Commande.CommandText = "UPDATE Timbres SET txt_1 = ?, txt_2 = ?, txt_3 = ? WHERE " & Condition
+            Commande.Parameters.AddWithValue("txt_1", Pays)
+            Commande.Parameters.AddWithValue("txt_2", Lot)
+            Commande.Parameters.AddWithValue("txt_3", Numero)
+            For Each Valeur As Object In Valeurs
+                Commande.Parameters.AddWithValue("Valeur", Valeur)
+            Next
+            Commande.ExecuteNonQuery()
+        Catch ex As Exception
+            Erreur = 1
+        End Try
     End Sub
 
     Private Sub Erreur_Enregistrement()

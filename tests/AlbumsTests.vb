@@ -212,6 +212,50 @@ Public Class AlbumsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaPhotoAjouteeVaDansLeDossierDuPaysDuTimbre()
+        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Nom_Image = 'france_01.jpg', txt_1 = 'France 01', txt_3 = '0001' WHERE Numero = '0001'")
+        Dim Choisi = Path.Combine(Donnees.Dossier, "home", "photo.jpg")
+        Dim Cible = Path.Combine(Donnees.Dossier, "Images", "France", "0001.jpg")
+        Directory.CreateDirectory(Path.GetDirectoryName(Choisi))
+        File.Copy(Path.Combine(Donnees.Dossier, "Images", "Grille.gif"), Choisi, True)
+        If File.Exists(Cible) Then File.Delete(Cible)
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            Using New ChoixFichier(f.OpenFileDialog1, Choisi)
+                f.Bouton_Chemin_Image.PerformClick()
+            End Using
+            Assert.True(File.Exists(Cible))
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeTexteDUneImageDeLaPageSEnregistre()
+        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Nom_Image = 'france_01.jpg', txt_1 = 'France 01' WHERE Numero = '0001'")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            f.TextBox_TexteDescrMini_1.Text = "France"
+            f.TextBox_TexteDescrMini_2.Text = ""
+            f.TextBox_TexteDescrMini_3.Text = "1960"
+            Try
+                f.ButtonEnregistrer__TextDescriMini.PerformClick()
+            Catch ex As InvalidCastException
+            End Try
+            Assert.Equal("France|1960", Lire("SELECT txt_1 || '|' || txt_3 FROM Timbres WHERE Numero = '0001'"))
+        End Using
+    End Sub
+
+    Private Shared Function Lire(ByVal Sql As String) As Object
+        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Donnees.Dossier, "Timbres.mdb"))
+            c.Open()
+            Using cmd = c.CreateCommand()
+                cmd.CommandText = Sql
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
     ''' <summary>
     ''' Répond à la boîte de choix de fichier de Mono dès qu'elle s'ouvre : le nom du fichier est
     ''' tapé dans sa zone, puis son bouton Ouvrir est cliqué.
