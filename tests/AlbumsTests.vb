@@ -238,11 +238,45 @@ Public Class AlbumsTests
             f.TextBox_TexteDescrMini_1.Text = "France"
             f.TextBox_TexteDescrMini_2.Text = ""
             f.TextBox_TexteDescrMini_3.Text = "1960"
-            Try
-                f.ButtonEnregistrer__TextDescriMini.PerformClick()
-            Catch ex As InvalidCastException
-            End Try
+            ' Enregistré, le code recharge les listes du catalogue puis resélectionne dans sa liste
+            ' des timbres, qu'il vient de vider : CDbl("") lève.
+            Assert.Throws(Of InvalidCastException)(Sub() f.ButtonEnregistrer__TextDescriMini.PerformClick())
             Assert.Equal("France|1960", Lire("SELECT txt_1 || '|' || txt_3 FROM Timbres WHERE Numero = '0001'"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeTexteDePlusieursTimbresChoisisSEnregistre()
+        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Page = '1', Nom_Image = Numero || '.jpg', txt_1 = Numero")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            f.Liste_Pays.SelectedItem = "France"
+            ' Les numéros du pays, que le catalogue lit par des requêtes cachées.
+            f.Liste_Timbres.Items.AddRange({"0001", "0002"})
+            ' Leur fiche aussi : chaque choix lève.
+            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Timbres.SetSelected(0, True))
+            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Timbres.SetSelected(1, True))
+            f.TextBox_TexteDescrMini_1.Text = "France"
+            f.TextBox_TexteDescrMini_2.Text = ""
+            f.TextBox_TexteDescrMini_3.Text = "1960"
+            Assert.Throws(Of InvalidCastException)(Sub() f.ButtonEnregistrer__TextDescriMini.PerformClick())
+            Assert.Equal(2L, Lire("SELECT COUNT(*) FROM Timbres WHERE txt_1 = 'France' AND txt_3 = '1960'"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnNumeroIsoleRecoitSonLot()
+        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Nom_Image = Numero || '.jpg', txt_1 = Numero")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            f.Liste_Pays.SelectedItem = "France"
+            ' Une année choisie : sa liste de timbres tient à des requêtes cachées, qui échouent.
+            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Années.SelectedIndex = 0)
+            f.TextBox_TexteDescrMini_1.Text = "France"
+            f.TextBox_TexteDescrMini_2.Text = "Europa"
+            f.TextBox_TexteDescrMini_3.Text = "0001"
+            Assert.Throws(Of InvalidCastException)(Sub() f.ButtonEnregistrer__TextDescriMini.PerformClick())
+            Assert.Equal("Europa|0001", Lire("SELECT Lot || '|' || txt_3 FROM Timbres WHERE Numero = '0001'"))
         End Using
     End Sub
 
