@@ -11,10 +11,11 @@ Public Class AlbumsTests
     Private Shared ReadOnly Page As String = Path.Combine(Donnees.Dossier, "Album.htm")
     Private Shared ReadOnly Listing As String = Path.Combine(Donnees.Dossier, "Site Web", "listing.txt")
     Private Shared ReadOnly Filigranes As String() = {"Filigrane.gif", "Filigrane_vert.gif", "Filigrane_rouge.gif"}
+    Private Shared ReadOnly Photo As String = Path.Combine(Donnees.Dossier, "Images", "France", "0001.jpg")
 
     Public Sub New()
         Donnees.Repartir()
-        For Each f In {Page, Listing}.Concat(Filigranes.Select(Function(n) Path.Combine(Donnees.Dossier, "Images", n)))
+        For Each f In {Page, Listing, Photo}.Concat(Filigranes.Select(Function(n) Path.Combine(Donnees.Dossier, "Images", n)))
             If File.Exists(f) Then File.Delete(f)
         Next
         ' Une connexion à Internet il y a trois jours : la base s'ouvre au démarrage.
@@ -216,16 +217,15 @@ Public Class AlbumsTests
     Public Sub LaPhotoAjouteeVaDansLeDossierDuPaysDuTimbre()
         Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Nom_Image = 'france_01.jpg', txt_1 = 'France 01', txt_3 = '0001' WHERE Numero = '0001'")
         Dim Choisi = Path.Combine(Donnees.Dossier, "home", "photo.jpg")
-        Dim Cible = Path.Combine(Donnees.Dossier, "Images", "France", "0001.jpg")
         Directory.CreateDirectory(Path.GetDirectoryName(Choisi))
         File.Copy(Path.Combine(Donnees.Dossier, "Images", "Grille.gif"), Choisi, True)
-        If File.Exists(Cible) Then File.Delete(Cible)
         Using m As New Donnees.Messages(), f = Demarrer()
             f.ListBox_PagesAlbum.SelectedIndex = 0
             Using New ChoixFichier(f.OpenFileDialog1, Choisi)
                 f.Bouton_Chemin_Image.PerformClick()
             End Using
-            Assert.True(File.Exists(Cible))
+            Assert.True(File.Exists(Photo))
+            File.Delete(Photo)
             Assert.Empty(m.Textes)
         End Using
     End Sub
