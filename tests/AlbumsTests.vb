@@ -11,10 +11,11 @@ Public Class AlbumsTests
     Private Shared ReadOnly Page As String = Path.Combine(Donnees.Dossier, "Album.htm")
     Private Shared ReadOnly Listing As String = Path.Combine(Donnees.Dossier, "Site Web", "listing.txt")
     Private Shared ReadOnly Filigranes As String() = {"Filigrane.gif", "Filigrane_vert.gif", "Filigrane_rouge.gif"}
+    Private Shared ReadOnly Photo As String = Path.Combine(Donnees.Dossier, "Images", "France", "0001.jpg")
 
     Public Sub New()
         Donnees.Repartir()
-        For Each f In {Page, Listing}.Concat(Filigranes.Select(Function(n) Path.Combine(Donnees.Dossier, "Images", n)))
+        For Each f In {Page, Listing, Photo}.Concat(Filigranes.Select(Function(n) Path.Combine(Donnees.Dossier, "Images", n)))
             If File.Exists(f) Then File.Delete(f)
         Next
         ' Une connexion à Internet il y a trois jours : la base s'ouvre au démarrage.
@@ -211,6 +212,83 @@ Public Class AlbumsTests
             Assert.Equal("", Donnees.LireRegistre("header"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub LaPhotoAjouteeVaDansLeDossierDuPaysDuTimbre()
+        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Nom_Image = 'france_01.jpg', txt_1 = 'France 01', txt_3 = '0001' WHERE Numero = '0001'")
+        Dim Choisi = Path.Combine(Donnees.Dossier, "home", "photo.jpg")
+        Directory.CreateDirectory(Path.GetDirectoryName(Choisi))
+        File.Copy(Path.Combine(Donnees.Dossier, "Images", "Grille.gif"), Choisi, True)
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            Using New ChoixFichier(f.OpenFileDialog1, Choisi)
+                f.Bouton_Chemin_Image.PerformClick()
+            End Using
+            Assert.True(File.Exists(Photo))
+            File.Delete(Photo)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeTexteDUneImageDeLaPageSEnregistre()
+        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Nom_Image = 'france_01.jpg', txt_1 = 'France 01' WHERE Numero = '0001'")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            f.TextBox_TexteDescrMini_1.Text = "France"
+            f.TextBox_TexteDescrMini_2.Text = ""
+            f.TextBox_TexteDescrMini_3.Text = "1960"
+            ' Enregistré, le code recharge les listes du catalogue puis resélectionne dans sa liste
+            ' des timbres, qu'il vient de vider : CDbl("") lève.
+            Assert.Throws(Of InvalidCastException)(Sub() f.ButtonEnregistrer__TextDescriMini.PerformClick())
+            Assert.Equal("France|1960", Lire("SELECT txt_1 || '|' || txt_3 FROM Timbres WHERE Numero = '0001'"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeTexteDePlusieursTimbresChoisisSEnregistre()
+        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Page = '1', Nom_Image = Numero || '.jpg', txt_1 = Numero")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            f.Liste_Pays.SelectedItem = "France"
+            ' Les numéros du pays, que le catalogue lit par des requêtes cachées.
+            f.Liste_Timbres.Items.AddRange({"0001", "0002"})
+            ' Leur fiche aussi : chaque choix lève.
+            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Timbres.SetSelected(0, True))
+            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Timbres.SetSelected(1, True))
+            f.TextBox_TexteDescrMini_1.Text = "France"
+            f.TextBox_TexteDescrMini_2.Text = ""
+            f.TextBox_TexteDescrMini_3.Text = "1960"
+            Assert.Throws(Of InvalidCastException)(Sub() f.ButtonEnregistrer__TextDescriMini.PerformClick())
+            Assert.Equal(2L, Lire("SELECT COUNT(*) FROM Timbres WHERE txt_1 = 'France' AND txt_3 = '1960'"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnNumeroIsoleRecoitSonLot()
+        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Nom_Image = Numero || '.jpg', txt_1 = Numero")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            f.Liste_Pays.SelectedItem = "France"
+            ' Une année choisie : sa liste de timbres tient à des requêtes cachées, qui échouent.
+            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Années.SelectedIndex = 0)
+            f.TextBox_TexteDescrMini_1.Text = "France"
+            f.TextBox_TexteDescrMini_2.Text = "Europa"
+            f.TextBox_TexteDescrMini_3.Text = "0001"
+            Assert.Throws(Of InvalidCastException)(Sub() f.ButtonEnregistrer__TextDescriMini.PerformClick())
+            Assert.Equal("Europa|0001", Lire("SELECT Lot || '|' || txt_3 FROM Timbres WHERE Numero = '0001'"))
+        End Using
+    End Sub
+
+    Private Shared Function Lire(ByVal Sql As String) As Object
+        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Donnees.Dossier, "Timbres.mdb"))
+            c.Open()
+            Using cmd = c.CreateCommand()
+                cmd.CommandText = Sql
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
 
     ''' <summary>
     ''' Répond à la boîte de choix de fichier de Mono dès qu'elle s'ouvre : le nom du fichier est
