@@ -28,7 +28,7 @@ Partial Public Class Collector
         Dim NbPartiel As Integer
 
         MoisChoisi = Mois.SelectedItem
-        AgentChoisi = Agent.SelectedItem
+        AgentChoisi = ComboBox_Activités.SelectedItem
         AnneeChoisie = Annee.SelectedItem
 
         If AnneeChoisie = 0 Then
@@ -185,7 +185,7 @@ Partial Public Class Collector
                 If Mois.Items.IndexOf(Choix) <> -1 Then
                     Requete.CommandText = Language.Item(108) & GetStringSQL(Choix) & Language.Item(109) & GetStringSQL(FichierBrut) & Language.Item(4)
                 End If
-                If Agent.Items.IndexOf(Choix) <> -1 Then
+                If ComboBox_Activités.Items.IndexOf(Choix) <> -1 Then
                     Requete.CommandText = Language.Item(110) & GetStringSQL(Choix) & Language.Item(111) & GetStringSQL(FichierBrut) & Language.Item(4)
                 End If
                 Reader = Requete.ExecuteReader
@@ -208,7 +208,7 @@ Partial Public Class Collector
                 Dim Requete_loc As OleDbCommand
                 Requete_loc = BddTimbres.CreateCommand()
                 ' The count is taken on the agent when the choice is an agent, as the lookup above.
-                Requete_loc.CommandText = If(Agent.Items.IndexOf(Choix) <> -1, Language.Item(16) & GetStringSQL(Choix) & Language.Item(111), Language.Item(9) & GetStringSQL(Choix) & Language.Item(109)) & GetStringSQL(FichierLoc) & Language.Item(4)
+                Requete_loc.CommandText = If(ComboBox_Activités.Items.IndexOf(Choix) <> -1, Language.Item(16) & GetStringSQL(Choix) & Language.Item(111), Language.Item(9) & GetStringSQL(Choix) & Language.Item(109)) & GetStringSQL(FichierLoc) & Language.Item(4)
 
                 ' A count above 1 adds the file name to the duplicate list.
                 If Requete_loc.ExecuteScalar > 1 Then

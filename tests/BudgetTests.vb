@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 
 ''' <summary>
 ''' L'onglet Budget : les lignes d'activité (ajout, listes et totaux, modification, suppression),
@@ -153,6 +154,20 @@ Public Class BudgetTests
             Assert.Equal("2 lignes avec un prix, dont 1 avec une cote et 1 sans cote.", f.TimbresLoc.Text)
             Assert.Equal("Cote des lignes avec un prix : " & FormatCurrency(20) & ", total des prix : " & FormatCurrency(45) & ".", f.ProdsV.Text)
             Assert.Equal("Prix moyen d'une ligne : " & FormatCurrency(22.5) & ".", f.PanierMoyen.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LesStatistiquesDUneActiviteSontCellesDeSesLignesDeLAnnee()
+        TroisLignes()
+        Donnees.Executer("INSERT INTO Activites (Clef, Activite, Cote, Prix, DateActivite) VALUES (4, 'Neuf', 100, 100, '10/03/2023')")
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            GetType(ComboBox).GetMethod("OnDropDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ComboBox_Activités, {EventArgs.Empty})
+            f.ComboBox_Activités.SelectedItem = "Neuf"
+            f.Annee.SelectedItem = "2024"
+            f.Bouton_Statistiques.PerformClick()
+            Assert.Equal("Année 2024 : 1 ligne d'activité.", f.NbTimbres.Text)
+            Assert.Equal("Cote des lignes de 2024 : " & FormatCurrency(8) & ".", f.TimbreV.Text)
         End Using
     End Sub
 

@@ -81,7 +81,6 @@ CREATE TABLE Activites (
     DateActivite TEXT(30),
     Pays TEXT(100),
     Mois TEXT(20),
-    Agent TEXT(100),
     PieceJointe TEXT(255)
 );
 -- Albums : textes et pochettes placés sur les pages (fenêtre de mise en page).

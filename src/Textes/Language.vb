@@ -1,7 +1,7 @@
 ''' <summary>
-''' Textes de Collector.64 : Language.Item(n). Statistiques d'une année par mois ou par agent sur la
+''' Textes de Collector.64 : Language.Item(n). Statistiques d'une année par mois ou par activité (l'agent) sur la
 ''' table Activites (le mois et l'année sont ceux de DateActivite, la date que l'onglet Budget écrit ;
-''' colonnes Agent, Cote, Prix, PieceJointe), nettoyage des pièces
+''' colonnes Activite, Cote, Prix, PieceJointe), nettoyage des pièces
 ''' jointes rangées sous Dossier_Appli\PJ\&lt;mois ou agent&gt;, adresse du serveur FTP (mêmes noms de
 ''' valeurs du registre que Collector.70) et textes d'aide. Classe partielle : d'autres fichiers
 ''' peuvent y ajouter leurs membres (Collector.56 lit Language.Data).
@@ -40,13 +40,13 @@ Partial Public NotInheritable Class Language
             Case 9 : Return "SELECT COUNT(*) FROM Activites WHERE MonthName(Month(DateActivite)) LIKE "
 
             ' Les mêmes par agent : Item(n) & 'agent' & Item(11) & année & Item(4).
-            Case 10 : Return "SELECT COUNT(*) FROM Activites WHERE Prix <> 0 AND Agent = "
+            Case 10 : Return "SELECT COUNT(*) FROM Activites WHERE Prix <> 0 AND Activite = "
             Case 11 : Return " AND Year(DateActivite) = "
-            Case 12 : Return "SELECT COUNT(*) FROM Activites WHERE Prix <> 0 AND (Cote IS NULL OR Cote = 0) AND Agent = "
-            Case 13 : Return "SELECT SUM(Cote) FROM Activites WHERE Agent = "
-            Case 14 : Return "SELECT SUM(Cote) FROM Activites WHERE Prix <> 0 AND Agent = "
-            Case 15 : Return "SELECT SUM(Prix) FROM Activites WHERE Agent = "
-            Case 16 : Return "SELECT COUNT(*) FROM Activites WHERE Agent = "
+            Case 12 : Return "SELECT COUNT(*) FROM Activites WHERE Prix <> 0 AND (Cote IS NULL OR Cote = 0) AND Activite = "
+            Case 13 : Return "SELECT SUM(Cote) FROM Activites WHERE Activite = "
+            Case 14 : Return "SELECT SUM(Cote) FROM Activites WHERE Prix <> 0 AND Activite = "
+            Case 15 : Return "SELECT SUM(Prix) FROM Activites WHERE Activite = "
+            Case 16 : Return "SELECT COUNT(*) FROM Activites WHERE Activite = "
 
             ' Étiquettes : "Année 2024 : 5 lignes d'activité."
             Case 17 : Return "Année "
@@ -91,10 +91,10 @@ Partial Public NotInheritable Class Language
             ' Ligne d'une pièce jointe pour un mois (108, 109) ou un agent (110, 111).
             Case 108 : Return "SELECT Clef FROM Activites WHERE MonthName(Month(DateActivite)) LIKE "
             Case 109 : Return " AND PieceJointe = "
-            Case 110 : Return "SELECT Clef FROM Activites WHERE Agent = "
+            Case 110 : Return "SELECT Clef FROM Activites WHERE Activite = "
             Case 111 : Return " AND PieceJointe = "
             ' Pièces jointes du choix, qu'il soit un mois ou un agent.
-            Case 112 : Return "SELECT DISTINCT PieceJointe FROM (SELECT PieceJointe, MonthName(Month(DateActivite)) AS Choix FROM Activites UNION ALL SELECT PieceJointe, Agent FROM Activites) AS PJ WHERE Choix LIKE "
+            Case 112 : Return "SELECT DISTINCT PieceJointe FROM (SELECT PieceJointe, MonthName(Month(DateActivite)) AS Choix FROM Activites UNION ALL SELECT PieceJointe, Activite FROM Activites) AS PJ WHERE Choix LIKE "
             Case 113 : Return " AND PieceJointe IS NOT NULL AND PieceJointe <> ''"
             Case 114 : Return vbCrLf
             Case 115 : Return "Pièces jointes enregistrées plusieurs fois :"
