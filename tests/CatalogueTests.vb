@@ -60,8 +60,7 @@ Public Class CatalogueTests
     End Sub
 
     <Fact>
-    Public Sub AjouterUnTimbrePrendLaCleSuivanteEtRelitLesListesDeLaFiche()
-        Donnees.Executer("INSERT INTO BddTimbres (Timbre_ID, Symbol, Annee, Pays, Administration) VALUES (4, '7', 1950, 'Belgique', NULL)")
+    Public Sub AjouterUnTimbreLeMetAuCatalogueSousLaCleSuivante()
         Using m As New Donnees.Messages(), f = Ouvrir()
             f.ComboBox_Pays.Text = "France"
             f.ComboBox_Lots.Text = "Europa"
@@ -69,9 +68,11 @@ Public Class CatalogueTests
             f.TextBox_Numero_Timbre.Text = "1830"
             f.TextBox_CoteNeuf.Text = "2.5"
             f.Bouton_Ajouter.PerformClick()
-            Assert.Equal("5|1830|1975|France|Europa|2.5", Lire("SELECT Timbre_ID || '|' || Symbol || '|' || Annee || '|' || Pays || '|' || Administration || '|' || ValeurFaciale FROM BddTimbres WHERE Symbol = '1830'"))
-            Assert.Equal({"Belgique", "France"}, Textes(f.ComboBox_Pays.Items).OrderBy(Function(p) p).ToArray())
+            Assert.Equal("6|France|Europa|1975|2.5|0000000000", Lire("SELECT Clef || '|' || Pays || '|' || Lot || '|' || Année || '|' || CoteNeuf || '|' || Etat FROM Timbres WHERE Numero = '1830'"))
+            Assert.Equal({"Belgique", "France", "Italie"}, Textes(f.ComboBox_Pays.Items).OrderBy(Function(p) p).ToArray())
             Assert.Equal({"Europa"}, Textes(f.ComboBox_Lots.Items))
+            f.Liste_Pays.SelectedItem = "France"
+            Assert.Equal({"1960", "1961", "1975"}, Textes(f.Liste_Années.Items))
             Assert.Empty(m.Textes)
         End Using
     End Sub
@@ -86,7 +87,7 @@ Public Class CatalogueTests
             ' The message goes to the information line, then the focus to the year, whose Enter
             ' handler (Collector.25) writes its hint there in place of the message.
             Assert.Same(f.TextBox_Année, f.ActiveControl)
-            Assert.Equal(0L, Lire("SELECT COUNT(*) FROM BddTimbres"))
+            Assert.Equal(0L, Lire("SELECT COUNT(*) FROM Timbres WHERE Numero = '1830'"))
             Assert.Empty(f.ComboBox_Pays.Items)
         End Using
     End Sub

@@ -39,34 +39,15 @@ CREATE TABLE Timbres (
 );
 CREATE TABLE LotsTimbres (LOT_TI_Numero TEXT(16), LOT_TI_Pays TEXT(100), LOT_TI_Lots TEXT(100), LOT_TI_Annees TEXT(30));
 CREATE TABLE LOTS (Id INTEGER PRIMARY KEY, Pays TEXT(100), [Lot/Annee- jour] TEXT(100), Choix_edition_sort DOUBLE);
--- Ajout d'un timbre par la fiche (Collector.29) : la table et les colonnes que ses requêtes nomment.
-CREATE TABLE BddTimbres (
-    Timbre_ID INTEGER PRIMARY KEY,
-    Symbol TEXT(16),
-    Annee INTEGER,
-    Denomination TEXT(128),
-    AutreDesc TEXT(512),
-    ValeurFaciale DOUBLE,
-    CoteMonetaire DOUBLE,
-    TypeCote INTEGER,
-    DegreeCote INTEGER,
-    Type INTEGER,
-    Entier TEXT(512),
-    Pays TEXT(100),
-    DateEmission TEXT(30),
-    DateSurcharge TEXT(30),
-    Numerisation DOUBLE,
-    ObservationSurcharge TEXT(50),
-    NumeroYvert TEXT(50),
-    NumeroYT TEXT(100),
-    NumeroMichel TEXT(255),
-    Autres TEXT(100),
-    Administration TEXT(100),
-    Statut TEXT(10),
-    AdministrationAnnexe TEXT(100),
-    Etat TEXT(10),
-    CheminImage TEXT(255)
-);
+-- Ajout d'un timbre par la fiche (Collector.29) : ses requêtes nomment le catalogue BddTimbres et
+-- ses colonnes d'après les champs de la fiche (Champ(n)) ; c'est la table Timbres sous d'autres noms.
+-- Les colonnes sans pendant dans Timbres (types de cote, numéro Michel, statut, administration
+-- annexe, chemin de l'image) ne sont pas gardées.
+CREATE VIEW BddTimbres AS SELECT Clef AS Timbre_ID, Numero AS Symbol, Année AS Annee, ValeurCouleur AS Denomination, Description AS AutreDesc, CoteNeuf AS ValeurFaciale, CoteOblitere AS CoteMonetaire, NULL AS TypeCote, NULL AS DegreeCote, NULL AS Type, OBS AS Entier, Pays, DateEmission, DateRetrait AS DateSurcharge, Tirage AS Numerisation, Dentelure AS ObservationSurcharge, Impression AS NumeroYvert, Graveur AS NumeroYT, NULL AS NumeroMichel, Dessinateur AS Autres, Lot AS Administration, NULL AS Statut, NULL AS AdministrationAnnexe, Etat, NULL AS CheminImage FROM Timbres;
+CREATE TRIGGER BddTimbres_Ajouter INSTEAD OF INSERT ON BddTimbres BEGIN
+    INSERT INTO Timbres (Clef, Numero, Année, ValeurCouleur, Description, CoteNeuf, CoteOblitere, OBS, Pays, DateEmission, DateRetrait, Tirage, Dentelure, Impression, Graveur, Dessinateur, Lot, Etat)
+    VALUES (NEW.Timbre_ID, NEW.Symbol, NEW.Annee, NEW.Denomination, NEW.AutreDesc, IFNULL(NEW.ValeurFaciale, 0), IFNULL(NEW.CoteMonetaire, 0), NEW.Entier, NEW.Pays, NEW.DateEmission, NEW.DateSurcharge, NEW.Numerisation, NEW.ObservationSurcharge, NEW.NumeroYvert, NEW.NumeroYT, NEW.Autres, NEW.Administration, IFNULL(NEW.Etat, '0000000000'));
+END;
 CREATE TABLE tblChoixBDD (Reference TEXT(100), Critere TEXT(100), Valeur TEXT(255), Item TEXT(255));
 -- Budget : activités, achats et ventes.
 CREATE TABLE Activites (
