@@ -443,15 +443,14 @@ Partial Public Class Collector
                 ListBox_PaysAlbum.SelectedItem = Liste_Lots_Thèmes.SelectedItem
 
                 ' A series choice on the stamps tab outranks a country choice; either applies only
-                ' while album country and year are still the placeholder. Here the binder is reset
-                ' only in mode 0, in the country branch in every mode.
+                ' while album country and year are still the placeholder. The first page is chosen
+                ' when the series has pages (none are listed when LotsTimbres holds none for it).
                 If ListBox_AnnéesAlbum.Items.Count <> 0 And ComboBoxClasseurAlbums.SelectedIndex = 0 Then
                     ListBox_AnnéesAlbum.SelectedIndex = 0
                 End If
 
-                ' ListBox_AnnéesAlbum must hold at least one item here; Exit Sub then skips the
-                ' binder and year restore below.
-                ListBox_AnnéesAlbum.SelectedIndex = 0
+                ' Exit Sub then skips the binder and year restore below.
+                If ListBox_AnnéesAlbum.Items.Count <> 0 Then ListBox_AnnéesAlbum.SelectedIndex = 0
                 Exit Sub
 
             ElseIf Liste_Pays.SelectedItem <> DicoRM.GetString("Choix") And Album_Pays = DicoRM.GetString("Choix") And CStr(Album_Annee) = DicoRM.GetString("Choix") Then
@@ -463,7 +462,6 @@ Partial Public Class Collector
                     ListBox_AnnéesAlbum.SelectedIndex = 0
                 End If
 
-                ListBox_AnnéesAlbum.SelectedIndex = 0
                 Exit Sub
 
             ElseIf Album_Pays <> DicoRM.GetString("Choix") Then

@@ -150,4 +150,29 @@ Public Class CatalogueTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LOngletDesAlbumsPrendLePaysChoisiAuCatalogue()
+        ' LotsTimbres has no page for France: the album's page list stays empty.
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            f.Liste_Pays.SelectedItem = "France"
+            f.Onglets.SelectedIndex = 3
+            Application.DoEvents()
+            Assert.Equal({"Belgique", "France", "Italie", "Europa"}, Textes(f.ListBox_PaysAlbum.Items))
+            Assert.Equal("France", f.ListBox_PaysAlbum.SelectedItem)
+            Assert.Empty(f.ListBox_AnnéesAlbum.Items)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LOngletDesAlbumsPrendLeLotChoisiAuCatalogue()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            f.Liste_Lots_Thèmes.SelectedItem = "Europa"
+            f.Onglets.SelectedIndex = 3
+            Application.DoEvents()
+            Assert.Equal("Europa", f.ListBox_PaysAlbum.SelectedItem)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
 End Class
