@@ -548,10 +548,11 @@ Partial Public Class Collector
 
         If Me.Liste_Timbres.Items.Count = 1 Then
             Me.Liste_Timbres.SelectedIndex = 0
-        Else
+        ElseIf Nom_Image_Affichee <> "" Then
             ' Selects the last entry equal to WTxt4, which assumes matching entries are adjacent.
-            ' Matches at 4, 5 and 6 give 4 + 3 - 1 = 6. With more than one entry and no match,
-            ' Nom_Image_Affichee stays "" and CDbl throws.
+            ' Matches at 4, 5 and 6 give 4 + 3 - 1 = 6. Chargement_Choix has emptied the list and
+            ' only a year chosen in the catalogue refills it, so with no match (an empty list, or
+            ' no reference typed) nothing is selected, as Collector.24's IndexOf leaves -1.
             Me.Liste_Timbres.SelectedIndex = CInt(CDbl(Nom_Image_Affichee) + cptimages - 1)
         End If
 

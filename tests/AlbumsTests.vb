@@ -238,10 +238,14 @@ Public Class AlbumsTests
             f.TextBox_TexteDescrMini_1.Text = "France"
             f.TextBox_TexteDescrMini_2.Text = ""
             f.TextBox_TexteDescrMini_3.Text = "1960"
-            ' Enregistré, le code recharge les listes du catalogue puis resélectionne dans sa liste
-            ' des timbres, qu'il vient de vider : CDbl("") lève.
-            Assert.Throws(Of InvalidCastException)(Sub() f.ButtonEnregistrer__TextDescriMini.PerformClick())
+            ' Enregistré, le code recharge les listes du catalogue et y resélectionne le pays ; la
+            ' page reste choisie et aucune erreur ne paraît.
+            f.ButtonEnregistrer__TextDescriMini.PerformClick()
             Assert.Equal("France|1960", Lire("SELECT txt_1 || '|' || txt_3 FROM Timbres WHERE Numero = '0001'"))
+            Assert.Equal("France", f.Liste_Pays.SelectedItem)
+            Assert.Equal(0, f.ListBox_PagesAlbum.SelectedIndex)
+            Assert.Equal(0, f.List_Timbres.SelectedIndex)
+            Assert.Empty(m.Textes)
         End Using
     End Sub
 
@@ -259,7 +263,7 @@ Public Class AlbumsTests
             f.TextBox_TexteDescrMini_1.Text = "France"
             f.TextBox_TexteDescrMini_2.Text = ""
             f.TextBox_TexteDescrMini_3.Text = "1960"
-            Assert.Throws(Of InvalidCastException)(Sub() f.ButtonEnregistrer__TextDescriMini.PerformClick())
+            f.ButtonEnregistrer__TextDescriMini.PerformClick()
             Assert.Equal(2L, Lire("SELECT COUNT(*) FROM Timbres WHERE txt_1 = 'France' AND txt_3 = '1960'"))
         End Using
     End Sub
@@ -275,7 +279,7 @@ Public Class AlbumsTests
             f.TextBox_TexteDescrMini_1.Text = "France"
             f.TextBox_TexteDescrMini_2.Text = "Europa"
             f.TextBox_TexteDescrMini_3.Text = "0001"
-            Assert.Throws(Of InvalidCastException)(Sub() f.ButtonEnregistrer__TextDescriMini.PerformClick())
+            f.ButtonEnregistrer__TextDescriMini.PerformClick()
             Assert.Equal("Europa|0001", Lire("SELECT Lot || '|' || txt_3 FROM Timbres WHERE Numero = '0001'"))
         End Using
     End Sub
