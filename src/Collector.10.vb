@@ -246,6 +246,10 @@ Partial Public Class Collector
                         My.Computer.Registry.SetValue(Cle_Application, "Height_Cadre", 260)
                 End Select
 
+                ' The album font that Collector.47 keeps under "Police" when it is chosen.
+                FontSelection = My.Computer.Registry.GetValue(Cle_Application, "Police", Nothing)
+                If FontSelection IsNot Nothing Then ComboBox_Polices.SelectedItem = FontSelection
+
                 Années_Timbres = My.Computer.Registry.GetValue(Cle_Application, "Defaut_Ann", Nothing)
                 Format_Moyen = My.Computer.Registry.GetValue(Cle_Application, "Defaut_MedFormat", Nothing)
                 Années_Feuilles = My.Computer.Registry.GetValue(Cle_Application, "Defaut_Series_Ann", Nothing)

@@ -169,13 +169,22 @@ Public Class AlbumsTests
 
     <Fact>
     Public Sub LaPoliceChoisieEstGardeeEtEcriteDansLaPage()
-        Using m As New Donnees.Messages(), f = Demarrer()
-            f.ComboBox_Polices.SelectedItem = "Verdana"
-            GetType(ComboBox).GetMethod("OnDropDownClosed", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ComboBox_Polices, {EventArgs.Empty})
-            Assert.Equal("Verdana", Donnees.LireRegistre("Police"))
-            f.cbPage.Checked = True
-            f.ListBox_PagesAlbum.SelectedIndex = 0
-            Assert.Contains("<font face=""Verdana""", File.ReadAllText(Page))
+        Using m As New Donnees.Messages()
+            Using f = Demarrer()
+                f.ComboBox_Polices.SelectedItem = "Verdana"
+                GetType(ComboBox).GetMethod("OnDropDownClosed", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ComboBox_Polices, {EventArgs.Empty})
+                Assert.Equal("Verdana", Donnees.LireRegistre("Police"))
+                f.cbPage.Checked = True
+                f.ListBox_PagesAlbum.SelectedIndex = 0
+                Assert.Contains("<font face=""Verdana""", File.ReadAllText(Page))
+            End Using
+            ' Au redémarrage, la police relue du registre sert aux pages.
+            Using f = Demarrer()
+                Assert.Equal("Verdana", f.ComboBox_Polices.SelectedItem)
+                f.cbPage.Checked = True
+                f.ListBox_PagesAlbum.SelectedIndex = 1
+                Assert.Contains("<font face=""Verdana""", File.ReadAllText(Page))
+            End Using
         End Using
     End Sub
 
