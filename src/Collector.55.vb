@@ -26,17 +26,21 @@ Partial Public Class Collector
     End Sub
     'CHOIX du/des LOT/ 1 seul collec par  fichier
     Private Sub Btn_NEW_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Btn_NEW_Collec.Click
-        ' Acts only while zg holds no tab. Any file error is reported, but the lot set-up below
-        ' still runs.
-        If InStr(zg, vbTab) = 0 Then ' lot non encore choisi
+        ' The front image of the stamp is Chemin_Destination and its back image
+        ' Chemin_Vers_Dupliquer (Collector.22's pair, which the album page's stamp sets).
+        ' Acts only while the path holds no tab. Any file error is reported, but the lot set-up
+        ' below still runs.
+        If InStr(Chemin_Destination, vbTab) = 0 Then ' lot non encore choisi
             Try
-                If System.IO.File.Exists(zg.ToLower) = True Then System.IO.File.Delete(zg.ToLower)
+                ' The path is taken as it is spelt: Windows ignores the case of a file name, Mono
+                ' does not, so a lower-cased path would miss the image.
+                If System.IO.File.Exists(Chemin_Destination) = True Then System.IO.File.Delete(Chemin_Destination)
                 ' Replace runs before ToLower, so only an upper-case ".DB1" is mapped to ".txt".
-                If System.IO.File.Exists(zg.Replace(".DB1", ".txt").ToLower) = False Then 'Vérifie si le modèle existe pas lorsque l'on commence un lot
+                If System.IO.File.Exists(Chemin_Destination.Replace(".DB1", ".txt").ToLower) = False Then 'Vérifie si le modèle existe pas lorsque l'on commence un lot
                     Call Copy_Model_Collec("Modele_Collec")
                 End If
                 ' Efface les fichiers Collecteur
-                Dim Effacer As String = zg.ToLower.Replace(".dll", ".dbf")
+                Dim Effacer As String = Chemin_Destination.ToLower.Replace(".dll", ".dbf")
                 If System.IO.File.Exists(Effacer) = True Then
                     System.IO.File.Delete(Effacer)
                 End If
@@ -44,7 +48,7 @@ Partial Public Class Collector
                 MsgBox("Vous ne pouvez pas pas générer de fichier catalogue.", MsgBoxStyle.Exclamation, "Pb Machine")
             End Try
             zl = Dossier_Appli & "\Collecteur_Load.SchNEWLot"
-            Label_ListeTimbresInfoOrigine.Text = zg & " Pos 1"
+            Label_ListeTimbresInfoOrigine.Text = Chemin_Destination & " Pos 1"
             CptDos = 0
             Album_Dossier_Album_Amont1(Nothing, Nothing)
 
@@ -54,16 +58,16 @@ Partial Public Class Collector
         End If
     End Sub
     Private Sub Btn_EDIT_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Btn_EDIT_Collec.Click
-        If InStr(zi, vbTab) = 0 Then ' lot non encore choisi faire cela sur les 2 boutons
+        If InStr(Chemin_Vers_Dupliquer, vbTab) = 0 Then ' lot non encore choisi faire cela sur les 2 boutons
             Try
-                If System.IO.File.Exists(zi.ToLower) = True Then
-                    System.IO.File.Delete(zi.ToLower)
+                If System.IO.File.Exists(Chemin_Vers_Dupliquer) = True Then
+                    System.IO.File.Delete(Chemin_Vers_Dupliquer)
                 End If
-                If System.IO.File.Exists(zg.Replace(".DB1", ".txt").ToLower) = False Then 'Vérifie si le modèle existe pas lorsque l'on commence un lot
+                If System.IO.File.Exists(Chemin_Destination.Replace(".DB1", ".txt").ToLower) = False Then 'Vérifie si le modèle existe pas lorsque l'on commence un lot
                     Call Copy_Model_Collec("Modele_Collec")
                 End If
                 ' Efface les fichiers Collecteur
-                Dim Effacer As String = zi.ToLower.Replace(".dll", ".dbf")
+                Dim Effacer As String = Chemin_Vers_Dupliquer.ToLower.Replace(".dll", ".dbf")
                 If System.IO.File.Exists(Effacer) = True Then
                     System.IO.File.Delete(Effacer)
                 End If
@@ -72,7 +76,7 @@ Partial Public Class Collector
             End Try
             zl = Dossier_Appli & "\Collecteur_Load.SchEDITLot"
 
-            Label_ListeTimbresInfoOrigine.Text = zi & " Pos 1"
+            Label_ListeTimbresInfoOrigine.Text = Chemin_Vers_Dupliquer & " Pos 1"
             ' CptDos is 1 for edit and 0 for a new lot.
             CptDos = 1
             Album_Dossier_Album_Aval1(Nothing, Nothing)
@@ -364,13 +368,13 @@ Partial Public Class Collector
     End Sub
     ''' <summary>
     ''' Copies the model file named Modele (in the program folder) to the model file of the lot
-    ''' being started: the file beside the front image zg whose ".DB1" becomes ".txt", the one
-    ''' Btn_NEW_Click and Btn_EDIT_Click look for. A missing model copies nothing.
+    ''' being started: the file beside the front image Chemin_Destination whose ".DB1" becomes
+    ''' ".txt", the one Btn_NEW_Click and Btn_EDIT_Click look for. A missing model copies nothing.
     ''' </summary>
     Private Sub Copy_Model_Collec(ByVal Modele As String)
         Dim Fichier_Modele As String = Dossier_Appli & "\" & Modele
         If System.IO.File.Exists(Fichier_Modele) = False Then Exit Sub
-        System.IO.File.Copy(Fichier_Modele, zg.Replace(".DB1", ".txt").ToLower, True)
+        System.IO.File.Copy(Fichier_Modele, Chemin_Destination.Replace(".DB1", ".txt").ToLower, True)
     End Sub
     Private Sub ClearSup_Click(ByVal e As Object, ByVal o As System.EventArgs)
         If Txt_Couper.Text <> "" Then

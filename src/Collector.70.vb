@@ -59,8 +59,8 @@ Partial Public Class Collector
         Dim NomFichier As String
 
         NomFichier = My.Resources.Resource1.String171
-        If CptDos = 0 Then NomFichier = zg
-        If CptDos = 1 Then NomFichier = zi
+        If CptDos = 0 Then NomFichier = Chemin_Destination
+        If CptDos = 1 Then NomFichier = Chemin_Vers_Dupliquer
 
         뀭끀 = 0
         If File.Exists(NomFichier) Then

@@ -238,4 +238,42 @@ Public Class ImagesTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' La photo recto du timbre choisi : Images\<pays>\<numéro>.jpg du timbre de la page d'album
+    ''' (Collector.22), là où l'ajout d'une photo la copie.
+    ''' </summary>
+    Private Function Photo_Recto() As String
+        Donnees.Executer("INSERT INTO Timbres (Pays, Numero, Année, Classeur, Page, Nom_Image, txt_1, txt_3) VALUES ('France', '0001', 1960, 'France', '1', 'france_01.jpg', 'France 01', '0001')")
+        Dim Photo = Path.Combine(Donnees.Dossier, "Images", "France", "0001.jpg")
+        Directory.CreateDirectory(Path.GetDirectoryName(Photo))
+        File.Copy(Image_Test("recto.jpg", 60, 40, 0, ImageFormat.Jpeg), Photo, True)
+        Return Photo
+    End Function
+
+    <Fact>
+    Public Sub EffacerLImageRectoOteLaPhotoDuTimbre()
+        Dim Photo = Photo_Recto()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Onglets.SelectedIndex = 3
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            f.Onglets.SelectedTab = f.TabPageCatalogue
+            f.Btn_NEW_Collec.PerformClick()
+            Assert.False(File.Exists(Photo))
+            Assert.Equal(Donnees.Dossier & "\Images\France\0001.jpg Pos 1", f.Label_ListeTimbresInfoOrigine.Text)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SansTimbreChoisiEffacerLImageLeSignaleEtNOteRien()
+        Dim Photo = Photo_Recto()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Onglets.SelectedTab = f.TabPageCatalogue
+            f.Btn_NEW_Collec.PerformClick()
+            Assert.True(File.Exists(Photo))
+            Assert.Equal({"Vous ne pouvez pas pas générer de fichier catalogue."}, m.Textes.ToArray())
+        End Using
+        File.Delete(Photo)
+    End Sub
+
 End Class
