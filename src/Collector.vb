@@ -2615,12 +2615,12 @@ Partial Public Class Collector
         'Btn_NEW_Collec / Btn_EDIT_Collec : delete the front / back image of the stamp (Collector.55
         'Btn_NEW_Click / Btn_EDIT_Click); Btn_DEL_Collec : Collector.55 Btn_Del_Lot_Click
         '
-        Me.Btn_NEW_Collec.Location = New System.Drawing.Point(698, 242)
+        Me.Btn_NEW_Collec.Location = New System.Drawing.Point(8, 172)
         Me.Btn_NEW_Collec.Size = New System.Drawing.Size(200, 22)
         Me.Btn_NEW_Collec.Name = "Btn_NEW_Collec"
         Me.Btn_NEW_Collec.Text = "Effacer l'image recto"
         Me.TabPageCatalogue.Controls.Add(Me.Btn_NEW_Collec)
-        Me.Btn_EDIT_Collec.Location = New System.Drawing.Point(698, 272)
+        Me.Btn_EDIT_Collec.Location = New System.Drawing.Point(216, 172)
         Me.Btn_EDIT_Collec.Size = New System.Drawing.Size(200, 22)
         Me.Btn_EDIT_Collec.Name = "Btn_EDIT_Collec"
         Me.Btn_EDIT_Collec.Text = "Effacer l'image verso"
