@@ -2375,6 +2375,7 @@ Partial Public Class Collector
         Me.DataGrid_Listes.Location = New System.Drawing.Point(8, 50)
         Me.DataGrid_Listes.Size = New System.Drawing.Size(900, 400)
         Me.DataGrid_Listes.Name = "DataGrid_Listes"
+        Me.DataGrid_Listes.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         ' (with the other New statements)
         '
         ' Search tab, display options of the result grid (Collector.21 Lire_Timbres_Recherche:

@@ -35,6 +35,18 @@ Public Class AlbumsTests
     End Function
 
     <Fact>
+    Public Sub UneFenetreElargieMontreLesDeuxColonnesDePlusDeLaListe()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Width = 1300
+            Assert.True(f.DataGrid_Listes.Columns(4).Visible)
+            Assert.True(f.DataGrid_Listes.Columns(18).Width > 0)
+            f.Width = 1024
+            Assert.False(f.DataGrid_Listes.Columns(4).Visible)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LaPageDUnPaysSAfficheEtSesOptionsLaRedessinent()
         Using m As New Donnees.Messages(), f = Demarrer()
             Assert.Equal({"France"}, f.ListBox_PaysAlbum.Items.Cast(Of Object).ToArray())
