@@ -19,7 +19,6 @@ Partial Public Class Collector
     Dim Zone_Image As RectangleF
     Private ReadOnly LockObject_30 As Object
     Dim Angle_30 As Double
-    Dim Orientation_30 As String
     Dim Couleur_30 As Object
     Dim Detail_30 As Boolean
     Dim Debrayage_30 As Int32
@@ -161,22 +160,22 @@ Partial Public Class Collector
                 ' Choix_Pays is emptied here, so each query below takes its Lot branch.
                 Choix_Pays = ""
 
-                ' A lot containing "T." that is not exactly T.N or T.P leaves Orientation_30 and the
+                ' A lot containing "T." that is not exactly T.N or T.P leaves the list mode 뀭꿿 and the
                 ' display mode as they were.
                 If InStr(Choix_Lot, "T.") = 0 Then
-                    Orientation_30 = "Standard"
+                    뀭꿿 = "Standard"
                     Changer_Type_Affichage("Standard")
                 End If
                 If Choix_Lot = "T.N" Then
-                    Orientation_30 = "Special_TN"
+                    뀭꿿 = "Special_TN"
                     Changer_Type_Affichage("Special_TN")
                 End If
                 If Choix_Lot = "T.P" Then
-                    Orientation_30 = "Special_TP"
+                    뀭꿿 = "Special_TP"
                     Changer_Type_Affichage("Special_TP")
                 End If
             Else
-                Orientation_30 = "Standard"
+                뀭꿿 = "Standard"
                 Changer_Type_Affichage("Standard")
                 ComboBox_Pays.Text = Choix_Pays
             End If
@@ -398,8 +397,8 @@ Partial Public Class Collector
             Next
 
             Dezoom = False
-            Orientation_30 = "Standard"
-            Changer_Type_Affichage(Orientation_30)
+            뀭꿿 = "Standard"
+            Changer_Type_Affichage(뀭꿿)
             Detail_30 = False
         End If
     End Sub

@@ -22,7 +22,7 @@ Partial Public Class Collector
     Private ReadOnly CouleurAlerte As Color = Color.PaleGreen
 
     Private Sub Changer_Type_Affichage(ByVal e1 As String)
-        ' The mode values are the ones Collector.16 passes (Orientation_30): "Standard" for the
+        ' The mode values are the ones Collector.16 passes (the list mode 뀭꿿): "Standard" for the
         ' Collection, "Special_TP" for the Mancoliste (lot T.P), "Special_TN" for the Dispoliste
         ' (lot T.N). "temp" is the neutral mode: the stamp list itself.
         Select Case e1

@@ -253,8 +253,9 @@ Public Class AlbumsTests
             f.Liste_Pays.SelectedItem = "France"
             ' Les numéros du pays, que le catalogue lit par des requêtes cachées.
             f.Liste_Timbres.Items.AddRange({"0001", "0002"})
-            ' Leur fiche aussi : chaque choix lève.
-            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Timbres.SetSelected(0, True))
+            ' Leur fiche aussi : le premier choix la vide (la Collection, active depuis le choix du
+            ' pays, n'a pas de clé lisible chez Collector.15), le second lève.
+            f.Liste_Timbres.SetSelected(0, True)
             Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Timbres.SetSelected(1, True))
             f.TextBox_TexteDescrMini_1.Text = "France"
             f.TextBox_TexteDescrMini_2.Text = ""

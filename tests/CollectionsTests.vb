@@ -31,6 +31,10 @@ Public Class CollectionsTests
         f.GetType().GetField(Nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).SetValue(f, Valeur)
     End Sub
 
+    Private Shared Function Champ(f As Object, Nom As String) As Object
+        Return f.GetType().GetField(Nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(f)
+    End Function
+
     ''' <summary>Une valeur lue dans la base du dossier de données.</summary>
     Private Shared Function Lire(Sql As String) As Object
         Using c As New SqliteConnection("Data Source=" & IO.Path.Combine(Donnees.Dossier, "Timbres.mdb"))
@@ -68,6 +72,9 @@ Public Class CollectionsTests
             t(i) = Clefs(i)
         Next
         Poser(f, Tableau, t)
+        ' La Collection est la liste active dès qu'un pays est choisi (Collector.16) ; les tests
+        ' qui ne choisissent ni pays ni lot la laissent active de même.
+        If Numeros Is f.Liste_Timbres2 AndAlso Champ(f, "뀭꿿") Is Nothing Then Poser(f, "뀭꿿", "Standard")
     End Sub
 
     ''' <summary>
@@ -113,6 +120,9 @@ Public Class CollectionsTests
             Assert.Equal(1L, Lire("SELECT NombreOblitere FROM Timbres WHERE Clef = 1"))
             f.Liste_Timbres2.ClearSelected()
             f.Liste_Timbres2.SetSelected(1, True)
+            ' Le retrait repasse par le bouton C (Collector.53), dont la clé de liste est cachée ; le
+            ' clic sur la Collection (Choix_pays_mat, Collector.16) la rend active de nouveau.
+            Poser(f, "뀭꿿", "Standard")
             f.SoustraireUnTimbreOblitéréOblToolStripMenuItem.PerformClick()
             ' Le dernier exemplaire retiré : plus rien, chiffre d'état 0, prix 0.
             Assert.Equal("0:0:0000000000:0", Lire("SELECT NombreTotal || ':' || NombreOblitere || ':' || Etat || ':' || CAST(Prix AS INTEGER) FROM Timbres WHERE Clef = 2"))
@@ -233,6 +243,39 @@ Public Class CollectionsTests
             f.ToolStripComboBox1.SelectedIndex = 0
             f.AffecterLesPrixÀLaCollectionToolStripMenuItem.PerformClick()
             Assert.Equal(2.0, Lire("SELECT Prix FROM Timbres WHERE Clef = 2"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaValeurSeCalculeSurLaMancolisteQuandLeLotTPEstChoisi()
+        ' Le timbre 10 est en collection (clef 1) et dans la Mancoliste (clef 2, lot T.P).
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot, CoteNeuf, CoteOblitere, NombreTotal, NombreOblitere, Prix) VALUES (1, 'France', '10', 2000, NULL, 2, 1, 1, 0, 7), (2, 'France', '10', 2000, 'T.P', 2, 1, 3, 1, 0)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            ' Le lot T.P rend la Mancoliste active (Collector.16).
+            f.Liste_Lots_Thèmes.SelectedItem = "T.P"
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1)
+            Liste(f, f.ListBox_Mancoliste, f.ListBox_Clés_Mancoliste, "뀭뀔", 2)
+            f.Liste_Timbres2.SetSelected(0, True)
+            f.ListBox_Mancoliste.SetSelected(0, True)
+            f.ToolStripComboBox1.SelectedIndex = 1
+            f.AffecterLesPrixÀLaCollectionToolStripMenuItem.PerformClick()
+            ' 2 neufs à 2 et 1 oblitéré à 1, à 100 % ; la ligne de la Collection garde son prix.
+            Assert.Equal("7,5", Lire("SELECT group_concat(CAST(Prix AS INTEGER), ',') FROM (SELECT Prix FROM Timbres ORDER BY Clef)"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaCaseSerieMarqueLaDispolisteQuandLeLotTNEstChoisi()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot, NombreTotal, Etat) VALUES (1, 'France', '10', 2000, NULL, 1, '0000010000'), (2, 'France', '10', 2000, 'T.N', 1, '0000010000')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Liste_Lots_Thèmes.SelectedItem = "T.N"
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1)
+            Liste(f, f.ListBox_Dispoliste, f.ListBox_Clés_Dispoliste, "뀭뀄", 2)
+            f.Liste_Timbres2.SetSelected(0, True)
+            f.ListBox_Dispoliste.SetSelected(0, True)
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.CheckBox_SérieDispo, {EventArgs.Empty})
+            ' Seule l'entrée choisie de la Dispoliste change sa marque de série.
+            Assert.Equal("0000010000,C000010000", Lire("SELECT group_concat(Etat) FROM (SELECT Etat FROM Timbres ORDER BY Clef)"))
         End Using
     End Sub
 

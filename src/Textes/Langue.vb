@@ -22,25 +22,12 @@ Public NotInheritable Class Langue
     Public Const Sélection_Lot As String = "Lot"
 
     ' Clés des trois listes, dans l'ordre Collection, Mancoliste, Dispoliste : les valeurs que le
-    ' mode de liste actif (뀭꿿) reçoit des boutons C, M et D (Collector.53) et de Collector.14,
-    ' les mêmes que Texts.Literals.AreaTimbres, AreaTransport et AreaDatamatrix (Collector.54).
-    Public Shared ReadOnly Property Type_de_catalogue As String
-        Get
-            Return Global.a.f.꿒꿋()
-        End Get
-    End Property
-
-    Public Shared ReadOnly Property Type_de_collection As String
-        Get
-            Return Global.a.f.꿒뀒()
-        End Get
-    End Property
-
-    Public Shared ReadOnly Property Type_de_timbre As String
-        Get
-            Return Global.a.f.뀓()
-        End Get
-    End Property
+    ' mode de liste actif (뀭꿿) reçoit du choix d'un pays ou d'un lot (Collector.16 : T.P la
+    ' Mancoliste, T.N la Dispoliste) et que Changer_Type_Affichage (Collector.49) affiche, les mêmes
+    ' que Texts.Literals.AreaTimbres, AreaTransport et AreaDatamatrix (Collector.54).
+    Public Const Type_de_catalogue As String = "Standard"
+    Public Const Type_de_collection As String = "Special_TP"
+    Public Const Type_de_timbre As String = "Special_TN"
 
     ' Les deux lots particuliers (valeur de la colonne Lot, comme Collector.16) : T.P la Mancoliste
     ' (timbres manquants), T.N la Dispoliste (doubles).

@@ -22,24 +22,14 @@ Public NotInheritable Class Texts
         Public Const DecimalPoint As String = "."
         Public Const DecimalComma As String = ","
 
-        ''' <summary>Modes des trois listes : les clés de 뀭꿿 (Collector.14, 60).</summary>
-        Public Shared ReadOnly Property AreaTimbres As String
-            Get
-                Return Global.a.f.꿒꿋()
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property AreaTransport As String
-            Get
-                Return Global.a.f.꿒뀒()
-            End Get
-        End Property
-
-        Public Shared ReadOnly Property AreaDatamatrix As String
-            Get
-                Return Global.a.f.뀓()
-            End Get
-        End Property
+        ''' <summary>
+        ''' Modes des trois listes : les valeurs du mode de liste actif 뀭꿿 (Collector.14), que le choix
+        ''' d'un pays ou d'un lot lui donne (Collector.16) et que Changer_Type_Affichage (Collector.49)
+        ''' affiche : la Collection, la Mancoliste (lot T.P), la Dispoliste (lot T.N).
+        ''' </summary>
+        Public Const AreaTimbres As String = "Standard"
+        Public Const AreaTransport As String = "Special_TP"
+        Public Const AreaDatamatrix As String = "Special_TN"
 
         ''' <summary>Base du programme (nom seul, le dossier Dossier_Appli n'a pas de « \ » final).</summary>
         Public Const DefaultTimbresPath As String = "\Timbres.mdb"
