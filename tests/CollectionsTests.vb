@@ -265,6 +265,25 @@ Public Class CollectionsTests
     End Sub
 
     <Fact>
+    Public Sub UnExemplaireSeRetireDUneEntreeDeLaMancolisteDansSonPanneau()
+        ' L'entrée de la Mancoliste (clef 2) a 3 exemplaires dont 1 oblitéré.
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot, NombreTotal, NombreOblitere) VALUES (1, 'France', '10', 2000, NULL, 1, 0), (2, 'France', '10', 2000, 'T.P', 3, 1)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Liste_Lots_Thèmes.SelectedItem = "T.P"
+            Liste(f, f.ListBox_Mancoliste, f.ListBox_Clés_Mancoliste, "뀭뀔", 2)
+            f.ListBox_Mancoliste.SetSelected(0, True)
+            f.TextBox_Année.Text = "2000"
+            ' Un neuf de moins, saisi dans le panneau de la Mancoliste (Collector.67, à la sortie).
+            f.Onglets.SelectedIndex = 1
+            f.ComboBox_NbNeuf1.Focus()
+            f.ComboBox_NbNeuf1.Text = "1"
+            f.ComboBox_NbOblitere1.Text = "1"
+            f.TextBox_Valeur1.Focus()
+            Assert.Equal("2:1,1:0", Lire("SELECT group_concat(NombreTotal || ':' || NombreOblitere) FROM (SELECT * FROM Timbres ORDER BY Clef DESC)"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LaCaseSerieMarqueLaDispolisteQuandLeLotTNEstChoisi()
         Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot, NombreTotal, Etat) VALUES (1, 'France', '10', 2000, NULL, 1, '0000010000'), (2, 'France', '10', 2000, 'T.N', 1, '0000010000')")
         Using m As New Donnees.Messages(), f = Demarrer()
