@@ -1177,6 +1177,9 @@ Partial Public Class Collector
         Me.tbCompression = New System.Windows.Forms.TrackBar()
         Me.Bouton_Texte = New System.Windows.Forms.Button()
         Me.Bouton_Préface = New System.Windows.Forms.Button()
+        Me.Menu_Catalogue_Timbre = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.Menu_Catalogue_Année = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.Menu_Collection_Timbre = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.TextBox_Année = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteOblitere = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteNeuf = New System.Windows.Forms.TextBox()
@@ -1506,7 +1509,7 @@ Partial Public Class Collector
         '
         'LabelDLL
         '
-        Me.LabelDLL.Location = New System.Drawing.Point(238, 8)
+        Me.LabelDLL.Location = New System.Drawing.Point(8, 632)
         Me.LabelDLL.Size = New System.Drawing.Size(200, 22)
         Me.LabelDLL.Name = "LabelDLL"
         '
@@ -1532,7 +1535,7 @@ Partial Public Class Collector
         '
         'Imprimeur_Compte
         '
-        Me.Imprimeur_Compte.Location = New System.Drawing.Point(238, 42)
+        Me.Imprimeur_Compte.Location = New System.Drawing.Point(216, 632)
         Me.Imprimeur_Compte.Size = New System.Drawing.Size(200, 22)
         Me.Imprimeur_Compte.Name = "Imprimeur_Compte"
         '
@@ -1551,13 +1554,13 @@ Partial Public Class Collector
         '
         'Titre_Base
         '
-        Me.Titre_Base.Location = New System.Drawing.Point(8, 76)
+        Me.Titre_Base.Location = New System.Drawing.Point(424, 632)
         Me.Titre_Base.Size = New System.Drawing.Size(200, 22)
         Me.Titre_Base.Name = "Titre_Base"
         '
         'Path_Base
         '
-        Me.Path_Base.Location = New System.Drawing.Point(238, 76)
+        Me.Path_Base.Location = New System.Drawing.Point(632, 632)
         Me.Path_Base.Size = New System.Drawing.Size(200, 22)
         Me.Path_Base.Name = "Path_Base"
         Me.Path_Base.ReadOnly = True
@@ -1936,19 +1939,19 @@ Partial Public Class Collector
         '
         'Liste_Timbres2
         '
-        Me.Liste_Timbres2.Location = New System.Drawing.Point(632, 8)
+        Me.Liste_Timbres2.Location = New System.Drawing.Point(8, 672)
         Me.Liste_Timbres2.Size = New System.Drawing.Size(200, 160)
         Me.Liste_Timbres2.Name = "Liste_Timbres2"
         '
         'ListBox_Dispoliste
         '
-        Me.ListBox_Dispoliste.Location = New System.Drawing.Point(632, 8)
+        Me.ListBox_Dispoliste.Location = New System.Drawing.Point(216, 672)
         Me.ListBox_Dispoliste.Size = New System.Drawing.Size(200, 160)
         Me.ListBox_Dispoliste.Name = "ListBox_Dispoliste"
         '
         'ListBox_Mancoliste
         '
-        Me.ListBox_Mancoliste.Location = New System.Drawing.Point(632, 8)
+        Me.ListBox_Mancoliste.Location = New System.Drawing.Point(424, 672)
         Me.ListBox_Mancoliste.Size = New System.Drawing.Size(200, 160)
         Me.ListBox_Mancoliste.Name = "ListBox_Mancoliste"
         '
@@ -2100,7 +2103,7 @@ Partial Public Class Collector
         '
         'WebBrowser1
         '
-        Me.WebBrowser1.Location = New System.Drawing.Point(8, 144)
+        Me.WebBrowser1.Location = New System.Drawing.Point(8, 662)
         Me.WebBrowser1.Size = New System.Drawing.Size(200, 22)
         Me.WebBrowser1.Name = "WebBrowser1"
         Me.WebBrowser1.ReadOnly = True
@@ -2203,7 +2206,7 @@ Partial Public Class Collector
         '
         'Commentaire3TB
         '
-        Me.Commentaire3TB.Location = New System.Drawing.Point(468, 346)
+        Me.Commentaire3TB.Location = New System.Drawing.Point(632, 672)
         Me.Commentaire3TB.Size = New System.Drawing.Size(200, 22)
         Me.Commentaire3TB.Name = "Commentaire3TB"
         '
@@ -2283,13 +2286,13 @@ Partial Public Class Collector
         '
         '뀀뀊
         '
-        Me.뀀뀊.Location = New System.Drawing.Point(238, 144)
+        Me.뀀뀊.Location = New System.Drawing.Point(216, 662)
         Me.뀀뀊.Size = New System.Drawing.Size(200, 22)
         Me.뀀뀊.Name = "뀀뀊"
         '
         '뀩뀘
         '
-        Me.뀩뀘.Location = New System.Drawing.Point(468, 144)
+        Me.뀩뀘.Location = New System.Drawing.Point(424, 662)
         Me.뀩뀘.Size = New System.Drawing.Size(200, 22)
         Me.뀩뀘.Name = "뀩뀘"
         '
@@ -2375,6 +2378,7 @@ Partial Public Class Collector
         Me.DataGrid_Listes.Location = New System.Drawing.Point(8, 50)
         Me.DataGrid_Listes.Size = New System.Drawing.Size(900, 400)
         Me.DataGrid_Listes.Name = "DataGrid_Listes"
+        Me.DataGrid_Listes.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         ' (with the other New statements)
         '
         ' Search tab, display options of the result grid (Collector.21 Lire_Timbres_Recherche:
@@ -2456,7 +2460,7 @@ Partial Public Class Collector
         Me.ListBox_Années.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         Me.ListBox_Années.Size = New System.Drawing.Size(200, 120)
         Me.TabPageRecherches.Controls.Add(Me.ListBox_Années)
-        Me.ListBox_Recherches.Location = New System.Drawing.Point(8, 456)
+        Me.ListBox_Recherches.Location = New System.Drawing.Point(8, 684)
         Me.ListBox_Recherches.Name = "ListBox_Recherches"
         Me.ListBox_Recherches.Size = New System.Drawing.Size(440, 160)
         ' The 40 search types "NN - text" (Collector.17 cuts the 5 characters "NN - "). Types 15 and
@@ -2471,7 +2475,7 @@ Partial Public Class Collector
         Me.TextBox_Résultat.Size = New System.Drawing.Size(900, 20)
         Me.TabPageRecherches.Controls.Add(Me.TextBox_Résultat)
         Me.ComboBox_Filtrer_Recherche.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboBox_Filtrer_Recherche.Location = New System.Drawing.Point(456, 456)
+        Me.ComboBox_Filtrer_Recherche.Location = New System.Drawing.Point(456, 684)
         Me.ComboBox_Filtrer_Recherche.Name = "ComboBox_Filtrer_Recherche"
         Me.ComboBox_Filtrer_Recherche.Size = New System.Drawing.Size(200, 21)
         ' The 13 count filters of Collector.56 Button_Filtre_Click (index 0 shows every row; 1 to 12
@@ -2483,7 +2487,7 @@ Partial Public Class Collector
         Me.ComboBox_Texte_Saisi.Name = "ComboBox_Texte_Saisi"
         Me.ComboBox_Texte_Saisi.Size = New System.Drawing.Size(200, 21)
         Me.TabPageRecherches.Controls.Add(Me.ComboBox_Texte_Saisi)
-        Me.Bouton_ImpRecherche.Location = New System.Drawing.Point(676, 8)
+        Me.Bouton_ImpRecherche.Location = New System.Drawing.Point(664, 684)
         Me.Bouton_ImpRecherche.Name = "Bouton_ImpRecherche"
         Me.Bouton_ImpRecherche.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_ImpRecherche.Text = "Imprimer"
@@ -2573,7 +2577,7 @@ Partial Public Class Collector
         '
         'Bouton_Exportcsv : export of the visible rows to a text file (Collector.55 Cptr_Dos_Click)
         '
-        Me.Bouton_Exportcsv.Location = New System.Drawing.Point(678, 8)
+        Me.Bouton_Exportcsv.Location = New System.Drawing.Point(8, 852)
         Me.Bouton_Exportcsv.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Exportcsv.Name = "Bouton_Exportcsv"
         Me.Bouton_Exportcsv.Text = "Exporter en texte"
@@ -2581,7 +2585,7 @@ Partial Public Class Collector
         '
         'Label_ExportXLS2 : progress of the Excel export, shown over the grid (Collector.61)
         '
-        Me.Label_ExportXLS2.Location = New System.Drawing.Point(8, 50)
+        Me.Label_ExportXLS2.Location = New System.Drawing.Point(8, 882)
         Me.Label_ExportXLS2.Size = New System.Drawing.Size(900, 22)
         Me.Label_ExportXLS2.Name = "Label_ExportXLS2"
         Me.Label_ExportXLS2.Visible = False
@@ -2589,7 +2593,7 @@ Partial Public Class Collector
         '
         'Nb_Cat : text added to the title of the text export (Collector.55)
         '
-        Me.Nb_Cat.Location = New System.Drawing.Point(8, 456)
+        Me.Nb_Cat.Location = New System.Drawing.Point(8, 912)
         Me.Nb_Cat.Size = New System.Drawing.Size(300, 22)
         Me.Nb_Cat.Name = "Nb_Cat"
         Me.TabPageRecherches.Controls.Add(Me.Nb_Cat)
@@ -2598,7 +2602,7 @@ Partial Public Class Collector
         '
         Me.Comptes_Rendus.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.Comptes_Rendus.Items.AddRange(New Object() {"Position du logo 1", "Position du logo 2"})
-        Me.Comptes_Rendus.Location = New System.Drawing.Point(318, 456)
+        Me.Comptes_Rendus.Location = New System.Drawing.Point(316, 912)
         Me.Comptes_Rendus.Size = New System.Drawing.Size(200, 22)
         Me.Comptes_Rendus.Name = "Comptes_Rendus"
         Me.Comptes_Rendus.SelectedIndex = 0
@@ -2606,7 +2610,7 @@ Partial Public Class Collector
         '
         'Pnl_Export : hidden at the end of the text export (Collector.55); nothing shows it
         '
-        Me.Pnl_Export.Location = New System.Drawing.Point(528, 456)
+        Me.Pnl_Export.Location = New System.Drawing.Point(524, 912)
         Me.Pnl_Export.Size = New System.Drawing.Size(200, 22)
         Me.Pnl_Export.Name = "Pnl_Export"
         Me.Pnl_Export.Visible = False
@@ -2615,17 +2619,17 @@ Partial Public Class Collector
         'Btn_NEW_Collec / Btn_EDIT_Collec : delete the front / back image of the stamp (Collector.55
         'Btn_NEW_Click / Btn_EDIT_Click); Btn_DEL_Collec : Collector.55 Btn_Del_Lot_Click
         '
-        Me.Btn_NEW_Collec.Location = New System.Drawing.Point(698, 242)
+        Me.Btn_NEW_Collec.Location = New System.Drawing.Point(8, 840)
         Me.Btn_NEW_Collec.Size = New System.Drawing.Size(200, 22)
         Me.Btn_NEW_Collec.Name = "Btn_NEW_Collec"
         Me.Btn_NEW_Collec.Text = "Effacer l'image recto"
         Me.TabPageCatalogue.Controls.Add(Me.Btn_NEW_Collec)
-        Me.Btn_EDIT_Collec.Location = New System.Drawing.Point(698, 272)
+        Me.Btn_EDIT_Collec.Location = New System.Drawing.Point(216, 840)
         Me.Btn_EDIT_Collec.Size = New System.Drawing.Size(200, 22)
         Me.Btn_EDIT_Collec.Name = "Btn_EDIT_Collec"
         Me.Btn_EDIT_Collec.Text = "Effacer l'image verso"
         Me.TabPageCatalogue.Controls.Add(Me.Btn_EDIT_Collec)
-        Me.Btn_DEL_Collec.Location = New System.Drawing.Point(698, 302)
+        Me.Btn_DEL_Collec.Location = New System.Drawing.Point(424, 840)
         Me.Btn_DEL_Collec.Size = New System.Drawing.Size(200, 22)
         Me.Btn_DEL_Collec.Name = "Btn_DEL_Collec"
         Me.Btn_DEL_Collec.Text = "Supprimer les lots"
@@ -2634,11 +2638,11 @@ Partial Public Class Collector
         'SizeImg / CoulTemplate : size of the stamp picture in px, dpi, mm and kB, and a cleared
         'colour line (Collector.33 PrevClick)
         '
-        Me.SizeImg.Location = New System.Drawing.Point(698, 332)
+        Me.SizeImg.Location = New System.Drawing.Point(632, 840)
         Me.SizeImg.Size = New System.Drawing.Size(200, 40)
         Me.SizeImg.Name = "SizeImg"
         Me.TabPageCatalogue.Controls.Add(Me.SizeImg)
-        Me.CoulTemplate.Location = New System.Drawing.Point(698, 376)
+        Me.CoulTemplate.Location = New System.Drawing.Point(8, 888)
         Me.CoulTemplate.Size = New System.Drawing.Size(200, 22)
         Me.CoulTemplate.Name = "CoulTemplate"
         Me.TabPageCatalogue.Controls.Add(Me.CoulTemplate)
@@ -2707,13 +2711,13 @@ Partial Public Class Collector
         '
         'LabelAlbum_Pays_Trouvé (count of ListBox_PaysAlbum)
         '
-        Me.LabelAlbum_Pays_Trouvé.Location = New System.Drawing.Point(8, 320)
+        Me.LabelAlbum_Pays_Trouvé.Location = New System.Drawing.Point(8, 684)
         Me.LabelAlbum_Pays_Trouvé.Name = "LabelAlbum_Pays_Trouvé"
         Me.LabelAlbum_Pays_Trouvé.Size = New System.Drawing.Size(200, 22)
         '
         'ComboBoxAlbum_Série (the series of Liste_Lots_Thèmes, refilled on entering the tab)
         '
-        Me.ComboBoxAlbum_Série.Location = New System.Drawing.Point(238, 320)
+        Me.ComboBoxAlbum_Série.Location = New System.Drawing.Point(216, 684)
         Me.ComboBoxAlbum_Série.Name = "ComboBoxAlbum_Série"
         Me.ComboBoxAlbum_Série.Size = New System.Drawing.Size(200, 22)
         '
@@ -2750,33 +2754,33 @@ Partial Public Class Collector
         '
         'Cpt_Info_1_Tb
         '
-        Me.Cpt_Info_1_Tb.Location = New System.Drawing.Point(8, 246)
+        Me.Cpt_Info_1_Tb.Location = New System.Drawing.Point(216, 888)
         Me.Cpt_Info_1_Tb.Size = New System.Drawing.Size(430, 22)
         Me.Cpt_Info_1_Tb.Name = "Cpt_Info_1_Tb"
         Me.Cpt_Info_1_Tb.ReadOnly = True
         '
         'Objet_image_tb
         '
-        Me.Objet_image_tb.Location = New System.Drawing.Point(468, 246)
+        Me.Objet_image_tb.Location = New System.Drawing.Point(654, 888)
         Me.Objet_image_tb.Size = New System.Drawing.Size(200, 22)
         Me.Objet_image_tb.Name = "Objet_image_tb"
         '
         'Objet_ima_Tsr
         '
-        Me.Objet_ima_Tsr.Location = New System.Drawing.Point(698, 246)
+        Me.Objet_ima_Tsr.Location = New System.Drawing.Point(8, 918)
         Me.Objet_ima_Tsr.Size = New System.Drawing.Size(200, 22)
         Me.Objet_ima_Tsr.Name = "Objet_ima_Tsr"
         '
         'Descriptif_tsr_num_Tb
         '
-        Me.Descriptif_tsr_num_Tb.Location = New System.Drawing.Point(8, 280)
+        Me.Descriptif_tsr_num_Tb.Location = New System.Drawing.Point(216, 918)
         Me.Descriptif_tsr_num_Tb.Size = New System.Drawing.Size(430, 60)
         Me.Descriptif_tsr_num_Tb.Multiline = True
         Me.Descriptif_tsr_num_Tb.Name = "Descriptif_tsr_num_Tb"
         '
         'Caractéristiques_Timbre_rtb
         '
-        Me.Caractéristiques_Timbre_rtb.Location = New System.Drawing.Point(468, 280)
+        Me.Caractéristiques_Timbre_rtb.Location = New System.Drawing.Point(8, 986)
         Me.Caractéristiques_Timbre_rtb.Size = New System.Drawing.Size(430, 60)
         Me.Caractéristiques_Timbre_rtb.Name = "Caractéristiques_Timbre_rtb"
         '
@@ -2804,47 +2808,47 @@ Partial Public Class Collector
         '
         'Nombre_Pays
         '
-        Me.Nombre_Pays.Location = New System.Drawing.Point(8, 246)
+        Me.Nombre_Pays.Location = New System.Drawing.Point(446, 986)
         Me.Nombre_Pays.Name = "Nombre_Pays"
         Me.Nombre_Pays.Size = New System.Drawing.Size(200, 22)
         Me.Nombre_Pays.Text = "Pays"
         '
         'Choix_Archive
         '
-        Me.Choix_Archive.Location = New System.Drawing.Point(238, 246)
+        Me.Choix_Archive.Location = New System.Drawing.Point(654, 986)
         Me.Choix_Archive.Name = "Choix_Archive"
         Me.Choix_Archive.Size = New System.Drawing.Size(200, 22)
         '
         'Recto_Verso
         '
-        Me.Recto_Verso.Location = New System.Drawing.Point(468, 246)
+        Me.Recto_Verso.Location = New System.Drawing.Point(8, 1054)
         Me.Recto_Verso.Name = "Recto_Verso"
         Me.Recto_Verso.Size = New System.Drawing.Size(200, 22)
         '
         'Denomination
         '
-        Me.Denomination.Location = New System.Drawing.Point(698, 246)
+        Me.Denomination.Location = New System.Drawing.Point(216, 1054)
         Me.Denomination.Name = "Denomination"
         Me.Denomination.Size = New System.Drawing.Size(200, 22)
         '
         'Choix_Denomination
         '
         Me.Choix_Denomination.BackColor = System.Drawing.Color.LemonChiffon
-        Me.Choix_Denomination.Location = New System.Drawing.Point(8, 280)
+        Me.Choix_Denomination.Location = New System.Drawing.Point(424, 1054)
         Me.Choix_Denomination.Name = "Choix_Denomination"
         Me.Choix_Denomination.Size = New System.Drawing.Size(200, 22)
         '
         'Num_Denomination
         '
         Me.Num_Denomination.BackColor = System.Drawing.Color.LemonChiffon
-        Me.Num_Denomination.Location = New System.Drawing.Point(238, 280)
+        Me.Num_Denomination.Location = New System.Drawing.Point(632, 1054)
         Me.Num_Denomination.Name = "Num_Denomination"
         Me.Num_Denomination.Size = New System.Drawing.Size(200, 22)
         '
         'Bouton_RAZ
         '
         Me.Bouton_RAZ.BackColor = System.Drawing.Color.White
-        Me.Bouton_RAZ.Location = New System.Drawing.Point(468, 280)
+        Me.Bouton_RAZ.Location = New System.Drawing.Point(8, 1084)
         Me.Bouton_RAZ.Name = "Bouton_RAZ"
         Me.Bouton_RAZ.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_RAZ.Text = "Remise à zéro"
@@ -2853,32 +2857,32 @@ Partial Public Class Collector
         'Mode_Recherche
         '
         Me.Mode_Recherche.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.Mode_Recherche.Location = New System.Drawing.Point(698, 280)
+        Me.Mode_Recherche.Location = New System.Drawing.Point(216, 1084)
         Me.Mode_Recherche.Name = "Mode_Recherche"
         Me.Mode_Recherche.Size = New System.Drawing.Size(200, 22)
         '
         'Titres
         '
-        Me.Titres.Location = New System.Drawing.Point(8, 460)
+        Me.Titres.Location = New System.Drawing.Point(732, 912)
         Me.Titres.Name = "Titres"
         Me.Titres.Size = New System.Drawing.Size(200, 22)
         Me.Titres.Text = "Titres"
         '
         'By_Materiaux
         '
-        Me.By_Materiaux.Location = New System.Drawing.Point(238, 460)
+        Me.By_Materiaux.Location = New System.Drawing.Point(8, 942)
         Me.By_Materiaux.Name = "By_Materiaux"
         Me.By_Materiaux.Size = New System.Drawing.Size(200, 22)
         '
         'Lots_Recherche
         '
-        Me.Lots_Recherche.Location = New System.Drawing.Point(468, 460)
+        Me.Lots_Recherche.Location = New System.Drawing.Point(216, 942)
         Me.Lots_Recherche.Name = "Lots_Recherche"
         Me.Lots_Recherche.Size = New System.Drawing.Size(200, 22)
         '
         'Filtre_Theme
         '
-        Me.Filtre_Theme.Location = New System.Drawing.Point(698, 460)
+        Me.Filtre_Theme.Location = New System.Drawing.Point(424, 942)
         Me.Filtre_Theme.Name = "Filtre_Theme"
         Me.Filtre_Theme.Size = New System.Drawing.Size(200, 22)
         Me.Filtre_Theme.Text = "Thème"
@@ -2899,7 +2903,7 @@ Partial Public Class Collector
         '
         'Bouton_Catalogue
         '
-        Me.Bouton_Catalogue.Location = New System.Drawing.Point(468, 494)
+        Me.Bouton_Catalogue.Location = New System.Drawing.Point(632, 942)
         Me.Bouton_Catalogue.Name = "Bouton_Catalogue"
         Me.Bouton_Catalogue.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Catalogue.Text = "Catalogue"
@@ -2969,200 +2973,200 @@ Partial Public Class Collector
         '
         'PictureEnvelopes
         '
-        Me.PictureEnvelopes.Location = New System.Drawing.Point(8, 246)
+        Me.PictureEnvelopes.Location = New System.Drawing.Point(424, 1084)
         Me.PictureEnvelopes.Size = New System.Drawing.Size(104, 104)
         Me.PictureEnvelopes.Name = "PictureEnvelopes"
         Me.PictureEnvelopes.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         '
         'PictEtape6
         '
-        Me.PictEtape6.Location = New System.Drawing.Point(120, 246)
+        Me.PictEtape6.Location = New System.Drawing.Point(536, 1084)
         Me.PictEtape6.Size = New System.Drawing.Size(104, 104)
         Me.PictEtape6.Name = "PictEtape6"
         Me.PictEtape6.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         '
         'PictSurImage
         '
-        Me.PictSurImage.Location = New System.Drawing.Point(232, 246)
+        Me.PictSurImage.Location = New System.Drawing.Point(648, 1084)
         Me.PictSurImage.Size = New System.Drawing.Size(104, 104)
         Me.PictSurImage.Name = "PictSurImage"
         Me.PictSurImage.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         '
         'LogoSlide
         '
-        Me.LogoSlide.Location = New System.Drawing.Point(344, 246)
+        Me.LogoSlide.Location = New System.Drawing.Point(760, 1084)
         Me.LogoSlide.Size = New System.Drawing.Size(104, 104)
         Me.LogoSlide.Name = "LogoSlide"
         Me.LogoSlide.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         '
         'PictureTimbre
         '
-        Me.PictureTimbre.Location = New System.Drawing.Point(456, 246)
+        Me.PictureTimbre.Location = New System.Drawing.Point(872, 1084)
         Me.PictureTimbre.Size = New System.Drawing.Size(104, 104)
         Me.PictureTimbre.Name = "PictureTimbre"
         Me.PictureTimbre.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         '
         'PictureFiche
         '
-        Me.PictureFiche.Location = New System.Drawing.Point(568, 246)
+        Me.PictureFiche.Location = New System.Drawing.Point(8, 1196)
         Me.PictureFiche.Size = New System.Drawing.Size(104, 104)
         Me.PictureFiche.Name = "PictureFiche"
         Me.PictureFiche.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         '
         'PictureScan
         '
-        Me.PictureScan.Location = New System.Drawing.Point(680, 246)
+        Me.PictureScan.Location = New System.Drawing.Point(120, 1196)
         Me.PictureScan.Size = New System.Drawing.Size(104, 104)
         Me.PictureScan.Name = "PictureScan"
         Me.PictureScan.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         '
         'LabelPicture
         '
-        Me.LabelPicture.Location = New System.Drawing.Point(8, 356)
+        Me.LabelPicture.Location = New System.Drawing.Point(232, 1196)
         Me.LabelPicture.Size = New System.Drawing.Size(184, 24)
         Me.LabelPicture.Name = "LabelPicture"
         '
         'LabelMMEtape6
         '
-        Me.LabelMMEtape6.Location = New System.Drawing.Point(204, 356)
+        Me.LabelMMEtape6.Location = New System.Drawing.Point(424, 1196)
         Me.LabelMMEtape6.Size = New System.Drawing.Size(184, 24)
         Me.LabelMMEtape6.Name = "LabelMMEtape6"
         '
         'LblCombo2
         '
-        Me.LblCombo2.Location = New System.Drawing.Point(400, 356)
+        Me.LblCombo2.Location = New System.Drawing.Point(616, 1196)
         Me.LblCombo2.Size = New System.Drawing.Size(184, 24)
         Me.LblCombo2.Name = "LblCombo2"
         '
         'PaysComboBox
         '
-        Me.PaysComboBox.Location = New System.Drawing.Point(596, 356)
+        Me.PaysComboBox.Location = New System.Drawing.Point(808, 1196)
         Me.PaysComboBox.Size = New System.Drawing.Size(184, 24)
         Me.PaysComboBox.Name = "PaysComboBox"
         '
         'PaysBox
         '
-        Me.PaysBox.Location = New System.Drawing.Point(792, 356)
+        Me.PaysBox.Location = New System.Drawing.Point(8, 1308)
         Me.PaysBox.Size = New System.Drawing.Size(184, 24)
         Me.PaysBox.Name = "PaysBox"
         '
         'CodePaysComboBox
         '
-        Me.CodePaysComboBox.Location = New System.Drawing.Point(8, 384)
+        Me.CodePaysComboBox.Location = New System.Drawing.Point(200, 1308)
         Me.CodePaysComboBox.Size = New System.Drawing.Size(184, 24)
         Me.CodePaysComboBox.Name = "CodePaysComboBox"
         '
         'ListCodePays
         '
-        Me.ListCodePays.Location = New System.Drawing.Point(204, 384)
+        Me.ListCodePays.Location = New System.Drawing.Point(392, 1308)
         Me.ListCodePays.Size = New System.Drawing.Size(184, 24)
         Me.ListCodePays.Name = "ListCodePays"
         '
         'TypeEnvComboBox
         '
-        Me.TypeEnvComboBox.Location = New System.Drawing.Point(400, 384)
+        Me.TypeEnvComboBox.Location = New System.Drawing.Point(584, 1308)
         Me.TypeEnvComboBox.Size = New System.Drawing.Size(184, 24)
         Me.TypeEnvComboBox.Name = "TypeEnvComboBox"
         '
         'FormatEnvComboBox
         '
-        Me.FormatEnvComboBox.Location = New System.Drawing.Point(596, 384)
+        Me.FormatEnvComboBox.Location = New System.Drawing.Point(776, 1308)
         Me.FormatEnvComboBox.Size = New System.Drawing.Size(184, 24)
         Me.FormatEnvComboBox.Name = "FormatEnvComboBox"
         '
         'Reference
         '
-        Me.Reference.Location = New System.Drawing.Point(792, 384)
+        Me.Reference.Location = New System.Drawing.Point(8, 1340)
         Me.Reference.Size = New System.Drawing.Size(184, 24)
         Me.Reference.Name = "Reference"
         '
         'TextCote
         '
-        Me.TextCote.Location = New System.Drawing.Point(8, 412)
+        Me.TextCote.Location = New System.Drawing.Point(200, 1340)
         Me.TextCote.Size = New System.Drawing.Size(184, 24)
         Me.TextCote.Name = "TextCote"
         '
         'TextNbEx
         '
-        Me.TextNbEx.Location = New System.Drawing.Point(204, 412)
+        Me.TextNbEx.Location = New System.Drawing.Point(392, 1340)
         Me.TextNbEx.Size = New System.Drawing.Size(184, 24)
         Me.TextNbEx.Name = "TextNbEx"
         '
         'LibelleBox
         '
-        Me.LibelleBox.Location = New System.Drawing.Point(400, 412)
+        Me.LibelleBox.Location = New System.Drawing.Point(584, 1340)
         Me.LibelleBox.Size = New System.Drawing.Size(184, 24)
         Me.LibelleBox.Name = "LibelleBox"
         '
         'TBCondir
         '
-        Me.TBCondir.Location = New System.Drawing.Point(596, 412)
+        Me.TBCondir.Location = New System.Drawing.Point(776, 1340)
         Me.TBCondir.Size = New System.Drawing.Size(184, 24)
         Me.TBCondir.Name = "TBCondir"
         '
         'tbfdpInter
         '
-        Me.tbfdpInter.Location = New System.Drawing.Point(792, 412)
+        Me.tbfdpInter.Location = New System.Drawing.Point(8, 1372)
         Me.tbfdpInter.Size = New System.Drawing.Size(184, 24)
         Me.tbfdpInter.Name = "tbfdpInter"
         '
         'tbPrixBox
         '
-        Me.tbPrixBox.Location = New System.Drawing.Point(8, 440)
+        Me.tbPrixBox.Location = New System.Drawing.Point(200, 1372)
         Me.tbPrixBox.Size = New System.Drawing.Size(184, 24)
         Me.tbPrixBox.Name = "tbPrixBox"
         '
         'TextNbPho
         '
-        Me.TextNbPho.Location = New System.Drawing.Point(204, 440)
+        Me.TextNbPho.Location = New System.Drawing.Point(392, 1372)
         Me.TextNbPho.Size = New System.Drawing.Size(184, 24)
         Me.TextNbPho.Name = "TextNbPho"
         '
         'TextSalcode
         '
-        Me.TextSalcode.Location = New System.Drawing.Point(400, 440)
+        Me.TextSalcode.Location = New System.Drawing.Point(584, 1372)
         Me.TextSalcode.Size = New System.Drawing.Size(184, 24)
         Me.TextSalcode.Name = "TextSalcode"
         '
         'SiteEbay
         '
-        Me.SiteEbay.Location = New System.Drawing.Point(596, 440)
+        Me.SiteEbay.Location = New System.Drawing.Point(776, 1372)
         Me.SiteEbay.Size = New System.Drawing.Size(184, 24)
         Me.SiteEbay.Name = "SiteEbay"
         '
         'tbPrixBox1
         '
-        Me.tbPrixBox1.Location = New System.Drawing.Point(792, 440)
+        Me.tbPrixBox1.Location = New System.Drawing.Point(8, 1404)
         Me.tbPrixBox1.Size = New System.Drawing.Size(184, 24)
         Me.tbPrixBox1.Name = "tbPrixBox1"
         '
         'LotBox
         '
-        Me.LotBox.Location = New System.Drawing.Point(8, 468)
+        Me.LotBox.Location = New System.Drawing.Point(200, 1404)
         Me.LotBox.Size = New System.Drawing.Size(184, 24)
         Me.LotBox.Name = "LotBox"
         '
         'ListCdProduto
         '
-        Me.ListCdProduto.Location = New System.Drawing.Point(204, 468)
+        Me.ListCdProduto.Location = New System.Drawing.Point(392, 1404)
         Me.ListCdProduto.Size = New System.Drawing.Size(184, 24)
         Me.ListCdProduto.Name = "ListCdProduto"
         '
         'TextEcheance
         '
-        Me.TextEcheance.Location = New System.Drawing.Point(400, 468)
+        Me.TextEcheance.Location = New System.Drawing.Point(584, 1404)
         Me.TextEcheance.Size = New System.Drawing.Size(184, 24)
         Me.TextEcheance.Name = "TextEcheance"
         '
         'List_Perso_Supp_Desc
         '
-        Me.List_Perso_Supp_Desc.Location = New System.Drawing.Point(596, 468)
+        Me.List_Perso_Supp_Desc.Location = New System.Drawing.Point(776, 1404)
         Me.List_Perso_Supp_Desc.Size = New System.Drawing.Size(184, 24)
         Me.List_Perso_Supp_Desc.Name = "List_Perso_Supp_Desc"
         '
         'List_Perso_On_Him
         '
-        Me.List_Perso_On_Him.Location = New System.Drawing.Point(792, 468)
+        Me.List_Perso_On_Him.Location = New System.Drawing.Point(8, 1436)
         Me.List_Perso_On_Him.Size = New System.Drawing.Size(184, 24)
         Me.List_Perso_On_Him.Name = "List_Perso_On_Him"
         '
@@ -3304,7 +3308,7 @@ Partial Public Class Collector
         '
         'PictureBox_Zoom
         '
-        Me.PictureBox_Zoom.Location = New System.Drawing.Point(792, 246)
+        Me.PictureBox_Zoom.Location = New System.Drawing.Point(200, 1436)
         Me.PictureBox_Zoom.Size = New System.Drawing.Size(104, 104)
         Me.PictureBox_Zoom.Name = "PictureBox_Zoom"
         Me.PictureBox_Zoom.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
@@ -3497,7 +3501,7 @@ Partial Public Class Collector
         '
         'TabControl_Albums (0 album page, 1 photos of a year, 2 preview)
         '
-        Me.TabControl_Albums.Location = New System.Drawing.Point(8, 300)
+        Me.TabControl_Albums.Location = New System.Drawing.Point(8, 714)
         Me.TabControl_Albums.Size = New System.Drawing.Size(900, 340)
         Me.TabControl_Albums.Name = "TabControl_Albums"
         Me.TabPageAlbumVirtuel.Name = "TabPageAlbumVirtuel"
@@ -3517,7 +3521,7 @@ Partial Public Class Collector
         ' Label_Chr_non_acceptes : warning of the key filter TextBox_CommsKeyPress (Collector.49)
         '
         Me.Label_Chr_non_acceptes.ForeColor = System.Drawing.Color.Maroon
-        Me.Label_Chr_non_acceptes.Location = New System.Drawing.Point(8, 246)
+        Me.Label_Chr_non_acceptes.Location = New System.Drawing.Point(312, 1436)
         Me.Label_Chr_non_acceptes.Name = "Label_Chr_non_acceptes"
         Me.Label_Chr_non_acceptes.Size = New System.Drawing.Size(200, 22)
         Me.TabPageCatalogue.Controls.Add(Me.Label_Chr_non_acceptes)
@@ -3542,7 +3546,7 @@ Partial Public Class Collector
         ' 뀩뀪 : keyword list (Collector.62 Ajoute_MotCle Handles 뀩뀪.SelectedIndexChanged)
         '
         Me.뀩뀪.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.뀩뀪.Location = New System.Drawing.Point(8, 40)
+        Me.뀩뀪.Location = New System.Drawing.Point(520, 1436)
         Me.뀩뀪.Name = "뀩뀪"
         Me.뀩뀪.Size = New System.Drawing.Size(200, 21)
         Me.TabPageCatalogue.Controls.Add(Me.뀩뀪)
@@ -3600,7 +3604,7 @@ Partial Public Class Collector
         '
         'btnExploreFTP
         '
-        Me.btnExploreFTP.Location = New System.Drawing.Point(500, 8)
+        Me.btnExploreFTP.Location = New System.Drawing.Point(8, 672)
         Me.btnExploreFTP.Name = "btnExploreFTP"
         Me.btnExploreFTP.Size = New System.Drawing.Size(110, 25)
         Me.btnExploreFTP.Text = "Explorer"
@@ -3608,7 +3612,7 @@ Partial Public Class Collector
         '
         'btnVisualiseFTP
         '
-        Me.btnVisualiseFTP.Location = New System.Drawing.Point(500, 38)
+        Me.btnVisualiseFTP.Location = New System.Drawing.Point(126, 672)
         Me.btnVisualiseFTP.Name = "btnVisualiseFTP"
         Me.btnVisualiseFTP.Size = New System.Drawing.Size(110, 25)
         Me.btnVisualiseFTP.Text = "Visualiser"
@@ -3634,7 +3638,7 @@ Partial Public Class Collector
         'pbxImageFTP
         '
         Me.pbxImageFTP.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.pbxImageFTP.Location = New System.Drawing.Point(620, 8)
+        Me.pbxImageFTP.Location = New System.Drawing.Point(244, 672)
         Me.pbxImageFTP.Name = "pbxImageFTP"
         Me.pbxImageFTP.Size = New System.Drawing.Size(160, 160)
         Me.pbxImageFTP.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
@@ -3832,7 +3836,7 @@ Partial Public Class Collector
         'ListeChoixPays : country choice list (43 MenuChoix_Opening)
         '
         Me.ListeChoixPays.ContextMenuStrip = Me.MenuChoix
-        Me.ListeChoixPays.Location = New System.Drawing.Point(8, 460)
+        Me.ListeChoixPays.Location = New System.Drawing.Point(840, 942)
         Me.ListeChoixPays.Size = New System.Drawing.Size(150, 100)
         Me.ListeChoixPays.Name = "ListeChoixPays"
         Me.TabPageRecherches.Controls.Add(Me.ListeChoixPays)
@@ -3840,7 +3844,7 @@ Partial Public Class Collector
         'ListeChoixLots : lot choice list (43 MenuChoix_Opening)
         '
         Me.ListeChoixLots.ContextMenuStrip = Me.MenuChoix
-        Me.ListeChoixLots.Location = New System.Drawing.Point(166, 460)
+        Me.ListeChoixLots.Location = New System.Drawing.Point(8, 1050)
         Me.ListeChoixLots.Size = New System.Drawing.Size(150, 100)
         Me.ListeChoixLots.Name = "ListeChoixLots"
         Me.TabPageRecherches.Controls.Add(Me.ListeChoixLots)
@@ -3848,7 +3852,7 @@ Partial Public Class Collector
         'ListeChoixRéférences : reference choice list (43 MenuChoix_Opening)
         '
         Me.ListeChoixRéférences.ContextMenuStrip = Me.MenuChoix
-        Me.ListeChoixRéférences.Location = New System.Drawing.Point(324, 460)
+        Me.ListeChoixRéférences.Location = New System.Drawing.Point(166, 1050)
         Me.ListeChoixRéférences.Size = New System.Drawing.Size(150, 100)
         Me.ListeChoixRéférences.Name = "ListeChoixRéférences"
         Me.TabPageRecherches.Controls.Add(Me.ListeChoixRéférences)
@@ -3856,7 +3860,7 @@ Partial Public Class Collector
         'ListeLots : lots list (43 MenuLots_Opening, MenuTimbres_Opening)
         '
         Me.ListeLots.ContextMenuStrip = Me.MenuLots
-        Me.ListeLots.Location = New System.Drawing.Point(482, 460)
+        Me.ListeLots.Location = New System.Drawing.Point(324, 1050)
         Me.ListeLots.Size = New System.Drawing.Size(150, 100)
         Me.ListeLots.Name = "ListeLots"
         Me.TabPageRecherches.Controls.Add(Me.ListeLots)
@@ -3865,7 +3869,7 @@ Partial Public Class Collector
         '
         Me.ListeCatégories.ContextMenuStrip = Me.Menu_Catalogue
         Me.ListeCatégories.Items.AddRange(New Object() {"Collection", "Dispoliste", "Mancoliste"})
-        Me.ListeCatégories.Location = New System.Drawing.Point(640, 460)
+        Me.ListeCatégories.Location = New System.Drawing.Point(482, 1050)
         Me.ListeCatégories.Size = New System.Drawing.Size(150, 100)
         Me.ListeCatégories.Name = "ListeCatégories"
         Me.TabPageRecherches.Controls.Add(Me.ListeCatégories)
@@ -3874,7 +3878,7 @@ Partial Public Class Collector
         '
         Me.ListeTimbres.ContextMenuStrip = Me.MenuTimbres
         Me.ListeTimbres.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
-        Me.ListeTimbres.Location = New System.Drawing.Point(798, 460)
+        Me.ListeTimbres.Location = New System.Drawing.Point(640, 1050)
         Me.ListeTimbres.Size = New System.Drawing.Size(150, 100)
         Me.ListeTimbres.Name = "ListeTimbres"
         Me.TabPageRecherches.Controls.Add(Me.ListeTimbres)
@@ -3882,21 +3886,21 @@ Partial Public Class Collector
         'ComboTypeRecherche : search type (43 Affiche_Info_Référence on TextChanged); "Référence" = Textes_Achats.Type_Recherche_Référence
         '
         Me.ComboTypeRecherche.Items.AddRange(New Object() {"Référence"})
-        Me.ComboTypeRecherche.Location = New System.Drawing.Point(8, 570)
+        Me.ComboTypeRecherche.Location = New System.Drawing.Point(798, 1050)
         Me.ComboTypeRecherche.Size = New System.Drawing.Size(150, 21)
         Me.ComboTypeRecherche.Name = "ComboTypeRecherche"
         Me.TabPageRecherches.Controls.Add(Me.ComboTypeRecherche)
         '
         'TexteNomLot : new lot name (43 Vérifie_Nom_Lot on Leave, Modifie_Champ_Sélection)
         '
-        Me.TexteNomLot.Location = New System.Drawing.Point(166, 570)
+        Me.TexteNomLot.Location = New System.Drawing.Point(8, 1158)
         Me.TexteNomLot.Size = New System.Drawing.Size(150, 20)
         Me.TexteNomLot.Name = "TexteNomLot"
         Me.TabPageRecherches.Controls.Add(Me.TexteNomLot)
         '
         'LabelInfoRecherche : search info line (43)
         '
-        Me.LabelInfoRecherche.Location = New System.Drawing.Point(324, 570)
+        Me.LabelInfoRecherche.Location = New System.Drawing.Point(166, 1158)
         Me.LabelInfoRecherche.Size = New System.Drawing.Size(400, 20)
         Me.LabelInfoRecherche.Name = "LabelInfoRecherche"
         Me.TabPageRecherches.Controls.Add(Me.LabelInfoRecherche)
@@ -4199,87 +4203,87 @@ Partial Public Class Collector
         '
         'TextBox_TexteDescrMini_1
         '
-        Me.TextBox_TexteDescrMini_1.Location = New System.Drawing.Point(900, 8)
+        Me.TextBox_TexteDescrMini_1.Location = New System.Drawing.Point(8, 1062)
         Me.TextBox_TexteDescrMini_1.Size = New System.Drawing.Size(150, 20)
         Me.TextBox_TexteDescrMini_1.Name = "TextBox_TexteDescrMini_1"
         '
         'TextBox_TexteDescrMini_2
         '
-        Me.TextBox_TexteDescrMini_2.Location = New System.Drawing.Point(900, 34)
+        Me.TextBox_TexteDescrMini_2.Location = New System.Drawing.Point(166, 1062)
         Me.TextBox_TexteDescrMini_2.Size = New System.Drawing.Size(150, 20)
         Me.TextBox_TexteDescrMini_2.Name = "TextBox_TexteDescrMini_2"
         '
         'TextBox_TexteDescrMini_3
         '
-        Me.TextBox_TexteDescrMini_3.Location = New System.Drawing.Point(900, 60)
+        Me.TextBox_TexteDescrMini_3.Location = New System.Drawing.Point(324, 1062)
         Me.TextBox_TexteDescrMini_3.Size = New System.Drawing.Size(150, 20)
         Me.TextBox_TexteDescrMini_3.Name = "TextBox_TexteDescrMini_3"
         '
         'TextBoxNom_Img_Precedente
         '
-        Me.TextBoxNom_Img_Precedente.Location = New System.Drawing.Point(900, 86)
+        Me.TextBoxNom_Img_Precedente.Location = New System.Drawing.Point(482, 1062)
         Me.TextBoxNom_Img_Precedente.Size = New System.Drawing.Size(150, 20)
         Me.TextBoxNom_Img_Precedente.Name = "TextBoxNom_Img_Precedente"
         '
         'Txt_Nom_Lagom
         '
-        Me.Txt_Nom_Lagom.Location = New System.Drawing.Point(900, 112)
+        Me.Txt_Nom_Lagom.Location = New System.Drawing.Point(640, 1062)
         Me.Txt_Nom_Lagom.Size = New System.Drawing.Size(150, 20)
         Me.Txt_Nom_Lagom.Name = "Txt_Nom_Lagom"
         '
         'Txt_Nom_Image
         '
-        Me.Txt_Nom_Image.Location = New System.Drawing.Point(900, 138)
+        Me.Txt_Nom_Image.Location = New System.Drawing.Point(798, 1062)
         Me.Txt_Nom_Image.Size = New System.Drawing.Size(150, 20)
         Me.Txt_Nom_Image.Name = "Txt_Nom_Image"
         '
         'Lbl_Nom_Image
         '
-        Me.Lbl_Nom_Image.Location = New System.Drawing.Point(900, 164)
+        Me.Lbl_Nom_Image.Location = New System.Drawing.Point(8, 1090)
         Me.Lbl_Nom_Image.Size = New System.Drawing.Size(200, 16)
         Me.Lbl_Nom_Image.Name = "Lbl_Nom_Image"
         '
         'LabelCompt
         '
-        Me.LabelCompt.Location = New System.Drawing.Point(900, 186)
+        Me.LabelCompt.Location = New System.Drawing.Point(216, 1090)
         Me.LabelCompt.Size = New System.Drawing.Size(200, 16)
         Me.LabelCompt.Name = "LabelCompt"
         '
         'List_Timbres
         '
-        Me.List_Timbres.Location = New System.Drawing.Point(900, 208)
+        Me.List_Timbres.Location = New System.Drawing.Point(424, 1090)
         Me.List_Timbres.Size = New System.Drawing.Size(150, 95)
         Me.List_Timbres.Name = "List_Timbres"
         '
         'ComboBoxListArticles
         '
-        Me.ComboBoxListArticles.Location = New System.Drawing.Point(900, 309)
+        Me.ComboBoxListArticles.Location = New System.Drawing.Point(582, 1090)
         Me.ComboBoxListArticles.Size = New System.Drawing.Size(150, 21)
         Me.ComboBoxListArticles.Name = "ComboBoxListArticles"
         '
         'Half_Image
         '
-        Me.Half_Image.Location = New System.Drawing.Point(900, 336)
+        Me.Half_Image.Location = New System.Drawing.Point(740, 1090)
         Me.Half_Image.Size = New System.Drawing.Size(120, 120)
         Me.Half_Image.Name = "Half_Image"
         '
         'Button_Supprimer_Image
         '
-        Me.Button_Supprimer_Image.Location = New System.Drawing.Point(900, 462)
+        Me.Button_Supprimer_Image.Location = New System.Drawing.Point(8, 1218)
         Me.Button_Supprimer_Image.Size = New System.Drawing.Size(150, 23)
         Me.Button_Supprimer_Image.Name = "Button_Supprimer_Image"
         Me.Button_Supprimer_Image.Text = "Supprimer l'image"
         '
         'Button_Création_Nouvelle_Page
         '
-        Me.Button_Création_Nouvelle_Page.Location = New System.Drawing.Point(900, 491)
+        Me.Button_Création_Nouvelle_Page.Location = New System.Drawing.Point(166, 1218)
         Me.Button_Création_Nouvelle_Page.Size = New System.Drawing.Size(150, 23)
         Me.Button_Création_Nouvelle_Page.Name = "Button_Création_Nouvelle_Page"
         Me.Button_Création_Nouvelle_Page.Text = "Nouvelle page"
         '
         'ButtonEnregistrer__TextDescriMini
         '
-        Me.ButtonEnregistrer__TextDescriMini.Location = New System.Drawing.Point(900, 520)
+        Me.ButtonEnregistrer__TextDescriMini.Location = New System.Drawing.Point(324, 1218)
         Me.ButtonEnregistrer__TextDescriMini.Size = New System.Drawing.Size(150, 23)
         Me.ButtonEnregistrer__TextDescriMini.Name = "ButtonEnregistrer__TextDescriMini"
         Me.ButtonEnregistrer__TextDescriMini.Text = "Enregistrer"
@@ -4435,13 +4439,13 @@ Partial Public Class Collector
         '
         'RechercheOnglet_Principal_Pays_Combobox
         '
-        Me.RechercheOnglet_Principal_Pays_Combobox.Location = New System.Drawing.Point(900, 8)
+        Me.RechercheOnglet_Principal_Pays_Combobox.Location = New System.Drawing.Point(574, 1158)
         Me.RechercheOnglet_Principal_Pays_Combobox.Size = New System.Drawing.Size(150, 21)
         Me.RechercheOnglet_Principal_Pays_Combobox.Name = "RechercheOnglet_Principal_Pays_Combobox"
         '
         'RechercheOnglet_Principal_Symbol_Combobox
         '
-        Me.RechercheOnglet_Principal_Symbol_Combobox.Location = New System.Drawing.Point(900, 35)
+        Me.RechercheOnglet_Principal_Symbol_Combobox.Location = New System.Drawing.Point(732, 1158)
         Me.RechercheOnglet_Principal_Symbol_Combobox.Size = New System.Drawing.Size(150, 21)
         Me.RechercheOnglet_Principal_Symbol_Combobox.Name = "RechercheOnglet_Principal_Symbol_Combobox"
         '
@@ -4570,7 +4574,7 @@ Partial Public Class Collector
         '
         'Lst_Catalogue : catalogue list checked when Catal_Collec = 1 (44 VerifierSelection)
         '
-        Me.Lst_Catalogue.Location = New System.Drawing.Point(8, 380)
+        Me.Lst_Catalogue.Location = New System.Drawing.Point(728, 1436)
         Me.Lst_Catalogue.Size = New System.Drawing.Size(200, 40)
         Me.Lst_Catalogue.Name = "Lst_Catalogue"
         Me.Lst_Catalogue.Visible = False
@@ -4578,7 +4582,7 @@ Partial Public Class Collector
         '
         'Cbo_Tri : sort order of the page list, reset to entry 0 (44 Btn_Modifier_Click)
         '
-        Me.Cbo_Tri.Location = New System.Drawing.Point(8, 320)
+        Me.Cbo_Tri.Location = New System.Drawing.Point(482, 1218)
         Me.Cbo_Tri.Size = New System.Drawing.Size(200, 21)
         Me.Cbo_Tri.Name = "Cbo_Tri"
         Me.Cbo_Tri.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
@@ -4586,7 +4590,7 @@ Partial Public Class Collector
         '
         'Lbl_Apercu : title of the page preview, cleared with it (44 Btn_Modifier_Click)
         '
-        Me.Lbl_Apercu.Location = New System.Drawing.Point(238, 320)
+        Me.Lbl_Apercu.Location = New System.Drawing.Point(8, 1249)
         Me.Lbl_Apercu.Size = New System.Drawing.Size(400, 20)
         Me.Lbl_Apercu.Name = "Lbl_Apercu"
         Me.TabPageAlbums.Controls.Add(Me.Lbl_Apercu)
@@ -4717,7 +4721,7 @@ Partial Public Class Collector
         '
         'Label_etat_edition (Collector.26: state of the entry lists)
         '
-        Me.Label_etat_edition.Location = New System.Drawing.Point(8, 200)
+        Me.Label_etat_edition.Location = New System.Drawing.Point(8, 886)
         Me.Label_etat_edition.Size = New System.Drawing.Size(200, 22)
         Me.Label_etat_edition.Name = "Label_etat_edition"
         Me.TabPageImport.Controls.Add(Me.Label_etat_edition)
@@ -4860,28 +4864,28 @@ Partial Public Class Collector
         '
         'Choix_pays_new_actu (Collector.26)
         '
-        Me.Choix_pays_new_actu.Location = New System.Drawing.Point(8, 500)
+        Me.Choix_pays_new_actu.Location = New System.Drawing.Point(216, 886)
         Me.Choix_pays_new_actu.Size = New System.Drawing.Size(200, 60)
         Me.Choix_pays_new_actu.Name = "Choix_pays_new_actu"
         Me.TabPageImport.Controls.Add(Me.Choix_pays_new_actu)
         '
         'Action_choisie (Collector.26)
         '
-        Me.Action_choisie.Location = New System.Drawing.Point(218, 500)
+        Me.Action_choisie.Location = New System.Drawing.Point(424, 886)
         Me.Action_choisie.Size = New System.Drawing.Size(200, 60)
         Me.Action_choisie.Name = "Action_choisie"
         Me.TabPageImport.Controls.Add(Me.Action_choisie)
         '
         'Choix_Edition (Collector.26)
         '
-        Me.Choix_Edition.Location = New System.Drawing.Point(428, 500)
+        Me.Choix_Edition.Location = New System.Drawing.Point(632, 886)
         Me.Choix_Edition.Size = New System.Drawing.Size(200, 60)
         Me.Choix_Edition.Name = "Choix_Edition"
         Me.TabPageImport.Controls.Add(Me.Choix_Edition)
         '
         'Annuaire_affiche (Collector.26: the LOTS rows of the chosen country or lot)
         '
-        Me.Annuaire_affiche.Location = New System.Drawing.Point(638, 500)
+        Me.Annuaire_affiche.Location = New System.Drawing.Point(8, 954)
         Me.Annuaire_affiche.Size = New System.Drawing.Size(370, 60)
         Me.Annuaire_affiche.Name = "Annuaire_affiche"
         Me.Annuaire_affiche.AllowUserToAddRows = False
@@ -5241,7 +5245,7 @@ Partial Public Class Collector
         '
         'WebBrowser_Diaporama
         '
-        Me.WebBrowser_Diaporama.Location = New System.Drawing.Point(0, 300)
+        Me.WebBrowser_Diaporama.Location = New System.Drawing.Point(8, 1277)
         Me.WebBrowser_Diaporama.Size = New System.Drawing.Size(801, 340)
         Me.WebBrowser_Diaporama.Name = "WebBrowser_Diaporama"
         Me.WebBrowser_Diaporama.Visible = False
@@ -5421,20 +5425,20 @@ Partial Public Class Collector
         '
         'Bouton_Actualiser2
         '
-        Me.Bouton_Actualiser2.Location = New System.Drawing.Point(8, 8)
+        Me.Bouton_Actualiser2.Location = New System.Drawing.Point(412, 672)
         Me.Bouton_Actualiser2.Size = New System.Drawing.Size(200, 24)
         Me.Bouton_Actualiser2.Name = "Bouton_Actualiser2"
         Me.Bouton_Actualiser2.Text = "Actualiser"
         '
         'Lbl_Export
         '
-        Me.Lbl_Export.Location = New System.Drawing.Point(8, 38)
+        Me.Lbl_Export.Location = New System.Drawing.Point(620, 672)
         Me.Lbl_Export.Size = New System.Drawing.Size(200, 20)
         Me.Lbl_Export.Name = "Lbl_Export"
         '
         'btn_Recup_Dsq
         '
-        Me.btn_Recup_Dsq.Location = New System.Drawing.Point(8, 62)
+        Me.btn_Recup_Dsq.Location = New System.Drawing.Point(8, 840)
         Me.btn_Recup_Dsq.Size = New System.Drawing.Size(200, 24)
         Me.btn_Recup_Dsq.Name = "btn_Recup_Dsq"
         Me.btn_Recup_Dsq.Text = "Récupérer"
@@ -5454,7 +5458,7 @@ Partial Public Class Collector
         '
         'Pnl_New
         '
-        Me.Pnl_New.Location = New System.Drawing.Point(216, 8)
+        Me.Pnl_New.Location = New System.Drawing.Point(216, 840)
         Me.Pnl_New.Size = New System.Drawing.Size(270, 100)
         Me.Pnl_New.Name = "Pnl_New"
         '
@@ -5585,7 +5589,7 @@ Partial Public Class Collector
         '
         'SplitContainer1 (SplitterMoved keeps the right pane at least 500 wide)
         '
-        Me.SplitContainer1.Location = New System.Drawing.Point(8, 60)
+        Me.SplitContainer1.Location = New System.Drawing.Point(8, 647)
         Me.SplitContainer1.Size = New System.Drawing.Size(1000, 420)
         Me.SplitContainer1.SplitterDistance = 480
         Me.SplitContainer1.Panel1.AutoScroll = True
@@ -5605,25 +5609,25 @@ Partial Public Class Collector
         '
         'lbFileName
         '
-        Me.lbFileName.Location = New System.Drawing.Point(8, 488)
+        Me.lbFileName.Location = New System.Drawing.Point(8, 1075)
         Me.lbFileName.Size = New System.Drawing.Size(600, 20)
         Me.lbFileName.Name = "lbFileName"
         '
         'Label_DimScan
         '
-        Me.Label_DimScan.Location = New System.Drawing.Point(8, 510)
+        Me.Label_DimScan.Location = New System.Drawing.Point(8, 1103)
         Me.Label_DimScan.Size = New System.Drawing.Size(600, 20)
         Me.Label_DimScan.Name = "Label_DimScan"
         '
         'Label_ImgRetouchée
         '
-        Me.Label_ImgRetouchée.Location = New System.Drawing.Point(8, 532)
+        Me.Label_ImgRetouchée.Location = New System.Drawing.Point(8, 1131)
         Me.Label_ImgRetouchée.Size = New System.Drawing.Size(600, 20)
         Me.Label_ImgRetouchée.Name = "Label_ImgRetouchée"
         '
         'Label_Résolution
         '
-        Me.Label_Résolution.Location = New System.Drawing.Point(616, 488)
+        Me.Label_Résolution.Location = New System.Drawing.Point(616, 1131)
         Me.Label_Résolution.Size = New System.Drawing.Size(120, 20)
         Me.Label_Résolution.Name = "Label_Résolution"
         '
@@ -5638,7 +5642,7 @@ Partial Public Class Collector
         'tbMarge : frame width in pixels (2 first characters read)
         '
         Me.tbMarge.Items.AddRange(New Object() {"5", "10", "15", "20", "30", "50"})
-        Me.tbMarge.Location = New System.Drawing.Point(744, 488)
+        Me.tbMarge.Location = New System.Drawing.Point(744, 1131)
         Me.tbMarge.Size = New System.Drawing.Size(80, 21)
         Me.tbMarge.Name = "tbMarge"
         Me.tbMarge.Text = "10"
@@ -5653,7 +5657,7 @@ Partial Public Class Collector
         '
         'bNoicir : black frame (AjouterCadre)
         '
-        Me.bNoicir.Location = New System.Drawing.Point(832, 488)
+        Me.bNoicir.Location = New System.Drawing.Point(8, 1160)
         Me.bNoicir.Size = New System.Drawing.Size(176, 22)
         Me.bNoicir.Name = "bNoicir"
         Me.bNoicir.Text = "Cadre noir"
@@ -5686,7 +5690,7 @@ Partial Public Class Collector
         ' (Collector.56 Button_Filtre_Click Handles Button_Filtre.Click); enabled for search types 17-30.
         '
         Me.Button_Filtre.Enabled = False
-        Me.Button_Filtre.Location = New System.Drawing.Point(664, 455)
+        Me.Button_Filtre.Location = New System.Drawing.Point(890, 1158)
         Me.Button_Filtre.Name = "Button_Filtre"
         Me.Button_Filtre.Size = New System.Drawing.Size(90, 23)
         Me.Button_Filtre.Text = "Filtrer"
@@ -5696,7 +5700,7 @@ Partial Public Class Collector
         ' RadButton1 : mirrors CheckBox_Rech_Photos (Collector.56 CheckBoxGauche2_CheckStateChanged)
         '
         Me.RadButton1.AutoSize = True
-        Me.RadButton1.Location = New System.Drawing.Point(762, 458)
+        Me.RadButton1.Location = New System.Drawing.Point(8, 1189)
         Me.RadButton1.Name = "RadButton1"
         Me.RadButton1.Size = New System.Drawing.Size(80, 17)
         Me.RadButton1.Text = "Photos"
@@ -5722,7 +5726,7 @@ Partial Public Class Collector
         ' DataGridView_Timbres : emptied when the option above is turned on (Collector.56)
         '
         Me.DataGridView_Timbres.AllowUserToAddRows = False
-        Me.DataGridView_Timbres.Location = New System.Drawing.Point(8, 545)
+        Me.DataGridView_Timbres.Location = New System.Drawing.Point(8, 1625)
         Me.DataGridView_Timbres.Name = "DataGridView_Timbres"
         Me.DataGridView_Timbres.Size = New System.Drawing.Size(400, 120)
         Me.TabPageAlbums.Controls.Add(Me.DataGridView_Timbres)
@@ -5731,7 +5735,7 @@ Partial Public Class Collector
         ' (Collector.56 CopierPhotoRecto)
         '
         Me.ListBox_ImagesScannées.FormattingEnabled = True
-        Me.ListBox_ImagesScannées.Location = New System.Drawing.Point(8, 520)
+        Me.ListBox_ImagesScannées.Location = New System.Drawing.Point(192, 1160)
         Me.ListBox_ImagesScannées.Name = "ListBox_ImagesScannées"
         Me.ListBox_ImagesScannées.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         Me.ListBox_ImagesScannées.Size = New System.Drawing.Size(200, 95)
@@ -5882,7 +5886,7 @@ Partial Public Class Collector
         'Grille_Vente (Recherche_lots sets its 7 columns)
         '
         Me.Grille_Vente.AllowUserToAddRows = False
-        Me.Grille_Vente.Location = New System.Drawing.Point(720, 410)
+        Me.Grille_Vente.Location = New System.Drawing.Point(8, 667)
         Me.Grille_Vente.Name = "Grille_Vente"
         Me.Grille_Vente.Size = New System.Drawing.Size(288, 120)
         '
@@ -5897,7 +5901,7 @@ Partial Public Class Collector
         'Var_Img (floating preview that List_images_MouseUp places and shows)
         '
         Me.Var_Img.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.Var_Img.Location = New System.Drawing.Point(400, 400)
+        Me.Var_Img.Location = New System.Drawing.Point(304, 667)
         Me.Var_Img.Name = "Var_Img"
         Me.Var_Img.Size = New System.Drawing.Size(320, 200)
         Me.Var_Img.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
@@ -5972,7 +5976,7 @@ Partial Public Class Collector
         Me.ComboBox_Filtrer_Exporter_MC.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBox_Filtrer_Exporter_MC.Items.AddRange(New Object() {"Exporter : Collection", "Exporter : Mancoliste", "Exporter : Dispoliste"})
         Me.ComboBox_Filtrer_Exporter_MC.SelectedIndex = 0
-        Me.ComboBox_Filtrer_Exporter_MC.Location = New System.Drawing.Point(698, 144)
+        Me.ComboBox_Filtrer_Exporter_MC.Location = New System.Drawing.Point(386, 954)
         Me.ComboBox_Filtrer_Exporter_MC.Size = New System.Drawing.Size(200, 22)
         Me.ComboBox_Filtrer_Exporter_MC.Name = "ComboBox_Filtrer_Exporter_MC"
         Me.TabPageImport.Controls.Add(Me.ComboBox_Filtrer_Exporter_MC)
@@ -6025,7 +6029,7 @@ Partial Public Class Collector
         Me.tbRotation.Minimum = -150
         Me.tbRotation.Maximum = 150
         Me.tbRotation.TickFrequency = 10
-        Me.tbRotation.Location = New System.Drawing.Point(8, 590)
+        Me.tbRotation.Location = New System.Drawing.Point(400, 1160)
         Me.tbRotation.Size = New System.Drawing.Size(300, 45)
         Me.tbRotation.Name = "tbRotation"
         '
@@ -6034,7 +6038,7 @@ Partial Public Class Collector
         Me.TrackBar_Pinceau.Maximum = 40
         Me.TrackBar_Pinceau.Value = 12
         Me.TrackBar_Pinceau.TickFrequency = 5
-        Me.TrackBar_Pinceau.Location = New System.Drawing.Point(316, 590)
+        Me.TrackBar_Pinceau.Location = New System.Drawing.Point(708, 1160)
         Me.TrackBar_Pinceau.Size = New System.Drawing.Size(200, 45)
         Me.TrackBar_Pinceau.Name = "TrackBar_Pinceau"
         '
@@ -6087,6 +6091,38 @@ Partial Public Class Collector
         ' in each stamp's description, then 100 %, 2/3, 50 %, 1/3, 10 % and nothing of the ratings.
         Me.ToolStripComboBox1.Items.AddRange(New Object() {"Prix de la description", "100 %", "66 %", "50 %", "33 %", "10 %", "0 %"})
         Me.ToolStripComboBox2.Items.AddRange(New Object() {"Prix de la description", "100 %", "66 %", "50 %", "33 %", "10 %", "0 %"})
+        ' The menus that carry the collection jobs (right click): the catalogue's stamps (add a
+        ' mint or used copy of the chosen stamps, marks, select all), its years (a copy of every
+        ' stamp of the chosen years) and the three lists (remove copies or stamps, doubles to the
+        ' Dispoliste, values, marks, invert the selection), one menu shared by the three lists:
+        ' each job reads the list the list mode makes active.
+        Me.Menu_Catalogue_Timbre.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenu_AjoutNeuf, Me.ToolStripMenu_AjoutOblitéré, Me.ToolStripMenu_Neuf, Me.ToolStripMenu_Oblitéré, Me.ToolStripMenu_Tous})
+        Me.Menu_Catalogue_Timbre.Name = "Menu_Catalogue_Timbre"
+        Me.Menu_Catalogue_Année.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenu_AnnéeNeuf, Me.ToolStripMenu_AnnéeOblitéré})
+        Me.Menu_Catalogue_Année.Name = "Menu_Catalogue_Année"
+        Me.Menu_Collection_Timbre.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EnleverUnTimbreNeufNToolStripMenuItem, Me.SoustraireUnTimbreOblitéréOblToolStripMenuItem, Me.SupprimerDeLaCollectionToolStripMenuItem, Me.DANSLADISPOLISTEToolStripMenuItem, Me.DéplacerLesDoublesNVersLaDispolisteToolStripMenuItem, Me.DéplacerLesDoublesOblVersLaDispolisteToolStripMenuItem, Me.ToolStripComboBox1, Me.AffecterLesPrixÀLaCollectionToolStripMenuItem, Me.ToolStripMenu_Neuf2, Me.ToolStripMenu_Oblitéré2, Me.ToolStripMenu_Inverser})
+        Me.Menu_Collection_Timbre.Name = "Menu_Collection_Timbre"
+        Me.Liste_Timbres.ContextMenuStrip = Me.Menu_Catalogue_Timbre
+        Me.Liste_Années.ContextMenuStrip = Me.Menu_Catalogue_Année
+        Me.Liste_Timbres2.ContextMenuStrip = Me.Menu_Collection_Timbre
+        Me.ListBox_Mancoliste.ContextMenuStrip = Me.Menu_Collection_Timbre
+        Me.ListBox_Dispoliste.ContextMenuStrip = Me.Menu_Collection_Timbre
+        Me.ToolStripMenu_AjoutNeuf.Text = "Ajouter un neuf"
+        Me.ToolStripMenu_AjoutOblitéré.Text = "Ajouter un oblitéré"
+        Me.ToolStripMenu_Neuf.Text = "Neuf"
+        Me.ToolStripMenu_Oblitéré.Text = "Oblitéré"
+        Me.ToolStripMenu_Tous.Text = "Tout sélectionner"
+        Me.ToolStripMenu_AnnéeNeuf.Text = "Ajouter un neuf de chaque timbre"
+        Me.ToolStripMenu_AnnéeOblitéré.Text = "Ajouter un oblitéré de chaque timbre"
+        Me.EnleverUnTimbreNeufNToolStripMenuItem.Text = "Enlever un timbre neuf"
+        Me.SoustraireUnTimbreOblitéréOblToolStripMenuItem.Text = "Soustraire un timbre oblitéré"
+        Me.DANSLADISPOLISTEToolStripMenuItem.Text = "Doubles dans la Dispoliste"
+        Me.DéplacerLesDoublesNVersLaDispolisteToolStripMenuItem.Text = "Déplacer les doubles neufs vers la Dispoliste"
+        Me.DéplacerLesDoublesOblVersLaDispolisteToolStripMenuItem.Text = "Déplacer les doubles oblitérés vers la Dispoliste"
+        Me.AffecterLesPrixÀLaCollectionToolStripMenuItem.Text = "Affecter les prix"
+        Me.ToolStripMenu_Neuf2.Text = "Neuf"
+        Me.ToolStripMenu_Oblitéré2.Text = "Oblitéré"
+        Me.ToolStripMenu_Inverser.Text = "Inverser la sélection"
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"
@@ -6199,19 +6235,19 @@ Partial Public Class Collector
         Me.Panel_Mancoliste.Size = New System.Drawing.Size(120, 22)
         Me.Panel_Mancoliste.Name = "Panel_Mancoliste"
         Me.TabPageCatalogue.Controls.Add(Me.Panel_Mancoliste)
-        Me.ComboBox_NbNeuf2.Location = New System.Drawing.Point(900, 476)
+        Me.ComboBox_NbNeuf2.Location = New System.Drawing.Point(8, 1548)
         Me.ComboBox_NbNeuf2.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_NbNeuf2.Name = "ComboBox_NbNeuf2"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_NbNeuf2)
-        Me.ComboBox_NbNeuf1.Location = New System.Drawing.Point(900, 502)
+        Me.ComboBox_NbNeuf1.Location = New System.Drawing.Point(136, 1548)
         Me.ComboBox_NbNeuf1.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_NbNeuf1.Name = "ComboBox_NbNeuf1"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_NbNeuf1)
-        Me.TextBox_Valeur2.Location = New System.Drawing.Point(900, 528)
+        Me.TextBox_Valeur2.Location = New System.Drawing.Point(264, 1548)
         Me.TextBox_Valeur2.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Valeur2.Name = "TextBox_Valeur2"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_Valeur2)
-        Me.TextBox_Valeur1.Location = New System.Drawing.Point(900, 554)
+        Me.TextBox_Valeur1.Location = New System.Drawing.Point(392, 1548)
         Me.TextBox_Valeur1.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Valeur1.Name = "TextBox_Valeur1"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_Valeur1)
@@ -6235,13 +6271,13 @@ Partial Public Class Collector
         Me.ComboBox_TauxOblitManco.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_TauxOblitManco.Name = "ComboBox_TauxOblitManco"
         Me.TabPage_Timbre.Controls.Add(Me.ComboBox_TauxOblitManco)
-        Me.Label_Afficher_Albums.Location = New System.Drawing.Point(900, 8)
+        Me.Label_Afficher_Albums.Location = New System.Drawing.Point(594, 954)
         Me.Label_Afficher_Albums.Size = New System.Drawing.Size(120, 22)
         Me.Label_Afficher_Albums.Name = "Label_Afficher_Albums"
         Me.TabPageImport.Controls.Add(Me.Label_Afficher_Albums)
         Me.ToolStripMenu_Neuf2.Name = "ToolStripMenu_Neuf2"
         Me.ToolStripMenu_Oblitéré2.Name = "ToolStripMenu_Oblitéré2"
-        Me.Label4.Location = New System.Drawing.Point(900, 8)
+        Me.Label4.Location = New System.Drawing.Point(416, 1625)
         Me.Label4.Size = New System.Drawing.Size(120, 22)
         Me.Label4.Name = "Label4"
         Me.TabPageAlbums.Controls.Add(Me.Label4)
@@ -6251,7 +6287,7 @@ Partial Public Class Collector
         Me.Bouton_Valider_Collection.Name = "Bouton_Valider_Collection"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Valider_Collection)
         Me.ModifierLePrixDAchatUnitaireToolStripMenuItem.Name = "ModifierLePrixDAchatUnitaireToolStripMenuItem"
-        Me.ComboBox_Qualité.Location = New System.Drawing.Point(900, 580)
+        Me.ComboBox_Qualité.Location = New System.Drawing.Point(520, 1548)
         Me.ComboBox_Qualité.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_Qualité.Name = "ComboBox_Qualité"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_Qualité)
@@ -6259,7 +6295,7 @@ Partial Public Class Collector
         Me.Bouton_Valider_Dispoliste.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Valider_Dispoliste.Name = "Bouton_Valider_Dispoliste"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Valider_Dispoliste)
-        Me.ComboBox_QualitéDispo.Location = New System.Drawing.Point(900, 606)
+        Me.ComboBox_QualitéDispo.Location = New System.Drawing.Point(648, 1548)
         Me.ComboBox_QualitéDispo.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_QualitéDispo.Name = "ComboBox_QualitéDispo"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_QualitéDispo)
@@ -6267,43 +6303,43 @@ Partial Public Class Collector
         Me.ComboBox_NbTotal.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_NbTotal.Name = "ComboBox_NbTotal"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_NbTotal)
-        Me.ComboBox_NbOblitere.Location = New System.Drawing.Point(1030, 8)
+        Me.ComboBox_NbOblitere.Location = New System.Drawing.Point(776, 1548)
         Me.ComboBox_NbOblitere.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_NbOblitere.Name = "ComboBox_NbOblitere"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_NbOblitere)
-        Me.ComboBox_NbOblitere2.Location = New System.Drawing.Point(1030, 34)
+        Me.ComboBox_NbOblitere2.Location = New System.Drawing.Point(8, 1578)
         Me.ComboBox_NbOblitere2.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_NbOblitere2.Name = "ComboBox_NbOblitere2"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_NbOblitere2)
-        Me.ComboBox_NbTotal2.Location = New System.Drawing.Point(1030, 60)
+        Me.ComboBox_NbTotal2.Location = New System.Drawing.Point(136, 1578)
         Me.ComboBox_NbTotal2.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_NbTotal2.Name = "ComboBox_NbTotal2"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_NbTotal2)
-        Me.CheckBox_LongPays.Location = New System.Drawing.Point(1030, 86)
+        Me.CheckBox_LongPays.Location = New System.Drawing.Point(264, 1578)
         Me.CheckBox_LongPays.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_LongPays.Name = "CheckBox_LongPays"
         Me.TabPageCatalogue.Controls.Add(Me.CheckBox_LongPays)
-        Me.TextBox_NbPages.Location = New System.Drawing.Point(900, 8)
+        Me.TextBox_NbPages.Location = New System.Drawing.Point(96, 1189)
         Me.TextBox_NbPages.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_NbPages.Name = "TextBox_NbPages"
         Me.TabPageRecherches.Controls.Add(Me.TextBox_NbPages)
-        Me.Bouton_RechercheBDD.Location = New System.Drawing.Point(900, 34)
+        Me.Bouton_RechercheBDD.Location = New System.Drawing.Point(224, 1189)
         Me.Bouton_RechercheBDD.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_RechercheBDD.Name = "Bouton_RechercheBDD"
         Me.TabPageRecherches.Controls.Add(Me.Bouton_RechercheBDD)
-        Me.PictureBox1.Location = New System.Drawing.Point(900, 34)
+        Me.PictureBox1.Location = New System.Drawing.Point(544, 1625)
         Me.PictureBox1.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox1.Name = "PictureBox1"
         Me.TabPageAlbums.Controls.Add(Me.PictureBox1)
-        Me.Label1.Location = New System.Drawing.Point(900, 60)
+        Me.Label1.Location = New System.Drawing.Point(672, 1625)
         Me.Label1.Size = New System.Drawing.Size(120, 22)
         Me.Label1.Name = "Label1"
         Me.TabPageAlbums.Controls.Add(Me.Label1)
-        Me.Label9.Location = New System.Drawing.Point(900, 86)
+        Me.Label9.Location = New System.Drawing.Point(800, 1625)
         Me.Label9.Size = New System.Drawing.Size(120, 22)
         Me.Label9.Name = "Label9"
         Me.TabPageAlbums.Controls.Add(Me.Label9)
-        Me.TabControl_Fiche.Location = New System.Drawing.Point(1030, 112)
+        Me.TabControl_Fiche.Location = New System.Drawing.Point(392, 1578)
         Me.TabControl_Fiche.Size = New System.Drawing.Size(120, 22)
         Me.TabControl_Fiche.Name = "TabControl_Fiche"
         Me.TabPageCatalogue.Controls.Add(Me.TabControl_Fiche)
@@ -6311,35 +6347,35 @@ Partial Public Class Collector
         Me.Bouton_Appliquer.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Appliquer.Name = "Bouton_Appliquer"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Appliquer)
-        Me.ComboBox_Album.Location = New System.Drawing.Point(1030, 138)
+        Me.ComboBox_Album.Location = New System.Drawing.Point(520, 1578)
         Me.ComboBox_Album.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_Album.Name = "ComboBox_Album"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_Album)
-        Me.TextBox_Numero2.Location = New System.Drawing.Point(1030, 164)
+        Me.TextBox_Numero2.Location = New System.Drawing.Point(648, 1578)
         Me.TextBox_Numero2.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Numero2.Name = "TextBox_Numero2"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_Numero2)
-        Me.ComboBox_Numero3.Location = New System.Drawing.Point(1030, 190)
+        Me.ComboBox_Numero3.Location = New System.Drawing.Point(776, 1578)
         Me.ComboBox_Numero3.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_Numero3.Name = "ComboBox_Numero3"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_Numero3)
-        Me.ComboBox_Thème.Location = New System.Drawing.Point(1030, 216)
+        Me.ComboBox_Thème.Location = New System.Drawing.Point(8, 1608)
         Me.ComboBox_Thème.Size = New System.Drawing.Size(120, 22)
         Me.ComboBox_Thème.Name = "ComboBox_Thème"
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_Thème)
-        Me.PictureBox_Possession.Location = New System.Drawing.Point(900, 112)
+        Me.PictureBox_Possession.Location = New System.Drawing.Point(8, 1753)
         Me.PictureBox_Possession.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox_Possession.Name = "PictureBox_Possession"
         Me.TabPageAlbums.Controls.Add(Me.PictureBox_Possession)
-        Me.Label_Photo.Location = New System.Drawing.Point(900, 60)
+        Me.Label_Photo.Location = New System.Drawing.Point(352, 1189)
         Me.Label_Photo.Size = New System.Drawing.Size(120, 22)
         Me.Label_Photo.Name = "Label_Photo"
         Me.TabPageRecherches.Controls.Add(Me.Label_Photo)
-        Me.Panel_Zoom.Location = New System.Drawing.Point(900, 86)
+        Me.Panel_Zoom.Location = New System.Drawing.Point(480, 1189)
         Me.Panel_Zoom.Size = New System.Drawing.Size(120, 22)
         Me.Panel_Zoom.Name = "Panel_Zoom"
         Me.TabPageRecherches.Controls.Add(Me.Panel_Zoom)
-        Me.PictureBox_Pochette.Location = New System.Drawing.Point(900, 112)
+        Me.PictureBox_Pochette.Location = New System.Drawing.Point(608, 1189)
         Me.PictureBox_Pochette.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox_Pochette.Name = "PictureBox_Pochette"
         Me.TabPageRecherches.Controls.Add(Me.PictureBox_Pochette)
@@ -6351,11 +6387,11 @@ Partial Public Class Collector
         Me.Bouton_Image1.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Image1.Name = "Bouton_Image1"
         Me.TabPageImport.Controls.Add(Me.Bouton_Image1)
-        Me.Bouton_Chemin_Image.Location = New System.Drawing.Point(900, 138)
+        Me.Bouton_Chemin_Image.Location = New System.Drawing.Point(136, 1753)
         Me.Bouton_Chemin_Image.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Chemin_Image.Name = "Bouton_Chemin_Image"
         Me.TabPageAlbums.Controls.Add(Me.Bouton_Chemin_Image)
-        Me.Label_Collec_Manco_Dispo.Location = New System.Drawing.Point(1030, 242)
+        Me.Label_Collec_Manco_Dispo.Location = New System.Drawing.Point(136, 1608)
         Me.Label_Collec_Manco_Dispo.Size = New System.Drawing.Size(120, 22)
         Me.Label_Collec_Manco_Dispo.Name = "Label_Collec_Manco_Dispo"
         Me.TabPageCatalogue.Controls.Add(Me.Label_Collec_Manco_Dispo)
@@ -6364,31 +6400,31 @@ Partial Public Class Collector
         Me.Label_Pourcent_Collection.Size = New System.Drawing.Size(120, 22)
         Me.Label_Pourcent_Collection.Name = "Label_Pourcent_Collection"
         Me.TabPage_Timbre.Controls.Add(Me.Label_Pourcent_Collection)
-        Me.TextBox_Valeur.Location = New System.Drawing.Point(1030, 268)
+        Me.TextBox_Valeur.Location = New System.Drawing.Point(264, 1608)
         Me.TextBox_Valeur.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Valeur.Name = "TextBox_Valeur"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_Valeur)
-        Me.TextBox_Valeur_Sauve.Location = New System.Drawing.Point(1030, 294)
+        Me.TextBox_Valeur_Sauve.Location = New System.Drawing.Point(392, 1608)
         Me.TextBox_Valeur_Sauve.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Valeur_Sauve.Name = "TextBox_Valeur_Sauve"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_Valeur_Sauve)
-        Me.TextBox_Qualité_Sauve.Location = New System.Drawing.Point(1030, 320)
+        Me.TextBox_Qualité_Sauve.Location = New System.Drawing.Point(520, 1608)
         Me.TextBox_Qualité_Sauve.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Qualité_Sauve.Name = "TextBox_Qualité_Sauve"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_Qualité_Sauve)
-        Me.TextBox_Valeur_Sauve2.Location = New System.Drawing.Point(1030, 346)
+        Me.TextBox_Valeur_Sauve2.Location = New System.Drawing.Point(648, 1608)
         Me.TextBox_Valeur_Sauve2.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Valeur_Sauve2.Name = "TextBox_Valeur_Sauve2"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_Valeur_Sauve2)
-        Me.TextBox_Qualité_Sauve2.Location = New System.Drawing.Point(1030, 372)
+        Me.TextBox_Qualité_Sauve2.Location = New System.Drawing.Point(776, 1608)
         Me.TextBox_Qualité_Sauve2.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Qualité_Sauve2.Name = "TextBox_Qualité_Sauve2"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_Qualité_Sauve2)
-        Me.TextBox_Valeur_Sauve1.Location = New System.Drawing.Point(1030, 398)
+        Me.TextBox_Valeur_Sauve1.Location = New System.Drawing.Point(8, 1638)
         Me.TextBox_Valeur_Sauve1.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Valeur_Sauve1.Name = "TextBox_Valeur_Sauve1"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_Valeur_Sauve1)
-        Me.TextBox_Qualité_Sauve1.Location = New System.Drawing.Point(1030, 424)
+        Me.TextBox_Qualité_Sauve1.Location = New System.Drawing.Point(136, 1638)
         Me.TextBox_Qualité_Sauve1.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Qualité_Sauve1.Name = "TextBox_Qualité_Sauve1"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_Qualité_Sauve1)
@@ -6400,7 +6436,7 @@ Partial Public Class Collector
         Me.Label_Pourcent_Mancoliste.Size = New System.Drawing.Size(120, 22)
         Me.Label_Pourcent_Mancoliste.Name = "Label_Pourcent_Mancoliste"
         Me.TabPage_Timbre.Controls.Add(Me.Label_Pourcent_Mancoliste)
-        Me.CheckBox_Série.Location = New System.Drawing.Point(1030, 450)
+        Me.CheckBox_Série.Location = New System.Drawing.Point(264, 1638)
         Me.CheckBox_Série.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_Série.Name = "CheckBox_Série"
         Me.TabPageCatalogue.Controls.Add(Me.CheckBox_Série)
@@ -6420,35 +6456,35 @@ Partial Public Class Collector
         Me.Label_NbTimbres_Pays.Size = New System.Drawing.Size(120, 22)
         Me.Label_NbTimbres_Pays.Name = "Label_NbTimbres_Pays"
         Me.TabPage_Timbre.Controls.Add(Me.Label_NbTimbres_Pays)
-        Me.Label_Catal_Collec.Location = New System.Drawing.Point(1030, 476)
+        Me.Label_Catal_Collec.Location = New System.Drawing.Point(392, 1638)
         Me.Label_Catal_Collec.Size = New System.Drawing.Size(120, 22)
         Me.Label_Catal_Collec.Name = "Label_Catal_Collec"
         Me.TabPageCatalogue.Controls.Add(Me.Label_Catal_Collec)
-        Me.CheckBox_SérieDispo.Location = New System.Drawing.Point(1030, 502)
+        Me.CheckBox_SérieDispo.Location = New System.Drawing.Point(520, 1638)
         Me.CheckBox_SérieDispo.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_SérieDispo.Name = "CheckBox_SérieDispo"
         Me.TabPageCatalogue.Controls.Add(Me.CheckBox_SérieDispo)
-        Me.CheckBox_SérieManco.Location = New System.Drawing.Point(1030, 528)
+        Me.CheckBox_SérieManco.Location = New System.Drawing.Point(648, 1638)
         Me.CheckBox_SérieManco.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_SérieManco.Name = "CheckBox_SérieManco"
         Me.TabPageCatalogue.Controls.Add(Me.CheckBox_SérieManco)
-        Me.Label19.Location = New System.Drawing.Point(900, 164)
+        Me.Label19.Location = New System.Drawing.Point(264, 1753)
         Me.Label19.Size = New System.Drawing.Size(120, 22)
         Me.Label19.Name = "Label19"
         Me.TabPageAlbums.Controls.Add(Me.Label19)
-        Me.TextBox_DimensionsProposées.Location = New System.Drawing.Point(900, 138)
+        Me.TextBox_DimensionsProposées.Location = New System.Drawing.Point(736, 1189)
         Me.TextBox_DimensionsProposées.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_DimensionsProposées.Name = "TextBox_DimensionsProposées"
         Me.TabPageRecherches.Controls.Add(Me.TextBox_DimensionsProposées)
-        Me.Panel_CMD.Location = New System.Drawing.Point(900, 8)
+        Me.Panel_CMD.Location = New System.Drawing.Point(8, 1263)
         Me.Panel_CMD.Size = New System.Drawing.Size(120, 22)
         Me.Panel_CMD.Name = "Panel_CMD"
         Me.TabPageRetoucher.Controls.Add(Me.Panel_CMD)
-        Me.Bouton_M.Location = New System.Drawing.Point(1030, 554)
+        Me.Bouton_M.Location = New System.Drawing.Point(776, 1638)
         Me.Bouton_M.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_M.Name = "Bouton_M"
         Me.TabPageCatalogue.Controls.Add(Me.Bouton_M)
-        Me.Bouton_D.Location = New System.Drawing.Point(1030, 580)
+        Me.Bouton_D.Location = New System.Drawing.Point(8, 1668)
         Me.Bouton_D.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_D.Name = "Bouton_D"
         Me.TabPageCatalogue.Controls.Add(Me.Bouton_D)
@@ -6468,7 +6504,7 @@ Partial Public Class Collector
         Me.Label_Car_Obs.Size = New System.Drawing.Size(120, 22)
         Me.Label_Car_Obs.Name = "Label_Car_Obs"
         Me.TabPageCatalogue.Controls.Add(Me.Label_Car_Obs)
-        Me.Label_Car_Desc.Location = New System.Drawing.Point(1160, 8)
+        Me.Label_Car_Desc.Location = New System.Drawing.Point(136, 1668)
         Me.Label_Car_Desc.Size = New System.Drawing.Size(120, 22)
         Me.Label_Car_Desc.Name = "Label_Car_Desc"
         Me.TabPageCatalogue.Controls.Add(Me.Label_Car_Desc)
@@ -6503,63 +6539,63 @@ Partial Public Class Collector
         Me.ListBox_Articles_Obs32.Size = New System.Drawing.Size(120, 22)
         Me.ListBox_Articles_Obs32.Name = "ListBox_Articles_Obs32"
         Me.TabPage_Timbre.Controls.Add(Me.ListBox_Articles_Obs32)
-        Me.B_SortProprietes_ALT.Location = New System.Drawing.Point(900, 190)
+        Me.B_SortProprietes_ALT.Location = New System.Drawing.Point(392, 1753)
         Me.B_SortProprietes_ALT.Size = New System.Drawing.Size(120, 22)
         Me.B_SortProprietes_ALT.Name = "B_SortProprietes_ALT"
         Me.TabPageAlbums.Controls.Add(Me.B_SortProprietes_ALT)
-        Me.Button_ChoixSetup.Location = New System.Drawing.Point(900, 216)
+        Me.Button_ChoixSetup.Location = New System.Drawing.Point(520, 1753)
         Me.Button_ChoixSetup.Size = New System.Drawing.Size(120, 22)
         Me.Button_ChoixSetup.Name = "Button_ChoixSetup"
         Me.TabPageAlbums.Controls.Add(Me.Button_ChoixSetup)
-        Me.Label2.Location = New System.Drawing.Point(900, 242)
+        Me.Label2.Location = New System.Drawing.Point(648, 1753)
         Me.Label2.Size = New System.Drawing.Size(120, 22)
         Me.Label2.Name = "Label2"
         Me.TabPageAlbums.Controls.Add(Me.Label2)
-        Me.Label3.Location = New System.Drawing.Point(900, 268)
+        Me.Label3.Location = New System.Drawing.Point(776, 1753)
         Me.Label3.Size = New System.Drawing.Size(120, 22)
         Me.Label3.Name = "Label3"
         Me.TabPageAlbums.Controls.Add(Me.Label3)
-        Me.Label5.Location = New System.Drawing.Point(900, 294)
+        Me.Label5.Location = New System.Drawing.Point(8, 1783)
         Me.Label5.Size = New System.Drawing.Size(120, 22)
         Me.Label5.Name = "Label5"
         Me.TabPageAlbums.Controls.Add(Me.Label5)
-        Me.Label11.Location = New System.Drawing.Point(900, 320)
+        Me.Label11.Location = New System.Drawing.Point(136, 1783)
         Me.Label11.Size = New System.Drawing.Size(120, 22)
         Me.Label11.Name = "Label11"
         Me.TabPageAlbums.Controls.Add(Me.Label11)
-        Me.Label2_3.Location = New System.Drawing.Point(900, 346)
+        Me.Label2_3.Location = New System.Drawing.Point(264, 1783)
         Me.Label2_3.Size = New System.Drawing.Size(120, 22)
         Me.Label2_3.Name = "Label2_3"
         Me.TabPageAlbums.Controls.Add(Me.Label2_3)
-        Me.Label2_4.Location = New System.Drawing.Point(900, 372)
+        Me.Label2_4.Location = New System.Drawing.Point(392, 1783)
         Me.Label2_4.Size = New System.Drawing.Size(120, 22)
         Me.Label2_4.Name = "Label2_4"
         Me.TabPageAlbums.Controls.Add(Me.Label2_4)
-        Me.Label3_3.Location = New System.Drawing.Point(900, 398)
+        Me.Label3_3.Location = New System.Drawing.Point(520, 1783)
         Me.Label3_3.Size = New System.Drawing.Size(120, 22)
         Me.Label3_3.Name = "Label3_3"
         Me.TabPageAlbums.Controls.Add(Me.Label3_3)
-        Me.Label3_4.Location = New System.Drawing.Point(900, 424)
+        Me.Label3_4.Location = New System.Drawing.Point(648, 1783)
         Me.Label3_4.Size = New System.Drawing.Size(120, 22)
         Me.Label3_4.Name = "Label3_4"
         Me.TabPageAlbums.Controls.Add(Me.Label3_4)
-        Me.Label5_3.Location = New System.Drawing.Point(900, 450)
+        Me.Label5_3.Location = New System.Drawing.Point(776, 1783)
         Me.Label5_3.Size = New System.Drawing.Size(120, 22)
         Me.Label5_3.Name = "Label5_3"
         Me.TabPageAlbums.Controls.Add(Me.Label5_3)
-        Me.Label6_3.Location = New System.Drawing.Point(900, 476)
+        Me.Label6_3.Location = New System.Drawing.Point(8, 1813)
         Me.Label6_3.Size = New System.Drawing.Size(120, 22)
         Me.Label6_3.Name = "Label6_3"
         Me.TabPageAlbums.Controls.Add(Me.Label6_3)
-        Me.Label6_4.Location = New System.Drawing.Point(900, 502)
+        Me.Label6_4.Location = New System.Drawing.Point(136, 1813)
         Me.Label6_4.Size = New System.Drawing.Size(120, 22)
         Me.Label6_4.Name = "Label6_4"
         Me.TabPageAlbums.Controls.Add(Me.Label6_4)
-        Me.Label6_5.Location = New System.Drawing.Point(900, 528)
+        Me.Label6_5.Location = New System.Drawing.Point(264, 1813)
         Me.Label6_5.Size = New System.Drawing.Size(120, 22)
         Me.Label6_5.Name = "Label6_5"
         Me.TabPageAlbums.Controls.Add(Me.Label6_5)
-        Me.Label18_3.Location = New System.Drawing.Point(900, 554)
+        Me.Label18_3.Location = New System.Drawing.Point(392, 1813)
         Me.Label18_3.Size = New System.Drawing.Size(120, 22)
         Me.Label18_3.Name = "Label18_3"
         Me.TabPageAlbums.Controls.Add(Me.Label18_3)
@@ -6567,6 +6603,15 @@ Partial Public Class Collector
         Me.PJ잠금TBTX.Size = New System.Drawing.Size(120, 22)
         Me.PJ잠금TBTX.Name = "PJ잠금TBTX"
         Me.TabPageAlbums.Controls.Add(Me.PJ잠금TBTX)
+        Me.TabPageAccueil.AutoScroll = True
+        Me.TabPageCatalogue.AutoScroll = True
+        Me.TabPage_Timbre.AutoScroll = True
+        Me.TabPageAlbums.AutoScroll = True
+        Me.TabPageRecherches.AutoScroll = True
+        Me.TabPageAide.AutoScroll = True
+        Me.TabPageBudget.AutoScroll = True
+        Me.TabPagePartager.AutoScroll = True
+        Me.TabPageRetoucher.AutoScroll = True
         '
         'Collector
         '
