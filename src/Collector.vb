@@ -1177,6 +1177,9 @@ Partial Public Class Collector
         Me.tbCompression = New System.Windows.Forms.TrackBar()
         Me.Bouton_Texte = New System.Windows.Forms.Button()
         Me.Bouton_Préface = New System.Windows.Forms.Button()
+        Me.Menu_Catalogue_Timbre = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.Menu_Catalogue_Année = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.Menu_Collection_Timbre = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.TextBox_Année = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteOblitere = New System.Windows.Forms.TextBox()
         Me.TextBox_CoteNeuf = New System.Windows.Forms.TextBox()
@@ -6088,6 +6091,38 @@ Partial Public Class Collector
         ' in each stamp's description, then 100 %, 2/3, 50 %, 1/3, 10 % and nothing of the ratings.
         Me.ToolStripComboBox1.Items.AddRange(New Object() {"Prix de la description", "100 %", "66 %", "50 %", "33 %", "10 %", "0 %"})
         Me.ToolStripComboBox2.Items.AddRange(New Object() {"Prix de la description", "100 %", "66 %", "50 %", "33 %", "10 %", "0 %"})
+        ' The menus that carry the collection jobs (right click): the catalogue's stamps (add a
+        ' mint or used copy of the chosen stamps, marks, select all), its years (a copy of every
+        ' stamp of the chosen years) and the three lists (remove copies or stamps, doubles to the
+        ' Dispoliste, values, marks, invert the selection), one menu shared by the three lists:
+        ' each job reads the list the list mode makes active.
+        Me.Menu_Catalogue_Timbre.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenu_AjoutNeuf, Me.ToolStripMenu_AjoutOblitéré, Me.ToolStripMenu_Neuf, Me.ToolStripMenu_Oblitéré, Me.ToolStripMenu_Tous})
+        Me.Menu_Catalogue_Timbre.Name = "Menu_Catalogue_Timbre"
+        Me.Menu_Catalogue_Année.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenu_AnnéeNeuf, Me.ToolStripMenu_AnnéeOblitéré})
+        Me.Menu_Catalogue_Année.Name = "Menu_Catalogue_Année"
+        Me.Menu_Collection_Timbre.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EnleverUnTimbreNeufNToolStripMenuItem, Me.SoustraireUnTimbreOblitéréOblToolStripMenuItem, Me.SupprimerDeLaCollectionToolStripMenuItem, Me.DANSLADISPOLISTEToolStripMenuItem, Me.DéplacerLesDoublesNVersLaDispolisteToolStripMenuItem, Me.DéplacerLesDoublesOblVersLaDispolisteToolStripMenuItem, Me.ToolStripComboBox1, Me.AffecterLesPrixÀLaCollectionToolStripMenuItem, Me.ToolStripMenu_Neuf2, Me.ToolStripMenu_Oblitéré2, Me.ToolStripMenu_Inverser})
+        Me.Menu_Collection_Timbre.Name = "Menu_Collection_Timbre"
+        Me.Liste_Timbres.ContextMenuStrip = Me.Menu_Catalogue_Timbre
+        Me.Liste_Années.ContextMenuStrip = Me.Menu_Catalogue_Année
+        Me.Liste_Timbres2.ContextMenuStrip = Me.Menu_Collection_Timbre
+        Me.ListBox_Mancoliste.ContextMenuStrip = Me.Menu_Collection_Timbre
+        Me.ListBox_Dispoliste.ContextMenuStrip = Me.Menu_Collection_Timbre
+        Me.ToolStripMenu_AjoutNeuf.Text = "Ajouter un neuf"
+        Me.ToolStripMenu_AjoutOblitéré.Text = "Ajouter un oblitéré"
+        Me.ToolStripMenu_Neuf.Text = "Neuf"
+        Me.ToolStripMenu_Oblitéré.Text = "Oblitéré"
+        Me.ToolStripMenu_Tous.Text = "Tout sélectionner"
+        Me.ToolStripMenu_AnnéeNeuf.Text = "Ajouter un neuf de chaque timbre"
+        Me.ToolStripMenu_AnnéeOblitéré.Text = "Ajouter un oblitéré de chaque timbre"
+        Me.EnleverUnTimbreNeufNToolStripMenuItem.Text = "Enlever un timbre neuf"
+        Me.SoustraireUnTimbreOblitéréOblToolStripMenuItem.Text = "Soustraire un timbre oblitéré"
+        Me.DANSLADISPOLISTEToolStripMenuItem.Text = "Doubles dans la Dispoliste"
+        Me.DéplacerLesDoublesNVersLaDispolisteToolStripMenuItem.Text = "Déplacer les doubles neufs vers la Dispoliste"
+        Me.DéplacerLesDoublesOblVersLaDispolisteToolStripMenuItem.Text = "Déplacer les doubles oblitérés vers la Dispoliste"
+        Me.AffecterLesPrixÀLaCollectionToolStripMenuItem.Text = "Affecter les prix"
+        Me.ToolStripMenu_Neuf2.Text = "Neuf"
+        Me.ToolStripMenu_Oblitéré2.Text = "Oblitéré"
+        Me.ToolStripMenu_Inverser.Text = "Inverser la sélection"
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"
