@@ -269,15 +269,8 @@ Partial Public Class Collector
                     BddTimbres.Close()
                 End Try
             End Using
-            ' The statements above are hidden strings and change nothing; the year's stamps are
-            ' added by the readable twin, 44's AjouterAuStock (one mint copy each), which reopens
-            ' the database as it does.
-            BddTimbres = New OleDb.OleDbConnection(Trad.StockCar(37))
+            BddTimbres = New OleDb.OleDbConnection(a.f.꿢뀑())
             BddTimbres.Open()
-            For Boucle = 0 To BoucleMax
-                Liste_Timbres.SetSelected(Boucle, True)
-            Next
-            AjouterAuStock(Ad, Bd)
         Next
         Liste_Années.ClearSelected()
         꿍뀞 = True
@@ -378,13 +371,8 @@ Partial Public Class Collector
                     BddTimbres.Close()
                 End Try
             End Using
-            ' As for the mint copies: the readable twin adds one used copy of each stamp of the year.
-            BddTimbres = New OleDb.OleDbConnection(Trad.StockCar(37))
+            BddTimbres = New OleDb.OleDbConnection(a.f.꿢뀑())
             BddTimbres.Open()
-            For Boucle = 0 To BoucleMax
-                Liste_Timbres.SetSelected(Boucle, True)
-            Next
-            AjouterAuStock(Ad, Bd)
         Next
         Liste_Années.ClearSelected()
         Dim Valeur As Integer

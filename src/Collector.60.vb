@@ -76,10 +76,9 @@ Partial Public Class Collector
                 BddTimbres.Close()
             End Try
         End Using
-        ' End Using has disposed the connection, so a new one is opened, on the program's database
-        ' as the twin of these list marks (Collector.54) reopens it. This runs whether or not the
-        ' save succeeded.
-        BddTimbres = New OleDb.OleDbConnection(Texts.Literals.DbConnectionString)
+        ' End Using has disposed the connection, so a new one is opened from the same connection
+        ' string. This runs whether or not the save succeeded.
+        BddTimbres = New OleDb.OleDbConnection(a.f.꿢뀑())
         BddTimbres.Open()
         ' A list goes back to its first entry only when firstValue is 0 and both paired boxes read
         ' 0. Val reads blank text as 0. With an empty ids array, firstValue stays 0.
@@ -150,7 +149,7 @@ Partial Public Class Collector
                 BddTimbres.Close()
             End Try
         End Using
-        BddTimbres = New OleDb.OleDbConnection(Texts.Literals.DbConnectionString)
+        BddTimbres = New OleDb.OleDbConnection(a.f.꿢뀑())
         BddTimbres.Open()
     End Sub
 
