@@ -201,8 +201,10 @@ Partial Public Class Collector
         End If
 
         ' Returning to index 0 lets the next page selection pass the test at the start of this
-        ' handler.
+        ' handler; the combo's own handler leaves the page just shown as it is.
+        affichage1fois = True
         Me.ComboBoxClasseurAlbums.SelectedIndex = 0
+        affichage1fois = False
         Me.ListBox_PagesAlbum.Focus()
 
     End Sub

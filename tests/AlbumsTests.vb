@@ -101,6 +101,20 @@ Public Class AlbumsTests
     End Sub
 
     <Fact>
+    Public Sub LaPageChoisieGardeSesImagesQuandUneAnneeEstChoisie()
+        Donnees.Executer("INSERT INTO LotsTimbres VALUES ('1970', 'Belgique', 'Europa', 'Année 1970')")
+        Donnees.Executer("INSERT INTO Timbres (Pays, Lot, Numero, Année, Page, Position, Taille, NombreTotal, Nom_Image, txt_1) VALUES " &
+                         "('Belgique', 'Europa', '0100', 1970, '3', '20-30', '25-30', 1, 'europa_01.jpg', 'Europa 01')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PaysAlbum.SelectedItem = "Europa"
+            f.ListBox_AnnéesAlbum.SelectedIndex = 0
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            Assert.Equal({"Europa 01"}, f.List_Timbres.Items.Cast(Of Object).ToArray())
+            Assert.True(f.ButtonEnregistrer__TextDescriMini.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LeListingDUneAnneeSEcritDansLeSiteWeb()
         Donnees.Executer("INSERT INTO LotsTimbres VALUES ('1960', 'France', 'Europa', 'Année 1960')")
         Donnees.Executer("INSERT INTO CatalogueEmissionTimbres (NUMERO, ANNEE, PAYS_LANGUE_FR, VALEUR, NOMBRE, DESCRIPTION, COULEUR, CLE, COTE_NEUF, COTE_OBLITERE, NOMBRE_OBLITERE, PRIX, Q) VALUES ('0001', 1960, 'France', '1 - 2', 2, 'Marianne', 'rouge', 1, 2, 1, 1, 1.5, 'O')")
