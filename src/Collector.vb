@@ -2458,7 +2458,7 @@ Partial Public Class Collector
         Me.ListBox_Années.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         Me.ListBox_Années.Size = New System.Drawing.Size(200, 120)
         Me.TabPageRecherches.Controls.Add(Me.ListBox_Années)
-        Me.ListBox_Recherches.Location = New System.Drawing.Point(8, 684)
+        Me.ListBox_Recherches.Location = New System.Drawing.Point(8, 808)
         Me.ListBox_Recherches.Name = "ListBox_Recherches"
         Me.ListBox_Recherches.Size = New System.Drawing.Size(440, 160)
         ' The 40 search types "NN - text" (Collector.17 cuts the 5 characters "NN - "). Types 15 and
@@ -2473,7 +2473,7 @@ Partial Public Class Collector
         Me.TextBox_Résultat.Size = New System.Drawing.Size(900, 20)
         Me.TabPageRecherches.Controls.Add(Me.TextBox_Résultat)
         Me.ComboBox_Filtrer_Recherche.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.ComboBox_Filtrer_Recherche.Location = New System.Drawing.Point(456, 684)
+        Me.ComboBox_Filtrer_Recherche.Location = New System.Drawing.Point(456, 808)
         Me.ComboBox_Filtrer_Recherche.Name = "ComboBox_Filtrer_Recherche"
         Me.ComboBox_Filtrer_Recherche.Size = New System.Drawing.Size(200, 21)
         ' The 13 count filters of Collector.56 Button_Filtre_Click (index 0 shows every row; 1 to 12
@@ -2485,7 +2485,7 @@ Partial Public Class Collector
         Me.ComboBox_Texte_Saisi.Name = "ComboBox_Texte_Saisi"
         Me.ComboBox_Texte_Saisi.Size = New System.Drawing.Size(200, 21)
         Me.TabPageRecherches.Controls.Add(Me.ComboBox_Texte_Saisi)
-        Me.Bouton_ImpRecherche.Location = New System.Drawing.Point(664, 684)
+        Me.Bouton_ImpRecherche.Location = New System.Drawing.Point(664, 808)
         Me.Bouton_ImpRecherche.Name = "Bouton_ImpRecherche"
         Me.Bouton_ImpRecherche.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_ImpRecherche.Text = "Imprimer"
@@ -2575,7 +2575,7 @@ Partial Public Class Collector
         '
         'Bouton_Exportcsv : export of the visible rows to a text file (Collector.55 Cptr_Dos_Click)
         '
-        Me.Bouton_Exportcsv.Location = New System.Drawing.Point(8, 852)
+        Me.Bouton_Exportcsv.Location = New System.Drawing.Point(8, 976)
         Me.Bouton_Exportcsv.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Exportcsv.Name = "Bouton_Exportcsv"
         Me.Bouton_Exportcsv.Text = "Exporter en texte"
@@ -2583,7 +2583,7 @@ Partial Public Class Collector
         '
         'Label_ExportXLS2 : progress of the Excel export, shown over the grid (Collector.61)
         '
-        Me.Label_ExportXLS2.Location = New System.Drawing.Point(8, 882)
+        Me.Label_ExportXLS2.Location = New System.Drawing.Point(8, 1006)
         Me.Label_ExportXLS2.Size = New System.Drawing.Size(900, 22)
         Me.Label_ExportXLS2.Name = "Label_ExportXLS2"
         Me.Label_ExportXLS2.Visible = False
@@ -2591,7 +2591,7 @@ Partial Public Class Collector
         '
         'Nb_Cat : text added to the title of the text export (Collector.55)
         '
-        Me.Nb_Cat.Location = New System.Drawing.Point(8, 912)
+        Me.Nb_Cat.Location = New System.Drawing.Point(8, 1036)
         Me.Nb_Cat.Size = New System.Drawing.Size(300, 22)
         Me.Nb_Cat.Name = "Nb_Cat"
         Me.TabPageRecherches.Controls.Add(Me.Nb_Cat)
@@ -2600,7 +2600,7 @@ Partial Public Class Collector
         '
         Me.Comptes_Rendus.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.Comptes_Rendus.Items.AddRange(New Object() {"Position du logo 1", "Position du logo 2"})
-        Me.Comptes_Rendus.Location = New System.Drawing.Point(316, 912)
+        Me.Comptes_Rendus.Location = New System.Drawing.Point(316, 1036)
         Me.Comptes_Rendus.Size = New System.Drawing.Size(200, 22)
         Me.Comptes_Rendus.Name = "Comptes_Rendus"
         Me.Comptes_Rendus.SelectedIndex = 0
@@ -2608,7 +2608,7 @@ Partial Public Class Collector
         '
         'Pnl_Export : hidden at the end of the text export (Collector.55); nothing shows it
         '
-        Me.Pnl_Export.Location = New System.Drawing.Point(524, 912)
+        Me.Pnl_Export.Location = New System.Drawing.Point(524, 1036)
         Me.Pnl_Export.Size = New System.Drawing.Size(200, 22)
         Me.Pnl_Export.Name = "Pnl_Export"
         Me.Pnl_Export.Visible = False
@@ -2861,26 +2861,26 @@ Partial Public Class Collector
         '
         'Titres
         '
-        Me.Titres.Location = New System.Drawing.Point(732, 912)
+        Me.Titres.Location = New System.Drawing.Point(732, 1036)
         Me.Titres.Name = "Titres"
         Me.Titres.Size = New System.Drawing.Size(200, 22)
         Me.Titres.Text = "Titres"
         '
         'By_Materiaux
         '
-        Me.By_Materiaux.Location = New System.Drawing.Point(8, 942)
+        Me.By_Materiaux.Location = New System.Drawing.Point(8, 1066)
         Me.By_Materiaux.Name = "By_Materiaux"
         Me.By_Materiaux.Size = New System.Drawing.Size(200, 22)
         '
         'Lots_Recherche
         '
-        Me.Lots_Recherche.Location = New System.Drawing.Point(216, 942)
+        Me.Lots_Recherche.Location = New System.Drawing.Point(216, 1066)
         Me.Lots_Recherche.Name = "Lots_Recherche"
         Me.Lots_Recherche.Size = New System.Drawing.Size(200, 22)
         '
         'Filtre_Theme
         '
-        Me.Filtre_Theme.Location = New System.Drawing.Point(424, 942)
+        Me.Filtre_Theme.Location = New System.Drawing.Point(424, 1066)
         Me.Filtre_Theme.Name = "Filtre_Theme"
         Me.Filtre_Theme.Size = New System.Drawing.Size(200, 22)
         Me.Filtre_Theme.Text = "Thème"
@@ -2901,7 +2901,7 @@ Partial Public Class Collector
         '
         'Bouton_Catalogue
         '
-        Me.Bouton_Catalogue.Location = New System.Drawing.Point(632, 942)
+        Me.Bouton_Catalogue.Location = New System.Drawing.Point(632, 1066)
         Me.Bouton_Catalogue.Name = "Bouton_Catalogue"
         Me.Bouton_Catalogue.Size = New System.Drawing.Size(200, 22)
         Me.Bouton_Catalogue.Text = "Catalogue"
@@ -3834,7 +3834,7 @@ Partial Public Class Collector
         'ListeChoixPays : country choice list (43 MenuChoix_Opening)
         '
         Me.ListeChoixPays.ContextMenuStrip = Me.MenuChoix
-        Me.ListeChoixPays.Location = New System.Drawing.Point(840, 942)
+        Me.ListeChoixPays.Location = New System.Drawing.Point(840, 1066)
         Me.ListeChoixPays.Size = New System.Drawing.Size(150, 100)
         Me.ListeChoixPays.Name = "ListeChoixPays"
         Me.TabPageRecherches.Controls.Add(Me.ListeChoixPays)
@@ -3842,7 +3842,7 @@ Partial Public Class Collector
         'ListeChoixLots : lot choice list (43 MenuChoix_Opening)
         '
         Me.ListeChoixLots.ContextMenuStrip = Me.MenuChoix
-        Me.ListeChoixLots.Location = New System.Drawing.Point(8, 1050)
+        Me.ListeChoixLots.Location = New System.Drawing.Point(8, 1174)
         Me.ListeChoixLots.Size = New System.Drawing.Size(150, 100)
         Me.ListeChoixLots.Name = "ListeChoixLots"
         Me.TabPageRecherches.Controls.Add(Me.ListeChoixLots)
@@ -3850,7 +3850,7 @@ Partial Public Class Collector
         'ListeChoixRéférences : reference choice list (43 MenuChoix_Opening)
         '
         Me.ListeChoixRéférences.ContextMenuStrip = Me.MenuChoix
-        Me.ListeChoixRéférences.Location = New System.Drawing.Point(166, 1050)
+        Me.ListeChoixRéférences.Location = New System.Drawing.Point(166, 1174)
         Me.ListeChoixRéférences.Size = New System.Drawing.Size(150, 100)
         Me.ListeChoixRéférences.Name = "ListeChoixRéférences"
         Me.TabPageRecherches.Controls.Add(Me.ListeChoixRéférences)
@@ -3858,7 +3858,7 @@ Partial Public Class Collector
         'ListeLots : lots list (43 MenuLots_Opening, MenuTimbres_Opening)
         '
         Me.ListeLots.ContextMenuStrip = Me.MenuLots
-        Me.ListeLots.Location = New System.Drawing.Point(324, 1050)
+        Me.ListeLots.Location = New System.Drawing.Point(324, 1174)
         Me.ListeLots.Size = New System.Drawing.Size(150, 100)
         Me.ListeLots.Name = "ListeLots"
         Me.TabPageRecherches.Controls.Add(Me.ListeLots)
@@ -3867,7 +3867,7 @@ Partial Public Class Collector
         '
         Me.ListeCatégories.ContextMenuStrip = Me.Menu_Catalogue
         Me.ListeCatégories.Items.AddRange(New Object() {"Collection", "Dispoliste", "Mancoliste"})
-        Me.ListeCatégories.Location = New System.Drawing.Point(482, 1050)
+        Me.ListeCatégories.Location = New System.Drawing.Point(482, 1174)
         Me.ListeCatégories.Size = New System.Drawing.Size(150, 100)
         Me.ListeCatégories.Name = "ListeCatégories"
         Me.TabPageRecherches.Controls.Add(Me.ListeCatégories)
@@ -3876,7 +3876,7 @@ Partial Public Class Collector
         '
         Me.ListeTimbres.ContextMenuStrip = Me.MenuTimbres
         Me.ListeTimbres.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
-        Me.ListeTimbres.Location = New System.Drawing.Point(640, 1050)
+        Me.ListeTimbres.Location = New System.Drawing.Point(640, 1174)
         Me.ListeTimbres.Size = New System.Drawing.Size(150, 100)
         Me.ListeTimbres.Name = "ListeTimbres"
         Me.TabPageRecherches.Controls.Add(Me.ListeTimbres)
@@ -3884,21 +3884,21 @@ Partial Public Class Collector
         'ComboTypeRecherche : search type (43 Affiche_Info_Référence on TextChanged); "Référence" = Textes_Achats.Type_Recherche_Référence
         '
         Me.ComboTypeRecherche.Items.AddRange(New Object() {"Référence"})
-        Me.ComboTypeRecherche.Location = New System.Drawing.Point(798, 1050)
+        Me.ComboTypeRecherche.Location = New System.Drawing.Point(798, 1174)
         Me.ComboTypeRecherche.Size = New System.Drawing.Size(150, 21)
         Me.ComboTypeRecherche.Name = "ComboTypeRecherche"
         Me.TabPageRecherches.Controls.Add(Me.ComboTypeRecherche)
         '
         'TexteNomLot : new lot name (43 Vérifie_Nom_Lot on Leave, Modifie_Champ_Sélection)
         '
-        Me.TexteNomLot.Location = New System.Drawing.Point(8, 1158)
+        Me.TexteNomLot.Location = New System.Drawing.Point(8, 1282)
         Me.TexteNomLot.Size = New System.Drawing.Size(150, 20)
         Me.TexteNomLot.Name = "TexteNomLot"
         Me.TabPageRecherches.Controls.Add(Me.TexteNomLot)
         '
         'LabelInfoRecherche : search info line (43)
         '
-        Me.LabelInfoRecherche.Location = New System.Drawing.Point(166, 1158)
+        Me.LabelInfoRecherche.Location = New System.Drawing.Point(166, 1282)
         Me.LabelInfoRecherche.Size = New System.Drawing.Size(400, 20)
         Me.LabelInfoRecherche.Name = "LabelInfoRecherche"
         Me.TabPageRecherches.Controls.Add(Me.LabelInfoRecherche)
@@ -4437,13 +4437,13 @@ Partial Public Class Collector
         '
         'RechercheOnglet_Principal_Pays_Combobox
         '
-        Me.RechercheOnglet_Principal_Pays_Combobox.Location = New System.Drawing.Point(574, 1158)
+        Me.RechercheOnglet_Principal_Pays_Combobox.Location = New System.Drawing.Point(574, 1282)
         Me.RechercheOnglet_Principal_Pays_Combobox.Size = New System.Drawing.Size(150, 21)
         Me.RechercheOnglet_Principal_Pays_Combobox.Name = "RechercheOnglet_Principal_Pays_Combobox"
         '
         'RechercheOnglet_Principal_Symbol_Combobox
         '
-        Me.RechercheOnglet_Principal_Symbol_Combobox.Location = New System.Drawing.Point(732, 1158)
+        Me.RechercheOnglet_Principal_Symbol_Combobox.Location = New System.Drawing.Point(732, 1282)
         Me.RechercheOnglet_Principal_Symbol_Combobox.Size = New System.Drawing.Size(150, 21)
         Me.RechercheOnglet_Principal_Symbol_Combobox.Name = "RechercheOnglet_Principal_Symbol_Combobox"
         '
@@ -5363,7 +5363,7 @@ Partial Public Class Collector
         'Panel1
         '
         Me.Panel1.Location = New System.Drawing.Point(216, 596)
-        Me.Panel1.Size = New System.Drawing.Size(792, 76)
+        Me.Panel1.Size = New System.Drawing.Size(792, 200)
         Me.Panel1.Name = "Panel1"
         '
         'ComboBox_RechercheMotCle : typed keywords filter the rows (TextUpdate)
@@ -5407,7 +5407,7 @@ Partial Public Class Collector
         Me.DataGridView_BddImages.Columns.Add("Colonne10", "")
         Me.DataGridView_BddImages.Columns.Add("Colonne11", "")
         Me.DataGridView_BddImages.Location = New System.Drawing.Point(0, 24)
-        Me.DataGridView_BddImages.Size = New System.Drawing.Size(792, 52)
+        Me.DataGridView_BddImages.Size = New System.Drawing.Size(792, 176)
         Me.DataGridView_BddImages.Name = "DataGridView_BddImages"
 ' 4. Sharing tab: the update check (Btn_Actu_Click on Bouton_Actualiser2) and the status line that
 '    also shows the help texts of Collector.64/68 (TextBox_InfoPartage is a Label).
@@ -5679,7 +5679,7 @@ Partial Public Class Collector
         ' (Collector.56 Button_Filtre_Click Handles Button_Filtre.Click); enabled for search types 17-30.
         '
         Me.Button_Filtre.Enabled = False
-        Me.Button_Filtre.Location = New System.Drawing.Point(890, 1158)
+        Me.Button_Filtre.Location = New System.Drawing.Point(890, 1282)
         Me.Button_Filtre.Name = "Button_Filtre"
         Me.Button_Filtre.Size = New System.Drawing.Size(90, 23)
         Me.Button_Filtre.Text = "Filtrer"
@@ -5689,7 +5689,7 @@ Partial Public Class Collector
         ' RadButton1 : mirrors CheckBox_Rech_Photos (Collector.56 CheckBoxGauche2_CheckStateChanged)
         '
         Me.RadButton1.AutoSize = True
-        Me.RadButton1.Location = New System.Drawing.Point(8, 1189)
+        Me.RadButton1.Location = New System.Drawing.Point(8, 1313)
         Me.RadButton1.Name = "RadButton1"
         Me.RadButton1.Size = New System.Drawing.Size(80, 17)
         Me.RadButton1.Text = "Photos"
@@ -6308,11 +6308,11 @@ Partial Public Class Collector
         Me.CheckBox_LongPays.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_LongPays.Name = "CheckBox_LongPays"
         Me.TabPageCatalogue.Controls.Add(Me.CheckBox_LongPays)
-        Me.TextBox_NbPages.Location = New System.Drawing.Point(96, 1189)
+        Me.TextBox_NbPages.Location = New System.Drawing.Point(96, 1313)
         Me.TextBox_NbPages.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_NbPages.Name = "TextBox_NbPages"
         Me.TabPageRecherches.Controls.Add(Me.TextBox_NbPages)
-        Me.Bouton_RechercheBDD.Location = New System.Drawing.Point(224, 1189)
+        Me.Bouton_RechercheBDD.Location = New System.Drawing.Point(224, 1313)
         Me.Bouton_RechercheBDD.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_RechercheBDD.Name = "Bouton_RechercheBDD"
         Me.TabPageRecherches.Controls.Add(Me.Bouton_RechercheBDD)
@@ -6356,15 +6356,15 @@ Partial Public Class Collector
         Me.PictureBox_Possession.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox_Possession.Name = "PictureBox_Possession"
         Me.TabPageAlbums.Controls.Add(Me.PictureBox_Possession)
-        Me.Label_Photo.Location = New System.Drawing.Point(352, 1189)
+        Me.Label_Photo.Location = New System.Drawing.Point(352, 1313)
         Me.Label_Photo.Size = New System.Drawing.Size(120, 22)
         Me.Label_Photo.Name = "Label_Photo"
         Me.TabPageRecherches.Controls.Add(Me.Label_Photo)
-        Me.Panel_Zoom.Location = New System.Drawing.Point(480, 1189)
+        Me.Panel_Zoom.Location = New System.Drawing.Point(480, 1313)
         Me.Panel_Zoom.Size = New System.Drawing.Size(120, 22)
         Me.Panel_Zoom.Name = "Panel_Zoom"
         Me.TabPageRecherches.Controls.Add(Me.Panel_Zoom)
-        Me.PictureBox_Pochette.Location = New System.Drawing.Point(608, 1189)
+        Me.PictureBox_Pochette.Location = New System.Drawing.Point(608, 1313)
         Me.PictureBox_Pochette.Size = New System.Drawing.Size(120, 22)
         Me.PictureBox_Pochette.Name = "PictureBox_Pochette"
         Me.TabPageRecherches.Controls.Add(Me.PictureBox_Pochette)
@@ -6461,7 +6461,7 @@ Partial Public Class Collector
         Me.Label19.Size = New System.Drawing.Size(120, 22)
         Me.Label19.Name = "Label19"
         Me.TabPageAlbums.Controls.Add(Me.Label19)
-        Me.TextBox_DimensionsProposées.Location = New System.Drawing.Point(736, 1189)
+        Me.TextBox_DimensionsProposées.Location = New System.Drawing.Point(736, 1313)
         Me.TextBox_DimensionsProposées.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_DimensionsProposées.Name = "TextBox_DimensionsProposées"
         Me.TabPageRecherches.Controls.Add(Me.TextBox_DimensionsProposées)
