@@ -102,7 +102,7 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub Double_Clic_Liste(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub Double_Clic_Liste(ByVal e As Object, ByVal o As EventArgs) Handles Liste_Timbres.DoubleClick
         Me.Cursor = Cursors.WaitCursor
         Mode_Création_Standard = True
         Photo_Modifiée = True
@@ -418,7 +418,7 @@ Partial Public Class Collector
     Private Sub Ouverture_palette_informations(ByVal e As Object, ByVal o As EventArgs) 'ouverture du panneau d'information à l'entrée de la souris sur le menu
         Panel_info.Visible = True
     End Sub
-    Private Sub Fermeture_palette_Information(ByVal e As Object, ByVal o As Windows.Forms.MouseEventArgs) ' detection du passage trop large da la souris au dessus du menu
+    Private Sub Fermeture_palette_Information(ByVal e As Object, ByVal o As Windows.Forms.MouseEventArgs) Handles Panel_info.MouseMove ' detection du passage trop large da la souris au dessus du menu
         If Not ((o.X > 5) And (o.X < 195) And (o.Y > 5) And (o.Y < 545)) Then Panel_info.Visible = False
     End Sub
     Private Sub Remise_en_place_Info(ByVal e As Object, ByVal o As EventArgs)

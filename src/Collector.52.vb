@@ -336,7 +336,7 @@ Partial Public Class Collector
         TextBox16.Text = Texte_Temp2
     End Sub
 
-    Private Sub DataGridView2_Menu_Opening(ByVal e As Object, ByVal o As System.ComponentModel.CancelEventArgs)
+    Private Sub DataGridView2_Menu_Opening(ByVal e As Object, ByVal o As System.ComponentModel.CancelEventArgs) Handles Menu_Grille_Timbre.Opening
 
         Try
 

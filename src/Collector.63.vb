@@ -442,7 +442,7 @@ End Sub
 
 	End Sub
 
-	Private Sub MajTri(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub MajTri(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_Filtrer_Recherche.SelectedIndexChanged
 
 		If NumGraf <> 0 Then
 

@@ -144,6 +144,22 @@ Public Class CollectionsTests
     End Sub
 
     <Fact>
+    Public Sub UnDoubleClicSurDesTimbresDuCatalogueLesRetireDeLaCollection()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, NombreTotal, NombreOblitere, Etat, Prix) VALUES (1, 'France', '10', 2000, 3, 1, 'C000010000', 5), (2, 'France', '11', 2000, 1, 0, '0000020000', 2), (3, 'France', '12', 2000, 2, 0, '0000010000', 4)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Annee(f)
+            Catalogue(f, "France", "2000", "10", "11", "12")
+            ' Les clefs des timbres de l'année, dans l'ordre de Liste_Timbres (Collector.14).
+            Poser(f, "뀭꿛", New Object() {1L, 2L, 3L})
+            f.Liste_Timbres.SetSelected(0, True)
+            f.Liste_Timbres.SetSelected(2, True)
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Liste_Timbres, {EventArgs.Empty})
+            ' Les timbres choisis restent au catalogue, sans exemplaire ni valeur, chiffre d'état 0.
+            Assert.Equal("0:0:C000000000:0,1:0:0000020000:2,0:0:0000000000:0", Lire("SELECT group_concat(NombreTotal || ':' || NombreOblitere || ':' || Etat || ':' || CAST(Prix AS INTEGER)) FROM (SELECT * FROM Timbres ORDER BY Clef)"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LePanneauDeLaCollectionEnregistrePrixQuantitesEtatEtMontreLePourcentage()
         Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, CoteNeuf, CoteOblitere, NombreTotal, NombreOblitere, Etat, Prix) VALUES (1, 'France', '10', 2000, 4, 2, 1, 0, '0000010000', 0)")
         Using m As New Donnees.Messages(), f = Demarrer()
