@@ -159,16 +159,16 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub B_SortProprietes_Titre_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub B_SortProprietes_Titre_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGrid_Listes.CellLeave
         DataGrid_Listes.CurrentRow.DefaultCellStyle.Font = New Drawing.Font(DataGrid_Listes.Font, FontStyle.Regular)
         Cursor = Cursors.Default
     End Sub
 
-    Private Sub B_SortProprietes_ALT_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.DataGridViewCellEventArgs)
-        B_SortProprietes_ALT.CurrentRow.DefaultCellStyle.Font = New Drawing.Font(B_SortProprietes_ALT.Font, FontStyle.Regular)
+    Private Sub B_SortProprietes_ALT_MouseDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGrid_Activités.CellLeave
+        DataGrid_Activités.CurrentRow.DefaultCellStyle.Font = New Drawing.Font(DataGrid_Activités.Font, FontStyle.Regular)
     End Sub
 
-    Private Sub KeyWordsType_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub KeyWordsType_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox_RechercherGrille.Leave
         TextBox_RechercherGrille.Text = Trim(TextBox_RechercherGrille.Text.Replace(vbCrLf, "")) 'To stop case smart tag line break
         ' An empty field gets the placeholder text back.
         If TextBox_RechercherGrille.Text = "" Then

@@ -288,7 +288,7 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub ClickPJ(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ClickPJ(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Bouton_VoirPJ.MouseEnter, CmbPj.MouseEnter
         ' The status text is kept in Texte_Temp7 before the tooltip text replaces it.
         Texte_Temp7 = TextBox_InfoPartage.Text
         TextBox_InfoPartage.Text = ToolTip_Aide.GetToolTip(sender).Replace(Language.Item(126), Language.Item(0))

@@ -1131,6 +1131,7 @@ Partial Public Class Collector
         Me.Bouton_Scanner = New System.Windows.Forms.Button()
         Me.Réglages_ImageRet = New System.Windows.Forms.TrackBar()
         Me.ComboBoxRet = New System.Windows.Forms.ComboBox()
+        Me.PJ잠금TBTX = New System.Windows.Forms.Label()
         Me.Button_Filtre = New System.Windows.Forms.Button()
         Me.RadButton1 = New System.Windows.Forms.CheckBox()
         Me.CheckBoxGaucheShowCases = New System.Windows.Forms.CheckBox()
@@ -1305,7 +1306,6 @@ Partial Public Class Collector
         Me.Label_Compte = New System.Windows.Forms.Label()
         Me.ListBox_Catalogues = New System.Windows.Forms.ListBox()
         Me.ListBox_Articles_Obs32 = New System.Windows.Forms.ListBox()
-        Me.B_SortProprietes_ALT = New System.Windows.Forms.DataGridView()
         Me.Button_ChoixSetup = New System.Windows.Forms.Button()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
@@ -1320,7 +1320,6 @@ Partial Public Class Collector
         Me.Label6_4 = New System.Windows.Forms.Label()
         Me.Label6_5 = New System.Windows.Forms.Label()
         Me.Label18_3 = New System.Windows.Forms.Label()
-        Me.PJ잠금TBTX = New System.Windows.Forms.Label()
         Me.Onglets.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -5558,6 +5557,13 @@ Partial Public Class Collector
         Me.Bouton_VoirPJ.Size = New System.Drawing.Size(140, 23)
         Me.Bouton_VoirPJ.Name = "Bouton_VoirPJ"
         Me.Bouton_VoirPJ.Text = "Pièces jointes"
+        '
+        'PJ잠금TBTX : the attachments note of ClickPJ, under CmbPj
+        '
+        Me.PJ잠금TBTX.Location = New System.Drawing.Point(800, 406)
+        Me.PJ잠금TBTX.Size = New System.Drawing.Size(208, 34)
+        Me.PJ잠금TBTX.Name = "PJ잠금TBTX"
+        Me.TabPageBudget.Controls.Add(Me.PJ잠금TBTX)
 ' 6. Retouch tab (controls of Collector.50 and .58; Collector.49 and .62 use them too): original
 '    image on the left (AutoSize; the end of the load of its ImageLocation, LoadCompleted, copies it
 '    into pbNewImage with its size label: pb_vignette_SizeChanged), retouched image on the right.
@@ -6528,70 +6534,62 @@ Partial Public Class Collector
         Me.ListBox_Articles_Obs32.Size = New System.Drawing.Size(120, 22)
         Me.ListBox_Articles_Obs32.Name = "ListBox_Articles_Obs32"
         Me.TabPage_Timbre.Controls.Add(Me.ListBox_Articles_Obs32)
-        Me.B_SortProprietes_ALT.Location = New System.Drawing.Point(392, 1753)
-        Me.B_SortProprietes_ALT.Size = New System.Drawing.Size(120, 22)
-        Me.B_SortProprietes_ALT.Name = "B_SortProprietes_ALT"
-        Me.TabPageAlbums.Controls.Add(Me.B_SortProprietes_ALT)
-        Me.Button_ChoixSetup.Location = New System.Drawing.Point(520, 1753)
+        Me.Button_ChoixSetup.Location = New System.Drawing.Point(392, 1753)
         Me.Button_ChoixSetup.Size = New System.Drawing.Size(120, 22)
         Me.Button_ChoixSetup.Name = "Button_ChoixSetup"
         Me.TabPageAlbums.Controls.Add(Me.Button_ChoixSetup)
-        Me.Label2.Location = New System.Drawing.Point(648, 1753)
+        Me.Label2.Location = New System.Drawing.Point(520, 1753)
         Me.Label2.Size = New System.Drawing.Size(120, 22)
         Me.Label2.Name = "Label2"
         Me.TabPageAlbums.Controls.Add(Me.Label2)
-        Me.Label3.Location = New System.Drawing.Point(776, 1753)
+        Me.Label3.Location = New System.Drawing.Point(648, 1753)
         Me.Label3.Size = New System.Drawing.Size(120, 22)
         Me.Label3.Name = "Label3"
         Me.TabPageAlbums.Controls.Add(Me.Label3)
-        Me.Label5.Location = New System.Drawing.Point(8, 1783)
+        Me.Label5.Location = New System.Drawing.Point(776, 1753)
         Me.Label5.Size = New System.Drawing.Size(120, 22)
         Me.Label5.Name = "Label5"
         Me.TabPageAlbums.Controls.Add(Me.Label5)
-        Me.Label11.Location = New System.Drawing.Point(136, 1783)
+        Me.Label11.Location = New System.Drawing.Point(8, 1783)
         Me.Label11.Size = New System.Drawing.Size(120, 22)
         Me.Label11.Name = "Label11"
         Me.TabPageAlbums.Controls.Add(Me.Label11)
-        Me.Label2_3.Location = New System.Drawing.Point(264, 1783)
+        Me.Label2_3.Location = New System.Drawing.Point(136, 1783)
         Me.Label2_3.Size = New System.Drawing.Size(120, 22)
         Me.Label2_3.Name = "Label2_3"
         Me.TabPageAlbums.Controls.Add(Me.Label2_3)
-        Me.Label2_4.Location = New System.Drawing.Point(392, 1783)
+        Me.Label2_4.Location = New System.Drawing.Point(264, 1783)
         Me.Label2_4.Size = New System.Drawing.Size(120, 22)
         Me.Label2_4.Name = "Label2_4"
         Me.TabPageAlbums.Controls.Add(Me.Label2_4)
-        Me.Label3_3.Location = New System.Drawing.Point(520, 1783)
+        Me.Label3_3.Location = New System.Drawing.Point(392, 1783)
         Me.Label3_3.Size = New System.Drawing.Size(120, 22)
         Me.Label3_3.Name = "Label3_3"
         Me.TabPageAlbums.Controls.Add(Me.Label3_3)
-        Me.Label3_4.Location = New System.Drawing.Point(648, 1783)
+        Me.Label3_4.Location = New System.Drawing.Point(520, 1783)
         Me.Label3_4.Size = New System.Drawing.Size(120, 22)
         Me.Label3_4.Name = "Label3_4"
         Me.TabPageAlbums.Controls.Add(Me.Label3_4)
-        Me.Label5_3.Location = New System.Drawing.Point(776, 1783)
+        Me.Label5_3.Location = New System.Drawing.Point(648, 1783)
         Me.Label5_3.Size = New System.Drawing.Size(120, 22)
         Me.Label5_3.Name = "Label5_3"
         Me.TabPageAlbums.Controls.Add(Me.Label5_3)
-        Me.Label6_3.Location = New System.Drawing.Point(8, 1813)
+        Me.Label6_3.Location = New System.Drawing.Point(776, 1783)
         Me.Label6_3.Size = New System.Drawing.Size(120, 22)
         Me.Label6_3.Name = "Label6_3"
         Me.TabPageAlbums.Controls.Add(Me.Label6_3)
-        Me.Label6_4.Location = New System.Drawing.Point(136, 1813)
+        Me.Label6_4.Location = New System.Drawing.Point(8, 1813)
         Me.Label6_4.Size = New System.Drawing.Size(120, 22)
         Me.Label6_4.Name = "Label6_4"
         Me.TabPageAlbums.Controls.Add(Me.Label6_4)
-        Me.Label6_5.Location = New System.Drawing.Point(264, 1813)
+        Me.Label6_5.Location = New System.Drawing.Point(136, 1813)
         Me.Label6_5.Size = New System.Drawing.Size(120, 22)
         Me.Label6_5.Name = "Label6_5"
         Me.TabPageAlbums.Controls.Add(Me.Label6_5)
-        Me.Label18_3.Location = New System.Drawing.Point(392, 1813)
+        Me.Label18_3.Location = New System.Drawing.Point(264, 1813)
         Me.Label18_3.Size = New System.Drawing.Size(120, 22)
         Me.Label18_3.Name = "Label18_3"
         Me.TabPageAlbums.Controls.Add(Me.Label18_3)
-        Me.PJ잠금TBTX.Location = New System.Drawing.Point(900, 580)
-        Me.PJ잠금TBTX.Size = New System.Drawing.Size(120, 22)
-        Me.PJ잠금TBTX.Name = "PJ잠금TBTX"
-        Me.TabPageAlbums.Controls.Add(Me.PJ잠금TBTX)
         Me.TabPageAccueil.AutoScroll = True
         Me.TabPageCatalogue.AutoScroll = True
         Me.TabPage_Timbre.AutoScroll = True
