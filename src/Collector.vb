@@ -5561,7 +5561,7 @@ Partial Public Class Collector
         'PJ잠금TBTX : the attachments note of ClickPJ, under CmbPj
         '
         Me.PJ잠금TBTX.Location = New System.Drawing.Point(800, 406)
-        Me.PJ잠금TBTX.Size = New System.Drawing.Size(208, 34)
+        Me.PJ잠금TBTX.Size = New System.Drawing.Size(208, 48)
         Me.PJ잠금TBTX.Name = "PJ잠금TBTX"
         Me.TabPageBudget.Controls.Add(Me.PJ잠금TBTX)
 ' 6. Retouch tab (controls of Collector.50 and .58; Collector.49 and .62 use them too): original
