@@ -168,7 +168,7 @@ Partial Public Class Collector
         DataGrid_Activités.CurrentRow.DefaultCellStyle.Font = New Drawing.Font(DataGrid_Activités.Font, FontStyle.Regular)
     End Sub
 
-    Private Sub KeyWordsType_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TextBox_RechercherGrille.Leave
+    Private Sub KeyWordsType_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         TextBox_RechercherGrille.Text = Trim(TextBox_RechercherGrille.Text.Replace(vbCrLf, "")) 'To stop case smart tag line break
         ' An empty field gets the placeholder text back.
         If TextBox_RechercherGrille.Text = "" Then

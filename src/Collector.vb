@@ -6118,6 +6118,11 @@ Partial Public Class Collector
         Me.ToolStripMenu_Neuf2.Text = "Neuf"
         Me.ToolStripMenu_Oblitéré2.Text = "Oblitéré"
         Me.ToolStripMenu_Inverser.Text = "Inverser la sélection"
+        ' The two comment boxes hold several lines: entering one grows it (Collector.50
+        ' Composant_Entrer), leaving it sets it back to 43 (Collector.53); a single-line box keeps
+        ' the height of its font.
+        Me.Commentaire2TB.Multiline = True
+        Me.Commentaire3TB.Multiline = True
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"
