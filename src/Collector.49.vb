@@ -144,7 +144,7 @@ Partial Public Class Collector
         CB_Display.SelectedIndex = 6
     End Sub
 
-    Private Sub TextBox_CommsKeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox_CommsKeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Commentaire2TB.KeyPress, Commentaire3TB.KeyPress
         Dim compte As Object = 0
         If e.KeyChar = "<" Then
             ' The forbidden character is replaced by Chr(0) instead of being typed.

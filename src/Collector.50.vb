@@ -23,7 +23,7 @@ Partial Public Class Collector
     ''' Label_ListeTimbresInfoOrigine with the MenuDeroulant marker removed, then sets focus and selection for that kind
     ''' of field.
     ''' </summary>
-    Private Sub Composant_Entrer(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Composant_Entrer(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox_Numero_Timbre.Enter, TextBox_Année.Enter, TextBox_Description.Enter, Commentaire2TB.Enter, Commentaire3TB.Enter
         Composant_Actif = Me.ActiveControl.Name
         If sender.Name = Liste_Timbres.Name Or sender.Name = Liste_Pays.Name Or sender.Name = Liste_Lots_Thèmes.Name Then
             ' Focus moves to the Bouton_Ajouter button before the list is re-entered and its text
