@@ -1131,6 +1131,7 @@ Partial Public Class Collector
         Me.Bouton_Scanner = New System.Windows.Forms.Button()
         Me.Réglages_ImageRet = New System.Windows.Forms.TrackBar()
         Me.ComboBoxRet = New System.Windows.Forms.ComboBox()
+        Me.PJ잠금TBTX = New System.Windows.Forms.Label()
         Me.Button_Filtre = New System.Windows.Forms.Button()
         Me.RadButton1 = New System.Windows.Forms.CheckBox()
         Me.CheckBoxGaucheShowCases = New System.Windows.Forms.CheckBox()
@@ -1320,7 +1321,6 @@ Partial Public Class Collector
         Me.Label6_4 = New System.Windows.Forms.Label()
         Me.Label6_5 = New System.Windows.Forms.Label()
         Me.Label18_3 = New System.Windows.Forms.Label()
-        Me.PJ잠금TBTX = New System.Windows.Forms.Label()
         Me.Onglets.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -5558,6 +5558,13 @@ Partial Public Class Collector
         Me.Bouton_VoirPJ.Size = New System.Drawing.Size(140, 23)
         Me.Bouton_VoirPJ.Name = "Bouton_VoirPJ"
         Me.Bouton_VoirPJ.Text = "Pièces jointes"
+        '
+        'PJ잠금TBTX : the attachments note of ClickPJ, under CmbPj
+        '
+        Me.PJ잠금TBTX.Location = New System.Drawing.Point(800, 406)
+        Me.PJ잠금TBTX.Size = New System.Drawing.Size(208, 48)
+        Me.PJ잠금TBTX.Name = "PJ잠금TBTX"
+        Me.TabPageBudget.Controls.Add(Me.PJ잠금TBTX)
 ' 6. Retouch tab (controls of Collector.50 and .58; Collector.49 and .62 use them too): original
 '    image on the left (AutoSize; the end of the load of its ImageLocation, LoadCompleted, copies it
 '    into pbNewImage with its size label: pb_vignette_SizeChanged), retouched image on the right.
@@ -6112,6 +6119,11 @@ Partial Public Class Collector
         Me.ToolStripMenu_Neuf2.Text = "Neuf"
         Me.ToolStripMenu_Oblitéré2.Text = "Oblitéré"
         Me.ToolStripMenu_Inverser.Text = "Inverser la sélection"
+        ' The two comment boxes hold several lines: entering one grows it (Collector.50
+        ' Composant_Entrer), leaving it sets it back to 43 (Collector.53); a single-line box keeps
+        ' the height of its font.
+        Me.Commentaire2TB.Multiline = True
+        Me.Commentaire3TB.Multiline = True
         Me.TextBox_Année.Location = New System.Drawing.Point(900, 8)
         Me.TextBox_Année.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Année.Name = "TextBox_Année"
@@ -6588,10 +6600,6 @@ Partial Public Class Collector
         Me.Label18_3.Size = New System.Drawing.Size(120, 22)
         Me.Label18_3.Name = "Label18_3"
         Me.TabPageAlbums.Controls.Add(Me.Label18_3)
-        Me.PJ잠금TBTX.Location = New System.Drawing.Point(900, 580)
-        Me.PJ잠금TBTX.Size = New System.Drawing.Size(120, 22)
-        Me.PJ잠금TBTX.Name = "PJ잠금TBTX"
-        Me.TabPageAlbums.Controls.Add(Me.PJ잠금TBTX)
         Me.TabPageAccueil.AutoScroll = True
         Me.TabPageCatalogue.AutoScroll = True
         Me.TabPage_Timbre.AutoScroll = True
