@@ -441,7 +441,6 @@ Partial Public Class Collector
     Friend WithEvents ComboBox_RechercheMotCle As System.Windows.Forms.ComboBox
     Friend WithEvents Label_Encours As System.Windows.Forms.Label
     Friend WithEvents Label_Statut As System.Windows.Forms.Label
-    Friend WithEvents B_SortProprietes_ALT As System.Windows.Forms.DataGridView
     Friend WithEvents Button_ChoixSetup As System.Windows.Forms.Button
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
