@@ -22,7 +22,6 @@ Partial Public Class Collector
 
     Private Changement_Ignoré As Object
     Private Type_Recherche_Retenu As Integer
-    Private Dernier_Pays_Album As Object
 
     Private Sub ComboBoxPays_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_Pays.SelectedIndexChanged
 
@@ -473,13 +472,14 @@ Partial Public Class Collector
                     If ListBox_PaysAlbum.Items.Count > 0 Then ListBox_PaysAlbum.SelectedIndex = 0
                 End If
 
-            ElseIf Dernier_Pays_Album <> DicoRM.GetString("Choix") Then
+            ElseIf SauvePaysLotAlbum <> DicoRM.GetString("Choix") Then
 
-                ' If Dernier_Pays_Album is no longer listed, the country combo is left without a
+                ' The last album choice is SauvePaysLotAlbum, which Collector.21 keeps while the albums
+                ' tab is shown. If it is no longer listed, the country combo is left without a
                 ' selection.
-                If ListBox_PaysAlbum.Items.IndexOf(Dernier_Pays_Album) <> -1 Then
+                If ListBox_PaysAlbum.Items.IndexOf(SauvePaysLotAlbum) <> -1 Then
                     'Le choix dans l'onglet des timbres n'a pas été modifié. Restaurer le dernier choix de l'onglet des albums
-                    ListBox_PaysAlbum.SelectedItem = Dernier_Pays_Album
+                    ListBox_PaysAlbum.SelectedItem = SauvePaysLotAlbum
                 End If
             Else
                 If ListBox_PaysAlbum.Items.Count > 0 Then ListBox_PaysAlbum.SelectedIndex = 0

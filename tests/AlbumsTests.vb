@@ -320,6 +320,26 @@ Public Class AlbumsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LeDernierPaysDeLAlbumRevientQuandLeCatalogueSeRecharge()
+        Donnees.Executer("INSERT INTO Timbres (Pays, Numero, Année, Page, Position, Taille, NombreTotal, NombreOblitere) VALUES ('Italie', '0003', 1961, '1', '20-30', '25-30', 1, 0)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PaysAlbum.SelectedItem = "Italie"
+            ' Un classeur vide : les listes du catalogue n'ont rien, l'onglet des albums se vide.
+            f.Onglets.SelectedIndex = 1
+            f.Liste_Pays.Items.Clear()
+            f.Liste_Lots_Thèmes.Items.Clear()
+            f.Onglets.SelectedIndex = 3
+            Assert.Empty(f.ListBox_PaysAlbum.Items)
+            ' Le catalogue rechargé, sans choix : l'onglet des albums reprend son dernier pays.
+            f.Onglets.SelectedIndex = 1
+            GetType(Global.Collector.Collector).GetMethod("Chargement_Choix", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
+            f.Onglets.SelectedIndex = 3
+            Assert.Equal("Italie", f.ListBox_PaysAlbum.SelectedItem)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
     Private Shared Function Lire(ByVal Sql As String) As Object
         Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Donnees.Dossier, "Timbres.mdb"))
             c.Open()
