@@ -17,14 +17,14 @@ sleep 1
 # The tests write the registry (kept by Mono under $HOME): each run gets its own.
 export HOME="$PWD/home"
 mkdir -p "$HOME"
-xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
+timeout -k 10 600 xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
 rc=$?
-# Mono on Xvfb may abort at random (libgdiplus in a finalizer: a signal, rc >= 128) before the
-# runner ends: run the tests again, twice at most.
+# Mono on Xvfb may abort at random (libgdiplus in a finalizer: a signal, rc >= 128) or, rarely,
+# hang (stopped after 10 minutes: rc 124) before the runner ends: run the tests again, twice at most.
 for essai in 2 3; do
-    [ $rc -ge 128 ] || break
-    echo "The test runner stopped on a signal ($rc); running the tests again."
-    xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
+    [ $rc -ge 128 ] || [ $rc -eq 124 ] || break
+    echo "The test runner stopped on a signal or a time-out ($rc); running the tests again."
+    timeout -k 10 600 xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug xunit.console.exe Collector.Tests.dll -parallel none -noshadow -xml resultats.xml
     rc=$?
 done
 kill $ftp_pid 2>/dev/null
