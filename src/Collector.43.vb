@@ -6,7 +6,6 @@ Imports System.Data.OleDb
 Partial Public Class Collector
     Inherits Form
 
-    Dim TextBoxCherchéAvant As String
     Dim TextBoxRechAvant As String
 
     Dim Total_Avant_Modification As Double
@@ -287,7 +286,7 @@ Partial Public Class Collector
             End If
             MenuLots_Sélection.Enabled = True
             MenuLots_Modifier.Enabled = True
-            MenuLots_OuvrirFichier.Enabled = Autorisé And (File.Exists(TextBoxCherchéAvant) Or File.Exists(TextBoxCherchéAvant.ToLower().Replace(Textes_Achats.Extension_Ancienne(), Textes_Achats.Extension_Nouvelle())))
+            MenuLots_OuvrirFichier.Enabled = Autorisé And (File.Exists(Chemin_Destination) Or File.Exists(Chemin_Destination.ToLower().Replace(Textes_Achats.Extension_Ancienne(), Textes_Achats.Extension_Nouvelle())))
             If MenuLots_OuvrirFichier.Enabled Then
                 MenuLots_FichierOption1.Enabled = True
                 MenuLots_FichierOption2.Enabled = True

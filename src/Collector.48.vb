@@ -12,8 +12,6 @@ Partial Public Class Collector
     ' 1: each binder or user choice rewrites the settings file (Creer_Xml_Lots). Nothing ever
     ' set it, so a switch was never saved and the next start reopened the previous binder.
     Dim NbcptDos As Integer = 1
-    Dim Fichier_Image_1 As String
-    Dim Fichier_Image_2 As String
     Dim Echelle_image_zoom As Double
     Dim ecart_souris_x As Double
     Dim ecart_souris_y As Double
@@ -401,21 +399,22 @@ Partial Public Class Collector
         Recup_CP_sep_image(TimbresCAD_Chem)
     End Sub
     ''' <summary>
-    ''' Shows the small scan (CptDos = 0) or the large scan (CptDos = 1), with its size and
-    ''' resolution. A missing scan is replaced by the matching placeholder picture.
+    ''' Shows the stamp's front photo (CptDos = 0, Chemin_Destination) or its back photo
+    ''' (CptDos = 1, Chemin_Vers_Dupliquer), Collector.22's pair, with its size and resolution. A
+    ''' missing photo is replaced by the matching placeholder picture.
     ''' </summary>
     Private Sub Recup_CP_sep_image(ByVal ImageLocation_recup As String)
         Dim Fichier_Image_1_fich As String = FIELD_EMPTY
         Dim image_Etat1 As Boolean, image_Etat2 As Boolean
         Dim fich_size As Int64
         Try
-            If System.IO.File.Exists(Fichier_Image_1) Then
+            If System.IO.File.Exists(Chemin_Destination) Then
                 Bouton_Image1.BackgroundImage = My.Resources.Image_CP01
                 image_Etat1 = True
             Else
                 Bouton_Image1.BackgroundImage = My.Resources.Image_CP02
             End If
-            If System.IO.File.Exists(Fichier_Image_2) Then
+            If System.IO.File.Exists(Chemin_Vers_Dupliquer) Then
                 Bouton_Image2.BackgroundImage = My.Resources.Image_P01
                 image_Etat2 = True
             Else
@@ -423,24 +422,24 @@ Partial Public Class Collector
             End If
             If CptDos = 0 Then
                 If image_Etat1 Then
-                    Fichier_Image_1_fich = Fichier_Image_1
-                    If Fichier_Image_1 <> FIELD_EMPTY Then lbFileName.Text = Fichier_Image_1
+                    Fichier_Image_1_fich = Chemin_Destination
+                    If Chemin_Destination <> FIELD_EMPTY Then lbFileName.Text = Chemin_Destination
                 Else
                     Fichier_Image_1_fich = Dossier_Appli & EMPTY_SMALL_PICTURE_FILE
-                    If Fichier_Image_1 <> FIELD_EMPTY Then lbFileName.Text = Fichier_Image_1 & NA1
+                    If Chemin_Destination <> FIELD_EMPTY Then lbFileName.Text = Chemin_Destination & NA1
                 End If
             Else
                 If image_Etat2 Then
-                    Fichier_Image_1_fich = Fichier_Image_2
-                    lbFileName.Text = Fichier_Image_2
+                    Fichier_Image_1_fich = Chemin_Vers_Dupliquer
+                    lbFileName.Text = Chemin_Vers_Dupliquer
                 Else
                     Fichier_Image_1_fich = Dossier_Appli & EMPTY_BIG_PICTURE_FILE
-                    If Fichier_Image_2 <> FIELD_EMPTY Then lbFileName.Text = Fichier_Image_2 & NA1
+                    If Chemin_Vers_Dupliquer <> FIELD_EMPTY Then lbFileName.Text = Chemin_Vers_Dupliquer & NA1
                 End If
             End If
-            ' If neither scan path is set, the intro picture is blanked and nothing else is
+            ' If neither photo path is set, the intro picture is blanked and nothing else is
             ' updated.
-            If Fichier_Image_1 = FIELD_EMPTY And Fichier_Image_2 = FIELD_EMPTY Then
+            If Chemin_Destination = FIELD_EMPTY And Chemin_Vers_Dupliquer = FIELD_EMPTY Then
                 pbImage.Image = My.Resources.Image_intro_vide
                 pbImage.ImageLocation = FIELD_EMPTY
                 pbImage.Refresh()
@@ -459,11 +458,11 @@ Partial Public Class Collector
                 If CptDos = 0 And image_Etat1 Then Fichier_Image_1_fich = Dossier_Appli & EMPTY_SMALL_PICTURE_FILE
                 If CptDos = 1 And image_Etat2 Then Fichier_Image_1_fich = Dossier_Appli & EMPTY_BIG_PICTURE_FILE
                 global_ressource_img_source = System.Drawing.Bitmap.FromFile(Fichier_Image_1_fich)
-                If CptDos = 0 And System.IO.File.Exists(Fichier_Image_1) Then
-                    System.IO.File.Delete(Fichier_Image_1)
+                If CptDos = 0 And System.IO.File.Exists(Chemin_Destination) Then
+                    System.IO.File.Delete(Chemin_Destination)
                 End If
-                If CptDos = 1 And System.IO.File.Exists(Fichier_Image_2) Then
-                    System.IO.File.Delete(Fichier_Image_2)
+                If CptDos = 1 And System.IO.File.Exists(Chemin_Vers_Dupliquer) Then
+                    System.IO.File.Delete(Chemin_Vers_Dupliquer)
                 End If
             End Try
             pbImage.Image = global_ressource_img_source

@@ -7,8 +7,6 @@ Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
     '-Gestion_de_fichiers--------------------------------------------------
-    Private LogoMoyen As String
-    Private LogoReduit As String
     Private SelectOk As Boolean
     Private EchelleLogo As Double
     Private PorteTypeImage As String
@@ -49,14 +47,14 @@ Partial Public Class Collector
                 ' to another image.
                 Logo_Path = PictureBox_Timbre.ImageLocation
                 If sender.Name = PictureBox_Timbre.Name Then
-                    If File.Exists(LogoReduit) Then
-                        PictureBox_Timbre.ImageLocation = LogoReduit
+                    If File.Exists(Chemin_Vers_Dupliquer) Then
+                        PictureBox_Timbre.ImageLocation = Chemin_Vers_Dupliquer
                     Else
                         PictureBox_Timbre.ImageLocation = Dossier_Appli & "\BouchonImage.jpg"
                     End If
                 ElseIf sender.Name = PictureBox_Zoom.Name Then
-                    If File.Exists(LogoMoyen) Then
-                        PictureBox_Timbre.ImageLocation = LogoMoyen
+                    If File.Exists(Chemin_Destination) Then
+                        PictureBox_Timbre.ImageLocation = Chemin_Destination
                     Else
                         PictureBox_Timbre.ImageLocation = Dossier_Appli & "\Image_Porte_essai.jpg"
                     End If
@@ -275,23 +273,24 @@ Partial Public Class Collector
 
     ''' <summary>
     ''' When a door is selected, the tooltip is replaced by where its image file is. That is the
-    ''' medium logo when CptDos is 0 and the reduced logo otherwise, with or without the not-found
+    ''' stamp's front photo (Chemin_Destination) when CptDos is 0 and its back photo
+    ''' (Chemin_Vers_Dupliquer) otherwise, with or without the not-found
     ''' wording. Paths are shown with forward slashes.
     ''' </summary>
     Private Sub EntrerTypeImage(ByVal sender As Object, ByVal e As System.EventArgs)
         Label_ListeTimbresInfoOrigine.Text = (ToolTip_Aide.GetToolTip(Bouton_Chemin_Image).Replace(MenuDeroulant, ""))
         If Liste_Timbres.SelectedIndex <> -1 Then
             If CptDos = 0 Then
-                If Not File.Exists(LogoMoyen) Then
-                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(138) & LogoMoyen.Replace("\", "/") & Globales_Messages(139)
+                If Not File.Exists(Chemin_Destination) Then
+                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(138) & Chemin_Destination.Replace("\", "/") & Globales_Messages(139)
                 Else
-                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(140) & LogoMoyen.Replace("\", "/")
+                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(140) & Chemin_Destination.Replace("\", "/")
                 End If
             Else
-                If Not File.Exists(LogoReduit) Then
-                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(141) & LogoReduit.Replace("\", "/") & Globales_Messages(139)
+                If Not File.Exists(Chemin_Vers_Dupliquer) Then
+                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(141) & Chemin_Vers_Dupliquer.Replace("\", "/") & Globales_Messages(139)
                 Else
-                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(142) & LogoReduit.Replace("\", "/")
+                    Label_ListeTimbresInfoOrigine.Text = Globales_Messages(142) & Chemin_Vers_Dupliquer.Replace("\", "/")
                 End If
             End If
         End If

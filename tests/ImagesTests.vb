@@ -264,6 +264,23 @@ Public Class ImagesTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Le bouton du recto (Collector.48) montre la photo recto du timbre de la page d'album.
+    ''' </summary>
+    <Fact>
+    Public Sub LeBoutonRectoMontreLaPhotoDuTimbreDeLaPage()
+        Dim Photo = Photo_Recto()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Onglets.SelectedIndex = 3
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            f.Onglets.SelectedTab = f.TabPageImport
+            f.Bouton_Image1.PerformClick()
+            Assert.Equal(Donnees.Dossier & "\Images\France\0001.jpg", f.lbFileName.Text)
+            Assert.Equal(New Size(60, 40), f.pbNewImage.Image.Size)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub SansTimbreChoisiEffacerLImageLeSignaleEtNOteRien()
         Dim Photo = Photo_Recto()
