@@ -227,7 +227,7 @@ Public Class AlbumsTests
             f.cbGrille.Checked = False
             Assert.True(f.cbPhiligrane.Checked)
             Assert.Contains("Images/Filigrane.gif", File.ReadAllText(Page))
-            Using New ChoixFichier(f.OpenFileDialog1, Choisi)
+            Using New Dialogue(f.OpenFileDialog1, Choisi)
                 f.Bouton_Choix_Philigrane.PerformClick()
             End Using
             Assert.True(File.Exists(Path.Combine(Donnees.Dossier, "Images", "Filigrane_vert.gif")))
@@ -256,7 +256,7 @@ Public Class AlbumsTests
         File.Copy(Path.Combine(Donnees.Dossier, "Images", "Grille.gif"), Choisi, True)
         Using m As New Donnees.Messages(), f = Demarrer()
             f.ListBox_PagesAlbum.SelectedIndex = 0
-            Using New ChoixFichier(f.OpenFileDialog1, Choisi)
+            Using New Dialogue(f.OpenFileDialog1, Choisi)
                 f.Bouton_Chemin_Image.PerformClick()
             End Using
             Assert.True(File.Exists(Photo))
@@ -339,41 +339,5 @@ Public Class AlbumsTests
             Assert.Empty(m.Textes)
         End Using
     End Sub
-
-    Private Shared Function Lire(ByVal Sql As String) As Object
-        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Donnees.Dossier, "Timbres.mdb"))
-            c.Open()
-            Using cmd = c.CreateCommand()
-                cmd.CommandText = Sql
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
-    ''' <summary>
-    ''' Répond à la boîte de choix de fichier de Mono dès qu'elle s'ouvre : le nom du fichier est
-    ''' tapé dans sa zone, puis son bouton Ouvrir est cliqué.
-    ''' </summary>
-    Private Class ChoixFichier
-        Implements IDisposable
-        Private ReadOnly Dialogue As FileDialog
-        Private ReadOnly Chemin As String
-        Private WithEvents Minuterie As New Timer With {.Interval = 50}
-        Public Sub New(ByVal Dialogue As FileDialog, ByVal Chemin As String)
-            Me.Dialogue = Dialogue
-            Me.Chemin = Chemin
-            Minuterie.Start()
-        End Sub
-        Private Sub Minuterie_Tick(sender As Object, e As EventArgs) Handles Minuterie.Tick
-            Dim Fenetre = CType(GetType(CommonDialog).GetField("form", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialogue), Form)
-            If Fenetre Is Nothing OrElse Not Fenetre.Visible Then Exit Sub
-            Minuterie.Stop()
-            CType(GetType(FileDialog).GetField("fileNameComboBox", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialogue), ComboBox).Text = Chemin
-            CType(GetType(FileDialog).GetField("openSaveButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Dialogue), Button).PerformClick()
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Minuterie.Stop()
-        End Sub
-    End Class
 
 End Class

@@ -38,16 +38,6 @@ Public Class BudgetTests
         Return f.DataGrid_Activités.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", Enumerable.Range(1, 6).Select(Function(c) CStr(r.Cells(c).Value)))).ToArray()
     End Function
 
-    Private Shared Function Lire(sql As String) As Object
-        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Donnees.Dossier, "Timbres.mdb"))
-            c.Open()
-            Using cmd = c.CreateCommand()
-                cmd.CommandText = sql
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
     Private Shared Sub Saisir(f As Global.Collector.Collector, ligne As Integer, colonne As Integer, texte As String)
         f.DataGrid_Activités.CurrentCell = f.DataGrid_Activités.Item(colonne, ligne)
         f.DataGrid_Activités.BeginEdit(True)

@@ -22,16 +22,6 @@ Public Class CatalogueTests
         Return f
     End Function
 
-    Private Shared Function Lire(ByVal Sql As String) As Object
-        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Donnees.Dossier, "Timbres.mdb"))
-            c.Open()
-            Using cmd = c.CreateCommand()
-                cmd.CommandText = Sql
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
     Private Shared Function Textes(ByVal Liste As IEnumerable) As String()
         Return Liste.Cast(Of Object).Select(Function(o) CStr(o)).ToArray()
     End Function

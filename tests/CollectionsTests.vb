@@ -35,17 +35,6 @@ Public Class CollectionsTests
         Return f.GetType().GetField(Nom, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(f)
     End Function
 
-    ''' <summary>Une valeur lue dans la base du dossier de données.</summary>
-    Private Shared Function Lire(Sql As String) As Object
-        Using c As New SqliteConnection("Data Source=" & IO.Path.Combine(Donnees.Dossier, "Timbres.mdb"))
-            c.Open()
-            Using cmd = c.CreateCommand()
-                cmd.CommandText = Sql
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
     ''' <summary>
     ''' Les timbres d'une année tels que le catalogue les affiche : les numéros dans Liste_Timbres,
     ''' leurs clefs dans ListBox_Clés_Timbres.

@@ -42,6 +42,17 @@ Public Module Donnees
         End Using
     End Sub
 
+    ''' <summary>Une valeur lue dans la base du dossier de données.</summary>
+    Public Function Lire(ByVal Sql As String) As Object
+        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Dossier, "Timbres.mdb"))
+            c.Open()
+            Using cmd = c.CreateCommand()
+                cmd.CommandText = Sql
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
     Public Function LireRegistre(ByVal Nom As String) As Object
         Return Registry.GetValue("HKEY_CURRENT_USER\" & Cle, Nom, Nothing)
     End Function
@@ -77,3 +88,32 @@ Public Module Donnees
     End Class
 
 End Module
+
+''' <summary>
+''' Répond à la boîte de fichier que le programme ouvre (modale sous Mono) dès qu'elle s'affiche : le
+''' chemin est tapé dans sa zone de nom, puis son bouton Ouvrir ou Enregistrer est cliqué.
+''' </summary>
+Public Class Dialogue
+    Implements IDisposable
+    Private ReadOnly Boite As FileDialog
+    Private ReadOnly Chemin As String
+    Private WithEvents Minuterie As New Timer With {.Interval = 50}
+    Public Sub New(ByVal Boite As FileDialog, ByVal Chemin As String)
+        Me.Boite = Boite : Me.Chemin = Chemin
+        Minuterie.Start()
+    End Sub
+    Private Function Champ(ByVal Nom As String) As Object
+        Return GetType(FileDialog).GetField(Nom, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Boite)
+    End Function
+    Private Sub Minuterie_Tick(sender As Object, e As EventArgs) Handles Minuterie.Tick
+        Dim Nom = CType(Champ("fileNameComboBox"), ComboBox)
+        If Nom IsNot Nothing AndAlso Nom.FindForm() IsNot Nothing AndAlso Nom.FindForm().Visible Then
+            Minuterie.Stop()
+            Nom.Text = Chemin
+            CType(Champ("openSaveButton"), Button).PerformClick()
+        End If
+    End Sub
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Minuterie.Stop()
+    End Sub
+End Class

@@ -49,35 +49,6 @@ Public Class ImagesTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>
-    ''' Répond à la boîte de fichier que le programme ouvre (modale sous Mono) : y écrit le chemin
-    ''' et la valide.
-    ''' </summary>
-    Private Class Dialogue
-        Implements IDisposable
-        Private ReadOnly Boite As FileDialog
-        Private ReadOnly Chemin As String
-        Private WithEvents Minuterie As New Timer With {.Interval = 50}
-        Public Sub New(ByVal Boite As FileDialog, ByVal Chemin As String)
-            Me.Boite = Boite : Me.Chemin = Chemin
-            Minuterie.Start()
-        End Sub
-        Private Function Champ(ByVal Nom As String) As Object
-            Return GetType(FileDialog).GetField(Nom, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Boite)
-        End Function
-        Private Sub Minuterie_Tick(sender As Object, e As EventArgs) Handles Minuterie.Tick
-            Dim Fenetre As Form = Champ("form")
-            If Fenetre IsNot Nothing AndAlso Fenetre.Visible Then
-                Minuterie.Stop()
-                CType(Champ("fileNameComboBox"), ComboBox).Text = Chemin
-                CType(Champ("openSaveButton"), Button).PerformClick()
-            End If
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Minuterie.Stop()
-        End Sub
-    End Class
-
     Private Shared Function Demarrer() As Global.Collector.Collector
         Dim f As New Global.Collector.Collector()
         f.Show()

@@ -55,16 +55,6 @@ Public Class RecherchesTests
         Return f.DataGrid_Listes.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible).Select(Function(r) CStr(r.Cells(1).Value)).ToArray()
     End Function
 
-    Private Shared Function Lire(ByVal Sql As String) As Object
-        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Donnees.Dossier, "Timbres.mdb"))
-            c.Open()
-            Using cmd = c.CreateCommand()
-                cmd.CommandText = Sql
-                Return cmd.ExecuteScalar()
-            End Using
-        End Using
-    End Function
-
     ''' <summary>Un clic de l'utilisateur sur un contrôle (son événement Click).</summary>
     Private Shared Sub Cliquer(ByVal c As Control)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {EventArgs.Empty})
@@ -281,33 +271,5 @@ Public Class RecherchesTests
             Assert.DoesNotContain(">12</td>", Html)
         End Using
     End Sub
-
-    ''' <summary>
-    ''' Répond à la boîte d'enregistrement de Mono dès qu'elle s'ouvre : le nom de fichier saisi, puis
-    ''' le bouton Enregistrer.
-    ''' </summary>
-    Private Class Dialogue
-        Implements IDisposable
-        Private WithEvents Minuterie As New Timer With {.Interval = 100}
-        Private ReadOnly Boite As FileDialog, Fichier As String
-        Public Sub New(ByVal Boite As FileDialog, ByVal Fichier As String)
-            Me.Boite = Boite : Me.Fichier = Fichier
-            Minuterie.Start()
-        End Sub
-        Private Function Champ(ByVal Nom As String) As Object
-            Return GetType(FileDialog).GetField(Nom, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Boite)
-        End Function
-        Private Sub Minuterie_Tick(sender As Object, e As EventArgs) Handles Minuterie.Tick
-            Dim Nom = CType(Champ("fileNameComboBox"), ComboBox)
-            If Nom IsNot Nothing AndAlso Nom.FindForm() IsNot Nothing AndAlso Nom.FindForm().Visible Then
-                Minuterie.Stop()
-                Nom.Text = Fichier
-                CType(Champ("openSaveButton"), Button).PerformClick()
-            End If
-        End Sub
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Minuterie.Stop()
-        End Sub
-    End Class
 
 End Class
