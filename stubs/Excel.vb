@@ -5,7 +5,7 @@
 ' Export2.xml …): formats as Styles, width 0 as a hidden column, A1 formulas in R1C1 form. SpreadsheetML
 ' holds no picture: each is copied, as Excel embeds it, into the folder Export.images and listed in
 ' Export.images.txt, a line a picture: file, left, top, width, height (points, tab-separated). Only what the
-' program calls is here (what it only sets is WriteOnly), plus ApplicationClass.DernierFichier for the tests.
+' program calls is here (what it only sets is WriteOnly).
 
 Namespace Global.Microsoft.Office.Interop.Excel
 
@@ -17,20 +17,14 @@ Namespace Global.Microsoft.Office.Interop.Excel
     End Enum
 
     Public Class ApplicationClass
-        Private Shared mDernier As String
         Public ReadOnly Property Workbooks As Workbooks = New Workbooks()
         Public WriteOnly Property Visible As Boolean
             Set(ByVal value As Boolean)
                 For n As Integer = 1 To If(value, Workbooks.Liste.Count, 0)
-                    mDernier = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Export" & If(n = 1, "", n.ToString()) & ".xml")
-                    Workbooks.Liste(n - 1).Ecrire(mDernier)
+                    Workbooks.Liste(n - 1).Ecrire(IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "Export" & If(n = 1, "", n.ToString()) & ".xml"))
                 Next
             End Set
         End Property
-        ' The last file written (Nothing before any), for the tests.
-        Public Shared ReadOnly Property DernierFichier As String
-            Get
-                Return mDernier : End Get : End Property
     End Class
 
     Public Class Workbooks

@@ -1,7 +1,7 @@
 ' Stand-in for the Scripting.FileSystemObject COM object (scrrun.dll), which the program creates late-bound
 ' with CreateObject("Scripting.FileSystemObject"). Mono has no COM: its CreateObject makes the class of
 ' the program whose ProgId (or full name) is the ProgID, this one. The work is done over System.IO
-' (DriveInfo). Only what the program calls is here: GetDrive(spec).IsReady, with the drive's DriveType.
+' (DriveInfo). Only what the program calls is here: GetDrive(spec).IsReady.
 
 Namespace Global.Scripting
 
@@ -38,13 +38,6 @@ Namespace Global.Scripting
         Public ReadOnly Property IsReady As Boolean
             Get
                 Return mD.IsReady
-            End Get
-        End Property
-
-        ' FSO's DriveTypeConst: 0 unknown, 1 removable, 2 fixed, 3 network, 4 CD-ROM, 5 RAM disk.
-        Public ReadOnly Property DriveType As Integer
-            Get
-                Return Math.Max(0, Array.IndexOf({IO.DriveType.Unknown, IO.DriveType.Removable, IO.DriveType.Fixed, IO.DriveType.Network, IO.DriveType.CDRom, IO.DriveType.Ram}, mD.DriveType))
             End Get
         End Property
     End Class

@@ -224,14 +224,15 @@ Public Class RecherchesTests
             f.ComboBox_Filtrer_Recherche.SelectedIndex = 7
             f.Button_Filtre.PerformClick()
             f.Bouton_Exportxls.PerformClick()
-            Dim Xml = File.ReadAllText(Microsoft.Office.Interop.Excel.ApplicationClass.DernierFichier)
+            Dim Export = Path.Combine(Donnees.Dossier, "Export.xml")
+            Dim Xml = File.ReadAllText(Export)
             Assert.Contains("ss:Name=""FRANCE""", Xml)
             Assert.Contains(">12</Data>", Xml)
             Assert.DoesNotContain(">13</Data>", Xml)
             ' Le titre, le résumé coupé à la tabulation, une image réduite par ligne, la ligne des totaux.
             Assert.Contains("> FRANCE - Tous les Lots (timbres : 1)</Data>", Xml)
             Assert.Contains("> 1 références - cotes neuf : ", Xml)
-            Assert.Equal(1, File.ReadAllLines(Path.ChangeExtension(Microsoft.Office.Interop.Excel.ApplicationClass.DernierFichier, ".images.txt")).Length)
+            Assert.Equal(1, File.ReadAllLines(Path.ChangeExtension(Export, ".images.txt")).Length)
             Assert.DoesNotContain("Image absente", Xml)
             Assert.Contains("ss:Formula=""=SUM(R[-1]C:R[-1]C)""", Xml)
             Assert.True(f.DataGrid_Listes.Enabled)
