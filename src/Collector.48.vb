@@ -9,8 +9,7 @@ Imports System.Drawing.Imaging
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
-    ' 1: each binder or user choice rewrites the settings file (Creer_Xml_Lots). Nothing ever
-    ' set it, so a switch was never saved and the next start reopened the previous binder.
+    ' 1: each binder or user choice rewrites the settings file (Creer_Xml_Lots).
     Dim NbcptDos As Integer = 1
     Dim Echelle_image_zoom As Double
     Dim ecart_souris_x As Double
