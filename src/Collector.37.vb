@@ -161,9 +161,7 @@ Partial Public Class Collector
                 BddTimbres.Close()
             End Try
 
-            ' The connection string is the program's one (the same as Collector.35's, joined from
-            ' a.f.꿢뀑), so the database stays open for the other views.
-            BddTimbres = New OleDbConnection(Constantes.Connexion_Timbres)
+            BddTimbres = New OleDbConnection(a.f.꿢뀑())
             BddTimbres.Open()
         End Using
 

@@ -248,9 +248,7 @@ Partial Public Class Collector
                                 BddTimbres.Close()
                             End Try
                         End Using
-                        ' The program's connection string, as in the same block of Collector.35
-                        ' (joined from a.f.꿢뀑), so the database stays open after the update.
-                        BddTimbres = New OleDbConnection(Constantes.Connexion_Timbres)
+                        BddTimbres = New OleDbConnection(a.f.꿢뀑())
                         BddTimbres.Open()
                     End If
                 Next
@@ -298,9 +296,7 @@ Partial Public Class Collector
                                 BddTimbres.Close()
                             End Try
                         End Using
-                        ' The program's connection string, as in the same block of Collector.35
-                        ' (joined from a.f.꿢뀑), so the database stays open after the update.
-                        BddTimbres = New OleDbConnection(Constantes.Connexion_Timbres)
+                        BddTimbres = New OleDbConnection(a.f.꿢뀑())
                         BddTimbres.Open()
                     End If
                 Next

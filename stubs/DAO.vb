@@ -208,7 +208,7 @@ Namespace Global.DAO
             Get
                 Using c As Global.Mono.Data.Sqlite.SqliteCommand = mDb.Sqlite("PRAGMA table_info([" & Me.Name & "])", Nothing), r As Common.DbDataReader = c.ExecuteReader()
                     While r.Read()
-                        If String.Equals(r.GetString(1), Name, StringComparison.OrdinalIgnoreCase) Then Return New Field(r.GetString(1), If(r.IsDBNull(2), "", r.GetString(2)))
+                        If String.Equals(r.GetString(1), Name, StringComparison.OrdinalIgnoreCase) Then Return New Field(If(r.IsDBNull(2), "", r.GetString(2)))
                     End While
                 End Using
                 Throw DBEngine.Erreur(3265, "Item not found in this collection.")
@@ -218,10 +218,9 @@ Namespace Global.DAO
 
     Public Class Field
         Private ReadOnly mType As String
-        Friend Sub New(nom As String, type As String)
-            Name = nom : mType = type
+        Friend Sub New(type As String)
+            mType = type
         End Sub
-        Public ReadOnly Property Name As String
 
         ' Jet's size in bytes for the declared type: a text its length (255 when none), Memo and
         ' binary objects 0, GUID 16, numbers and dates their width. Jet's REAL is a Single.

@@ -7,7 +7,6 @@
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
-#include <unistd.h>
 
 #define L 120
 #define H 90
@@ -72,11 +71,6 @@ void TWAIN_FreeNative(int DIBHandle) {
 }
 
 /* 0 on success, as EZTwain. */
-int TWAIN_WriteNativeToFile(int DIBHandle, int FileHandle) {
-    if (DIBHandle <= 0 || DIBHandle >= 16 || !pages[DIBHandle]) return -1;
-    return write(FileHandle, pages[DIBHandle], TAILLE) == TAILLE ? 0 : -1;
-}
-
 int TWAIN_WriteNativeToFilename(int DIBHandle, const char *strFile) {
     FILE *f;
     int r;

@@ -41,11 +41,6 @@ Namespace Global.System.Data.OleDb
                 Return Cle("Data Source")
             End Get
         End Property
-        Public ReadOnly Property Provider As String
-            Get
-                Return Cle("Provider")
-            End Get
-        End Property
         Public Overrides ReadOnly Property ServerVersion As String
             Get
                 If mEtat <> ConnectionState.Open Then Throw New InvalidOperationException("Invalid operation. The connection is closed.")
@@ -315,9 +310,6 @@ Namespace Global.System.Data.OleDb
                 Return mParams
             End Get
         End Property
-        Public Shadows Function CreateParameter() As OleDbParameter
-            Return New OleDbParameter()
-        End Function
         Protected Overrides Function CreateDbParameter() As Common.DbParameter
             Return New OleDbParameter()
         End Function
@@ -717,22 +709,6 @@ Namespace Global.System.Data.OleDb
         Protected Overrides Sub SetParameter(parameterName As String, value As Common.DbParameter)
             L(IndexOf(parameterName)) = DirectCast(value, OleDbParameter)
         End Sub
-        Default Public Shadows Property Item(index As Integer) As OleDbParameter
-            Get
-                Return L(index)
-            End Get
-            Set(value As OleDbParameter)
-                L(index) = value
-            End Set
-        End Property
-        Default Public Shadows Property Item(parameterName As String) As OleDbParameter
-            Get
-                Return L(IndexOf(parameterName))
-            End Get
-            Set(value As OleDbParameter)
-                L(IndexOf(parameterName)) = value
-            End Set
-        End Property
         Public Overrides ReadOnly Property Count As Integer
             Get
                 Return L.Count

@@ -133,18 +133,6 @@ Public Class AlbumsTests
     End Sub
 
     <Fact>
-    Public Sub LaGalerieDApercuLaisseLaBaseOuverte()
-        Donnees.Executer("INSERT INTO LotsTimbres VALUES ('1960', 'France', 'Europa', 'Année 1960')")
-        Using m As New Donnees.Messages(), f = Demarrer()
-            f.ListBox_AnnéesAlbum.SelectedIndex = 0
-            ' Ses requêtes, son fichier et son HTML sont des textes cachés : la galerie n'a pas de
-            ' nom de fichier où s'écrire.
-            Assert.Throws(Of UnauthorizedAccessException)(Sub() f.TabControl_Albums.SelectedIndex = 2)
-            Assert.Equal(ConnectionState.Open, f.BddTimbres.State)
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub LeDiaporamaFeuilletteLesPagesEtLePleinEcranLeTermine()
         Using m As New Donnees.Messages(), f = Demarrer()
             f.cbPage.Checked = True

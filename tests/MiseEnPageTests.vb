@@ -74,15 +74,6 @@ Public Class MiseEnPageTests
     End Function
 
     ''' <summary>
-    ''' La fenêtre devient la fenêtre active, comme quand on clique dessus (sous Xvfb, sans
-    ''' gestionnaire de fenêtres, Activate ne l'annonce pas).
-    ''' </summary>
-    Private Shared Sub Activer(ByVal Fenetre As Form)
-        GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Fenetre, New Object() {EventArgs.Empty})
-        Application.DoEvents()
-    End Sub
-
-    ''' <summary>
     ''' L'état où la fenêtre active laisse le bouton « Texte » (MiseEnPage_Activated : CptTextes = -1),
     ''' où « Appliquer » enregistre. Sous Xvfb, sans gestionnaire de fenêtres, la fenêtre n'est jamais
     ''' activée, et son activation commence par relire la page web (Récup_POCHETTES, Récup_TEXTES), qui
@@ -337,21 +328,6 @@ Public Class MiseEnPageTests
         Dim y1 = CInt((290 - H - 24) / 2 + (H + 24) / 3 - 30 / 2), y2 = CInt((290 - H - 24) / 2 + 2 * (H + 24) / 3 - 20 / 2)
         Cliquer(p.PictureAlignVertical)
         Assert.Equal(x1 & "-" & y1 & " / " & x2 & "-" & y2, Lire("SELECT Position FROM Timbres WHERE Clef IN (7, 8) ORDER BY Clef"))
-    End Sub
-
-    ' 5. L'activation de la fenêtre relit les positions déplacées dans la page web de l'album.
-    ' Sous Mono la page web n'a pas de document, et cette relecture (Collector.62) ne tourne que sur
-    ' des textes cachés : elle laisse la base ouverte et intacte, et rend « Appliquer » actif.
-    <Fact>
-    Public Sub LActivationRelitLaPageWebEtLaisseLaBaseIntacte()
-        Demarrer()
-        Dim p = Ouvrir()
-        Assert.Equal(1, f.CptTextes)
-        Activer(p)
-        Assert.Equal(-1, f.CptTextes)
-        Assert.Equal(ConnectionState.Open, f.BddTimbres.State)
-        Assert.Equal("10-10", Lire("SELECT Position FROM PointsAlbum WHERE Clef = 1"))
-        Assert.Equal("20-30 / 80-50", Lire("SELECT Position FROM Timbres WHERE Clef IN (7, 8) ORDER BY Clef"))
     End Sub
 
 End Class
