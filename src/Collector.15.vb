@@ -111,7 +111,7 @@ Partial Public Class Collector
                         Else
                             Label_Catal_Collec.ForeColor = Color.Maroon
                             Label_Catal_Collec.Text = a.f.꿦
-                            Liste_Timbres.BackColor = CouleurTexte
+                            Liste_Timbres.BackColor = CouleurFondAlerte
                         End If
                         ' In a single-line If, every statement after the colons belongs to Then,
                         ' so a frozen display leaves all three lists as they are.

@@ -9,10 +9,13 @@ Partial Public Class Collector
 #Region "BddTimbres"
 
     ' Le bouton Ajouter de la fiche : le timbre saisi est ajouté, puis les listes des pays et des
-    ' lots de la fiche sont relues.
+    ' lots de la fiche et celles du catalogue sont relues, comme au démarrage.
     Private Sub Bouton_Ajouter_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Bouton_Ajouter.Click
         AjoutTimbre()
-        If Erreur = 0 Then RafraichissementBDD_Pays()
+        If Erreur = 0 Then
+            RafraichissementBDD_Pays()
+            Chargement_Choix()
+        End If
     End Sub
 
     Private Sub AjoutTimbre()

@@ -13,8 +13,10 @@ Partial Public Class Collector
     Dim zoom As Double 'mémorise la valeur de zoom afin de l'appliquer aux coordonnées du rond des yeux rouges
     Private ReadOnly CouleurZoneYeuxRouges As Color = Color.Black 'couleur choisie pour les yeux rouges
     Dim DPI As Double 'résolution de l'image importée
-    ' Background of the stamp list when its stamp is in the active list.
+    ' Background of the stamp list when its stamp is in the active list, and when it is not (or
+    ' nothing is chosen there): the plain white of a list that is not active.
     Private ReadOnly CouleurFond As Color = Color.LightCyan
+    Private ReadOnly CouleurFondAlerte As Color = Color.White
     ' Marks of the active list and of its button: Collection (C), Mancoliste (M), Dispoliste (D).
     ' Each one is compared with the button's BackColor to tell the active mode (Collector.15).
     Private ReadOnly CouleurBordSelection As Color = Color.LightSkyBlue
@@ -42,7 +44,7 @@ Partial Public Class Collector
                 ' branches leave it as it was.
                 If Liste_Timbres2.SelectedIndex = -1 Then
                     Initialise_Controles()
-                    Liste_Timbres.BackColor = CouleurTexte
+                    Liste_Timbres.BackColor = CouleurFondAlerte
                 Else
                     Liste_Timbres.BackColor = CouleurFond
                 End If
@@ -121,7 +123,7 @@ Partial Public Class Collector
                     Else
                         Label_Catal_Collec.ForeColor = Color.Maroon
                         Label_Catal_Collec.Text = "Photo unique"
-                        Liste_Timbres.BackColor = CouleurTexte
+                        Liste_Timbres.BackColor = CouleurFondAlerte
                     End If
                     Bouton_Modifier.Enabled = True
                     Descriptif_tsr_num_Tb.BackColor = Color.Ivory

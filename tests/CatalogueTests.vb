@@ -165,4 +165,30 @@ Public Class CatalogueTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UnPaysEtUnLotNouveauxAjoutesParLaFicheArriventAuCatalogue()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            f.ComboBox_Pays.Text = "Monaco"
+            f.ComboBox_Lots.Text = "Croix-Rouge"
+            f.TextBox_Année.Text = "1975"
+            f.TextBox_Numero_Timbre.Text = "1001"
+            f.Bouton_Ajouter.PerformClick()
+            Assert.Equal({"Belgique", "France", "Italie", "Monaco"}, Textes(f.Liste_Pays.Items))
+            Assert.Equal({"Croix-Rouge", "Europa"}, Textes(f.Liste_Lots_Thèmes.Items))
+            Assert.Equal("4", f.TextBox_Nb_Pays.Text)
+            f.Liste_Pays.SelectedItem = "Monaco"
+            Assert.Equal({"1975"}, Textes(f.Liste_Années.Items))
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaListeDesTimbresGardeUnFondClairQuandRienNEstChoisiDansLaCollection()
+        Using f = Ouvrir()
+            f.Liste_Pays.SelectedItem = "France"
+            Assert.Equal(-1, f.Liste_Timbres2.SelectedIndex)
+            Assert.Equal(Drawing.Color.White, f.Liste_Timbres.BackColor)
+        End Using
+    End Sub
+
 End Class
