@@ -192,7 +192,7 @@ Partial Public Class Collector
         BddTimbres = New OleDb.OleDbConnection(Collector.résEtg.Chaine_Connexion_BDD)
         BddTimbres.Open()
     End Sub
-    Private Sub Suppression_timbre(ByVal e As Object, ByVal o As EventArgs) Handles SupprimerDeLaCollectionToolStripMenuItem.Click
+    Private Sub Suppression_timbre(ByVal e As Object, ByVal o As EventArgs) Handles SupprimerDeLaCollectionToolStripMenuItem.Click, ToolStripMenuItem6.Click, ToolStripMenuItem7.Click
         If Choix_Modèle_Catalogue.SelectedIndex = 3 Then  ' selectionneur : SI modele de catalogue est sur le "scrapbooking : tour 2"
             Recherche_timbres_dansListe()
             Exit Sub

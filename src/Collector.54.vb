@@ -35,7 +35,8 @@ Partial Public Class Collector
                 Dim IndicesSelected() As Object
                 ReDim IndicesSelected(IndicesSelectedCount)
 
-                Dim IndicesSelectedTmp(IndicesSelectedCount) As Integer
+                ' The years' selection is saved in an array of its own size.
+                Dim IndicesSelectedTmp(Liste_Années.SelectedIndices.Count - 1) As Integer
                 Dim PresentSelected As Integer
 
                 PresentSelected = Liste_Pays.SelectedIndex
@@ -52,7 +53,7 @@ Partial Public Class Collector
                 SetSelectionCount = True
                 ' The saved indices are replayed from last to first while SetSelectionCount is
                 ' held True.
-                For s As Integer = IndicesSelectedCount To 0 Step -1
+                For s As Integer = IndicesSelectedTmp.Length - 1 To 0 Step -1
                     Liste_Années.SelectedIndex = IndicesSelectedTmp(s)
                 Next
                 SetSelectionCount = False
@@ -67,7 +68,7 @@ Partial Public Class Collector
                 If Liste_Timbres2.Items.Count = 0 Then
                     BddTimbresPath = Texts.Literals.DefaultTimbresPath
                     TotalCountBis()
-                    For s As Integer = IndicesSelectedCount To 0 Step -1
+                    For s As Integer = IndicesSelectedTmp.Length - 1 To 0 Step -1
                         Liste_Années.SelectedIndex = IndicesSelectedTmp(s)
                     Next
                 Else
@@ -225,7 +226,7 @@ Partial Public Class Collector
                 Dim IndicesSelected() As Object
                 ReDim IndicesSelected(IndicesSelectedCount)
 
-                Dim IndicesSelectedTmp(IndicesSelectedCount) As Integer
+                Dim IndicesSelectedTmp(Liste_Années.SelectedIndices.Count - 1) As Integer
                 Dim PresentSelected As Integer
 
                 PresentSelected = Liste_Pays.SelectedIndex 'Save Selections
@@ -240,7 +241,7 @@ Partial Public Class Collector
                 Liste_Pays.ClearSelected()
                 Liste_Pays.SelectedIndex = PresentSelected
                 SetSelectionCount = True
-                For s As Integer = IndicesSelectedCount To 0 Step -1
+                For s As Integer = IndicesSelectedTmp.Length - 1 To 0 Step -1
                     Liste_Années.SelectedIndex = IndicesSelectedTmp(s)
                 Next
                 SetSelectionCount = False
@@ -253,7 +254,7 @@ Partial Public Class Collector
                     BddTimbresPath = Texts.Literals.DefaultTimbresPath
                     TotalCountBis()
 
-                    For s As Integer = IndicesSelectedCount To 0 Step -1
+                    For s As Integer = IndicesSelectedTmp.Length - 1 To 0 Step -1
                         Liste_Années.SelectedIndex = IndicesSelectedTmp(s)
                     Next
                 Else

@@ -1262,6 +1262,8 @@ Partial Public Class Collector
         Me.Bouton_Chemin_Image = New System.Windows.Forms.Button()
         Me.Label_Collec_Manco_Dispo = New System.Windows.Forms.Label()
         Me.SupprimerDeLaCollectionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripMenuItem7 = New System.Windows.Forms.ToolStripMenuItem()
         Me.Label_Pourcent_Collection = New System.Windows.Forms.Label()
         Me.TextBox_Valeur = New System.Windows.Forms.TextBox()
         Me.TextBox_Valeur_Sauve = New System.Windows.Forms.TextBox()
@@ -6076,6 +6078,8 @@ Partial Public Class Collector
         Me.ListBox_Mancoliste.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         ' Collector.51 tells the list to remove from by the text of the menu item clicked.
         Me.SupprimerDeLaCollectionToolStripMenuItem.Text = Collector.résEtg.Code_Langue(782)
+        Me.ToolStripMenuItem6.Text = Collector.résEtg.Code_Langue(828)
+        Me.ToolStripMenuItem7.Text = Collector.résEtg.Code_Langue(829)
         ' The 6th character of a stamp's state is the index of its condition in these lists
         ' (Collector.15 and 52): the digits 0 to 9.
         Me.ComboBox_Qualité.Items.AddRange(New Object() {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"})
@@ -6094,7 +6098,7 @@ Partial Public Class Collector
         Me.Menu_Catalogue_Timbre.Name = "Menu_Catalogue_Timbre"
         Me.Menu_Catalogue_Année.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenu_AnnéeNeuf, Me.ToolStripMenu_AnnéeOblitéré})
         Me.Menu_Catalogue_Année.Name = "Menu_Catalogue_Année"
-        Me.Menu_Collection_Timbre.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EnleverUnTimbreNeufNToolStripMenuItem, Me.SoustraireUnTimbreOblitéréOblToolStripMenuItem, Me.SupprimerDeLaCollectionToolStripMenuItem, Me.DANSLADISPOLISTEToolStripMenuItem, Me.DéplacerLesDoublesNVersLaDispolisteToolStripMenuItem, Me.DéplacerLesDoublesOblVersLaDispolisteToolStripMenuItem, Me.ToolStripComboBox1, Me.AffecterLesPrixÀLaCollectionToolStripMenuItem, Me.ToolStripMenu_Neuf2, Me.ToolStripMenu_Oblitéré2, Me.ToolStripMenu_Inverser})
+        Me.Menu_Collection_Timbre.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EnleverUnTimbreNeufNToolStripMenuItem, Me.SoustraireUnTimbreOblitéréOblToolStripMenuItem, Me.SupprimerDeLaCollectionToolStripMenuItem, Me.ToolStripMenuItem6, Me.ToolStripMenuItem7, Me.DANSLADISPOLISTEToolStripMenuItem, Me.DéplacerLesDoublesNVersLaDispolisteToolStripMenuItem, Me.DéplacerLesDoublesOblVersLaDispolisteToolStripMenuItem, Me.ToolStripComboBox1, Me.AffecterLesPrixÀLaCollectionToolStripMenuItem, Me.ToolStripMenu_Neuf2, Me.ToolStripMenu_Oblitéré2, Me.ToolStripMenu_Inverser})
         Me.Menu_Collection_Timbre.Name = "Menu_Collection_Timbre"
         Me.Liste_Timbres.ContextMenuStrip = Me.Menu_Catalogue_Timbre
         Me.Liste_Années.ContextMenuStrip = Me.Menu_Catalogue_Année
@@ -6395,6 +6399,8 @@ Partial Public Class Collector
         Me.Label_Collec_Manco_Dispo.Name = "Label_Collec_Manco_Dispo"
         Me.TabPageCatalogue.Controls.Add(Me.Label_Collec_Manco_Dispo)
         Me.SupprimerDeLaCollectionToolStripMenuItem.Name = "SupprimerDeLaCollectionToolStripMenuItem"
+        Me.ToolStripMenuItem6.Name = "ToolStripMenuItem6"
+        Me.ToolStripMenuItem7.Name = "ToolStripMenuItem7"
         Me.Label_Pourcent_Collection.Location = New System.Drawing.Point(900, 398)
         Me.Label_Pourcent_Collection.Size = New System.Drawing.Size(120, 22)
         Me.Label_Pourcent_Collection.Name = "Label_Pourcent_Collection"

@@ -85,7 +85,7 @@ Public Class CollectionsTests
             f.Liste_Timbres.SetSelected(2, True)
             f.ToolStripMenu_AjoutNeuf.PerformClick()
             Assert.Equal(1L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 1"))
-            Assert.Equal("1", Mid(CStr(Lire("SELECT Etat FROM Timbres WHERE Clef = 1")), 6, 1))
+            Assert.Equal("2", Mid(CStr(Lire("SELECT Etat FROM Timbres WHERE Clef = 1")), 6, 1))
             Assert.Equal(0L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 2"))
             ' Le pays et l'année restent choisis dans le catalogue (Collector.14 les relit de ses listes).
             f.Choix_Pays = "France"
@@ -93,7 +93,7 @@ Public Class CollectionsTests
             f.ToolStripMenu_AjoutOblitéré.PerformClick()
             Assert.Equal(2L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 3"))
             Assert.Equal(1L, Lire("SELECT NombreOblitere FROM Timbres WHERE Clef = 3"))
-            Assert.Equal("2", Mid(CStr(Lire("SELECT Etat FROM Timbres WHERE Clef = 3")), 6, 1))
+            Assert.Equal("5", Mid(CStr(Lire("SELECT Etat FROM Timbres WHERE Clef = 3")), 6, 1))
         End Using
     End Sub
 
@@ -355,6 +355,66 @@ Public Class CollectionsTests
             ' Sans les espaces autour, limité à 20 caractères.
             Assert.Equal("Jean de la Fontaine ", f.Label_Compte.Text)
             Assert.Equal("Jean de la Fontaine ", f.TextBox_Pseudo.Text)
+        End Using
+    End Sub
+
+    ''' <summary>L'article du menu (clic droit) de la liste qui porte ce texte.</summary>
+    Private Shared Function Article(ByVal Liste As ListBox, ByVal Texte As String) As ToolStripItem
+        Return Liste.ContextMenuStrip.Items.Cast(Of ToolStripItem).First(Function(a) a.Text = Texte)
+    End Function
+
+    <Fact>
+    Public Sub SupprimerDesTimbresDeLaMancolisteParSonMenu()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot, NombreTotal) VALUES (1, 'France', '10', 2000, 'T.P', 1), (2, 'France', '11', 2000, 'T.P', 1), (3, 'France', '11', 2000, NULL, 1)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Liste_Lots_Thèmes.SelectedItem = "T.P"
+            Liste(f, f.ListBox_Mancoliste, f.ListBox_Clés_Mancoliste, "뀭뀔", 1, 2)
+            f.ListBox_Mancoliste.SetSelected(1, True)
+            Article(f.ListBox_Mancoliste, Global.Collector.Collector.résEtg.Code_Langue(828)).PerformClick()
+            ' La ligne de la Mancoliste est supprimée ; le timbre de la Collection reste.
+            Assert.Equal("1,3", Lire("SELECT group_concat(Clef) FROM (SELECT Clef FROM Timbres ORDER BY Clef)"))
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SupprimerDesTimbresDeLaDispolisteParSonMenu()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot, NombreTotal) VALUES (1, 'France', '10', 2000, 'T.N', 1), (2, 'France', '10', 2000, NULL, 2)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Liste_Lots_Thèmes.SelectedItem = "T.N"
+            Liste(f, f.ListBox_Dispoliste, f.ListBox_Clés_Dispoliste, "뀭뀄", 1)
+            f.ListBox_Dispoliste.SetSelected(0, True)
+            Article(f.ListBox_Dispoliste, Global.Collector.Collector.résEtg.Code_Langue(829)).PerformClick()
+            Assert.Equal("2", CStr(Lire("SELECT group_concat(Clef) FROM Timbres")))
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub EnleverUnNeufSansTimbreChoisiNeChangeRien()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, NombreTotal, NombreOblitere, Etat) VALUES (1, 'France', '10', 2000, 2, 0, '0000020000')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            ' Une année est choisie au catalogue, aucun timbre dans la Collection.
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1)
+            f.EnleverUnTimbreNeufNToolStripMenuItem.PerformClick()
+            Assert.Equal("2:0:0000020000", Lire("SELECT NombreTotal || ':' || NombreOblitere || ':' || Etat FROM Timbres"))
+            Assert.Equal(0, f.Liste_Années.SelectedIndex)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnTimbreQuiNAQueDesNeufsPorteLeMemeChiffreDEtatQuIlLesRecoiveOuPerdeSesOblitteres()
+        ' Le timbre 1 reçoit un neuf ; le timbre 2, un neuf et un oblitéré, perd son oblitéré.
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, NombreTotal, NombreOblitere, Etat) VALUES (1, 'France', '10', 2000, 0, 0, NULL), (2, 'France', '11', 2000, 2, 1, '0000050000')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Catalogue(f, "France", "2000", "10")
+            f.Liste_Timbres.SetSelected(0, True)
+            f.ToolStripMenu_AjoutNeuf.PerformClick()
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 2)
+            f.Liste_Timbres2.SetSelected(0, True)
+            f.SoustraireUnTimbreOblitéréOblToolStripMenuItem.PerformClick()
+            Assert.Equal("1:0:0000020000,1:0:0000020000", Lire("SELECT group_concat(NombreTotal || ':' || NombreOblitere || ':' || Etat) FROM (SELECT * FROM Timbres ORDER BY Clef)"))
         End Using
     End Sub
 

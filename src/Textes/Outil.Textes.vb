@@ -40,9 +40,12 @@ Namespace Global.Outil
 
         ' Ajout à la collection (AjouterAuStock) : recherche du timbre déjà en collection par pays
         ' (ou sans pays), année et numéro, lecture et écriture des quantités et de l'état.
+        ' Chiffre d'état (6e caractère) : 2 neufs, 5 oblitérés, la règle que relisent les retraits
+        ' (Collector.54 : un chiffre sous 5 est celui des neufs ; Texts.Literals.PriceDigitUp*) et le
+        ' panneau des quantités (Collector.67).
         Public Const EtatDefaut As String = "0000000000"
-        Public Const MarqueNeuf As String = "1"
-        Public Const MarqueOblit As String = "2"
+        Public Const MarqueNeuf As String = "2"
+        Public Const MarqueOblit As String = "5"
         Public Const ReqStockPays1 As String = "SELECT Clef FROM Timbres WHERE NombreTotal > 0 AND (Lot IS NULL OR Lot NOT IN ('T.P', 'T.N')) AND Pays = "
         Public Const ReqStockPays2 As String = " AND Année = '"
         Public Const ReqStockCollec As String = "SELECT Clef FROM Timbres WHERE NombreTotal > 0 AND (Lot IS NULL OR Lot NOT IN ('T.P', 'T.N')) AND Année = '"
