@@ -719,7 +719,8 @@ label3:
                 ' Any error in the database part lands here. The cursor reset above may then never
                 ' have run.
                 Onglets.Enabled = False
-                If File.Exists(Dossier_Appli & Trad.StockCar(498)) = False Then
+                ' The backup is the binder's copy, the file that the close restores first.
+                If File.Exists(Dossier_Appli & Trad.StockCar(485) & Trim(Str(Index_Classeur_Courant)) & Trad.StockCar(36)) = False Then
                     Label_ExportMC.Text = Trad.StockCar(83)
                     Label_ExportMC.Visible = True
                 Else

@@ -10,7 +10,13 @@ Partial Public Class Collector
 #Region "Liste"
 
 
+    ''' <summary>
+    ''' A double click on a number or on an entry deletes the chosen numbers (or entries) of the
+    ''' chosen country or lot, then reads the lists again. A double click beside the entries of the
+    ''' list (nothing chosen in it) does nothing.
+    ''' </summary>
     Private Sub Liste_Pays_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Choix_edition_sort.DoubleClick, Liste_actualites.DoubleClick
+        If sender.SelectedIndex = -1 Then Exit Sub
         Label_etat_edition.Text = APP_EDIT_tout_charger
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
 
@@ -380,6 +386,44 @@ Partial Public Class Collector
         BddTimbres.Open()
 
     End Sub
+    ''' <summary>
+    ''' The databases tab shows the countries and lots that have entries in LOTS; a base received
+    ''' without that table leaves the lists empty.
+    ''' </summary>
+    Private Sub Onglet_Bases_Affiche(ByVal sender As Object, ByVal e As System.EventArgs) Handles Onglets.SelectedIndexChanged
+        If Onglets.SelectedTab IsNot TabPageImport Then Exit Sub
+        Try
+            Affichage_grille_edit()
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A country (or a lot) picked in its list becomes the chosen one: its numbers are listed and
+    ''' its entries shown in the grid.
+    ''' </summary>
+    Private Sub Choix_Pays_Collec_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Choix_Pays_Collec.SelectedIndexChanged, Lot_Collec.SelectedIndexChanged
+        If sender.SelectedIndex = -1 Then Exit Sub
+        If sender Is Choix_Pays_Collec Then
+            Lot_Collec.ClearSelected()
+            Choix_Pays = Choix_Pays_Collec.SelectedItem : Choix_Lot = APP_EDIT_separation
+            Affichage_grille_edit_pays()
+        Else
+            Choix_Pays_Collec.ClearSelected()
+            Choix_Lot = Lot_Collec.SelectedItem : Choix_Pays = APP_EDIT_separation
+            Affichage_grille_edit_lot()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A number picked in its list: the entries of the chosen country that carry it are listed.
+    ''' </summary>
+    Private Sub Choix_edition_sort_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Choix_edition_sort.SelectedIndexChanged
+        If Choix_edition_sort.SelectedIndex = -1 Then Exit Sub
+        Actualite_cherchee_encours = CStr(Choix_edition_sort.SelectedItem)
+        Affichage_grille_edit_lot_pour_pays()
+    End Sub
+
     ''' <summary>
     ''' Refills the lists of the countries and of the lots that have entries in LOTS (a lot's
     ''' entries have no country), then shows Index_Pays_Lot_Sortie in the status label.

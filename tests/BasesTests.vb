@@ -191,14 +191,13 @@ Public Class BasesTests
         File.WriteAllLines(Chemin("Historique_Pays/Historique_Pays0.txt"), {"FRANCE 1960", "ALLEMAGNE 1950"})
         Using m As New Donnees.Messages(), f = Demarrer()
             OngletBases(f)
-            ' Les listes de suppression telles qu'elles montrent la France et son numéro 1 (aucun
-            ' fichier ne garde le choix d'un pays dans ces listes : voir le rapport).
-            f.Choix_Pays = "France"
-            f.Choix_Pays_Collec.Items.AddRange({"Allemagne", "France"})
-            f.Choix_Pays_Collec.SelectedIndex = 1
-            f.Choix_edition_sort.Items.Add(1.0)
+            ' Les pays qui ont des entrées ; la France choisie montre son numéro et ses entrées.
+            Assert.Equal({"Allemagne", "France"}, Elements(f.Choix_Pays_Collec))
+            f.Choix_Pays_Collec.SelectedItem = "France"
+            Assert.Equal(New Object() {1.0}, Elements(f.Choix_edition_sort))
             f.Choix_edition_sort.SelectedIndex = 0
-            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Choix_edition_sort, {EventArgs.Empty})
+            Assert.Equal({"1960", "1961"}, Elements(f.Liste_actualites))
+            DoubleClic(f.Choix_edition_sort)
             Assert.Equal({"Allemagne"}, Elements(f.Choix_Pays_Collec))
             Assert.Equal("Allemagne", f.Choix_Pays)
             Assert.Equal("1" & Global.Collector.APP_EDIT_archive_selectionnee, f.nbr_pays_lot_edit.Text)
@@ -306,6 +305,39 @@ Public Class BasesTests
         End Using
         Executer("Classeur0.mdb", "INSERT INTO LOTS (Pays) VALUES ('France')")
         Assert.Equal(New Object() {1L}, Lire("Classeur0.mdb", "SELECT Id FROM LOTS"))
+    End Sub
+
+    ''' <summary>Un double clic sur une liste, comme la souris le donne.</summary>
+    Private Shared Sub DoubleClic(ByVal l As ListBox)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l, {EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub UnDoubleClicSurUneEntreeLaSupprimeSeule()
+        Donnees.Executer("INSERT INTO LOTS (Pays, [Lot/Annee- jour], Choix_edition_sort) VALUES ('France', '1960', 1), ('France', '1961', 1), ('France', '1970', 2)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            OngletBases(f)
+            f.Choix_Pays_Collec.SelectedItem = "France"
+            ' Un double clic à côté des numéros, aucun n'étant choisi, ne supprime rien.
+            DoubleClic(f.Choix_edition_sort)
+            f.Choix_edition_sort.SelectedIndex = 0
+            f.Liste_actualites.SelectedItem = "1961"
+            DoubleClic(f.Liste_actualites)
+            Assert.Equal({"1960"}, Elements(f.Liste_actualites))
+            Assert.Equal(2, f.Annuaire_affiche.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            Assert.Empty(m.Textes)
+        End Using
+        Assert.Equal({"1960", "1970"}, Lire("Timbres.mdb", "SELECT [Lot/Annee- jour] FROM LOTS ORDER BY 1"))
+    End Sub
+
+    <Fact>
+    Public Sub UneBaseIlisibleAnnonceQueLaSauvegardeDuClasseurLaRestaurera()
+        File.Copy(Chemin("Timbres.mdb"), Chemin("Classeur0.mdb"))
+        File.WriteAllText(Chemin("Timbres.mdb"), "illisible")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Assert.False(f.Onglets.Enabled)
+            Assert.Equal(Global.Collector.Trad.StockCar(154), f.Label_ExportMC.Text)
+        End Using
     End Sub
 
 End Class

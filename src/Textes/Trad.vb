@@ -104,7 +104,6 @@ Public NotInheritable Class Trad
             Case 495 : Return "\Temp.tmp"
             Case 496 : Return "\Estimation.maj"
             Case 497 : Return "Mise à jour des estimations"
-            Case 498 : Return "\Timbres.sav"
         End Select
         Return String.Empty
     End Function
