@@ -324,6 +324,14 @@ Partial Public Class Collector
                 End If
                 Texte_Temp3 = TextBox_InfoPartage.Text
 
+                ' The downloaded base goes in service in place of the live one, which is kept first
+                ' as Timbres.sav (as Bouton_Vider_Click keeps it before a new collection).
+                BddTimbres.Close()
+                File.Copy(zf, Dossier_Appli & file_name_dao_timbrecollect_backnd, True)
+                File.Copy(CStr(URL_A_Afficher), zf, True)
+                BddTimbres = New OleDb.OleDbConnection(APP_OPEN_avec_extension)
+                BddTimbres.Open()
+
                 EnregistrerModif()
                 Verifications()
 
@@ -332,7 +340,7 @@ Partial Public Class Collector
                 Me.Cursor = Cursors.Default
                 URL_A_Afficher = Chaines.Textes.Texte_01()
 
-                Exit Sub
+                GoTo 4
             End If
 
             If InStr(URL_A_Afficher, Chaines.Textes.Texte_32()) <> 0 Then

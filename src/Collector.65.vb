@@ -11,12 +11,6 @@ Partial Public Class Collector
     ''' Program version written in the header of the listing.
     ''' </summary>
     Private NumeroVersion As String = My.Application.Info.Version.ToString()
-    ''' <summary>
-    ''' Empty: the header carries the generic user lines; otherwise the user's code and name.
-    ''' Nothing sets it.
-    ''' </summary>
-    Private Entete_Utilisateur As String
-
     Private Sub Bouton_Envoyer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnvoiFTP.Click
 
         Dim Time_display As DateTime
@@ -78,7 +72,9 @@ Partial Public Class Collector
 
         fichier_listeArea.WriteLine(d_char12043 & NumeroVersion & d_char12044)
 
-        If Entete_Utilisateur = vbNullString Then
+        ' Without a user's name the header carries the generic user lines; with one, the user's
+        ' code and name.
+        If TextBox_Pseudo.Text = vbNullString Then
             fichier_listeArea.WriteLine(d_char49)
             fichier_listeArea.WriteLine(d_char50)
         Else

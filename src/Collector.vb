@@ -5343,10 +5343,11 @@ Partial Public Class Collector
         Me.Label_Slideshow.Text = "Diaporama en cours"
         Me.Label_Slideshow.Visible = False
 ' 3. Searches tab: Collector_Resize puts DataGrid_Listes at Bouton_LOGI_Collector.X, 988 wide, below
-'    1240 px of window width; the image grid (12 columns, column 3 the state icon, column 6 the date
-'    "yyyy-mm-dd hh:mm" that PROC_Trie_Par_date sorts on) with its filter box and combo in Panel1.
+'    1240 px of window width. Sharing tab: the update list (12 columns, column 3 the state icon,
+'    column 6 the date "yyyy-mm-dd hh:mm" that PROC_Trie_Par_date sorts on) with its filter box and
+'    combo in Panel1, under the sharing controls, where its row is chosen for the install.
         Me.TabPageRecherches.Controls.Add(Me.Bouton_LOGI_Collector)
-        Me.TabPageRecherches.Controls.Add(Me.Panel1)
+        Me.TabPagePartager.Controls.Add(Me.Panel1)
         Me.Panel1.Controls.Add(Me.ComboBox_RechercheMotCle)
         Me.Panel1.Controls.Add(Me.TextBox_RechercherGrille)
         Me.Panel1.Controls.Add(Me.Label_Encours)
@@ -5362,7 +5363,7 @@ Partial Public Class Collector
         '
         'Panel1
         '
-        Me.Panel1.Location = New System.Drawing.Point(216, 596)
+        Me.Panel1.Location = New System.Drawing.Point(8, 612)
         Me.Panel1.Size = New System.Drawing.Size(792, 200)
         Me.Panel1.Name = "Panel1"
         '

@@ -239,4 +239,42 @@ Public Class PartageTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub InstallerLaBaseDuServeurLaMetEnServiceEtGardeLAncienne()
+        Donnees.Executer("INSERT INTO Timbres (Pays, Numero) VALUES ('France', '12')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Bouton_Actualiser2.PerformClick()
+            ChoisirLaMiseAJour(f, "Timbres.bdd")
+            f.Bouton_Install_Pays.PerformClick()
+            ' La base du serveur tient deux timbres de Monaco.
+            Assert.Equal({"Monaco"}, f.Liste_Pays.Items.Cast(Of Object).ToArray())
+            ' Les onglets rendus, la liste des mises à jour montrée sur l'onglet du partage.
+            Assert.True(f.Onglets.Enabled)
+            Assert.True(f.DataGridView_BddImages.Visible)
+            Assert.Equal(Global.Collector.Chaines.Textes.Texte_31(), f.TextBox_InfoPartage.Text)
+        End Using
+        Assert.Equal(2L, Donnees.Lire("SELECT COUNT(*) FROM Timbres WHERE Pays = 'Monaco'"))
+        Using c As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Donnees.Dossier, "Timbres.sav"))
+            c.Open()
+            Using cmd = c.CreateCommand()
+                cmd.CommandText = "SELECT Pays FROM Timbres"
+                Assert.Equal("France", cmd.ExecuteScalar())
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaListeEnvoyeePorteLeCodeEtLeNomDeLUtilisateur()
+        Donnees.Executer("INSERT INTO Timbres (Pays, Année, Numero, NombreTotal) VALUES ('France', 1950, '12', 1)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.TextBox_Compte_Utilisateur.Text = "essai"
+            f.TextBox_Pseudo.Text = "Marie"
+            f.btnEnvoiFTP.PerformClick()
+        End Using
+        Dim Liste = System.Text.Encoding.UTF8.GetString(Entrees(Path.Combine(Serveur, "essai.xlm"))("essai.csv"))
+        Assert.Contains("<Entete><Version>", Liste.Replace(vbCrLf, "").Replace(vbLf, ""))
+        Assert.Contains("<Code>essai</Code>", Liste)
+        Assert.Contains("<Nom>Marie</Nom></Entete>", Liste)
+    End Sub
+
 End Class
