@@ -30,7 +30,7 @@ Partial Public Class Collector
                 Dim IndicesSelectedCount As Integer
 
                 ' This holds an upper bound, not a count. An empty selection gives -1, so the
-                ' arrays are empty and the loops do nothing.
+                ' stamps' array is empty and no stamp changes.
                 IndicesSelectedCount = Liste_Timbres2.SelectedItems.Count - 1
                 Dim IndicesSelected() As Object
                 ReDim IndicesSelected(IndicesSelectedCount)
