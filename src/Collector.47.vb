@@ -241,13 +241,15 @@ Partial Public Class Collector
     Private Sub Collector_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.SizeChanged
         WebBrowser_Diaporama.Width = Bouton_ImpPage.Location.X - 3
         If Size.Width > 1240 Then
+            ' The grid takes the window's width first, so the columns are sized from that width
+            ' and not from the one it had before (the font's scaling grows the window first).
+            DataGrid_Listes.Size = New Size(Size.Width - 34, DataGrid_Listes.Height)
             DataGrid_Listes.Columns(4).Visible = True
             ' Each extra column gets half of the width beyond 1210. For example, a grid 1410 wide
             ' gives 110 + 100 = 210.
             DataGrid_Listes.Columns(4).Width = 110 + (DataGrid_Listes.Width - 1210) / 2
             DataGrid_Listes.Columns(18).Visible = True
             DataGrid_Listes.Columns(18).Width = 110 + (DataGrid_Listes.Width - 1210) / 2
-            DataGrid_Listes.Size = New Size(Size.Width - 34, DataGrid_Listes.Height)
             DataGrid_Listes.Location = New Point(GroupBox1.Location.X + 12, DataGrid_Listes.Location.Y)
             DataGrid_Listes.Refresh()
         Else
