@@ -1391,7 +1391,7 @@ Partial Public Class Collector
         Me.TabPageCatalogue.Controls.Add(Me.ComboBox_Dessinateur)
         Me.TabPageCatalogue.Controls.Add(Me.Langue_Gravures)
         Me.TabPageCatalogue.Controls.Add(Me.Bloc_Gravures)
-        Me.TabPageCatalogue.Controls.Add(Me.Label_Album)
+        Me.TabPageAlbums.Controls.Add(Me.Label_Album)
         Me.TabPageCatalogue.Controls.Add(Me.Check_All_Value_Click)
         Me.TabPageCatalogue.Controls.Add(Me.Recup_Ciel)
         Me.TabPageCatalogue.Controls.Add(Me.AperçuFondEcran)
@@ -2044,9 +2044,11 @@ Partial Public Class Collector
         Me.Bloc_Gravures.Size = New System.Drawing.Size(200, 22)
         Me.Bloc_Gravures.Name = "Bloc_Gravures"
         '
-        'Label_Album
+        'Label_Album : where the page-layout window opens (Collector.10: 5 pixels right of its left
+        ' edge, 147 pixels above its bottom edge), on the albums tab below its lists, so that all of
+        ' the window lies on a 1280 x 1024 screen
         '
-        Me.Label_Album.Location = New System.Drawing.Point(468, 278)
+        Me.Label_Album.Location = New System.Drawing.Point(8, 580)
         Me.Label_Album.Size = New System.Drawing.Size(200, 22)
         Me.Label_Album.Name = "Label_Album"
         '
@@ -4262,6 +4264,7 @@ Partial Public Class Collector
         Me.Half_Image.Location = New System.Drawing.Point(740, 1090)
         Me.Half_Image.Size = New System.Drawing.Size(120, 120)
         Me.Half_Image.Name = "Half_Image"
+        Me.Half_Image.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
         '
         'Button_Supprimer_Image
         '
