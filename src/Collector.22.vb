@@ -25,6 +25,12 @@ Partial Public Class Collector
     Dim Label_Activé As Boolean
     Dim Lbl_Gd_Clic_Utiliser As String
 
+    ' The page's images as this file reads them, from row 1: Nom_Image, txt_1 to txt_3 and the
+    ' description; then the lot, the validation and the position. They are not Textes and
+    ' Clef_Timbre, the texts and mounts that the page-layout window keeps for the page it shows.
+    Dim Descriptifs_Images(99, 4) As String
+    Dim Lots_Images(100, 2) As Object
+
     Public Sub ListBox_PagesAlbum_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox_PagesAlbum.SelectedIndexChanged
 
         Dim WQuerypushcmd As OleDb.OleDbCommand
@@ -45,8 +51,10 @@ Partial Public Class Collector
         If Me.ComboBoxClasseurAlbums.SelectedIndex = 0 Or PaysExisteDeja = True Then
             ' The page is redrawn only when the selected index differs from the last one shown.
             If Ancien_Index_Page_Album <> Me.ListBox_PagesAlbum.SelectedIndex Then Call AfficheHTML()
-            Ancien_Index_Page_Album = Me.ListBox_PagesAlbum.SelectedIndex
         End If
+        ' The page chosen is the one shown below (AfficheHTML) whatever the album type, and the one
+        ' after which the page-layout window copies its texts.
+        Ancien_Index_Page_Album = Me.ListBox_PagesAlbum.SelectedIndex
 
         If SampleData = False Then
 
@@ -81,29 +89,29 @@ Partial Public Class Collector
         Me.List_Timbres.Items.Clear()
         Me.TextBox_TexteDescrMini_2.Enabled = False
 
-        ' Textes rows start at 1, and row 0 is not filled. No cap is applied here, so Textes must
-        ' have a row for every image on the page.
+        ' Rows start at 1, and row 0 is not filled. No cap is applied here, so Descriptifs_Images
+        ' must have a row for every image on the page.
         Do While WQuerypushreader.Read()
             cptlignes += 1
 
             Me.List_Timbres.Items.Add(WQuerypushreader.GetString(1))
-            Textes(cptlignes, 0) = CStr(WQuerypushreader.GetValue(0))
-            Textes(cptlignes, 1) = WQuerypushreader.GetString(1)
+            Descriptifs_Images(cptlignes, 0) = CStr(WQuerypushreader.GetValue(0))
+            Descriptifs_Images(cptlignes, 1) = WQuerypushreader.GetString(1)
             ' NULL columns are stored as "", so these cells never hold Nothing.
             If Not (IsDBNull(WQuerypushreader.GetValue(2))) Then
-                Textes(cptlignes, 2) = CStr(WQuerypushreader.GetValue(2))
+                Descriptifs_Images(cptlignes, 2) = CStr(WQuerypushreader.GetValue(2))
             Else
-                Textes(cptlignes, 2) = ""
+                Descriptifs_Images(cptlignes, 2) = ""
             End If
             If Not (IsDBNull(WQuerypushreader.GetValue(3))) Then
-                Textes(cptlignes, 3) = CStr(WQuerypushreader.GetValue(3))
+                Descriptifs_Images(cptlignes, 3) = CStr(WQuerypushreader.GetValue(3))
             Else
-                Textes(cptlignes, 3) = ""
+                Descriptifs_Images(cptlignes, 3) = ""
             End If
             If Not (IsDBNull(WQuerypushreader.GetValue(4))) Then
-                Textes(cptlignes, 4) = WQuerypushreader.GetValue(4).ToString.Replace(Chr_EnCoursSQL, Guillemet)
+                Descriptifs_Images(cptlignes, 4) = WQuerypushreader.GetValue(4).ToString.Replace(Chr_EnCoursSQL, Guillemet)
             Else
-                Textes(cptlignes, 4) = ""
+                Descriptifs_Images(cptlignes, 4) = ""
             End If
         Loop
 
@@ -135,14 +143,14 @@ Partial Public Class Collector
 
             Me.ComboBoxListArticles.Items.Add(WRdxPurge.GetValue(0))
 
-            Clef_Timbre(CInt(Counter), 0) = WRdxPurge.GetValue(1)
-            Clef_Timbre(CInt(Counter), 1) = WRdxPurge.GetValue(3)
-            Clef_Timbre(CInt(Counter), 2) = WRdxPurge.GetValue(4)
+            Lots_Images(CInt(Counter), 0) = WRdxPurge.GetValue(1)
+            Lots_Images(CInt(Counter), 1) = WRdxPurge.GetValue(3)
+            Lots_Images(CInt(Counter), 2) = WRdxPurge.GetValue(4)
 
             Counter += 1
 
             ' Counter stops at 100, so from the 100th row on every row overwrites row 100 of
-            ' Clef_Timbre. With 150 rows, Counter ends at 100 and the label below reports 99.
+            ' Lots_Images. With 150 rows, Counter ends at 100 and the label below reports 99.
             If Counter > 100 Then
                 Counter = 100
             End If
@@ -165,9 +173,6 @@ Partial Public Class Collector
 
         ' Setting SelectedIndex may raise that list's own selection handler.
         If Me.List_Timbres.Items.Count > 0 Then
-            ' The photo of the selected stamp is kept in the folder of its country, under its
-            ' number (txt_3): Images\<pays>\<numero>.jpg, where the album finds it.
-            Chemin_Destination = Dossier_Appli & dfzr_Images & Trim(Me.ListBox_PaysAlbum.Text) & dfzr_slash & Textes(1, 3) & dfzr_suffixeImageCodifiee
             Me.List_Timbres.SelectedIndex = 0
         ElseIf Me.ComboBoxListArticles.Items.Count > 0 Then
             Me.ComboBoxListArticles.SelectedIndex = 0
@@ -207,6 +212,13 @@ Partial Public Class Collector
         affichage1fois = False
         Me.ListBox_PagesAlbum.Focus()
 
+    End Sub
+
+    ' The photo of the stamp chosen on the page is kept in the folder of its country, under its
+    ' number (txt_3): Images\<pays>\<numero>.jpg, where the album finds it.
+    Private Sub List_Timbres_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles List_Timbres.SelectedIndexChanged
+        If Me.List_Timbres.SelectedIndex = -1 Then Exit Sub
+        Chemin_Destination = Dossier_Appli & dfzr_Images & Trim(Me.ListBox_PaysAlbum.Text) & dfzr_slash & Descriptifs_Images(Me.List_Timbres.SelectedIndex + 1, 3) & dfzr_suffixeImageCodifiee
     End Sub
 
 
@@ -568,21 +580,68 @@ Partial Public Class Collector
 
     End Sub
 
-    ' Routines that only this file calls and that no file defines, under any name: their bodies
-    ' are lost. They are declared here so the callers run; each does nothing.
-    ' Get_Années / Get_Classeurs: refill ListBox_AnnéesAlbum with the years or the binders.
+    ' Get_Années / Get_Classeurs: refill ListBox_AnnéesAlbum with the years of the chosen country
+    ' or lot (its LotsTimbres entries, as Collector.21 lists them when the album is chosen) or with
+    ' the binders of its stamps (Classeur, as Collector.44 lists them after an edit). The entry
+    ' chosen stays chosen while it is listed; otherwise the first one is.
     Private Sub Get_Années()
+        If Me.Liste_Pays.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) <> -1 Then
+            Call Remplir_Liste_Album("SELECT LOT_TI_Numero FROM LotsTimbres WHERE LOT_TI_Pays = ? AND LOT_TI_Annees <> ' non renseigné' ORDER BY LOT_TI_Numero")
+        Else
+            Call Remplir_Liste_Album("SELECT LOT_TI_Numero FROM LotsTimbres WHERE LOT_TI_Lots = ? AND LOT_TI_Annees <> ' non renseigné' ORDER BY LOT_TI_Numero")
+        End If
     End Sub
 
     Private Sub Get_Classeurs()
+        If Me.Liste_Pays.Items.IndexOf(Me.ListBox_PaysAlbum.SelectedItem) <> -1 Then
+            Call Remplir_Liste_Album("SELECT DISTINCT Classeur FROM Timbres WHERE Pays = ? AND Classeur <> ' non renseigné' ORDER BY Classeur")
+        Else
+            Call Remplir_Liste_Album("SELECT DISTINCT Classeur FROM Timbres WHERE Lot = ? AND Classeur <> ' non renseigné' ORDER BY Classeur")
+        End If
     End Sub
 
-    ' Check that the large photo named by the argument exists, then show it.
+    Private Sub Remplir_Liste_Album(ByVal Requete As String)
+        Dim Choix As Object = Me.ListBox_AnnéesAlbum.SelectedItem
+        Dim Commande As OleDb.OleDbCommand = BddTimbres.CreateCommand()
+        Commande.CommandText = Requete
+        Commande.Parameters.AddWithValue("Album", CStr(Me.ListBox_PaysAlbum.SelectedItem))
+        Dim Lecteur As OleDb.OleDbDataReader = Commande.ExecuteReader()
+        Me.ListBox_AnnéesAlbum.Items.Clear()
+        Do While Lecteur.Read()
+            If Not IsDBNull(Lecteur.GetValue(0)) Then Me.ListBox_AnnéesAlbum.Items.Add(Retirer_Préfixe_Année(Lecteur.GetString(0)))
+        Loop
+        Lecteur.Close()
+        If Me.ListBox_AnnéesAlbum.Items.IndexOf(Choix) <> -1 Then
+            Me.ListBox_AnnéesAlbum.SelectedItem = Choix
+        ElseIf Me.ListBox_AnnéesAlbum.Items.Count > 0 Then
+            Me.ListBox_AnnéesAlbum.SelectedIndex = 0
+        End If
+    End Sub
+
+    ' Verif_Existance_Fichier_Photo_Grande / Afficher_Photo_Grande: the large photo of the page's
+    ' stamp (Chemin_Destination, or its back Chemin_Vers_Dupliquer when CptDos is not 0) in the
+    ' picture that Photo names (CliqueGD, the albums tab's Half_Image). A missing photo shows the
+    ' picture of a photo not available, its path in the label, as a placeholder chosen above does.
     Private Sub Verif_Existance_Fichier_Photo_Grande(ByVal Photo As String)
+        If Not System.IO.File.Exists(Photo_Grande()) Then
+            CType(Me.Controls.Find(Photo, True)(0), PictureBox).BackgroundImage = My.Resources.Pas_Dispo
+            Me.Label_ListeTimbresInfoOrigine.Text = Photo_Grande() & Pas_Disponible
+        End If
     End Sub
 
     Private Sub Afficher_Photo_Grande(ByVal Photo As String)
+        If System.IO.File.Exists(Photo_Grande()) Then
+            ' The picture is copied, so the file is not held open while it is shown.
+            Using Flux As New System.IO.FileStream(Photo_Grande(), IO.FileMode.Open, IO.FileAccess.Read), Image_Fichier As Image = Image.FromStream(Flux)
+                CType(Me.Controls.Find(Photo, True)(0), PictureBox).BackgroundImage = New Bitmap(Image_Fichier)
+            End Using
+        End If
     End Sub
+
+    Private Function Photo_Grande() As String
+        If Me.CptDos = 0 Then Return Chemin_Destination
+        Return Chemin_Vers_Dupliquer
+    End Function
 
     ' Save the descriptions of one image, of several images, or of a loose number; a failure
     ' sets Erreur = 1. Erreur_Enregistrement shows the outcome.
@@ -593,7 +652,7 @@ Partial Public Class Collector
         Dim Valeurs As New List(Of Object) From {Trim(Me.ListBox_PaysAlbum.Text), Trim(Me.ListBox_PagesAlbum.Text)}
         If Me.List_Timbres.SelectedIndex <> -1 Then
             Condition &= " AND Nom_Image = ?"
-            Valeurs.Add(Textes(Me.List_Timbres.SelectedIndex + 1, 0))
+            Valeurs.Add(Descriptifs_Images(Me.List_Timbres.SelectedIndex + 1, 0))
         End If
         Call Enreg_Textes(Trim(Me.TextBox_TexteDescrMini_1.Text), Trim(Me.TextBox_TexteDescrMini_2.Text), Trim(Me.TextBox_TexteDescrMini_3.Text), Condition, Valeurs)
     End Sub
@@ -648,7 +707,19 @@ Partial Public Class Collector
         End Try
     End Sub
 
+    ' The outcome of the save, where this file's other messages go: a failure (Erreur = 1) in red
+    ' and bold, as the refusal of a lot named like a country, a success in black.
     Private Sub Erreur_Enregistrement()
+        Label_Activé = True
+        If Erreur = 1 Then
+            Me.Label_ListeTimbresInfoOrigine.ForeColor = Color.DarkRed
+            Me.Label_ListeTimbresInfoOrigine.Font = New Font(Me.Label_ListeTimbresInfoOrigine.Font, FontStyle.Bold)
+            Me.Label_ListeTimbresInfoOrigine.Text = Enregistrement_Echoue
+        Else
+            Me.Label_ListeTimbresInfoOrigine.ForeColor = Color.Black
+            Me.Label_ListeTimbresInfoOrigine.Font = New Font(Me.Label_ListeTimbresInfoOrigine.Font, FontStyle.Regular)
+            Me.Label_ListeTimbresInfoOrigine.Text = Enregistrement_Fait
+        End If
     End Sub
 
 End Class

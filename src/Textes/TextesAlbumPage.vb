@@ -43,8 +43,12 @@ Public Module TextesAlbumPage
     Public Const ERR_Message_Image As String = "La photo n'a pas pu être copiée."
     Public Const ERR_Message_Image_Title As String = "Ajout d'une photo"
 
-    ' La grande photo que montrent Verif_Existance_Fichier_Photo_Grande et Afficher_Photo_Grande :
-    ' celle de la fiche.
-    Public Const CliqueGD As String = "PictureBox_Timbre"
+    ' L'image où Verif_Existance_Fichier_Photo_Grande et Afficher_Photo_Grande montrent la grande
+    ' photo : celle de l'onglet des albums.
+    Public Const CliqueGD As String = "Half_Image"
+
+    ' Issue de l'enregistrement des textes de la page (Erreur_Enregistrement).
+    Public Const Enregistrement_Fait As String = "Les textes de la page sont enregistrés."
+    Public Const Enregistrement_Echoue As String = "Les textes de la page n'ont pas pu être enregistrés."
 
 End Module
