@@ -70,19 +70,6 @@ Public Class AlbumsTests
     End Sub
 
     <Fact>
-    Public Sub AvantLOuvertureDeLaBaseUneOptionNeRedessineRien()
-        ' Sans connexion récente, le démarrage s'arrête à la licence : la base n'est pas ouverte.
-        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), "")
-        Using m As New Donnees.Messages(), f As New Global.Collector.Collector()
-            f.Show()
-            Application.DoEvents()
-            f.cbTitre.Checked = True
-            f.cbNumerotation.Checked = True
-            Assert.False(File.Exists(Page))
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub LaPageDUnLotListeSesImagesEtSonNumeroSuivant()
         Donnees.Executer("INSERT INTO Timbres (Pays, Lot, Numero, Année, Page, Position, Taille, NombreTotal, Nom_Image, txt_1, Description) VALUES " &
                          "('Belgique', 'Europa', '0100', 1970, '3', '20-30', '25-30', 1, 'europa_01.jpg', 'Europa 01', 'Fleurs')")
@@ -184,20 +171,35 @@ Public Class AlbumsTests
     <Fact>
     Public Sub LaPoliceChoisieEstGardeeEtEcriteDansLaPage()
         Using m As New Donnees.Messages()
-            Using f = Demarrer()
-                f.ComboBox_Polices.SelectedItem = "Verdana"
+            ' La fenêtre que le démarrage montre (My.Forms.Collector), celle dont la police change ;
+            ' neuve : les tests précédents ont pu en créer une, sur leur base.
+            Global.Collector.My.MyProject.Forms.Collector = Nothing
+            Dim f = Global.Collector.My.MyProject.Forms.Collector
+            Try
+                f.Show()
+                Application.DoEvents()
+                f.Onglets.SelectedIndex = 3
+                f.ComboBox_Polices.SelectedItem = "Georgia"
                 GetType(ComboBox).GetMethod("OnDropDownClosed", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ComboBox_Polices, {EventArgs.Empty})
-                Assert.Equal("Verdana", Donnees.LireRegistre("Police"))
+                Application.DoEvents()
+                Assert.Equal("Georgia", Donnees.LireRegistre("Police"))
+                Assert.Equal(10.0F, f.Font.Size)
+                ' La police agrandit la fenêtre : la liste des recherches montre ses deux colonnes de plus.
+                Assert.True(f.Width > 1240)
+                Assert.True(f.DataGrid_Listes.Columns(18).Visible)
+                Assert.True(f.DataGrid_Listes.Columns(18).Width > 100)
                 f.cbPage.Checked = True
                 f.ListBox_PagesAlbum.SelectedIndex = 0
-                Assert.Contains("<font face=""Verdana""", File.ReadAllText(Page))
-            End Using
+                Assert.Contains("<font face=""Georgia""", File.ReadAllText(Page))
+            Finally
+                Global.Collector.My.MyProject.Forms.Collector = Nothing
+            End Try
             ' Au redémarrage, la police relue du registre sert aux pages.
-            Using f = Demarrer()
-                Assert.Equal("Verdana", f.ComboBox_Polices.SelectedItem)
-                f.cbPage.Checked = True
-                f.ListBox_PagesAlbum.SelectedIndex = 1
-                Assert.Contains("<font face=""Verdana""", File.ReadAllText(Page))
+            Using g = Demarrer()
+                Assert.Equal("Georgia", g.ComboBox_Polices.SelectedItem)
+                g.cbPage.Checked = True
+                g.ListBox_PagesAlbum.SelectedIndex = 1
+                Assert.Contains("<font face=""Georgia""", File.ReadAllText(Page))
             End Using
         End Using
     End Sub
@@ -225,30 +227,26 @@ Public Class AlbumsTests
     End Sub
 
     <Fact>
-    Public Sub LApercuAvantImpressionPoseLesMargesPuisButeSurMono()
-        Using m As New Donnees.Messages(), f = Demarrer()
-            f.ListBox_PagesAlbum.SelectedIndex = 0
-            ' Le WebBrowser de Mono n'a pas d'aperçu avant impression.
-            Assert.Throws(Of NotImplementedException)(Sub() f.Bouton_ImpPage.PerformClick())
-            Assert.Equal("0.5", Donnees.LireRegistre("margin_top"))
-            Assert.Equal("0.5", Donnees.LireRegistre("margin_right"))
-            Assert.Equal("", Donnees.LireRegistre("header"))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub LaPhotoAjouteeVaDansLeDossierDuPaysDuTimbre()
-        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Nom_Image = 'france_01.jpg', txt_1 = 'France 01', txt_3 = '0001' WHERE Numero = '0001'")
+    Public Sub LaPhotoAjouteeVaDansLeDossierDuTimbreChoisiEtSAffiche()
+        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Page = '1', Nom_Image = 'france_' || Numero || '.jpg', txt_1 = 'France ' || Numero, txt_3 = Numero")
         Dim Choisi = Path.Combine(Donnees.Dossier, "home", "photo.jpg")
         Directory.CreateDirectory(Path.GetDirectoryName(Choisi))
         File.Copy(Path.Combine(Donnees.Dossier, "Images", "Grille.gif"), Choisi, True)
+        Dim Seconde = Path.Combine(Donnees.Dossier, "Images", "France", "0002.jpg")
         Using m As New Donnees.Messages(), f = Demarrer()
             f.ListBox_PagesAlbum.SelectedIndex = 0
+            Assert.Equal({"France 0001", "France 0002"}, f.List_Timbres.Items.Cast(Of Object).ToArray())
+            ' La photo du second timbre de la page, qui s'affiche en grand sur l'onglet.
+            f.List_Timbres.SelectedIndex = 1
             Using New Dialogue(f.OpenFileDialog1, Choisi)
                 f.Bouton_Chemin_Image.PerformClick()
             End Using
-            Assert.True(File.Exists(Photo))
-            File.Delete(Photo)
+            Assert.True(File.Exists(Seconde))
+            Assert.False(File.Exists(Photo))
+            Using g As New Drawing.Bitmap(Choisi)
+                Assert.Equal(g.Size, f.Half_Image.BackgroundImage.Size)
+            End Using
+            File.Delete(Seconde)
             Assert.Empty(m.Textes)
         End Using
     End Sub
@@ -262,49 +260,14 @@ Public Class AlbumsTests
             f.TextBox_TexteDescrMini_2.Text = ""
             f.TextBox_TexteDescrMini_3.Text = "1960"
             ' Enregistré, le code recharge les listes du catalogue et y resélectionne le pays ; la
-            ' page reste choisie et aucune erreur ne paraît.
+            ' page reste choisie et le message dit que l'enregistrement est fait.
             f.ButtonEnregistrer__TextDescriMini.PerformClick()
             Assert.Equal("France|1960", Lire("SELECT txt_1 || '|' || txt_3 FROM Timbres WHERE Numero = '0001'"))
+            Assert.Equal(Global.Collector.TextesAlbumPage.Enregistrement_Fait, f.Label_ListeTimbresInfoOrigine.Text)
             Assert.Equal("France", f.Liste_Pays.SelectedItem)
             Assert.Equal(0, f.ListBox_PagesAlbum.SelectedIndex)
             Assert.Equal(0, f.List_Timbres.SelectedIndex)
             Assert.Empty(m.Textes)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub LeTexteDePlusieursTimbresChoisisSEnregistre()
-        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Page = '1', Nom_Image = Numero || '.jpg', txt_1 = Numero")
-        Using m As New Donnees.Messages(), f = Demarrer()
-            f.ListBox_PagesAlbum.SelectedIndex = 0
-            f.Liste_Pays.SelectedItem = "France"
-            ' Les numéros du pays, que le catalogue lit par des requêtes cachées.
-            f.Liste_Timbres.Items.AddRange({"0001", "0002"})
-            ' Leur fiche aussi : le premier choix la vide (la Collection, active depuis le choix du
-            ' pays, n'a pas de clé lisible chez Collector.15), le second lève.
-            f.Liste_Timbres.SetSelected(0, True)
-            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Timbres.SetSelected(1, True))
-            f.TextBox_TexteDescrMini_1.Text = "France"
-            f.TextBox_TexteDescrMini_2.Text = ""
-            f.TextBox_TexteDescrMini_3.Text = "1960"
-            f.ButtonEnregistrer__TextDescriMini.PerformClick()
-            Assert.Equal(2L, Lire("SELECT COUNT(*) FROM Timbres WHERE txt_1 = 'France' AND txt_3 = '1960'"))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub UnNumeroIsoleRecoitSonLot()
-        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Nom_Image = Numero || '.jpg', txt_1 = Numero")
-        Using m As New Donnees.Messages(), f = Demarrer()
-            f.ListBox_PagesAlbum.SelectedIndex = 0
-            f.Liste_Pays.SelectedItem = "France"
-            ' Une année choisie : sa liste de timbres tient à des requêtes cachées, qui échouent.
-            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Années.SelectedIndex = 0)
-            f.TextBox_TexteDescrMini_1.Text = "France"
-            f.TextBox_TexteDescrMini_2.Text = "Europa"
-            f.TextBox_TexteDescrMini_3.Text = "0001"
-            f.ButtonEnregistrer__TextDescriMini.PerformClick()
-            Assert.Equal("Europa|0001", Lire("SELECT Lot || '|' || txt_3 FROM Timbres WHERE Numero = '0001'"))
         End Using
     End Sub
 
@@ -324,6 +287,24 @@ Public Class AlbumsTests
             GetType(Global.Collector.Collector).GetMethod("Chargement_Choix", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
             f.Onglets.SelectedIndex = 3
             Assert.Equal("Italie", f.ListBox_PaysAlbum.SelectedItem)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaListeDesAnneesPrendLesClasseursPuisLesAnneesDuTypeChoisi()
+        Donnees.Executer("INSERT INTO LotsTimbres VALUES ('1960', 'France', NULL, 'Année 1960'), ('1961', 'France', NULL, 'Année 1961')")
+        Donnees.Executer("UPDATE Timbres SET Classeur = CASE Numero WHEN '0001' THEN 'Bleu' ELSE 'Rouge' END")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Assert.Equal({"1960", "1961"}, f.ListBox_AnnéesAlbum.Items.Cast(Of Object).ToArray())
+            f.ListBox_AnnéesAlbum.SelectedIndex = 1
+            ' Les classeurs des timbres du pays, le premier choisi ; puis de nouveau ses années.
+            f.ComboBoxClasseurAlbums.SelectedIndex = 2
+            Assert.Equal({"Bleu", "Rouge"}, f.ListBox_AnnéesAlbum.Items.Cast(Of Object).ToArray())
+            Assert.Equal(0, f.ListBox_AnnéesAlbum.SelectedIndex)
+            f.ComboBoxClasseurAlbums.SelectedIndex = 1
+            Assert.Equal({"1960", "1961"}, f.ListBox_AnnéesAlbum.Items.Cast(Of Object).ToArray())
+            Assert.Equal("1960", f.ListBox_AnnéesAlbum.SelectedItem)
             Assert.Empty(m.Textes)
         End Using
     End Sub

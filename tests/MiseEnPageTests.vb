@@ -41,11 +41,9 @@ Public Class MiseEnPageTests
                 w.Navigate(New Uri("about:blank"))
             Next
         End Using
+        ' L'onglet des albums prend le pays des timbres et liste ses pages.
         f.Onglets.SelectedIndex = 3
-        f.ComboBoxClasseurAlbums.SelectedIndex = 0
-        f.ListBox_PaysAlbum.Items.Add("France")
-        f.ListBox_PaysAlbum.SelectedItem = "France"
-        f.ListBox_PagesAlbum.Items.AddRange(New Object() {"1", "2"})
+        Assert.Equal("France", f.ListBox_PaysAlbum.SelectedItem)
         f.ListBox_PagesAlbum.SelectedItem = Page
         Application.DoEvents()
     End Sub
@@ -99,6 +97,8 @@ Public Class MiseEnPageTests
         Demarrer()
         Dim p = Ouvrir()
         Assert.True(p.Visible)
+        ' Toute la fenêtre est sur l'écran.
+        Assert.True(Screen.PrimaryScreen.Bounds.Contains(p.Bounds), p.Bounds.ToString())
         Assert.Equal({"Texte 00"}, Elements(p.Liste_Textes))
         Assert.Equal({"FR-001", "FR-002"}, Elements(p.Liste_Timbres_Page))
         Assert.Equal("Texte 00", p.Liste_Textes.SelectedItem)
@@ -202,6 +202,22 @@ Public Class MiseEnPageTests
         p.Bouton_CopieTexte.PerformClick()
         Assert.Equal("3|Texte 01|10-40|Deux|2 / 4|Texte 00|10-10|Bonjour|2", Lire("SELECT Clef, Nom, Position, Texte, Page FROM PointsAlbum WHERE Page = '2' ORDER BY Clef"))
         Assert.Equal("12pxGras#008000pxC", Lire("SELECT Style FROM PointsAlbum WHERE Clef = 4"))
+    End Sub
+
+    ' 2. Une autre page choisie dans l'onglet, la fenêtre garde les textes et les pochettes de la sienne.
+    <Fact>
+    Public Sub LaFenetreGardeSaPageQuandUneAutreEstChoisie()
+        Donnees.Executer("UPDATE Timbres SET Classeur = 'France', Nom_Image = Numero, txt_1 = Numero WHERE Clef = 9")
+        Demarrer()
+        Dim p = Ouvrir()
+        f.ListBox_PagesAlbum.SelectedItem = "2"
+        p.Liste_Textes.ClearSelected()
+        p.Liste_Textes.SelectedIndex = 0
+        Assert.Equal("10-10", p.TextBox_XYTexte.Text)
+        Assert.Equal("Bonjour", p.TextBox_Texte.Text)
+        p.Liste_Timbres_Page.SelectedIndex = 1
+        Assert.Equal("80-50", p.TextBox_XYTexte.Text)
+        Assert.Equal("30-20", p.TextBox_LHTexte.Text)
     End Sub
 
     ' 3. Modifier le texte choisi : position, contenu, taille, styles, couleur et alignement.
