@@ -6,6 +6,10 @@
 ''' 6 NombreTotal, 7 Description, 8 ValeurCouleur, 9 OBS, 10 NombreOblitere. Le numéro de page est
 ''' mis entre apostrophes par Collector.35 (apostrophes doublées), le pays ou le lot par
 ''' GetStringSQL.
+''' Les textes de la page (PointsAlbum, fenêtre de mise en page) n'y sont pas lus : Collector.38 les
+''' dessinerait par la branche des lignes d'année 1800 au plus (le style à la place de la couleur,
+''' le texte à celle de l'observation, le nom "Texte NN" à celle du numéro), qui ne tourne que sur
+''' des textes cachés et s'arrête au premier texte quand l'option Textes est cochée.
 ''' </summary>
 Public Module TextesAlbum
 
