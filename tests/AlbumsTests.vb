@@ -3,8 +3,8 @@ Imports System.Reflection
 
 ''' <summary>
 ''' L'onglet des albums : la page virtuelle d'un pays ou d'un lot et ses options, le listing d'une
-''' année, le diaporama et le plein écran, la taille du cadre, la police et le filigrane, l'aperçu
-''' avant impression, la liste des pages.
+''' année, le diaporama et le plein écran, la taille du cadre, la police et le filigrane, la liste
+''' des pages, des années et des classeurs, la photo et les textes des timbres de la page.
 ''' </summary>
 Public Class AlbumsTests
 
