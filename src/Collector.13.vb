@@ -23,10 +23,19 @@ Partial Public Class Collector
     Private Changement_Ignoré As Object
     Private Type_Recherche_Retenu As Integer
 
-    Private Sub ComboBoxPays_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_Pays.SelectedIndexChanged
+    ''' <summary>
+    ''' Keeps the search tab's country and lot list in step with the catalogue's lists, which the
+    ''' start fills: it is read again (countries, then lots) when they hold an entry it lacks. Runs
+    ''' when the search tab is shown, as TabPageAlbums_Enter does for the albums list, and when the
+    ''' record's country changes. Wired to the tab change rather than TabPageRecherches.Enter: Mono
+    ''' raises a TabPage's Enter again whenever the focus moves between two controls of the page.
+    ''' </summary>
+    Private Sub ComboBoxPays_Change(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox_Pays.SelectedIndexChanged, Onglets.SelectedIndexChanged
 
         Dim TimbreTrouvé As Boolean
         Dim IndexTrouvé As Integer
+
+        If sender Is Onglets AndAlso Onglets.SelectedTab IsNot TabPageRecherches Then Exit Sub
 
         Cursor = Cursors.Default
 
@@ -89,8 +98,10 @@ Partial Public Class Collector
             'Vérifier que le pays retenu est toujours disponible dans la liste
             IndexTrouvé = -1
 
+            ' Compared as texts, here and below: the grid's first column holds the stamps' keys, the
+            ' retained entry a country or lot name (or -1), the years list numbers.
             For IndexItem = 0 To DataGrid_Listes.Rows.Count - 1
-                If DataGrid_Listes(0, IndexItem).Value = Pays_Retenu Then
+                If CStr(DataGrid_Listes(0, IndexItem).Value) = CStr(Pays_Retenu) Then
                     TimbreTrouvé = True
                     IndexTrouvé = IndexItem
                     Exit For
@@ -136,7 +147,7 @@ Partial Public Class Collector
             ElseIf ListBox_Années.SelectedIndex <> 0 Then
                 ' Equal country and series choices mean the chosen entry is a series; the first
                 ' album entry is then used, so ListBox_Pays_Lots must not be empty here.
-                If ListBox_Pays_Lots.SelectedItem = ListBox_Années.SelectedItem And ListBox_Pays_Lots.SelectedItem <> Nothing Then
+                If CStr(ListBox_Pays_Lots.SelectedItem) = CStr(ListBox_Années.SelectedItem) And ListBox_Pays_Lots.SelectedItem <> Nothing Then
                     'Pays sélectionné est une série, ne pas sélectionner de pays
                     Pays_Retenu = ListBox_Pays_Lots.Items(0)
                 Else
@@ -155,7 +166,7 @@ Partial Public Class Collector
             IndexTrouvé = -1
 
             For IndexItem = 0 To DataGrid_Listes.Rows.Count - 1
-                If DataGrid_Listes(0, IndexItem).Value = Pays_Retenu Then
+                If CStr(DataGrid_Listes(0, IndexItem).Value) = CStr(Pays_Retenu) Then
                     TimbreTrouvé = True
                     IndexTrouvé = IndexItem
                     ' Setting the counter to its last value ends the loop after this pass, so the

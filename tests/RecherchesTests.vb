@@ -25,18 +25,16 @@ Public Class RecherchesTests
     End Sub
 
     ''' <summary>
-    ''' Le démarrage derrière la licence, l'onglet des recherches, la France choisie avec tous ses
-    ''' lots (ListBox_Pays_Lots rempli comme Collector.13 le fait : les pays puis les lots).
+    ''' Le démarrage derrière la licence, l'onglet des recherches (sa liste des pays et des lots
+    ''' remplie à son affichage), la France choisie avec toutes ses années.
     ''' </summary>
-    Private Shared Function Ouvrir() As Global.Collector.Collector
+    Private Shared Function Ouvrir(Optional ByVal Choix As String = "France") As Global.Collector.Collector
         Dim f As New Global.Collector.Collector()
         f.Show()
         Application.DoEvents()
-        For Each x In f.Liste_Pays.Items : f.ListBox_Pays_Lots.Items.Add(x) : Next
-        For Each x In f.Liste_Lots_Thèmes.Items : f.ListBox_Pays_Lots.Items.Add(x) : Next
         f.Onglets.SelectedIndex = 4
         Application.DoEvents()
-        f.ListBox_Pays_Lots.SelectedIndex = f.ListBox_Pays_Lots.Items.IndexOf("France")
+        f.ListBox_Pays_Lots.SelectedIndex = f.ListBox_Pays_Lots.Items.IndexOf(Choix)
         Cliquer(f.ListBox_Pays_Lots)
         f.ListBox_Années.ClearSelected()
         f.ListBox_Années.SelectedIndex = 0
@@ -107,7 +105,7 @@ Public Class RecherchesTests
         Using m As New Donnees.Messages(), f = Ouvrir()
             Chercher(f, 17, "1*")
             f.ListBox_Années.SelectedIndex = 1
-            ' Les deux lignes du lot Europa : la recherche relancée, son résumé gardé pour les exports.
+            ' 1990 choisie avec « Tous les Lots », qui l'emporte : la recherche relancée, son résumé gardé.
             Assert.Equal({"12", "13"}, Numeros(f))
             Assert.StartsWith(" France - Tous les Lots - Numéro égal au critère (N°s utilisés):" & vbTab & "2 - ", f.Texte_Temp2)
             Assert.Equal("Pays France Tous les Lots Numéro égal au critère (N°s utilisés) - " & vbTab & "_VD_" & Donnees.Dossier & "\Collecteur_Files_Coll", f.TextBox_Résultat.Text)
@@ -270,6 +268,18 @@ Public Class RecherchesTests
             Assert.Contains("<h2>1 références", Html)
             Assert.Contains(">13</td>", Html)
             Assert.DoesNotContain(">12</td>", Html)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LOngletRevuApresUneRechercheGardeSonChoixEtSaGrille()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            f.Onglets.SelectedIndex = 1
+            f.Onglets.SelectedIndex = 4
+            Application.DoEvents()
+            Assert.Equal("France", f.ListBox_Pays_Lots.SelectedItem)
+            Assert.Equal({"12", "13"}, Numeros(f))
         End Using
     End Sub
 
