@@ -449,12 +449,12 @@ Partial Public Class Collector
             Dim Idem_pays As OleDbCommand = BddTimbres.CreateCommand
 
             If Liste_Pays.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
-                Idem_pays.CommandText = "SELECT Lot FROM Timbres " & "WHERE Pays=" + GetStringSQL(Choix_Pays_Lots2) + " ORDER BY Lot"
+                Idem_pays.CommandText = "SELECT DISTINCT Année FROM Timbres " & "WHERE Pays=" + GetStringSQL(Choix_Pays_Lots2) + " ORDER BY Année"
             End If
 
             ' A name found in both lists is queried as a lot, since this assignment comes last.
             If Liste_Lots_Thèmes.Items.IndexOf(Choix_Pays_Lots2) <> -1 Then
-                Idem_pays.CommandText = "SELECT Lot FROM Timbres " & "WHERE Lot=" + GetStringSQL(Choix_Pays_Lots2) + " ORDER BY Lot ASC"
+                Idem_pays.CommandText = "SELECT DISTINCT Année FROM Timbres " & "WHERE Lot=" + GetStringSQL(Choix_Pays_Lots2) + " ORDER BY Année ASC"
             End If
 
             ' If the name is in neither list, the command has no text and ExecuteReader throws.
@@ -486,13 +486,13 @@ Partial Public Class Collector
             End If
 
             If Ancien_Pays_Lots2 <> "" And mmm = -1 Then
-                ' IndexOf matches by value and type, so the stored lot is found only when ListBox_Années
+                ' IndexOf matches by value and type, so the stored year is found only when ListBox_Années
                 ' holds it as a Double. CDbl throws on non-numeric text, and the Catch then
                 ' leaves.
                 ListBox_Années.SelectedIndex = ListBox_Années.Items.IndexOf(CDbl(Ancien_Pays_Lots2))
                 Ancien_Pays = ListBox_Années.SelectedItem
             ElseIf ListBox_Années.Items.Count > mmm Then
-                ' With no previous selection, index 1 is chosen, which is the first real lot after
+                ' With no previous selection, index 1 is chosen, which is the first year after
                 ' "Tous les Lots".
                 If mmm = -1 Then
                     mmm = 1

@@ -272,6 +272,23 @@ Public Class RecherchesTests
     End Sub
 
     <Fact>
+    Public Sub UneRechercheSurUnLotPuisSurUneDeSesAnnees()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Lot, Numero, Année) VALUES (4, 'Belgique', 'Europa', '14', 1991)")
+        Using m As New Donnees.Messages(), f = Ouvrir("Europa")
+            ' Les pays puis les lots, lus au démarrage ; les années du lot choisi.
+            Assert.Equal({"Belgique", "France", "Europa"}, f.ListBox_Pays_Lots.Items.Cast(Of Object).Select(Function(x) CStr(x)))
+            Assert.Equal({"Tous les Lots", "1990", "1991"}, f.ListBox_Années.Items.Cast(Of Object).Select(Function(x) CStr(x)))
+            Chercher(f, 17, "1*")
+            Assert.Equal({"12", "13", "14"}, Numeros(f))
+            f.ListBox_Années.ClearSelected()
+            f.ListBox_Années.SelectedIndex = 2
+            Assert.Equal({"13", "14"}, Numeros(f))
+            Assert.StartsWith(" Europa - 1991 - ", f.Texte_Temp2)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LOngletRevuApresUneRechercheGardeSonChoixEtSaGrille()
         Using m As New Donnees.Messages(), f = Ouvrir()
             Chercher(f, 17, "1*")
