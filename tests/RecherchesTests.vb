@@ -300,4 +300,21 @@ Public Class RecherchesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UneCaseSaisieGardeSesZeros()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "12")
+            Saisir(f, 8, 0, "10")
+            Saisir(f, 9, 0, "40x30")
+            Assert.Equal("10", Lire("SELECT Page FROM Timbres WHERE Clef = 1"))
+            Assert.Equal("40x30", Lire("SELECT Position FROM Timbres WHERE Clef = 1"))
+            Assert.Equal("40x30", f.DataGrid_Listes.Item(9, 0).Value)
+            ' Un nombre nul d'oblitérés : le total ne compte plus que les 2 neufs.
+            Saisir(f, 12, 0, "0")
+            Assert.Equal(0L, Lire("SELECT NombreOblitere FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(2L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(0D, f.DataGrid_Listes.Item(12, 0).Value)
+        End Using
+    End Sub
+
 End Class

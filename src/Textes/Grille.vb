@@ -39,7 +39,9 @@ Module Textes_Grille
     Public Const EMPTY_TXT As String = ""
     Public Const EMPTY_NULL_DOT As String = "."
     Public Const BUP_VIRGULE As String = ","
-    Public Const EMPTY_NULL_ZERO As String = "0"
+    ' Le zéro d'un nombre de timbres nul, tel que Str(0) l'écrit : Collector.18 l'enregistre comme
+    ' quantité et l'ôte des textes saisis (page, tailles), dont il laisse les chiffres.
+    Public Const EMPTY_NULL_ZERO As String = " 0"
     Public Const EMPTY_NULL_COMA As String = ","
     ' Séparateur des dimensions "largeur x hauteur".
     Public Const BUP_CROIX_MINUSCULE As String = "x"
