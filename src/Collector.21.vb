@@ -279,8 +279,9 @@ Partial Public Class Collector
             ' Languages 17 to 30 swap the help-mode marker for the expert-mode text. If the title
             ' lacks that marker, Replace leaves it as it is and the row count is still appended.
             ' The tab parts the title from the figures: the exports (Collector.55, 61, 70) read
-            ' Texte_Temp2 cut at the tab.
-            TextBox_Résultat.Text = TextBox_Résultat.Text.Replace(" (mode aide, lot ", Texte_Mode) & ":" & vbTab & DataGrid_Listes.RowCount
+            ' Texte_Temp2 cut at the tab. A grid read again (the grid menu's actions on every
+            ' visible row, Collector.32 and 33) keeps the title and gives it its figures anew.
+            TextBox_Résultat.Text = Split(TextBox_Résultat.Text, ":" & vbTab)(0).Replace(" (mode aide, lot ", Texte_Mode) & ":" & vbTab & DataGrid_Listes.RowCount
             TextBox_Résultat.Text = TextBox_Résultat.Text & " - Cotations en " & FormatCurrency(Somme_Colonne5, 2, TriState.UseDefault, TriState.True, TriState.True)
             TextBox_Résultat.Text = TextBox_Résultat.Text & ") - valeurs non certifiées" & FormatCurrency(Somme_Colonne6, 2, TriState.UseDefault, TriState.True, TriState.True)
 

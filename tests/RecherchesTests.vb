@@ -317,4 +317,15 @@ Public Class RecherchesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PlusUnSurToutesLesLignesGardeUnSeulResume()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            f.ToolStripGrille_NeufTous.PerformClick()
+            Assert.StartsWith(" France - Tous les Lots - Numéro égal au critère (N°s utilisés):" & vbTab & "2 - ", f.TextBox_Résultat.Text)
+            Assert.Equal(2, f.TextBox_Résultat.Text.Split(ControlChars.Tab).Length)
+            Assert.Contains("Achat: 5 timbres possédés", f.TextBox_Résultat.Text)
+        End Using
+    End Sub
+
 End Class
