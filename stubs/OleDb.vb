@@ -423,7 +423,7 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ' Rewrites the Jet forms of a SQL text for SQLite, outside quotes and [brackets]:
-        ' #m/d/yyyy [time]# → 'yyyy-MM-dd[ HH:mm:ss]', & → ||, "text" → 'text', DELETE * FROM → DELETE FROM,
+        ' #m/d/yyyy [time]# (or d/m/yyyy) → 'yyyy-MM-dd[ HH:mm:ss]', & → ||, "text" → 'text', DELETE * FROM → DELETE FROM,
         ' @name → ? (Jet binds by position), 4Cat (a name that begins with a digit) → [4Cat];
         ' and in the quoted pattern that follows LIKE, * → % and ? → _.
         Private Shared Function Traduire(sql As String) As String
@@ -444,7 +444,9 @@ Namespace Global.System.Data.OleDb
                 ElseIf c = "#"c AndAlso sql.IndexOf("#"c, j) > 0 Then
                     j = sql.IndexOf("#"c, j)
                     Dim d As Date
-                    If Date.TryParse(sql.Substring(i + 1, j - i - 1), Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.AllowWhiteSpaces, d) Then
+                    ' Month first; a text that is no date so, such as 31/12/1960, is read day first, as Jet does.
+                    If Date.TryParse(sql.Substring(i + 1, j - i - 1), Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.AllowWhiteSpaces, d) OrElse
+                       Date.TryParse(sql.Substring(i + 1, j - i - 1), Globalization.CultureInfo.GetCultureInfo("fr-FR"), Globalization.DateTimeStyles.AllowWhiteSpaces, d) Then
                         sb.Append("'"c).Append(TexteDate(d)).Append("'"c) : i = j + 1
                     Else
                         sb.Append(c) : i += 1

@@ -124,6 +124,7 @@ Public Class RecherchesTests
     <InlineData(28, "13"",""7"",""12", "12|13")>
     <InlineData(29, "05/05/1990", "12")>
     <InlineData(30, "05/05/1990", "13")>
+    <InlineData(30, "31/12/1990", "13")>
     Public Sub LesRecherchesParCritereComparentLeCritereSaisi(ByVal Type As Integer, ByVal Critere As String, ByVal Attendus As String)
         Using m As New Donnees.Messages(), f = Ouvrir()
             Chercher(f, Type, Critere)
