@@ -92,9 +92,10 @@ Partial Public Class Collector
 
             Texte_NumeroLot.BringToFront()
 
-            ' Covers indexes 17 to 30 inclusive. The query chain below has no case for these
-            ' indexes, so for them this method builds no zp and never calls Lire_Timbres_Recherche.
-            If ListBox_Recherches.SelectedIndex > 16 And ListBox_Recherches.SelectedIndex < 31 Then
+            ' Covers indexes 17 to 30 inclusive, and 9 and 10, whose criterion (the description like
+            ' or unlike the text typed) Collector.20 reads. The query chain below has no case for 17
+            ' to 30, so for them this method builds no zp and never calls Lire_Timbres_Recherche.
+            If ListBox_Recherches.SelectedIndex > 16 And ListBox_Recherches.SelectedIndex < 31 Or ListBox_Recherches.SelectedIndex = 9 Or ListBox_Recherches.SelectedIndex = 10 Then
                 Me.Cursor = Cursors.Default
                 ProjectTabsCategorySort_SelectedIndexChanged(Nothing, Nothing)
                 ' 꿍끃 is cleared at the end of this block, so the focus-and-select step happens
@@ -124,8 +125,8 @@ Partial Public Class Collector
                 ComboBox_Filtrer_Recherche.Enabled = True
                 ComboBox_Filtrer_Recherche.SelectedIndex = 0
                 ComboBox_Filtrer_Recherche.BackColor = Color.LemonChiffon
-                ' And binds tighter than Or, so this means index 0 to 8, or 11 to 15. For 9, 10,
-                ' 16 and 31 and above, ComboBox_Filtrer_Recherche keeps the enabled state set just above
+                ' And binds tighter than Or, so this means index 0 to 8, or 11 to 15. For 16 and
+                ' 31 and above, ComboBox_Filtrer_Recherche keeps the enabled state set just above
                 ' (15 is disabled here and enabled again in its own branch below).
                 If ListBox_Recherches.SelectedIndex < 9 Or ListBox_Recherches.SelectedIndex > 10 And ListBox_Recherches.SelectedIndex < 16 Then
                     ComboBox_Filtrer_Recherche.BackColor = Color.WhiteSmoke : ComboBox_Filtrer_Recherche.Enabled = False

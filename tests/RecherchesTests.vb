@@ -125,6 +125,8 @@ Public Class RecherchesTests
     <InlineData(29, "05/05/1990", "12")>
     <InlineData(30, "05/05/1990", "13")>
     <InlineData(30, "31/12/1990", "13")>
+    <InlineData(9, "MAR*", "12")>
+    <InlineData(10, "mar*", "13")>
     Public Sub LesRecherchesParCritereComparentLeCritereSaisi(ByVal Type As Integer, ByVal Critere As String, ByVal Attendus As String)
         Using m As New Donnees.Messages(), f = Ouvrir()
             Chercher(f, Type, Critere)
