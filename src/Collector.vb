@@ -2371,8 +2371,8 @@ Partial Public Class Collector
         '
         'DataGrid_Listes
         '
-        Me.DataGrid_Listes.Location = New System.Drawing.Point(8, 50)
-        Me.DataGrid_Listes.Size = New System.Drawing.Size(900, 400)
+        Me.DataGrid_Listes.Location = New System.Drawing.Point(8, 150)
+        Me.DataGrid_Listes.Size = New System.Drawing.Size(900, 300)
         Me.DataGrid_Listes.Name = "DataGrid_Listes"
         Me.DataGrid_Listes.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         ' (with the other New statements)
@@ -2445,20 +2445,21 @@ Partial Public Class Collector
         Me.GroupBox_ListeTimbres_Page.Controls.Add(Me.Button_AjouterTimbres)
         '
         ' Declared in src/Collector.vb, not yet created, looked up by Collector.17-21 (search tab).
-        ' Item texts of ListBox_Recherches and ComboBox_Filtrer_Recherche: see the report.
+        ' The three choice lists (country or lot, years, search type) in a row between the heading
+        ' and the result grid, which Collector.47 widens to the whole page.
         '
-        Me.ListBox_Pays_Lots.Location = New System.Drawing.Point(920, 8)
+        Me.ListBox_Pays_Lots.Location = New System.Drawing.Point(8, 50)
         Me.ListBox_Pays_Lots.Name = "ListBox_Pays_Lots"
-        Me.ListBox_Pays_Lots.Size = New System.Drawing.Size(200, 120)
+        Me.ListBox_Pays_Lots.Size = New System.Drawing.Size(200, 95)
         Me.TabPageRecherches.Controls.Add(Me.ListBox_Pays_Lots)
-        Me.ListBox_Années.Location = New System.Drawing.Point(920, 134)
+        Me.ListBox_Années.Location = New System.Drawing.Point(216, 50)
         Me.ListBox_Années.Name = "ListBox_Années"
         Me.ListBox_Années.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
-        Me.ListBox_Années.Size = New System.Drawing.Size(200, 120)
+        Me.ListBox_Années.Size = New System.Drawing.Size(120, 95)
         Me.TabPageRecherches.Controls.Add(Me.ListBox_Années)
-        Me.ListBox_Recherches.Location = New System.Drawing.Point(8, 808)
+        Me.ListBox_Recherches.Location = New System.Drawing.Point(344, 50)
         Me.ListBox_Recherches.Name = "ListBox_Recherches"
-        Me.ListBox_Recherches.Size = New System.Drawing.Size(440, 160)
+        Me.ListBox_Recherches.Size = New System.Drawing.Size(440, 95)
         ' The 40 search types "NN - text" (Collector.17 cuts the 5 characters "NN - "). Types 9, 10,
         ' 15 and 17 to 30 are Collector.20's readable criteria (uSQL), the texts of 15 and 17 to 30
         ' carry the marker "(N°s utilisés)" that the headings replace by the criterion; the other
@@ -2546,6 +2547,9 @@ Partial Public Class Collector
         ' rows there are): they are left writable here, since a cell unlocked in a read-only column
         ' stays read-only under Mono (.NET unlocks the column instead).
         Me.DataGrid_Listes.AllowUserToAddRows = False
+        ' Rows at least 18 high: Mono draws no text in a cell lower than its font's line, and
+        ' Collector.21 shrinks the rows to 16 when no thumbnail is shown.
+        Me.DataGrid_Listes.RowTemplate.MinimumHeight = 18
         Me.DataGrid_Listes.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.Clef, Me.Numero_Timbre, Me.Année, Me.ValeurCouleur, Me.Description, Me.CoteNeuf, Me.CoteOblitere, Me.Prix, Me.Page, Me.Position, Me.Pochette, Me.NombreTotal, Me.NombreOblitere, Me.Valeur, Me.Série, Me.Achat, Me.Vente, Me.Pays, Me.OBS, Me.Photo_Rechercher, Me.Lot})
         ' --- (with the other New statements) controls of this group
         ' --- (with the other New statements) controls declared in src/Collector.vb, not yet created,

@@ -331,4 +331,14 @@ Public Class RecherchesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaGrilleNeCouvrePasLesListesDeChoix()
+        Using f = Ouvrir()
+            For Each Liste As Control In New Control() {f.ListBox_Pays_Lots, f.ListBox_Années, f.ListBox_Recherches}
+                Assert.False(f.DataGrid_Listes.Bounds.IntersectsWith(Liste.Bounds), Liste.Name)
+                Assert.True(f.TabPageRecherches.ClientRectangle.Contains(Liste.Bounds), Liste.Name)
+            Next
+        End Using
+    End Sub
+
 End Class
