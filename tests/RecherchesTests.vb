@@ -25,18 +25,16 @@ Public Class RecherchesTests
     End Sub
 
     ''' <summary>
-    ''' Le démarrage derrière la licence, l'onglet des recherches, la France choisie avec tous ses
-    ''' lots (ListBox_Pays_Lots rempli comme Collector.13 le fait : les pays puis les lots).
+    ''' Le démarrage derrière la licence, l'onglet des recherches (sa liste des pays et des lots
+    ''' remplie à son affichage), la France choisie avec toutes ses années.
     ''' </summary>
-    Private Shared Function Ouvrir() As Global.Collector.Collector
+    Private Shared Function Ouvrir(Optional ByVal Choix As String = "France") As Global.Collector.Collector
         Dim f As New Global.Collector.Collector()
         f.Show()
         Application.DoEvents()
-        For Each x In f.Liste_Pays.Items : f.ListBox_Pays_Lots.Items.Add(x) : Next
-        For Each x In f.Liste_Lots_Thèmes.Items : f.ListBox_Pays_Lots.Items.Add(x) : Next
         f.Onglets.SelectedIndex = 4
         Application.DoEvents()
-        f.ListBox_Pays_Lots.SelectedIndex = f.ListBox_Pays_Lots.Items.IndexOf("France")
+        f.ListBox_Pays_Lots.SelectedIndex = f.ListBox_Pays_Lots.Items.IndexOf(Choix)
         Cliquer(f.ListBox_Pays_Lots)
         f.ListBox_Années.ClearSelected()
         f.ListBox_Années.SelectedIndex = 0
@@ -107,7 +105,7 @@ Public Class RecherchesTests
         Using m As New Donnees.Messages(), f = Ouvrir()
             Chercher(f, 17, "1*")
             f.ListBox_Années.SelectedIndex = 1
-            ' Les deux lignes du lot Europa : la recherche relancée, son résumé gardé pour les exports.
+            ' 1990 choisie avec « Tous les Lots », qui l'emporte : la recherche relancée, son résumé gardé.
             Assert.Equal({"12", "13"}, Numeros(f))
             Assert.StartsWith(" France - Tous les Lots - Numéro égal au critère (N°s utilisés):" & vbTab & "2 - ", f.Texte_Temp2)
             Assert.Equal("Pays France Tous les Lots Numéro égal au critère (N°s utilisés) - " & vbTab & "_VD_" & Donnees.Dossier & "\Collecteur_Files_Coll", f.TextBox_Résultat.Text)
@@ -126,6 +124,9 @@ Public Class RecherchesTests
     <InlineData(28, "13"",""7"",""12", "12|13")>
     <InlineData(29, "05/05/1990", "12")>
     <InlineData(30, "05/05/1990", "13")>
+    <InlineData(30, "31/12/1990", "13")>
+    <InlineData(9, "MAR*", "12")>
+    <InlineData(10, "mar*", "13")>
     Public Sub LesRecherchesParCritereComparentLeCritereSaisi(ByVal Type As Integer, ByVal Critere As String, ByVal Attendus As String)
         Using m As New Donnees.Messages(), f = Ouvrir()
             Chercher(f, Type, Critere)
@@ -270,6 +271,73 @@ Public Class RecherchesTests
             Assert.Contains("<h2>1 références", Html)
             Assert.Contains(">13</td>", Html)
             Assert.DoesNotContain(">12</td>", Html)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UneRechercheSurUnLotPuisSurUneDeSesAnnees()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Lot, Numero, Année) VALUES (4, 'Belgique', 'Europa', '14', 1991)")
+        Using m As New Donnees.Messages(), f = Ouvrir("Europa")
+            ' Les pays puis les lots, lus au démarrage ; les années du lot choisi.
+            Assert.Equal({"Belgique", "France", "Europa"}, f.ListBox_Pays_Lots.Items.Cast(Of Object).Select(Function(x) CStr(x)))
+            Assert.Equal({"Tous les Lots", "1990", "1991"}, f.ListBox_Années.Items.Cast(Of Object).Select(Function(x) CStr(x)))
+            Chercher(f, 17, "1*")
+            Assert.Equal({"12", "13", "14"}, Numeros(f))
+            f.ListBox_Années.ClearSelected()
+            f.ListBox_Années.SelectedIndex = 2
+            Assert.Equal({"13", "14"}, Numeros(f))
+            Assert.StartsWith(" Europa - 1991 - ", f.Texte_Temp2)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LOngletRevuApresUneRechercheGardeSonChoixEtSaGrille()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            f.Onglets.SelectedIndex = 1
+            f.Onglets.SelectedIndex = 4
+            Application.DoEvents()
+            Assert.Equal("France", f.ListBox_Pays_Lots.SelectedItem)
+            Assert.Equal({"12", "13"}, Numeros(f))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UneCaseSaisieGardeSesZeros()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "12")
+            Saisir(f, 8, 0, "10")
+            Saisir(f, 9, 0, "40x30")
+            Assert.Equal("10", Lire("SELECT Page FROM Timbres WHERE Clef = 1"))
+            Assert.Equal("40x30", Lire("SELECT Position FROM Timbres WHERE Clef = 1"))
+            Assert.Equal("40x30", f.DataGrid_Listes.Item(9, 0).Value)
+            ' Un nombre nul d'oblitérés : le total ne compte plus que les 2 neufs.
+            Saisir(f, 12, 0, "0")
+            Assert.Equal(0L, Lire("SELECT NombreOblitere FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(2L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 1"))
+            Assert.Equal(0D, f.DataGrid_Listes.Item(12, 0).Value)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PlusUnSurToutesLesLignesGardeUnSeulResume()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            f.ToolStripGrille_NeufTous.PerformClick()
+            Assert.StartsWith(" France - Tous les Lots - Numéro égal au critère (N°s utilisés):" & vbTab & "2 - ", f.TextBox_Résultat.Text)
+            Assert.Equal(2, f.TextBox_Résultat.Text.Split(ControlChars.Tab).Length)
+            Assert.Contains("Achat: 5 timbres possédés", f.TextBox_Résultat.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaGrilleNeCouvrePasLesListesDeChoix()
+        Using f = Ouvrir()
+            For Each Liste As Control In New Control() {f.ListBox_Pays_Lots, f.ListBox_Années, f.ListBox_Recherches}
+                Assert.False(f.DataGrid_Listes.Bounds.IntersectsWith(Liste.Bounds), Liste.Name)
+                Assert.True(f.TabPageRecherches.ClientRectangle.Contains(Liste.Bounds), Liste.Name)
+            Next
         End Using
     End Sub
 
