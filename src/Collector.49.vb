@@ -479,7 +479,9 @@ Partial Public Class Collector
         If Not IsNothing(pbNewImage.Image) Then  'si le picturebox contient bien quelque chose
             Try
                 If ImagePrise Then
-                    ' Rotates in place by 270° clockwise, so width and height swap.
+                    ' Rotates by 270° clockwise, so width and height swap: a bitmap of its own is
+                    ' turned (libgdiplus frees twice the image of a file turned in place once drawn).
+                    pbNewImage.Image = New Bitmap(pbNewImage.Image)
                     pbNewImage.Image.RotateFlip(RotateFlipType.Rotate270FlipNone)
                     pbNewImage.Refresh() 'rafraîchir le picturebox 
                     Dim ImageBitmap_fleches As New Bitmap(pbNewImage.Image)

@@ -82,7 +82,8 @@ Partial Public Class Collector
                                 pbImage.Image = Image.FromStream(Picture_Temp) 'ajout du flux créé juste avant dans la photo
                                 PictureBox_Timbre.Image = Image.FromStream(Picture_Temp) 'creation bis du flux pour ajout sur le catalogue
                                 Picture_Temp.Close()
-                                pbImage.ImageLocation = URL_TEMP
+                                ' pbImage keeps its location, URL_TEMP: loading it again would put the
+                                ' original back into the retouched picture (Collector.58, LoadCompleted).
                             End If
                         End If
                     End If

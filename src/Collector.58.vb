@@ -138,6 +138,8 @@ Partial Public Class Collector
             Me.Label_DimScan.Text = CStr(img.Width) & " X " & CStr(img.Height) & " pixels, " & CStr(PctW) & " dpi, " & (25.4 * (img.Width) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " X " & (25.4 * (img.Height) / PctW).ToString(Chaine_Lettrine("꿶꿛")) & " mm" & ", " & Format(taille_tamp / 1024, "#,### Ko") & " - 96 dpi"
             ' Chemin_Photo points to the fixed temp file, not to the path the scanner returned.
             Me.Chemin_Photo = Dossier_Appli & "\temp\ImagettesPhila.JPG"
+            ' A scanned image is there to retouch, as an imported one: the quarter turn needs it.
+            Me.ImagePrise = True
             Me.ImageSansYeuxRouges = New Bitmap(Me.pbNewImage.Image)
             Me.ImageImport = New Bitmap(Me.pbNewImage.Image)
 

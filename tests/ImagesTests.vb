@@ -177,19 +177,28 @@ Public Class ImagesTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Le scanner donne une page : la ligne de taille est celle de la page reçue, et le quart de
+    ''' tour puis l'enregistrement écrivent la page tournée.
+    ''' </summary>
     <Fact>
-    Public Sub LeScannerDonneUneImageQuOnRetouche()
+    Public Sub LeScannerDonneUnePageQuOnTourneEtEnregistre()
+        Dim Cible = Path.Combine(Dossier, "scan.jpg")
         Using m As New Donnees.Messages(), f = Demarrer()
             f.Bouton_Scanner.PerformClick()
-            Assert.True(File.Exists(f.lbFileName.Text))
-            Assert.Equal(New Size(120, 90), f.pbNewImage.Image.Size)
-            Assert.Equal("300 dpi", f.Label_Résolution.Text)
-            Assert.StartsWith("120 X 90 pixels, 300 dpi, " & (10.16).ToString() & " X " & (7.62).ToString() & " mm, ", f.Label_DimScan.Text)
-            f.ComboBox_DPI.Text = "300 DPI"
-            f.tbTolerance.Text = "30"
-            f.bRecadrer.PerformClick()
-            Assert.Equal(New Size(100, 70), f.pbNewImage.Image.Size)
-            File.Delete(f.lbFileName.Text)
+            Dim Page = f.lbFileName.Text
+            Using p = Image.FromFile(Page)
+                Dim Dpi = Math.Ceiling(p.HorizontalResolution)
+                Assert.StartsWith(p.Width & " X " & p.Height & " pixels, " & Dpi & " dpi, " & (25.4 * p.Width / Dpi).ToString() & " X " & (25.4 * p.Height / Dpi).ToString() & " mm, ", f.Label_DimScan.Text)
+                f.b90.PerformClick()
+                Using d As New Dialogue(f.SaveFileDialog1, Cible)
+                    f.bSave.PerformClick()
+                End Using
+                Using i = Image.FromFile(Cible)
+                    Assert.Equal(New Size(p.Height, p.Width), i.Size)
+                End Using
+            End Using
+            File.Delete(Page)
         End Using
     End Sub
 
@@ -262,6 +271,40 @@ Public Class ImagesTests
             Assert.Equal({"Vous ne pouvez pas pas générer de fichier catalogue."}, m.Textes.ToArray())
         End Using
         File.Delete(Photo)
+    End Sub
+
+    <Fact>
+    Public Sub LeQuartDeTourEnPremiereRetoucheTourneUnJpegOuvert()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Ouvrir(f, Image_Test("clair.jpg", 200, 150, 0, ImageFormat.Jpeg))
+            f.b90.PerformClick()
+            Assert.Equal(New Size(150, 200), f.pbNewImage.Image.Size)
+            Assert.StartsWith("Image modifiée : 150x200 pixels ", f.Label_ImgRetouchée.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Un enregistrement sous un autre nom laisse l'image retouchée en place : le suivant l'écrit
+    ''' encore.
+    ''' </summary>
+    <Fact>
+    Public Sub UnEnregistrementGardeLesRetouchesPourLeSuivant()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Ouvrir(f, Image_Test("bord.png", 200, 150, 20))
+            f.tbTolerance.Text = "30"
+            f.bRecadrer.PerformClick()
+            For Each Nom In {"premier.jpg", "second.jpg"}
+                Using d As New Dialogue(f.SaveFileDialog1, Path.Combine(Dossier, Nom))
+                    f.bSave.PerformClick()
+                End Using
+                ' Le temps qu'un chargement de l'original, s'il était relancé, revienne.
+                Dim Fin = Now.AddSeconds(1)
+                Attendre(Function() Now > Fin)
+                Using i = Image.FromFile(Path.Combine(Dossier, Nom))
+                    Assert.Equal(New Size(160, 110), i.Size)
+                End Using
+            Next
+        End Using
     End Sub
 
 End Class
