@@ -28,8 +28,10 @@ Partial Public Class Collector
         Dim NbPartiel As Integer
 
         MoisChoisi = Mois.SelectedItem
-        AgentChoisi = ComboBox_Activités.SelectedItem
+        AgentChoisi = Agent.SelectedItem
         AnneeChoisie = Annee.SelectedItem
+        ' A year alone gives the statistics of all its months.
+        If MoisChoisi = Language.Item(0) And AgentChoisi = Language.Item(0) Then MoisChoisi = Language.Item(125)
 
         If AnneeChoisie = 0 Then
 
@@ -116,6 +118,20 @@ Partial Public Class Collector
     End Sub
 
 
+    ''' <summary>
+    ''' The statistics' agent list takes the activities of the lines as it opens, as the line-entry
+    ''' list does (Collector.41).
+    ''' </summary>
+    Private Sub ChargeAgent(ByVal sender As Object, ByVal e As System.EventArgs) Handles Agent.DropDown
+        Dim Requete As OleDbCommand = BddTimbres.CreateCommand()
+        Requete.CommandText = CommandePays
+        Dim Reader As OleDbDataReader = Requete.ExecuteReader()
+        Do While Reader.Read()
+            If Not IsDBNull(Reader.GetValue(0)) And Agent.Items.IndexOf(Reader.GetValue(0)) = -1 Then Agent.Items.Add(Reader.GetValue(0))
+        Loop
+        Reader.Close()
+    End Sub
+
     Private Sub CheckWeb_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' The field zd gates this handler, so it does nothing while zd is 0.
         If zd <> 0 Then
@@ -185,7 +201,7 @@ Partial Public Class Collector
                 If Mois.Items.IndexOf(Choix) <> -1 Then
                     Requete.CommandText = Language.Item(108) & GetStringSQL(Choix) & Language.Item(109) & GetStringSQL(FichierBrut) & Language.Item(4)
                 End If
-                If ComboBox_Activités.Items.IndexOf(Choix) <> -1 Then
+                If Agent.Items.IndexOf(Choix) <> -1 Then
                     Requete.CommandText = Language.Item(110) & GetStringSQL(Choix) & Language.Item(111) & GetStringSQL(FichierBrut) & Language.Item(4)
                 End If
                 Reader = Requete.ExecuteReader
@@ -208,7 +224,7 @@ Partial Public Class Collector
                 Dim Requete_loc As OleDbCommand
                 Requete_loc = BddTimbres.CreateCommand()
                 ' The count is taken on the agent when the choice is an agent, as the lookup above.
-                Requete_loc.CommandText = If(ComboBox_Activités.Items.IndexOf(Choix) <> -1, Language.Item(16) & GetStringSQL(Choix) & Language.Item(111), Language.Item(9) & GetStringSQL(Choix) & Language.Item(109)) & GetStringSQL(FichierLoc) & Language.Item(4)
+                Requete_loc.CommandText = If(Agent.Items.IndexOf(Choix) <> -1, Language.Item(16) & GetStringSQL(Choix) & Language.Item(111), Language.Item(9) & GetStringSQL(Choix) & Language.Item(109)) & GetStringSQL(FichierLoc) & Language.Item(4)
 
                 ' A count above 1 adds the file name to the duplicate list.
                 If Requete_loc.ExecuteScalar > 1 Then

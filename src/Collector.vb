@@ -462,6 +462,7 @@ Partial Public Class Collector
     Friend WithEvents Pnl_Mod As System.Windows.Forms.Panel
     Friend WithEvents CBB_DsqPhil As System.Windows.Forms.CheckBox
     Friend WithEvents Mois As System.Windows.Forms.ComboBox
+    Friend WithEvents Agent As System.Windows.Forms.ComboBox
     Friend WithEvents Annee As System.Windows.Forms.ComboBox
     Friend WithEvents NbTimbres As System.Windows.Forms.Label
     Friend WithEvents TimbreV As System.Windows.Forms.Label
@@ -1092,6 +1093,7 @@ Partial Public Class Collector
         Me.Pnl_Mod = New System.Windows.Forms.Panel()
         Me.CBB_DsqPhil = New System.Windows.Forms.CheckBox()
         Me.Mois = New System.Windows.Forms.ComboBox()
+        Me.Agent = New System.Windows.Forms.ComboBox()
         Me.Annee = New System.Windows.Forms.ComboBox()
         Me.NbTimbres = New System.Windows.Forms.Label()
         Me.TimbreV = New System.Windows.Forms.Label()
@@ -5475,10 +5477,11 @@ Partial Public Class Collector
         Me.TextBox_InfoPartage.Location = New System.Drawing.Point(8, 254)
         Me.TextBox_InfoPartage.Size = New System.Drawing.Size(478, 40)
         Me.TextBox_InfoPartage.Name = "TextBox_InfoPartage"
-' 5. Budget tab: statistics of a year by month or by activity (ComboBox_Activités) (AfficheStatistiques on
+' 5. Budget tab: statistics of a year by month or by agent (AfficheStatistiques on
 '    Bouton_Statistiques) and the attachments clean-up (ClickVoirPJ on Bouton_VoirPJ). Item "" is
-'    "no filter" (Language.Item(0)).
+'    "no filter" (Language.Item(0)); Agent lists the lines' activities as it opens (Collector.64).
         Me.TabPageBudget.Controls.Add(Me.Mois)
+        Me.TabPageBudget.Controls.Add(Me.Agent)
         Me.TabPageBudget.Controls.Add(Me.Annee)
         Me.TabPageBudget.Controls.Add(Me.Bouton_Statistiques)
         Me.TabPageBudget.Controls.Add(Me.NbTimbres)
@@ -5496,6 +5499,14 @@ Partial Public Class Collector
         Me.Mois.Location = New System.Drawing.Point(720, 180)
         Me.Mois.Size = New System.Drawing.Size(140, 21)
         Me.Mois.Name = "Mois"
+        '
+        'Agent
+        '
+        Me.Agent.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.Agent.Items.AddRange(New Object() {""})
+        Me.Agent.Location = New System.Drawing.Point(866, 180)
+        Me.Agent.Size = New System.Drawing.Size(140, 21)
+        Me.Agent.Name = "Agent"
         '
         'Annee
         '

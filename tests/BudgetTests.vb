@@ -148,12 +148,13 @@ Public Class BudgetTests
     End Sub
 
     <Fact>
-    Public Sub LesStatistiquesDUneActiviteSontCellesDeSesLignesDeLAnnee()
+    Public Sub LesStatistiquesDUnAgentSontCellesDeSesLignesDeLAnnee()
         TroisLignes()
         Donnees.Executer("INSERT INTO Activites (Clef, Activite, Cote, Prix, DateActivite) VALUES (4, 'Neuf', 100, 100, '10/03/2023')")
         Using m As New Donnees.Messages(), f = OngletBudget()
-            GetType(ComboBox).GetMethod("OnDropDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ComboBox_Activités, {EventArgs.Empty})
-            f.ComboBox_Activités.SelectedItem = "Neuf"
+            GetType(ComboBox).GetMethod("OnDropDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Agent, {EventArgs.Empty})
+            Assert.Equal({"", "Divers", "Neuf", "Nouveau"}, f.Agent.Items.Cast(Of Object).ToArray())
+            f.Agent.SelectedItem = "Neuf"
             f.Annee.SelectedItem = "2024"
             f.Bouton_Statistiques.PerformClick()
             Assert.Equal("Année 2024 : 1 ligne d'activité.", f.NbTimbres.Text)
@@ -217,6 +218,36 @@ Public Class BudgetTests
                 Application.DoEvents()
                 Assert.Equal("Acheter le bloc Europa", f.RichTextBox.Text.Trim())
             End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' L'activité choisie dans la saisie d'une ligne n'est pas l'agent des statistiques.
+    ''' </summary>
+    <Fact>
+    Public Sub LActiviteSaisieNeFiltrePasLesStatistiquesDuMois()
+        TroisLignes()
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            GetType(ComboBox).GetMethod("OnDropDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ComboBox_Activités, {EventArgs.Empty})
+            f.ComboBox_Activités.SelectedItem = "Divers"
+            f.Mois.SelectedItem = "Mars"
+            f.Annee.SelectedItem = "2024"
+            f.Bouton_Statistiques.PerformClick()
+            Assert.Equal("Année 2024 : 2 lignes d'activité.", f.NbTimbres.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UneAnneeSeuleDonneLesStatistiquesDeTousSesMois()
+        TroisLignes()
+        Donnees.Executer("INSERT INTO Activites (Clef, Activite, Cote, Prix, DateActivite) VALUES (4, 'Neuf', 100, 100, '10/03/2023')")
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            f.Annee.SelectedItem = "2024"
+            f.Bouton_Statistiques.PerformClick()
+            Assert.Equal("Année 2024 : 3 lignes d'activité.", f.NbTimbres.Text)
+            Assert.Equal("Cote des lignes de 2024 : " & FormatCurrency(28) & ".", f.TimbreV.Text)
+            Assert.Equal("3 lignes avec un prix, dont 2 avec une cote et 1 sans cote.", f.TimbresLoc.Text)
+            Assert.Empty(m.Textes)
         End Using
     End Sub
 

@@ -38,6 +38,8 @@ Partial Public NotInheritable Class Language
             Case 8 : Return "SELECT SUM(Prix) FROM Activites WHERE MonthName(Month(DateActivite)) LIKE "
             ' Nombre de lignes ; suivi de Item(109), nombre de lignes d'une pièce jointe.
             Case 9 : Return "SELECT COUNT(*) FROM Activites WHERE MonthName(Month(DateActivite)) LIKE "
+            ' Le motif de tous les mois : une année choisie seule.
+            Case 125 : Return "*"
 
             ' Les mêmes par agent : Item(n) & 'agent' & Item(11) & année & Item(4).
             Case 10 : Return "SELECT COUNT(*) FROM Activites WHERE Prix <> 0 AND Activite = "
