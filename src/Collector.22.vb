@@ -4,7 +4,7 @@ Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
 
-    Dim Chemin_Destination As String
+    Dim Chemin_Destination As String = ""
     Dim Chemin_Vers_Dupliquer As String
     Dim Chemin_Cible As String
     Dim Chemin_Recopie As String

@@ -314,9 +314,9 @@ Partial Public Class Collector
     Private Sub PrevClick(ByVal Sender As Object, ByVal e As System.EventArgs) Handles PictureBox_Timbre.Click, PictureBox_Zoom.Click
         If (Sender.Tag = "1") Then
             Label_Photo.Text = ToolTip_Aide.GetToolTip(PictureBox_Timbre).Replace("Zoom sur ", "")
-            ' ImageLocation must be non-null here. Only files outside an \images\ folder and with
-            ' a type chosen are measured.
-            If InStr(PictureBox_Timbre.ImageLocation.ToLower, "\images\") = 0 And Not ComboBox_Cadre.SelectedIndex = -1 Then
+            ' Only files outside an \images\ folder and with a type chosen are measured (an empty
+            ' picture has no location and no image: nothing is measured).
+            If InStr(LCase(PictureBox_Timbre.ImageLocation), "\images\") = 0 And Not ComboBox_Cadre.SelectedIndex = -1 Then
                 Dim FS As FileStream = Nothing
                 Try
                     Dim ResHorizont As Integer, ResVertical As Integer, MaxImgWidth, MaxImgHeight

@@ -19,9 +19,10 @@ Partial Public Class Collector
     ''' <summary>
     ''' Shared Enter handler for the form's fields. Each branch shows the field's tooltip in
     ''' Label_ListeTimbresInfoOrigine with the MenuDeroulant marker removed, then sets focus and selection for that kind
-    ''' of field.
+    ''' of field. The pointer entering the zoom picture shows the stamp's photo in the record
+    ''' (PictureBox_Timbre), or its placeholder.
     ''' </summary>
-    Private Sub Composant_Entrer(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox_Numero_Timbre.Enter, TextBox_Année.Enter, TextBox_Description.Enter, Commentaire2TB.Enter, Commentaire3TB.Enter
+    Private Sub Composant_Entrer(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox_Numero_Timbre.Enter, TextBox_Année.Enter, TextBox_Description.Enter, Commentaire2TB.Enter, Commentaire3TB.Enter, PictureBox_Zoom.MouseEnter
         Composant_Actif = Me.ActiveControl.Name
         If sender.Name = Liste_Timbres.Name Or sender.Name = Liste_Pays.Name Or sender.Name = Liste_Lots_Thèmes.Name Then
             ' Focus moves to the Bouton_Ajouter button before the list is re-entered and its text

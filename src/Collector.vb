@@ -1250,6 +1250,7 @@ Partial Public Class Collector
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.TabControl_Fiche = New System.Windows.Forms.TabControl()
+        Me.TabPage_Fiche = New System.Windows.Forms.TabPage()
         Me.Bouton_Appliquer = New System.Windows.Forms.Button()
         Me.ComboBox_Album = New System.Windows.Forms.ComboBox()
         Me.TextBox_Numero2 = New System.Windows.Forms.TextBox()
@@ -3529,6 +3530,7 @@ Partial Public Class Collector
         '
         Me.꿾.Location = New System.Drawing.Point(8, 40)
         Me.꿾.Name = "꿾"
+        Me.꿾.Text = "Lien Internet 1"
         Me.꿾.Size = New System.Drawing.Size(120, 23)
         Me.꿾.UseVisualStyleBackColor = True
         Me.TabPageAide.Controls.Add(Me.꿾)
@@ -3537,6 +3539,7 @@ Partial Public Class Collector
         '
         Me.뀬.Location = New System.Drawing.Point(136, 40)
         Me.뀬.Name = "뀬"
+        Me.뀬.Text = "Lien Internet 2"
         Me.뀬.Size = New System.Drawing.Size(120, 23)
         Me.뀬.UseVisualStyleBackColor = True
         Me.TabPageAide.Controls.Add(Me.뀬)
@@ -3930,6 +3933,7 @@ Partial Public Class Collector
         Me.BoutonsSelectionneTout.Location = New System.Drawing.Point(912, 98)
         Me.BoutonsSelectionneTout.Size = New System.Drawing.Size(96, 24)
         Me.BoutonsSelectionneTout.Name = "BoutonsSelectionneTout"
+        Me.BoutonsSelectionneTout.Text = "Tout choisir"
         Me.TabPageAlbums.Controls.Add(Me.BoutonsSelectionneTout)
         '
         'FiltresListeTimbresTrouvés : enabled or disabled by 43 TabsElements_SelectedIndexChanged
@@ -3973,6 +3977,7 @@ Partial Public Class Collector
         Me.BoutonEnregistrer.Location = New System.Drawing.Point(912, 278)
         Me.BoutonEnregistrer.Size = New System.Drawing.Size(96, 24)
         Me.BoutonEnregistrer.Name = "BoutonEnregistrer"
+        Me.BoutonEnregistrer.Text = "Enregistrer"
         Me.TabPageAlbums.Controls.Add(Me.BoutonEnregistrer)
         '
         'Separate_WinTabPageRechercheAvancée : enabled or disabled by 43 TabsElements_SelectedIndexChanged
@@ -3988,6 +3993,7 @@ Partial Public Class Collector
         Me.Bouton_Recherche.Location = New System.Drawing.Point(912, 338)
         Me.Bouton_Recherche.Size = New System.Drawing.Size(96, 24)
         Me.Bouton_Recherche.Name = "Bouton_Recherche"
+        Me.Bouton_Recherche.Text = "Rechercher"
         Me.TabPageAlbums.Controls.Add(Me.Bouton_Recherche)
         '
         'TabsPropriétés : enabled or disabled by 43 TabsElements_SelectedIndexChanged
@@ -4017,6 +4023,7 @@ Partial Public Class Collector
         Me.Bouton_Afficher_Masquer_Tous_Descriptions_Timbres.Location = New System.Drawing.Point(912, 458)
         Me.Bouton_Afficher_Masquer_Tous_Descriptions_Timbres.Size = New System.Drawing.Size(96, 24)
         Me.Bouton_Afficher_Masquer_Tous_Descriptions_Timbres.Name = "Bouton_Afficher_Masquer_Tous_Descriptions_Timbres"
+        Me.Bouton_Afficher_Masquer_Tous_Descriptions_Timbres.Text = "Descriptions"
         Me.TabPageAlbums.Controls.Add(Me.Bouton_Afficher_Masquer_Tous_Descriptions_Timbres)
         '
         'Bouton_Afficher_Masquer_Toutes_Opt_Affichage : enabled or disabled by 43 TabsElements_SelectedIndexChanged
@@ -4025,6 +4032,7 @@ Partial Public Class Collector
         Me.Bouton_Afficher_Masquer_Toutes_Opt_Affichage.Location = New System.Drawing.Point(912, 488)
         Me.Bouton_Afficher_Masquer_Toutes_Opt_Affichage.Size = New System.Drawing.Size(96, 24)
         Me.Bouton_Afficher_Masquer_Toutes_Opt_Affichage.Name = "Bouton_Afficher_Masquer_Toutes_Opt_Affichage"
+        Me.Bouton_Afficher_Masquer_Toutes_Opt_Affichage.Text = "Options"
         Me.TabPageAlbums.Controls.Add(Me.Bouton_Afficher_Masquer_Toutes_Opt_Affichage)
         '
         'Bouton_Liste_Pays : enabled or disabled by 43 TabsElements_SelectedIndexChanged
@@ -4033,6 +4041,7 @@ Partial Public Class Collector
         Me.Bouton_Liste_Pays.Location = New System.Drawing.Point(912, 518)
         Me.Bouton_Liste_Pays.Size = New System.Drawing.Size(96, 24)
         Me.Bouton_Liste_Pays.Name = "Bouton_Liste_Pays"
+        Me.Bouton_Liste_Pays.Text = "Liste des pays"
         Me.TabPageAlbums.Controls.Add(Me.Bouton_Liste_Pays)
         '
         'ListBoxFiltresAffichage : display filters (43 reads Items.Count)
@@ -4736,6 +4745,7 @@ Partial Public Class Collector
         Me.Button6.Location = New System.Drawing.Point(428, 200)
         Me.Button6.Size = New System.Drawing.Size(200, 22)
         Me.Button6.Name = "Button6"
+        Me.Button6.Text = "Aucune archive"
         Me.TabPageImport.Controls.Add(Me.Button6)
         '
         'Label123 (Collector.26: last update of the entries)
@@ -6149,10 +6159,14 @@ Partial Public Class Collector
         Me.TextBox_ValeurCouleur.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_ValeurCouleur.Name = "TextBox_ValeurCouleur"
         Me.TabPageCatalogue.Controls.Add(Me.TextBox_ValeurCouleur)
-        Me.PictureBox_Timbre.Location = New System.Drawing.Point(900, 112)
-        Me.PictureBox_Timbre.Size = New System.Drawing.Size(120, 22)
+        ' PictureBox_Timbre : the stamp's photo, on the record's first page, in the 325-pixel square
+        ' that Collector.15 fits it in; its menu pastes a picture (Collector.63)
+        Me.PictureBox_Timbre.Location = New System.Drawing.Point(140, 50)
+        Me.PictureBox_Timbre.Size = New System.Drawing.Size(325, 325)
+        Me.PictureBox_Timbre.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.PictureBox_Timbre.ContextMenuStrip = Me.Picture_ContextMenuStrip
         Me.PictureBox_Timbre.Name = "PictureBox_Timbre"
-        Me.TabPageCatalogue.Controls.Add(Me.PictureBox_Timbre)
+        Me.TabPage_Fiche.Controls.Add(Me.PictureBox_Timbre)
         Me.TextBox_Description.Location = New System.Drawing.Point(900, 138)
         Me.TextBox_Description.Size = New System.Drawing.Size(120, 22)
         Me.TextBox_Description.Name = "TextBox_Description"
@@ -6175,7 +6189,10 @@ Partial Public Class Collector
         Me.ToolStripMenu_AjoutOblitéré.Name = "ToolStripMenu_AjoutOblitéré"
         Me.ToolStripMenu_AnnéeNeuf.Name = "ToolStripMenu_AnnéeNeuf"
         Me.ToolStripMenu_AnnéeOblitéré.Name = "ToolStripMenu_AnnéeOblitéré"
+        Me.Picture_ContextMenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Picture_ContextMenuStrip1})
+        Me.Picture_ContextMenuStrip.Name = "Picture_ContextMenuStrip"
         Me.Picture_ContextMenuStrip1.Name = "Picture_ContextMenuStrip1"
+        Me.Picture_ContextMenuStrip1.Text = "Coller"
         Me.Picture_ContextMenuStrip2.Name = "Picture_ContextMenuStrip2"
         Me.Picture_ContextMenuStrip3.Name = "Picture_ContextMenuStrip3"
         Me.Picture_ContextMenuStrip4.Name = "Picture_ContextMenuStrip4"
@@ -6224,6 +6241,7 @@ Partial Public Class Collector
         Me.Bouton_Valider_Mancoliste.Location = New System.Drawing.Point(900, 138)
         Me.Bouton_Valider_Mancoliste.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Valider_Mancoliste.Name = "Bouton_Valider_Mancoliste"
+        Me.Bouton_Valider_Mancoliste.Text = "Valider Mancoliste"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Valider_Mancoliste)
         Me.ComboBox_NbNeuf.Location = New System.Drawing.Point(900, 372)
         Me.ComboBox_NbNeuf.Size = New System.Drawing.Size(120, 22)
@@ -6295,6 +6313,7 @@ Partial Public Class Collector
         Me.Bouton_Valider_Collection.Location = New System.Drawing.Point(900, 320)
         Me.Bouton_Valider_Collection.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Valider_Collection.Name = "Bouton_Valider_Collection"
+        Me.Bouton_Valider_Collection.Text = "Valider Collection"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Valider_Collection)
         Me.ModifierLePrixDAchatUnitaireToolStripMenuItem.Name = "ModifierLePrixDAchatUnitaireToolStripMenuItem"
         Me.ComboBox_Qualité.Location = New System.Drawing.Point(520, 1548)
@@ -6304,6 +6323,7 @@ Partial Public Class Collector
         Me.Bouton_Valider_Dispoliste.Location = New System.Drawing.Point(900, 346)
         Me.Bouton_Valider_Dispoliste.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Valider_Dispoliste.Name = "Bouton_Valider_Dispoliste"
+        Me.Bouton_Valider_Dispoliste.Text = "Valider Dispoliste"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Valider_Dispoliste)
         Me.ComboBox_QualitéDispo.Location = New System.Drawing.Point(648, 1548)
         Me.ComboBox_QualitéDispo.Size = New System.Drawing.Size(120, 22)
@@ -6336,6 +6356,7 @@ Partial Public Class Collector
         Me.Bouton_RechercheBDD.Location = New System.Drawing.Point(224, 1313)
         Me.Bouton_RechercheBDD.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_RechercheBDD.Name = "Bouton_RechercheBDD"
+        Me.Bouton_RechercheBDD.Text = "Rechercher"
         Me.TabPageRecherches.Controls.Add(Me.Bouton_RechercheBDD)
         Me.PictureBox1.Location = New System.Drawing.Point(544, 1625)
         Me.PictureBox1.Size = New System.Drawing.Size(120, 22)
@@ -6349,13 +6370,19 @@ Partial Public Class Collector
         Me.Label9.Size = New System.Drawing.Size(120, 22)
         Me.Label9.Name = "Label9"
         Me.TabPageAlbums.Controls.Add(Me.Label9)
-        Me.TabControl_Fiche.Location = New System.Drawing.Point(392, 1578)
-        Me.TabControl_Fiche.Size = New System.Drawing.Size(120, 22)
+        ' TabControl_Fiche : the stamp record's tabs, below the page's content; a double click on
+        ' the photo grows it to their size, the next one gives it back 325 wide (Collector.33)
+        Me.TabControl_Fiche.Location = New System.Drawing.Point(8, 1700)
+        Me.TabControl_Fiche.Size = New System.Drawing.Size(662, 480)
         Me.TabControl_Fiche.Name = "TabControl_Fiche"
+        Me.TabControl_Fiche.Controls.Add(Me.TabPage_Fiche)
+        Me.TabPage_Fiche.Name = "TabPage_Fiche"
+        Me.TabPage_Fiche.Text = "Fiche"
         Me.TabPageCatalogue.Controls.Add(Me.TabControl_Fiche)
         Me.Bouton_Appliquer.Location = New System.Drawing.Point(900, 372)
         Me.Bouton_Appliquer.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Appliquer.Name = "Bouton_Appliquer"
+        Me.Bouton_Appliquer.Text = "Appliquer"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Appliquer)
         Me.ComboBox_Album.Location = New System.Drawing.Point(520, 1578)
         Me.ComboBox_Album.Size = New System.Drawing.Size(120, 22)
@@ -6385,21 +6412,26 @@ Partial Public Class Collector
         Me.Panel_Zoom.Size = New System.Drawing.Size(120, 22)
         Me.Panel_Zoom.Name = "Panel_Zoom"
         Me.TabPageRecherches.Controls.Add(Me.Panel_Zoom)
-        Me.PictureBox_Pochette.Location = New System.Drawing.Point(608, 1313)
-        Me.PictureBox_Pochette.Size = New System.Drawing.Size(120, 22)
+        ' PictureBox_Pochette : the mount's preview, under the stamp's photo (Collector.33 gives the
+        ' photo back the height above it)
+        Me.PictureBox_Pochette.Location = New System.Drawing.Point(140, 375)
+        Me.PictureBox_Pochette.Size = New System.Drawing.Size(325, 50)
         Me.PictureBox_Pochette.Name = "PictureBox_Pochette"
-        Me.TabPageRecherches.Controls.Add(Me.PictureBox_Pochette)
+        Me.TabPage_Fiche.Controls.Add(Me.PictureBox_Pochette)
         Me.Bouton_Image2.Location = New System.Drawing.Point(900, 34)
         Me.Bouton_Image2.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Image2.Name = "Bouton_Image2"
+        Me.Bouton_Image2.Text = "Photo verso"
         Me.TabPageImport.Controls.Add(Me.Bouton_Image2)
         Me.Bouton_Image1.Location = New System.Drawing.Point(900, 60)
         Me.Bouton_Image1.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Image1.Name = "Bouton_Image1"
+        Me.Bouton_Image1.Text = "Photo recto"
         Me.TabPageImport.Controls.Add(Me.Bouton_Image1)
         Me.Bouton_Chemin_Image.Location = New System.Drawing.Point(136, 1753)
         Me.Bouton_Chemin_Image.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Chemin_Image.Name = "Bouton_Chemin_Image"
+        Me.Bouton_Chemin_Image.Text = "Photo du timbre..."
         Me.TabPageAlbums.Controls.Add(Me.Bouton_Chemin_Image)
         Me.Label_Collec_Manco_Dispo.Location = New System.Drawing.Point(136, 1608)
         Me.Label_Collec_Manco_Dispo.Size = New System.Drawing.Size(120, 22)
@@ -6493,22 +6525,27 @@ Partial Public Class Collector
         Me.Bouton_M.Location = New System.Drawing.Point(776, 1638)
         Me.Bouton_M.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_M.Name = "Bouton_M"
+        Me.Bouton_M.Text = "Mancoliste"
         Me.TabPageCatalogue.Controls.Add(Me.Bouton_M)
         Me.Bouton_D.Location = New System.Drawing.Point(8, 1668)
         Me.Bouton_D.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_D.Name = "Bouton_D"
+        Me.Bouton_D.Text = "Dispoliste"
         Me.TabPageCatalogue.Controls.Add(Me.Bouton_D)
         Me.Bouton_C.Location = New System.Drawing.Point(1030, 606)
         Me.Bouton_C.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_C.Name = "Bouton_C"
+        Me.Bouton_C.Text = "Collection"
         Me.TabPageCatalogue.Controls.Add(Me.Bouton_C)
         Me.Bouton_Précédent.Location = New System.Drawing.Point(900, 580)
         Me.Bouton_Précédent.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Précédent.Name = "Bouton_Précédent"
+        Me.Bouton_Précédent.Text = "Précédent"
         Me.TabPage_Timbre.Controls.Add(Me.Bouton_Précédent)
         Me.Bouton_Suivant.Location = New System.Drawing.Point(900, 8)
         Me.Bouton_Suivant.Size = New System.Drawing.Size(120, 22)
         Me.Bouton_Suivant.Name = "Bouton_Suivant"
+        Me.Bouton_Suivant.Text = "Suivant"
         Me.TabPagePartager.Controls.Add(Me.Bouton_Suivant)
         Me.Label_Car_Obs.Location = New System.Drawing.Point(1030, 632)
         Me.Label_Car_Obs.Size = New System.Drawing.Size(120, 22)

@@ -262,13 +262,13 @@ Public Class ImagesTests
     End Sub
 
     <Fact>
-    Public Sub SansTimbreChoisiEffacerLImageLeSignaleEtNOteRien()
+    Public Sub SansTimbreChoisiEffacerLImageNOteRien()
         Dim Photo = Photo_Recto()
         Using m As New Donnees.Messages(), f = Demarrer()
             f.Onglets.SelectedTab = f.TabPageCatalogue
             f.Btn_NEW_Collec.PerformClick()
             Assert.True(File.Exists(Photo))
-            Assert.Equal({"Vous ne pouvez pas pas générer de fichier catalogue."}, m.Textes.ToArray())
+            Assert.Equal(" Pos 1", f.Label_ListeTimbresInfoOrigine.Text)
         End Using
         File.Delete(Photo)
     End Sub
@@ -304,6 +304,47 @@ Public Class ImagesTests
                     Assert.Equal(New Size(160, 110), i.Size)
                 End Using
             Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' La photo du timbre de la page d'album se montre dans la fiche quand le pointeur entre dans la
+    ''' loupe ; un double clic l'agrandit à la taille des onglets de la fiche, le suivant la rend.
+    ''' </summary>
+    <Fact>
+    Public Sub LaPhotoDuTimbreSeMontreDansLaFicheEtSAgranditAuDoubleClic()
+        Dim Photo = Photo_Recto()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Onglets.SelectedTab = f.TabPageCatalogue
+            ' Un clic sur la photo encore vide.
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PictureBox_Timbre, {EventArgs.Empty})
+            f.Onglets.SelectedIndex = 3
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            f.Onglets.SelectedTab = f.TabPageCatalogue
+            GetType(Control).GetMethod("OnMouseEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PictureBox_Zoom, {EventArgs.Empty})
+            Attendre(Function() f.PictureBox_Timbre.Image IsNot Nothing)
+            Assert.Equal(Donnees.Dossier & "\Images\France\0001.jpg", f.PictureBox_Timbre.ImageLocation)
+            Assert.Equal(New Size(60, 40), f.PictureBox_Timbre.Image.Size)
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PictureBox_Timbre, {EventArgs.Empty})
+            ' Quatorze pas arrondis chacun : quelques pixels de moins que les onglets moins 25.
+            Assert.InRange(f.PictureBox_Timbre.Width, f.TabControl_Fiche.Width - 30, f.TabControl_Fiche.Width - 25)
+            Assert.InRange(f.PictureBox_Timbre.Height, f.TabControl_Fiche.Height - 30, f.TabControl_Fiche.Height - 25)
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PictureBox_Timbre, {EventArgs.Empty})
+            Assert.Equal(New Size(325, 325), f.PictureBox_Timbre.Size)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    ''' <summary>Le clic droit sur la photo du timbre offre de coller une image (Collector.63).</summary>
+    <Fact>
+    Public Sub LeMenuDeLaPhotoDuTimbreOffreDeColler()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Onglets.SelectedTab = f.TabPageCatalogue
+            Dim Menu = f.PictureBox_Timbre.ContextMenuStrip
+            Menu.Show(f.PictureBox_Timbre, New Point(10, 10))
+            Application.DoEvents()
+            Assert.Equal({"Coller"}, Menu.Items.Cast(Of ToolStripItem).Where(Function(i) i.Available And i.Enabled).Select(Function(i) i.Text).ToArray())
+            Menu.Close()
         End Using
     End Sub
 
