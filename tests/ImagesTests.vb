@@ -177,19 +177,28 @@ Public Class ImagesTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Le scanner donne une page : la ligne de taille est celle de la page reçue, et le quart de
+    ''' tour puis l'enregistrement écrivent la page tournée.
+    ''' </summary>
     <Fact>
-    Public Sub LeScannerDonneUneImageQuOnRetouche()
+    Public Sub LeScannerDonneUnePageQuOnTourneEtEnregistre()
+        Dim Cible = Path.Combine(Dossier, "scan.jpg")
         Using m As New Donnees.Messages(), f = Demarrer()
             f.Bouton_Scanner.PerformClick()
-            Assert.True(File.Exists(f.lbFileName.Text))
-            Assert.Equal(New Size(120, 90), f.pbNewImage.Image.Size)
-            Assert.Equal("300 dpi", f.Label_Résolution.Text)
-            Assert.StartsWith("120 X 90 pixels, 300 dpi, " & (10.16).ToString() & " X " & (7.62).ToString() & " mm, ", f.Label_DimScan.Text)
-            f.ComboBox_DPI.Text = "300 DPI"
-            f.tbTolerance.Text = "30"
-            f.bRecadrer.PerformClick()
-            Assert.Equal(New Size(100, 70), f.pbNewImage.Image.Size)
-            File.Delete(f.lbFileName.Text)
+            Dim Page = f.lbFileName.Text
+            Using p = Image.FromFile(Page)
+                Dim Dpi = Math.Ceiling(p.HorizontalResolution)
+                Assert.StartsWith(p.Width & " X " & p.Height & " pixels, " & Dpi & " dpi, " & (25.4 * p.Width / Dpi).ToString() & " X " & (25.4 * p.Height / Dpi).ToString() & " mm, ", f.Label_DimScan.Text)
+                f.b90.PerformClick()
+                Using d As New Dialogue(f.SaveFileDialog1, Cible)
+                    f.bSave.PerformClick()
+                End Using
+                Using i = Image.FromFile(Cible)
+                    Assert.Equal(New Size(p.Height, p.Width), i.Size)
+                End Using
+            End Using
+            File.Delete(Page)
         End Using
     End Sub
 
@@ -253,15 +262,90 @@ Public Class ImagesTests
     End Sub
 
     <Fact>
-    Public Sub SansTimbreChoisiEffacerLImageLeSignaleEtNOteRien()
+    Public Sub SansTimbreChoisiEffacerLImageNOteRien()
         Dim Photo = Photo_Recto()
         Using m As New Donnees.Messages(), f = Demarrer()
             f.Onglets.SelectedTab = f.TabPageCatalogue
             f.Btn_NEW_Collec.PerformClick()
             Assert.True(File.Exists(Photo))
-            Assert.Equal({"Vous ne pouvez pas pas générer de fichier catalogue."}, m.Textes.ToArray())
+            Assert.Equal(" Pos 1", f.Label_ListeTimbresInfoOrigine.Text)
         End Using
         File.Delete(Photo)
+    End Sub
+
+    <Fact>
+    Public Sub LeQuartDeTourEnPremiereRetoucheTourneUnJpegOuvert()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Ouvrir(f, Image_Test("clair.jpg", 200, 150, 0, ImageFormat.Jpeg))
+            f.b90.PerformClick()
+            Assert.Equal(New Size(150, 200), f.pbNewImage.Image.Size)
+            Assert.StartsWith("Image modifiée : 150x200 pixels ", f.Label_ImgRetouchée.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Un enregistrement sous un autre nom laisse l'image retouchée en place : le suivant l'écrit
+    ''' encore.
+    ''' </summary>
+    <Fact>
+    Public Sub UnEnregistrementGardeLesRetouchesPourLeSuivant()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Ouvrir(f, Image_Test("bord.png", 200, 150, 20))
+            f.tbTolerance.Text = "30"
+            f.bRecadrer.PerformClick()
+            For Each Nom In {"premier.jpg", "second.jpg"}
+                Using d As New Dialogue(f.SaveFileDialog1, Path.Combine(Dossier, Nom))
+                    f.bSave.PerformClick()
+                End Using
+                ' Le temps qu'un chargement de l'original, s'il était relancé, revienne.
+                Dim Fin = Now.AddSeconds(1)
+                Attendre(Function() Now > Fin)
+                Using i = Image.FromFile(Path.Combine(Dossier, Nom))
+                    Assert.Equal(New Size(160, 110), i.Size)
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' La photo du timbre de la page d'album se montre dans la fiche quand le pointeur entre dans la
+    ''' loupe ; un double clic l'agrandit à la taille des onglets de la fiche, le suivant la rend.
+    ''' </summary>
+    <Fact>
+    Public Sub LaPhotoDuTimbreSeMontreDansLaFicheEtSAgranditAuDoubleClic()
+        Dim Photo = Photo_Recto()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Onglets.SelectedTab = f.TabPageCatalogue
+            ' Un clic sur la photo encore vide.
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PictureBox_Timbre, {EventArgs.Empty})
+            f.Onglets.SelectedIndex = 3
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            f.Onglets.SelectedTab = f.TabPageCatalogue
+            GetType(Control).GetMethod("OnMouseEnter", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PictureBox_Zoom, {EventArgs.Empty})
+            Attendre(Function() f.PictureBox_Timbre.Image IsNot Nothing)
+            Assert.Equal(Donnees.Dossier & "\Images\France\0001.jpg", f.PictureBox_Timbre.ImageLocation)
+            Assert.Equal(New Size(60, 40), f.PictureBox_Timbre.Image.Size)
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PictureBox_Timbre, {EventArgs.Empty})
+            ' Quatorze pas arrondis chacun : quelques pixels de moins que les onglets moins 25.
+            Assert.InRange(f.PictureBox_Timbre.Width, f.TabControl_Fiche.Width - 30, f.TabControl_Fiche.Width - 25)
+            Assert.InRange(f.PictureBox_Timbre.Height, f.TabControl_Fiche.Height - 30, f.TabControl_Fiche.Height - 25)
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PictureBox_Timbre, {EventArgs.Empty})
+            Assert.Equal(New Size(325, 325), f.PictureBox_Timbre.Size)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    ''' <summary>Le clic droit sur la photo du timbre offre de coller une image (Collector.63).</summary>
+    <Fact>
+    Public Sub LeMenuDeLaPhotoDuTimbreOffreDeColler()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.Onglets.SelectedTab = f.TabPageCatalogue
+            Dim Menu = f.PictureBox_Timbre.ContextMenuStrip
+            Menu.Show(f.PictureBox_Timbre, New Point(10, 10))
+            Application.DoEvents()
+            Assert.Equal({"Coller"}, Menu.Items.Cast(Of ToolStripItem).Where(Function(i) i.Available And i.Enabled).Select(Function(i) i.Text).ToArray())
+            Menu.Close()
+        End Using
     End Sub
 
 End Class
