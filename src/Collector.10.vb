@@ -250,6 +250,10 @@ Partial Public Class Collector
                 FontSelection = My.Computer.Registry.GetValue(Cle_Application, "Police", Nothing)
                 If FontSelection IsNot Nothing Then ComboBox_Polices.SelectedItem = FontSelection
 
+                ' The user's name that Collector.53 keeps under "Pseudo" when it changes.
+                Dim Pseudo As Object = My.Computer.Registry.GetValue(Cle_Application, "Pseudo", Nothing)
+                If Pseudo IsNot Nothing Then Label_Compte.Text = Pseudo : TextBox_Pseudo.Text = Pseudo
+
                 Années_Timbres = My.Computer.Registry.GetValue(Cle_Application, "Defaut_Ann", Nothing)
                 Format_Moyen = My.Computer.Registry.GetValue(Cle_Application, "Defaut_MedFormat", Nothing)
                 Années_Feuilles = My.Computer.Registry.GetValue(Cle_Application, "Defaut_Series_Ann", Nothing)

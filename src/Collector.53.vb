@@ -30,9 +30,10 @@ Partial Public Class Collector
         뀶(Nothing, Nothing)
     End Sub
 
-    ' Run after the user's name changes. No file defines it and no twin was found, so it does
-    ' nothing yet.
+    ' Run after the user's name changes: the name is kept under the program's registry key,
+    ' value "Pseudo", and the start (Collector.10) gives it back.
     Private Sub 뀶(ByVal e As Object, ByVal o As System.EventArgs)
+        My.Computer.Registry.SetValue(Cle_Application, "Pseudo", Label_Compte.Text)
     End Sub
 #End Region
 #Region "Information Image"

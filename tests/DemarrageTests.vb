@@ -138,4 +138,35 @@ Public Class DemarrageTests
         Assert.Equal(File.ReadAllBytes(Path.Combine(Donnees.Dossier, "Classeur0.mdb")), File.ReadAllBytes(Path.Combine(Donnees.Dossier, "Timbres.mdb")))
     End Sub
 
+    <Fact>
+    Public Sub LeNomDeLUtilisateurChangeRevientAuDemarrageSuivant()
+        ConnecteIlYATroisJours()
+        Using m As New Donnees.Messages()
+            Using f As New Global.Collector.Collector()
+                f.Show()
+                Application.DoEvents()
+                ' La boîte de saisie (InputBox) de l'étiquette du nom reçoit le nouveau nom, puis OK.
+                Dim t As New Timer With {.Interval = 50}
+                AddHandler t.Tick, Sub()
+                                       For Each g As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                           If g IsNot f AndAlso g.Controls.OfType(Of TextBox).Any() Then
+                                               g.Controls.OfType(Of TextBox).First().Text = "Marcel"
+                                               g.Controls.OfType(Of Button).First().PerformClick()
+                                           End If
+                                       Next
+                                   End Sub
+                t.Start()
+                GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Label_Compte, {EventArgs.Empty})
+                t.Stop()
+                f.Close()
+            End Using
+            Using f As New Global.Collector.Collector()
+                f.Show()
+                Application.DoEvents()
+                Assert.Equal("Marcel", f.Label_Compte.Text)
+                Assert.Equal("Marcel", f.TextBox_Pseudo.Text)
+            End Using
+        End Using
+    End Sub
+
 End Class
