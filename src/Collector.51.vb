@@ -459,12 +459,16 @@ Partial Public Class Collector
         End If
     End Sub
 
+    ''' <summary>
+    ''' Refresh after stamps are removed from the Mancoliste or the Dispoliste: the selection
+    ''' handler of that list, as the Collection's removal calls Choix_pays_mat at the same place.
+    ''' </summary>
+    Private Sub Création_Catalogue_Pssl_rapide()
+        If Type_Catalogue = Collector.résEtg.Code_Langue(132) Then Click_sur_code_pays(Nothing, Nothing) Else Click_sur_numéro_de_catalogue(Nothing, Nothing)
+    End Sub
+
     ' The routines below are called here and defined in no file; nothing shows what they do, so
     ' they do nothing.
-
-    ''' <summary>Refresh after stamps are removed from the Mancoliste or the Dispoliste.</summary>
-    Private Sub Création_Catalogue_Pssl_rapide()
-    End Sub
 
     ''' <summary>Display refresh when the collection list is left empty.</summary>
     Private Sub Ajout_Palette_Standard(ByVal e As Object, ByVal o As EventArgs)

@@ -775,7 +775,8 @@ Partial Public Class Collector
 
     End Sub
 
-    ' Refreshers this file calls that no file defines and no twin matches; they do nothing yet.
+    ' TotalCountBis, UpdateSelectionCount and CostsComBoxActivatedDiscount: refreshers this file
+    ' calls that no file defines and no twin matches; nothing shows what they do, so they do nothing.
     ' TotalCountBis: the totals, when the collection list has emptied.
     Private Sub TotalCountBis()
     End Sub
@@ -785,14 +786,18 @@ Partial Public Class Collector
     End Sub
 
     ' ShowTimbresSelection, ShowTransportSelection, ShowDatamatrixSelection: the display of the
-    ' Collection, Mancoliste or Dispoliste list after its selection was inverted.
+    ' Collection, Mancoliste or Dispoliste list after its selection was inverted, as the C, M and
+    ' D buttons (Collector.53) show it before the same selection handlers.
     Private Sub ShowTimbresSelection(ByVal Liste As System.Windows.Forms.ListBox)
+        Changer_Type_Affichage(Texts.Literals.AreaTimbres)
     End Sub
 
     Private Sub ShowTransportSelection(ByVal Liste As System.Windows.Forms.ListBox)
+        Changer_Type_Affichage(Texts.Literals.AreaTransport)
     End Sub
 
     Private Sub ShowDatamatrixSelection(ByVal Liste As System.Windows.Forms.ListBox)
+        Changer_Type_Affichage(Texts.Literals.AreaDatamatrix)
     End Sub
 
     ' CostsComBoxActivatedDiscount: the refresh after the prices of the result grid were recomputed.

@@ -358,4 +358,18 @@ Public Class CollectionsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub InverserLaSelectionDeLaMancolisteLaMontreCommeSonBouton()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot) VALUES (1, 'France', '10', 2000, 'T.P'), (2, 'France', '11', 2000, 'T.P')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Liste(f, f.ListBox_Mancoliste, f.ListBox_Clés_Mancoliste, "뀭뀔", 1, 2)
+            Poser(f, "뀭꿿", "Special_TP")
+            f.ListBox_Mancoliste.SetSelected(0, True)
+            f.ToolStripMenu_Inverser.PerformClick()
+            Assert.Equal({"11"}, f.ListBox_Mancoliste.SelectedItems.Cast(Of Object).ToArray())
+            ' La Mancoliste est montrée comme par son bouton M, avec son total.
+            Assert.Equal("2 photos dans la collection.", f.Total_Timbre.Text)
+        End Using
+    End Sub
+
 End Class
