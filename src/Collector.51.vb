@@ -467,12 +467,17 @@ Partial Public Class Collector
         If Type_Catalogue = Collector.résEtg.Code_Langue(132) Then Click_sur_code_pays(Nothing, Nothing) Else Click_sur_numéro_de_catalogue(Nothing, Nothing)
     End Sub
 
+    ''' <summary>
+    ''' Display when the collection list is left empty: the Collection's view ("Standard"), which
+    ''' a reselection in that list gives otherwise (Choix_pays_mat).
+    ''' </summary>
+    Private Sub Ajout_Palette_Standard(ByVal e As Object, ByVal o As EventArgs)
+        뀭꿿 = "Standard"
+        Changer_Type_Affichage(뀭꿿)
+    End Sub
+
     ' The routines below are called here and defined in no file; nothing shows what they do, so
     ' they do nothing.
-
-    ''' <summary>Display refresh when the collection list is left empty.</summary>
-    Private Sub Ajout_Palette_Standard(ByVal e As Object, ByVal o As EventArgs)
-    End Sub
 
     ''' <summary>Removal used when the catalogue model is entry 3.</summary>
     Private Sub Recherche_timbres_dansListe()

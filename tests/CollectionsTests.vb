@@ -372,4 +372,21 @@ Public Class CollectionsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LaCollectionVideeParUnDoubleClicEstMontree()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, NombreTotal, NombreOblitere, Etat, Prix) VALUES (1, 'France', '10', 2000, 1, 0, '0000010000', 5)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Catalogue(f, "France", "2000", "10")
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1)
+            Poser(f, "뀭꿛", New Object() {1L})
+            f.Liste_Timbres.SetSelected(0, True)
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Liste_Timbres, {EventArgs.Empty})
+            ' Le dernier timbre de la Collection retiré : le timbre reste choisi au catalogue et la
+            ' Collection, vide, est montrée.
+            Assert.Empty(f.Liste_Timbres2.Items)
+            Assert.Equal(0, f.Liste_Timbres.SelectedIndex)
+            Assert.Equal("0 photos triées.", f.Total_Timbre.Text)
+        End Using
+    End Sub
+
 End Class
