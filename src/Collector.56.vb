@@ -718,7 +718,8 @@ Partial Public Class Collector
         End Select
     End Sub
 
-    ' Routines this file calls that no file defines and no twin matches; they do nothing yet.
+    ' Routines this file calls that no file defines and no twin matches; nothing shows what they
+    ' do, so they do nothing.
     ' TextBoxModifNom4_TextChanged: the change handler of TextBox_DimensionsProposées.
     Private Sub TextBoxModifNom4_TextChanged(ByVal e As Object, ByVal o As EventArgs)
     End Sub

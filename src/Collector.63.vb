@@ -711,7 +711,7 @@ End Sub
 	End Sub
 
 	' Shows the pasted picture again in the given zoom mode. No file defines it and no twin was
-	' found, so it does nothing yet.
+	' found, and its callers pass it only a hidden text ("5357"), so it does nothing.
 	Private Sub ChangeTypeZoom(ByVal Type As String)
 	End Sub
 
