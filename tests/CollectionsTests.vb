@@ -418,4 +418,35 @@ Public Class CollectionsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub InverserLaSelectionDeLaMancolisteLaMontreCommeSonBouton()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, Lot) VALUES (1, 'France', '10', 2000, 'T.P'), (2, 'France', '11', 2000, 'T.P')")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Liste(f, f.ListBox_Mancoliste, f.ListBox_Clés_Mancoliste, "뀭뀔", 1, 2)
+            Poser(f, "뀭꿿", "Special_TP")
+            f.ListBox_Mancoliste.SetSelected(0, True)
+            f.ToolStripMenu_Inverser.PerformClick()
+            Assert.Equal({"11"}, f.ListBox_Mancoliste.SelectedItems.Cast(Of Object).ToArray())
+            ' La Mancoliste est montrée comme par son bouton M, avec son total.
+            Assert.Equal("2 photos dans la collection.", f.Total_Timbre.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LaCollectionVideeParUnDoubleClicEstMontree()
+        Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Année, NombreTotal, NombreOblitere, Etat, Prix) VALUES (1, 'France', '10', 2000, 1, 0, '0000010000', 5)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Catalogue(f, "France", "2000", "10")
+            Liste(f, f.Liste_Timbres2, f.ListBox_Clés_Collection, "뀭꿤", 1)
+            Poser(f, "뀭꿛", New Object() {1L})
+            f.Liste_Timbres.SetSelected(0, True)
+            GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Liste_Timbres, {EventArgs.Empty})
+            ' Le dernier timbre de la Collection retiré : le timbre reste choisi au catalogue et la
+            ' Collection, vide, est montrée.
+            Assert.Empty(f.Liste_Timbres2.Items)
+            Assert.Equal(0, f.Liste_Timbres.SelectedIndex)
+            Assert.Equal("0 photos triées.", f.Total_Timbre.Text)
+        End Using
+    End Sub
+
 End Class
