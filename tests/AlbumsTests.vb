@@ -276,16 +276,15 @@ Public Class AlbumsTests
         Donnees.Executer("INSERT INTO Timbres (Pays, Numero, Année, Page, Position, Taille, NombreTotal, NombreOblitere) VALUES ('Italie', '0003', 1961, '1', '20-30', '25-30', 1, 0)")
         Using m As New Donnees.Messages(), f = Demarrer()
             f.ListBox_PaysAlbum.SelectedItem = "Italie"
-            ' Un classeur vide : les listes du catalogue n'ont rien, l'onglet des albums se vide.
+            ' Un timbre d'un nouveau pays ajouté par la fiche : le catalogue se recharge sans choix.
             f.Onglets.SelectedIndex = 1
-            f.Liste_Pays.Items.Clear()
-            f.Liste_Lots_Thèmes.Items.Clear()
+            f.ComboBox_Pays.Text = "Monaco"
+            f.TextBox_Année.Text = "1975"
+            f.TextBox_Numero_Timbre.Text = "1001"
+            f.Bouton_Ajouter.PerformClick()
+            ' L'onglet des albums relit ses pays et reprend son dernier choix.
             f.Onglets.SelectedIndex = 3
-            Assert.Empty(f.ListBox_PaysAlbum.Items)
-            ' Le catalogue rechargé, sans choix : l'onglet des albums reprend son dernier pays.
-            f.Onglets.SelectedIndex = 1
-            GetType(Global.Collector.Collector).GetMethod("Chargement_Choix", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing)
-            f.Onglets.SelectedIndex = 3
+            Assert.True(f.ListBox_PaysAlbum.Items.Contains("Monaco"))
             Assert.Equal("Italie", f.ListBox_PaysAlbum.SelectedItem)
             Assert.Empty(m.Textes)
         End Using

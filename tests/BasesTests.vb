@@ -233,11 +233,21 @@ Public Class BasesTests
         End Sub
     End Class
 
-    ''' <summary>La sélection courante telle qu'une recherche la laisse (Collector.16, 20 : zp).</summary>
+    ''' <summary>
+    ''' La sélection d'une recherche (Collector.20 : zp) : le pays choisi dans l'onglet des
+    ''' recherches, tous ses lots, les numéros qui commencent par 1 ; puis l'onglet des bases.
+    ''' </summary>
     Private Shared Sub Selection(ByVal f As Global.Collector.Collector, ByVal Pays As String)
-        f.ListBox_Pays_Lots.Items.AddRange({"Belgique", "France"})
+        f.Onglets.SelectedTab = f.TabPageRecherches
+        Application.DoEvents()
         f.ListBox_Pays_Lots.SelectedItem = Pays
-        GetType(Global.Collector.Collector).GetField("zp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, Global.Collector.uSQL.uAllFields & "Pays = '" & Pays & "' ORDER BY Numero")
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.ListBox_Pays_Lots, {EventArgs.Empty})
+        f.ListBox_Années.ClearSelected()
+        f.ListBox_Années.SelectedIndex = 0
+        f.ListBox_Recherches.SelectedIndex = 17
+        f.Texte_NumeroLot.Text = "1*"
+        f.Bouton_Rechercher.PerformClick()
+        OngletBases(f)
     End Sub
 
     <Fact>
@@ -247,7 +257,6 @@ Public Class BasesTests
         Using m As New Donnees.Messages(), d As New Fichiers(), f = Demarrer()
             ' Le nom proposé : le pays, le type d'exportation et la date du jour.
             Nom = "France_Collection_" & FormatDateTime(Today, DateFormat.ShortDate).Replace("/", "_")
-            OngletBases(f)
             Selection(f, "France")
             f.Bouton_Exportmdb.PerformClick()
             Assert.EndsWith(Nom & ".mdb", f.SaveFileDialog1.FileName)
@@ -269,7 +278,6 @@ Public Class BasesTests
         Dim Nom As String
         Using m As New Donnees.Messages(), d As New Fichiers(), f = Demarrer()
             Nom = "France_Mancoliste_" & FormatDateTime(Today, DateFormat.ShortDate).Replace("/", "_")
-            OngletBases(f)
             Selection(f, "France")
             f.ComboBox_Filtrer_Exporter_MC.SelectedIndex = 1
             f.Bouton_Exportmdb.PerformClick()

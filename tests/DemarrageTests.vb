@@ -150,7 +150,7 @@ Public Class DemarrageTests
                 AddHandler t.Tick, Sub()
                                        For Each g As Form In Application.OpenForms.Cast(Of Form).ToList()
                                            If g IsNot f AndAlso g.Controls.OfType(Of TextBox).Any() Then
-                                               g.Controls.OfType(Of TextBox).First().Text = "Marcel"
+                                               g.Controls.OfType(Of TextBox).First().Text = "  Jean de la Fontaine et ses fables  "
                                                g.Controls.OfType(Of Button).First().PerformClick()
                                            End If
                                        Next
@@ -158,13 +158,15 @@ Public Class DemarrageTests
                 t.Start()
                 GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Label_Compte, {EventArgs.Empty})
                 t.Stop()
+                ' Sans les espaces autour, limité à 20 caractères.
+                Assert.Equal("Jean de la Fontaine ", f.TextBox_Pseudo.Text)
                 f.Close()
             End Using
             Using f As New Global.Collector.Collector()
                 f.Show()
                 Application.DoEvents()
-                Assert.Equal("Marcel", f.Label_Compte.Text)
-                Assert.Equal("Marcel", f.TextBox_Pseudo.Text)
+                Assert.Equal("Jean de la Fontaine ", f.Label_Compte.Text)
+                Assert.Equal("Jean de la Fontaine ", f.TextBox_Pseudo.Text)
             End Using
         End Using
     End Sub

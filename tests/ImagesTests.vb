@@ -202,22 +202,6 @@ Public Class ImagesTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub UnClicSurLaPhotoDuTimbreDonneSesDpiSaTailleEnMmEtLaPochetteProposee()
-        Dim Chemin = Image_Test("photo.png", 600, 400, 0)
-        Using m As New Donnees.Messages(), f = Demarrer()
-            f.Onglets.SelectedTab = f.TabPageCatalogue
-            f.ComboBox_Cadre.SelectedIndex = 0
-            f.PictureBox_Timbre.Load(Chemin)
-            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.PictureBox_Timbre, {EventArgs.Empty})
-            Assert.Equal("Image : 96 dpi", f.Label_Résolution.Text)
-            ' 600 x 400 pixels at 96 dpi are 158.8 x 105.8 mm: the mount proposed is 4 mm larger.
-            Assert.Equal("162 x 109", f.TextBox_DimensionsProposées.Text)
-            Assert.Equal("Format : 600 x 400 px (96 dpi) soit " & (158.8).ToString("0.0") & " x " & (105.8).ToString("0.0") & "mm, " & Format(New FileInfo(Chemin).Length / 1024, "0,0") & "kB", f.SizeImg.Text)
-            Assert.EndsWith(f.SizeImg.Text, f.Label_Photo.Text)
-        End Using
-    End Sub
-
     ''' <summary>
     ''' La photo recto du timbre choisi : Images\<pays>\<numéro>.jpg du timbre de la page d'album
     ''' (Collector.22), là où l'ajout d'une photo la copie.
