@@ -753,7 +753,7 @@ Partial Public Class Collector
         ' This reopen is needed because the Using block above disposed the shared connection.
         BddTimbres = New OleDbConnection(Texts.Literals.DbConnectionString)
         BddTimbres.Open()
-        CostsComBoxActivatedDiscount()
+        Lire_Timbres_Recherche()
         Me.Cursor = Cursors.Default
 
     End Sub
@@ -776,7 +776,7 @@ Partial Public Class Collector
 
     End Sub
 
-    ' TotalCountBis, UpdateSelectionCount and CostsComBoxActivatedDiscount: refreshers this file
+    ' TotalCountBis and UpdateSelectionCount: refreshers this file
     ' calls that no file defines and no twin matches; nothing shows what they do, so they do nothing.
     ' TotalCountBis: the totals, when the collection list has emptied.
     Private Sub TotalCountBis()
@@ -799,10 +799,6 @@ Partial Public Class Collector
 
     Private Sub ShowDatamatrixSelection(ByVal Liste As System.Windows.Forms.ListBox)
         Changer_Type_Affichage(Texts.Literals.AreaDatamatrix)
-    End Sub
-
-    ' CostsComBoxActivatedDiscount: the refresh after the prices of the result grid were recomputed.
-    Private Sub CostsComBoxActivatedDiscount()
     End Sub
 
 End Class

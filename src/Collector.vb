@@ -2564,7 +2564,7 @@ Partial Public Class Collector
         '
         'Menu_Grille_Timbre : menu of the result grid (Collector.32 and .33 handlers)
         '
-        Me.Menu_Grille_Timbre.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripGrille_Afficher, Me.ToolStripGrille_AjoutNeuf, Me.ToolStripGrille_AjoutOblit, Me.ToolStripGrille_NeufTous, Me.ToolStripGrille_OblitTous, Me.ToolStripGrille_SoustraireNeufTous, Me.ToolStripGrille_SoustraireOblitTous})
+        Me.Menu_Grille_Timbre.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripGrille_Afficher, Me.ToolStripGrille_AjoutNeuf, Me.ToolStripGrille_AjoutOblit, Me.ToolStripGrille_NeufTous, Me.ToolStripGrille_OblitTous, Me.ToolStripGrille_SoustraireNeufTous, Me.ToolStripGrille_SoustraireOblitTous, Me.ToolStripComboBox2, Me.ToolStripMenuItem36})
         Me.Menu_Grille_Timbre.Name = "Menu_Grille_Timbre"
         Me.ToolStripGrille_Afficher.Name = "ToolStripGrille_Afficher"
         Me.ToolStripGrille_Afficher.Text = "Afficher le timbre dans le catalogue"
@@ -6578,6 +6578,7 @@ Partial Public Class Collector
         Me.TabPage_Timbre.Controls.Add(Me.CheckBox_Rech_Photos)
         Me.AffecterLesPrixÀLaCollectionToolStripMenuItem.Name = "AffecterLesPrixÀLaCollectionToolStripMenuItem"
         Me.ToolStripMenuItem36.Name = "ToolStripMenuItem36"
+        Me.ToolStripMenuItem36.Text = "Affecter les prix"
         Me.CheckBox_Rechercher.Location = New System.Drawing.Point(900, 632)
         Me.CheckBox_Rechercher.Size = New System.Drawing.Size(120, 22)
         Me.CheckBox_Rechercher.Name = "CheckBox_Rechercher"

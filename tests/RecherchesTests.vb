@@ -341,4 +341,20 @@ Public Class RecherchesTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LesPrixAffectesSuiventLeTauxChoisiEtLaGrilleEstRelue()
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 17, "1*")
+            ' Le menu de la grille (clic droit) : 50 % des cotes ; le 12 a 2 neufs cotés 2 et 1
+            ' oblitéré coté 1, le 13 aucun timbre.
+            Assert.True(f.DataGrid_Listes.ContextMenuStrip.Items.Contains(f.ToolStripMenuItem36))
+            f.ToolStripComboBox2.SelectedIndex = 3
+            f.ToolStripMenuItem36.PerformClick()
+            Assert.Equal(2.5, CDbl(Lire("SELECT Prix FROM Timbres WHERE Clef = 1")))
+            Assert.Equal(0.0, CDbl(Lire("SELECT Prix FROM Timbres WHERE Clef = 2")))
+            Assert.Equal(2.5D, CDec(f.DataGrid_Listes.Item(7, 0).Value))
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
 End Class
