@@ -1403,7 +1403,6 @@ Partial Public Class Collector
         Me.TabPageCatalogue.Controls.Add(Me.Bouton_Ajouter)
         Me.TabPageCatalogue.Controls.Add(Me.Bouton_Modifier)
         Me.TabPageCatalogue.Controls.Add(Me.Bouton_Supprimer)
-        Me.TabPageCatalogue.Controls.Add(Me.Label_ListeTimbresInfoOrigine)
         Me.TabPageCatalogue.Controls.Add(Me.Commentaire3TB)
         Me.TabPageCatalogue.Controls.Add(Me.Nombre_Lot)
         Me.TabPageCatalogue.Controls.Add(Me.Nombre_Timbre)
@@ -2201,9 +2200,10 @@ Partial Public Class Collector
         'Photo_Primaire
         '
         '
-        'Label_ListeTimbresInfoOrigine
+        'Label_ListeTimbresInfoOrigine : the help and message line of every page (the handlers of all
+        ' the areas write to it), under the tabs
         '
-        Me.Label_ListeTimbresInfoOrigine.Location = New System.Drawing.Point(238, 346)
+        Me.Label_ListeTimbresInfoOrigine.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Label_ListeTimbresInfoOrigine.Size = New System.Drawing.Size(440, 22)
         Me.Label_ListeTimbresInfoOrigine.Name = "Label_ListeTimbresInfoOrigine"
         '
@@ -6672,6 +6672,7 @@ Partial Public Class Collector
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1024, 700)
         Me.Controls.Add(Me.Onglets)
+        Me.Controls.Add(Me.Label_ListeTimbresInfoOrigine)
         Me.Name = "Collector"
         Me.Text = "Collector"
         Me.Onglets.ResumeLayout(False)

@@ -264,6 +264,7 @@ Public Class AlbumsTests
             f.ButtonEnregistrer__TextDescriMini.PerformClick()
             Assert.Equal("France|1960", Lire("SELECT txt_1 || '|' || txt_3 FROM Timbres WHERE Numero = '0001'"))
             Assert.Equal(Global.Collector.TextesAlbumPage.Enregistrement_Fait, f.Label_ListeTimbresInfoOrigine.Text)
+            Assert.True(f.Label_ListeTimbresInfoOrigine.Visible)
             Assert.Equal("France", f.Liste_Pays.SelectedItem)
             Assert.Equal(0, f.ListBox_PagesAlbum.SelectedIndex)
             Assert.Equal(0, f.List_Timbres.SelectedIndex)
