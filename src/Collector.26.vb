@@ -463,10 +463,11 @@ Partial Public Class Collector
 
     ''' <summary>
     ''' Fills Choix_edition_sort with the distinct numbers of the LOTS rows that match Condition (one
-    ''' parameter, Valeur), as Double so that IndexOf(CDbl(...)) finds them.
+    ''' parameter, Valeur), as Double so that IndexOf(CDbl(...)) finds them; the entries of the
+    ''' number listed before go with the old numbers.
     ''' </summary>
     Private Sub Affichage_grille_numeros(ByVal Condition As String, ByVal Valeur As String)
-        Choix_edition_sort.Items.Clear()
+        Affichage_grille_vide()
         Dim Commande As OleDbCommand = BddTimbres.CreateCommand()
         Commande.CommandText = "SELECT DISTINCT Choix_edition_sort FROM LOTS WHERE " & Condition & " AND Choix_edition_sort IS NOT NULL ORDER BY Choix_edition_sort"
         Commande.Parameters.AddWithValue("Valeur", Valeur)

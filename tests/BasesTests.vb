@@ -339,6 +339,21 @@ Public Class BasesTests
     End Sub
 
     <Fact>
+    Public Sub LesNumerosDUnLotRemplacentLesEntreesDuNumeroDuPaysChoisiAvant()
+        Donnees.Executer("INSERT INTO LOTS (Pays, [Lot/Annee- jour], Choix_edition_sort) VALUES ('Portugal', '1991', 2), ('Portugal', '1992', 2), (NULL, 'Europa', 1)")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            OngletBases(f)
+            f.Choix_Pays_Collec.SelectedItem = "Portugal"
+            f.Choix_edition_sort.SelectedIndex = 0
+            Assert.Equal({"1991", "1992"}, Elements(f.Liste_actualites))
+            f.Lot_Collec.SelectedItem = "Europa"
+            Assert.Equal(New Object() {1.0}, Elements(f.Choix_edition_sort))
+            Assert.Empty(Elements(f.Liste_actualites))
+            Assert.Empty(Elements(f.Liste_actualites_valeurs))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UneBaseIlisibleAnnonceQueLaSauvegardeDuClasseurLaRestaurera()
         File.Copy(Chemin("Timbres.mdb"), Chemin("Classeur0.mdb"))
         File.WriteAllText(Chemin("Timbres.mdb"), "illisible")
