@@ -248,6 +248,7 @@ Partial Public Class Collector
             End If
             Lire_Timbres_Recherche()
         ElseIf ListBox_Recherches.SelectedIndex = 19 And ListBox_Pays_Lots.SelectedIndex < Val(TextBox_Nb_Pays.Text) Then
+            _Operand = Format(CDate(_Operand), uSQL.uFormatDate)
 
             If CType(ListBox_Années.SelectedItem, String) <> uSQL.cAllFields Then
 
@@ -264,6 +265,7 @@ Partial Public Class Collector
             End If
             Lire_Timbres_Recherche()
         ElseIf ListBox_Recherches.SelectedIndex = 19 And ListBox_Pays_Lots.SelectedIndex >= Val(TextBox_Nb_Pays.Text) Then
+            _Operand = Format(CDate(_Operand), uSQL.uFormatDate)
 
             If CType(ListBox_Années.SelectedItem, String) <> uSQL.cAllFields Then
                 zp = CType( _
@@ -582,7 +584,7 @@ Partial Public Class Collector
         ElseIf ListBox_Recherches.SelectedIndex = 29 And ListBox_Pays_Lots.SelectedIndex < Val(TextBox_Nb_Pays.Text) Then
 
             If IsDate(_Operand) Then
-                _Operand = CDate(_Operand)
+                _Operand = Format(CDate(_Operand), uSQL.uFormatDate)
                 If CType(ListBox_Années.SelectedItem, String) <> uSQL.cAllFields Then
 
                     zp = CType( _
@@ -603,7 +605,7 @@ Partial Public Class Collector
         ElseIf ListBox_Recherches.SelectedIndex = 29 And ListBox_Pays_Lots.SelectedIndex >= Val(TextBox_Nb_Pays.Text) Then
 
             If IsDate(_Operand) Then
-                _Operand = CDate(_Operand)
+                _Operand = Format(CDate(_Operand), uSQL.uFormatDate)
                 If CType(ListBox_Années.SelectedItem, String) <> uSQL.cAllFields Then
                     zp = CType( _
                         AllFields + uSQL.uAndNotLike + GetStringSQL(CType(ListBox_Pays_Lots.SelectedItem, String)) + uSQL.uAndLike2 + Fields + uSQL.uNotEqualDate + _
@@ -625,7 +627,7 @@ Partial Public Class Collector
         ElseIf ListBox_Recherches.SelectedIndex = 30 And ListBox_Pays_Lots.SelectedIndex < Val(TextBox_Nb_Pays.Text) Then
 
             If IsDate(_Operand) Then
-                _Operand = CDate(_Operand)
+                _Operand = Format(CDate(_Operand), uSQL.uFormatDate)
                 If CType(ListBox_Années.SelectedItem, String) <> uSQL.cAllFields Then
 
                     zp = CType( _
@@ -645,7 +647,7 @@ Partial Public Class Collector
 
         ElseIf ListBox_Recherches.SelectedIndex = 30 And ListBox_Pays_Lots.SelectedIndex >= Val(TextBox_Nb_Pays.Text) Then
             If IsDate(_Operand) Then
-                _Operand = CDate(_Operand)
+                _Operand = Format(CDate(_Operand), uSQL.uFormatDate)
                 If CType(ListBox_Années.SelectedItem, String) <> uSQL.cAllFields Then
                     zp = CType( _
                         AllFields + uSQL.uAndNotLike + GetStringSQL(CType(ListBox_Pays_Lots.SelectedItem, String)) + uSQL.uAndLike2 + Fields + uSQL.uNotGreaterDate + _

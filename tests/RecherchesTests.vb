@@ -123,7 +123,8 @@ Public Class RecherchesTests
     <InlineData(25, "1F RÔUGÉ", "12")>
     <InlineData(28, "13"",""7"",""12", "12|13")>
     <InlineData(29, "05/05/1990", "12")>
-    <InlineData(30, "05/05/1990", "13")>
+    <InlineData(19, "01/06/1990", "12")>
+    <InlineData(30, "01/06/1990", "13")>
     <InlineData(30, "31/12/1990", "13")>
     <InlineData(9, "MAR*", "12")>
     <InlineData(10, "mar*", "13")>

@@ -103,6 +103,8 @@ Public NotInheritable Class uSQL
     Public Const uGreaterDate As String = " AND (DateTimbre > #"
     Public Const uGreaterDate2 As String = " AND (DateTimbre > #"
     Public Const uNotGreaterDate As String = " AND (DateTimbre > #"
+    ' La date saisie (types 19, 29, 30) s'écrit entre les # mois d'abord, dans l'ordre où Jet la lit.
+    Public Const uFormatDate As String = "MM\/dd\/yyyy"
 
     ' Fins de requête : après un texte, une date, un nombre ; tri des timbres trouvés.
     Public Const iL As String = "') ORDER BY Année, Numero"
