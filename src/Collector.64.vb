@@ -120,14 +120,16 @@ Partial Public Class Collector
 
     ''' <summary>
     ''' The statistics' agent list takes the activities of the lines as it opens, as the line-entry
-    ''' list does (Collector.41).
+    ''' list does (Collector.41); so does the attachments list, after its months, whose activities
+    ''' ClickVoirPJ finds in the agent list.
     ''' </summary>
-    Private Sub ChargeAgent(ByVal sender As Object, ByVal e As System.EventArgs) Handles Agent.DropDown
+    Private Sub ChargeAgent(ByVal sender As Object, ByVal e As System.EventArgs) Handles Agent.DropDown, CmbPj.DropDown
         Dim Requete As OleDbCommand = BddTimbres.CreateCommand()
         Requete.CommandText = CommandePays
         Dim Reader As OleDbDataReader = Requete.ExecuteReader()
         Do While Reader.Read()
             If Not IsDBNull(Reader.GetValue(0)) And Agent.Items.IndexOf(Reader.GetValue(0)) = -1 Then Agent.Items.Add(Reader.GetValue(0))
+            If Not IsDBNull(Reader.GetValue(0)) And CmbPj.Items.IndexOf(Reader.GetValue(0)) = -1 Then CmbPj.Items.Add(Reader.GetValue(0))
         Loop
         Reader.Close()
     End Sub

@@ -192,6 +192,25 @@ Public Class BudgetTests
     End Sub
 
     <Fact>
+    Public Sub LesPiecesJointesDUneActiviteSontRangeesCommeCellesDUnMois()
+        TroisLignes()
+        Donnees.Executer("UPDATE Activites SET Activite = 'Neuf', PieceJointe = 'Recu.pdf' WHERE Clef IN (1, 3)")
+        Dim Neuf = Path.Combine(Donnees.Dossier, "PJ", "Neuf")
+        Directory.CreateDirectory(Neuf)
+        File.WriteAllText(Path.Combine(Neuf, "Recu.pdf"), "r")
+        File.WriteAllText(Path.Combine(Neuf, "Ancienne.pdf"), "a")
+        Using m As New Donnees.Messages(), f = OngletBudget()
+            GetType(ComboBox).GetMethod("OnDropDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.CmbPj, {EventArgs.Empty})
+            Assert.Equal({"Décembre", "Divers", "Neuf"}, f.CmbPj.Items.Cast(Of Object).Skip(12).ToArray())
+            f.CmbPj.SelectedItem = "Neuf"
+            f.Bouton_VoirPJ.PerformClick()
+            Assert.Equal({"2 pièce(s) jointe(s) trouvée(s).", "Pièces jointes enregistrées plusieurs fois :" & vbCrLf & "Recu.pdf"}, m.Textes)
+        End Using
+        Assert.True(File.Exists(Path.Combine(Neuf, "Recu.pdf")))
+        Assert.True(File.Exists(Path.Combine(Donnees.Dossier, "PJ", "Orphelins_Neuf", "Ancienne.pdf")))
+    End Sub
+
+    <Fact>
     Public Sub SansPieceJointeLeRangementSArreteSurUnMessage()
         Using m As New Donnees.Messages(), f = OngletBudget()
             f.CmbPj.SelectedItem = "Avril"
