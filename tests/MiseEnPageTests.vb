@@ -30,6 +30,10 @@ Public Class MiseEnPageTests
     ''' <summary>Démarre le programme et choisit sur l'onglet des albums l'album France et sa page.</summary>
     Private Sub Demarrer(Optional ByVal Page As String = "1")
         f = Global.Collector.My.MyProject.Forms.Collector
+        ' Mono places each new window of the test process 22 px further than the last one: the main
+        ' window goes where the program's own start puts it, (22, 22), before its Load places this one.
+        f.StartPosition = FormStartPosition.Manual
+        f.Location = New Drawing.Point(22, 22)
         f.Show()
         Application.DoEvents()
         ' Mono's stand-in browser (Mono.NullBrowser) navigates only once its engine is marked
