@@ -98,6 +98,7 @@ Public Class Dialogue
     Private ReadOnly Boite As FileDialog
     Private ReadOnly Chemin As String
     Private WithEvents Minuterie As New Timer With {.Interval = 50}
+    Private Attente As Integer
     Public Sub New(ByVal Boite As FileDialog, ByVal Chemin As String)
         Me.Boite = Boite : Me.Chemin = Chemin
         Minuterie.Start()
@@ -108,6 +109,10 @@ Public Class Dialogue
     Private Sub Minuterie_Tick(sender As Object, e As EventArgs) Handles Minuterie.Tick
         Dim Nom = CType(Champ("fileNameComboBox"), ComboBox)
         If Nom IsNot Nothing AndAlso Nom.FindForm() IsNot Nothing AndAlso Nom.FindForm().Visible Then
+            ' Mono makes the thumbnails of a folder's pictures on another thread, which the
+            ' closing of the box waits for while that thread waits for this one: half a second first.
+            Attente += 1
+            If Attente < 10 Then Exit Sub
             Minuterie.Stop()
             Nom.Text = Chemin
             CType(Champ("openSaveButton"), Button).PerformClick()
