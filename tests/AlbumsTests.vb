@@ -19,7 +19,7 @@ Public Class AlbumsTests
             If File.Exists(f) Then File.Delete(f)
         Next
         ' Une connexion à Internet il y a trois jours : la base s'ouvre au démarrage.
-        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("yyyy-MM-dd"))
         Donnees.Executer("INSERT INTO Timbres (Pays, Lot, Numero, Année, Page, Position, Taille, NombreTotal, NombreOblitere, Description) VALUES " &
                          "('France', NULL, '0001', 1960, '1', '20-30', '25-30', 1, 0, 'Marianne'), ('France', NULL, '0002', 1960, '2', '60-30', '25-30', 1, 1, 'Semeuse')")
     End Sub

@@ -18,7 +18,7 @@ Public Class BasesTests
 
     ''' <summary>Démarre derrière la licence (une connexion il y a trois jours), la base ouverte.</summary>
     Private Shared Function Demarrer() As Global.Collector.Collector
-        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("yyyy-MM-dd"))
         Dim f As New Global.Collector.Collector()
         f.Show()
         Application.DoEvents()

@@ -11,7 +11,7 @@ Public Class BudgetTests
     Public Sub New()
         Donnees.Repartir()
         ' Une connexion à Internet il y a trois jours : le démarrage passe la licence et ouvre la base.
-        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("yyyy-MM-dd"))
         If Directory.Exists(Path.Combine(Donnees.Dossier, "PJ")) Then Directory.Delete(Path.Combine(Donnees.Dossier, "PJ"), True)
     End Sub
 

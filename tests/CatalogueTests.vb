@@ -10,7 +10,7 @@ Public Class CatalogueTests
     ' Chaque test part de la base vide, derrière la licence : une connexion à Internet il y a trois jours.
     Public Sub New()
         Donnees.Repartir()
-        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("yyyy-MM-dd"))
         Donnees.Executer("INSERT INTO Timbres (Pays, Lot, Numero, Année) VALUES ('France', NULL, '12', 1960), ('France', NULL, '13', 1960), ('France', NULL, '14', 1961), ('Belgique', 'Europa', '20', 1962), ('Italie', 'Europa', '21', 1963)")
     End Sub
 

@@ -8,7 +8,7 @@ Public Class CollectionsTests
 
     Public Sub New()
         Donnees.Repartir()
-        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("yyyy-MM-dd"))
     End Sub
 
     ''' <summary>La fenêtre démarrée derrière la licence, la base ouverte.</summary>

@@ -10,7 +10,7 @@ Public Class DemarrageTests
 
     ''' <summary>Une connexion à Internet il y a trois jours : le compte à rebours en laisse sept.</summary>
     Private Shared Sub ConnecteIlYATroisJours()
-        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("yyyy-MM-dd"))
     End Sub
 
     <Fact>
@@ -76,7 +76,7 @@ Public Class DemarrageTests
     Public Sub UneDateLimiteDepasseeEffaceLeLicencie()
         ConnecteIlYATroisJours()
         Using f As New Global.Collector.Collector()
-            Donnees.EcrireRegistre("M46CmCr@ckDt", f.RC4Encrypt(Today.AddDays(-1).ToString("d"), Global.Collector.Textes_Licence.Mot_Passe_Cr_Dates))
+            Donnees.EcrireRegistre("M46CmCr@ckDt", f.RC4Encrypt(Today.AddDays(-1).ToString("yyyy-MM-dd"), Global.Collector.Textes_Licence.Mot_Passe_Cr_Dates))
             Donnees.EcrireRegistre("CommandPlus", "x")
             f.Show()
             Application.DoEvents()

@@ -14,7 +14,7 @@ Public Class ImagesTests
 
     Public Sub New()
         Donnees.Repartir()
-        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("yyyy-MM-dd"))
         If Directory.Exists(Dossier) Then Directory.Delete(Dossier, True)
         Directory.CreateDirectory(Dossier)
     End Sub

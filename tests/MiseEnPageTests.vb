@@ -15,7 +15,7 @@ Public Class MiseEnPageTests
 
     Public Sub New()
         Donnees.Repartir()
-        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("yyyy-MM-dd"))
         ' Trois timbres de France rangés dans l'album (pages 1 et 2) et un texte sur la page 1.
         Donnees.Executer("INSERT INTO Timbres (Clef, Pays, Numero, Page, Position, Taille) VALUES (7, 'France', 'FR-001', '1', '20-30', '40-30'), (8, 'France', 'FR-002', '1', '80-50', '30-20'), (9, 'France', 'FR-003', '2', '20-30', '40-30')")
         Donnees.Executer("INSERT INTO PointsAlbum (Clef, Nom, Position, Style, Texte, TypeTexte, RecherchePays, Etat, Page) VALUES (1, 'Texte 00', '10-10', '12pxGras#008000pxC', 'Bonjour', 'Pays', 'France', '10-10', '1')")

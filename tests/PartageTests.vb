@@ -13,7 +13,7 @@ Public Class PartageTests
 
     Public Sub New()
         Donnees.Repartir()
-        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("yyyy-MM-dd"))
         ' Le dossier Images livré reste : seul celui du pays des essais repart de rien.
         For Each d In {"Telechargements", Path.Combine("Images", "France"), "Envoi", "Reception"}
             If Directory.Exists(Path.Combine(Donnees.Dossier, d)) Then Directory.Delete(Path.Combine(Donnees.Dossier, d), True)

@@ -13,7 +13,7 @@ Public Class RecherchesTests
 
     Public Sub New()
         Donnees.Repartir()
-        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("d"))
+        Donnees.EcrireRegistre(Global.Collector.Trad.StockCar(462), Today.AddDays(-3).ToString("yyyy-MM-dd"))
         For Each Nom_Pays As String In New String() {"France", "Belgique"}
             If Directory.Exists(Path.Combine(Images, Nom_Pays)) Then Directory.Delete(Path.Combine(Images, Nom_Pays), True)
         Next
