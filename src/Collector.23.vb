@@ -47,6 +47,7 @@ Partial Public Class Collector
 
             Catch ex As Exception
                 BddTimbres.Close()
+                MessageBox.Show("La modification n'a pas été enregistrée : " & ex.Message)
             End Try
 
         End Using
@@ -111,6 +112,7 @@ Partial Public Class Collector
 
             Catch ex As Exception
                 BddTimbres.Close()
+                MessageBox.Show("La modification n'a pas été enregistrée : " & ex.Message)
             End Try
 
         End Using
