@@ -158,7 +158,11 @@ Partial Public Class Collector
                 BddTimbres.Close()
 
             Catch ex As Exception
-
+                If ConnectBddTimbres IsNot Nothing AndAlso ConnectBddTimbres.Connection IsNot Nothing Then
+                    ConnectBddTimbres.Rollback()
+                End If
+                Label_ListeTimbresInfoOrigine.Text = ex.Message
+                Erreur = 1
                 BddTimbres.Close()
             End Try
 
