@@ -113,9 +113,9 @@ Partial Public Class Collector
 
                         'On incrémente
                         j = j + 1
-                        ' Once 100 rows are stored, j stays at 99, so every later matching row
-                        ' overwrites slot 99 and the page never shows more than 100 stamps.
-                        If j > 99 Then j = j - 1
+                        ' Once 100 rows are stored, j stays at 100, so every later matching row
+                        ' overwrites the spare slot 100 and the page never shows more than 100 stamps.
+                        If j > 100 Then j = j - 1
                     End If
                 Loop
                 Reader.Close()
@@ -136,6 +136,7 @@ Partial Public Class Collector
         ' Append is False, so each call replaces the previous page in the same file, written as
         ' UTF-8.
         oFileStream = New StreamWriter(CType(FileName, String), False, Encoding.UTF8)
+        Try
 
         HtmlCode = Constantes.TexteVide
         oFileStream.WriteLine(Constantes.EntetePage)
@@ -359,7 +360,9 @@ Partial Public Class Collector
         Next
 
         oFileStream.WriteLine(Constantes.FinPage)
-        oFileStream.Close()
+        Finally
+            oFileStream.Close()
+        End Try
         ' The path is returned as Object, and callers receive the same file name on every call.
         Return FileName
     End Function

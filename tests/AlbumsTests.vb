@@ -70,6 +70,19 @@ Public Class AlbumsTests
     End Sub
 
     <Fact>
+    Public Sub UnePageMontreSesCentPremiersTimbres()
+        ' 0001 puis A001 à A100 sur la page 1 : les cent premiers s'y écrivent, jusqu'à A099.
+        Donnees.Executer("WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 100) " &
+                         "INSERT INTO Timbres (Pays, Numero, Année, Page, Position, Taille, NombreTotal) SELECT 'France', printf('A%03d', i), 1960, '1', '20-30', '25-30', 1 FROM n")
+        Using m As New Donnees.Messages(), f = Demarrer()
+            f.ListBox_PagesAlbum.SelectedIndex = 0
+            Dim Html = File.ReadAllText(Page)
+            Assert.Contains("A099", Html)
+            Assert.DoesNotContain("A100", Html)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub LaPageDUnLotListeSesImagesEtSonNumeroSuivant()
         Donnees.Executer("INSERT INTO Timbres (Pays, Lot, Numero, Année, Page, Position, Taille, NombreTotal, Nom_Image, txt_1, Description) VALUES " &
                          "('Belgique', 'Europa', '0100', 1970, '3', '20-30', '25-30', 1, 'europa_01.jpg', 'Europa 01', 'Fleurs')")
