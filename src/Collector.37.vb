@@ -74,7 +74,7 @@ Partial Public Class Collector
 
                     Dim w As Integer
                     Dim h As Integer
-                    Dim fs = New FileStream(NomFicOr, FileMode.Open)
+                    Dim fs = New FileStream(NomFicOr, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                     Try
 
                         Me.IMAGETIMBRE = Bitmap.FromStream(fs)
@@ -127,7 +127,7 @@ Partial Public Class Collector
                     Tableau_images(5, po) = h
                     Tableau_images(6, po) = sFichier
 
-                    If Not IsNothing(newReader.Item(2)) Then
+                    If Not IsNothing(newReader.Item(2)) AndAlso Not IsDBNull(newReader.Item(2)) Then
                         Tableau_images(7, po) = newReader.Item(2)
                     Else
                         Tableau_images(7, po) = a.f.뀫()
@@ -170,7 +170,7 @@ Partial Public Class Collector
 
         Dim fichier = Dossier_Appli & a.f.뀃뀺()
         ' Overwrites any earlier preview, in UTF-8.
-        Dim sw = New StreamWriter(fichier, False, System.Text.Encoding.UTF8)
+        Using sw = New StreamWriter(fichier, False, System.Text.Encoding.UTF8)
 
         Dim sRepertoireImage = Dossier_Appli & a.f.뀃뀈()
         Dim sHtml = a.f.뀫()
@@ -306,6 +306,7 @@ Partial Public Class Collector
         sw.WriteLine(a.f.꿹뀀())
         sw.Flush()
         sw.Close()
+        End Using
 
         Return fichier
 
