@@ -193,6 +193,7 @@ Partial Public Class Collector
         oTaille = oGraphics.MeasureString(sTexte, oPolice)
         oGraphics.Dispose()
         oImage.Dispose()
+        oPolice.Dispose()
         Return oTaille
     End Function
 
