@@ -189,6 +189,7 @@ Partial Public Class Collector
 
             Catch ex As Exception
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
         End Using
 
