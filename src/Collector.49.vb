@@ -490,14 +490,15 @@ Partial Public Class Collector
                     tbRotation.Value = 0
                     ImageSansYeuxRouges = DirectCast(ImageBitmap_fleches.Clone, Bitmap)
                     ' The resolution is read back from the text box after removing " DPI" and
-                    ' "Action : ". Non-numeric text throws and the Catch leaves the label
-                    ' unchanged, although the rotation has already happened.
+                    ' "Action : ". Non-numeric text throws and the Catch shows why, leaving the
+                    ' label unchanged, although the rotation has already happened.
                     DPI = CInt(Trim(ComboBox_DPI.Text.Replace(" DPI", "").Replace("Action : ", "")))
                     ' Print size in mm is 25.4 × pixels / DPI. Example: 3000 pixels at 300 DPI
                     ' gives 254.0 mm.
                     Label_ImgRetouchée.Text = "Image modifiée : " & ImageSansYeuxRouges.Width & "x" & ImageSansYeuxRouges.Height & " pixels " & DPI & " DPI " & (25.4 * ImageSansYeuxRouges.Width / DPI).ToString("0.0") & "x" & (25.4 * ImageSansYeuxRouges.Height / DPI).ToString("0.0") & "mm"
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub

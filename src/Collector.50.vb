@@ -248,10 +248,12 @@ Partial Public Class Collector
                 ' does not cover.
                 Dim bartmp As New Bitmap(FW, FH)
 
-                With Graphics.FromImage(bartmp)
-                    .FillRectangle(ColorSup, 0, 0, FW, FH)
-                    .DrawImage(destImage, 0, 0)
-                End With
+                Using Gfx As Graphics = Graphics.FromImage(bartmp)
+                    With Gfx
+                        .FillRectangle(ColorSup, 0, 0, FW, FH)
+                        .DrawImage(destImage, 0, 0)
+                    End With
+                End Using
 
                 pbNewImage.Image = bartmp 'resultat
                 pbNewImage.Refresh()
@@ -259,13 +261,14 @@ Partial Public Class Collector
                 ImageSansYeuxRouges = CType(bartmp.Clone(), Bitmap)
 
                 ' The DPI number is read from ComboBox_DPI after the two label fragments are
-                ' stripped. Text that is not a number throws, and the empty Catch leaves the image
-                ' and the label as they were at that point.
+                ' stripped. Text that is not a number throws, and the Catch shows why, leaving the
+                ' image and the label as they were at that point.
                 DPI = CInt(Trim(ComboBox_DPI.Text.Replace(Globales_Messages(130), "").Replace(Globales_Messages(131), ""))) 'DPI
                 ' Printed size in mm is 25.4 × pixels / DPI. For example, 600 px at 300 DPI is
                 ' 50.8 mm.
                 Label_ImgRetouchée.Text = Globales_Messages(132) & ImageSansYeuxRouges.Width & Globales_Messages(133) & ImageSansYeuxRouges.Height & Globales_Messages(134) & DPI & Globales_Messages(135) & (25.4 * pbNewImage.Image.Width / DPI).ToString(Globales_Messages(136)) & Globales_Messages(133) & (25.4 * pbNewImage.Image.Height / DPI).ToString(Globales_Messages(136)) & Globales_Messages(137)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
             ' The cursor is reset after the Try block, so it also happens when processing fails.
             Me.Cursor = Cursors.Default
@@ -379,10 +382,12 @@ Partial Public Class Collector
 
                 Dim bartmp As New Bitmap(FW, FH)
 
-                With Graphics.FromImage(bartmp)
-                    .FillRectangle(ColorSup, 0, 0, FW, FH)
-                    .DrawImage(destImage, Marge, Marge)
-                End With
+                Using Gfx As Graphics = Graphics.FromImage(bartmp)
+                    With Gfx
+                        .FillRectangle(ColorSup, 0, 0, FW, FH)
+                        .DrawImage(destImage, Marge, Marge)
+                    End With
+                End Using
 
                 pbNewImage.Image = bartmp 'resultat
                 pbNewImage.Refresh()
@@ -391,7 +396,8 @@ Partial Public Class Collector
 
                 DPI = CInt(Trim(ComboBox_DPI.Text.Replace(Globales_Messages(130), "").Replace(Globales_Messages(131), ""))) 'DPI
                 Label_ImgRetouchée.Text = Globales_Messages(132) & ImageSansYeuxRouges.Width & Globales_Messages(133) & ImageSansYeuxRouges.Height & Globales_Messages(134) & DPI & Globales_Messages(135) & (25.4 * pbNewImage.Image.Width / DPI).ToString(Globales_Messages(136)) & Globales_Messages(133) & (25.4 * pbNewImage.Image.Height / DPI).ToString(Globales_Messages(136)) & Globales_Messages(137)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
