@@ -66,9 +66,12 @@ Partial Public Class Collector
             Dim Longueur, LongueurCadre As Integer
             Dim HauteurCadre As Integer = 160
             Dim myImageSize As New Size(HauteurCadre, HauteurCadre)
-            Dim fs As New FileStream(X, FileMode.Open)
-            Dim myImage As Image = Image.FromStream(fs)
-            fs.Close()
+            Dim myImage As Image
+            Using fs As New FileStream(X, FileMode.Open)
+                Using imgLue As Image = Image.FromStream(fs)
+                    myImage = New Bitmap(imgLue)
+                End Using
+            End Using
             Dim w As Integer = CallByName(myImage, a.f.꿹뀰(), CallType.Get)
             Dim h As Integer = CallByName(myImage, a.f.꿛뀘(), CallType.Get)
             Dim L, Ht, CL, CH, MR As Integer
@@ -110,6 +113,10 @@ Partial Public Class Collector
                         File.Delete(X)
                         File.Move(Z, X)
                     End If
+                    Exit Sub
+                Else
+                    PictureBox_Avatar.BackgroundImage = Nothing
+                    If File.Exists(X) Then File.Delete(X)
                     Exit Sub
                 End If
 
@@ -268,6 +275,7 @@ Partial Public Class Collector
 
                 Catch ex As Exception
                     BddTimbres.Close()
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                 End Try
             End Using
             BddTimbres = New OleDb.OleDbConnection(a.f.꿢뀑())
@@ -370,6 +378,7 @@ Partial Public Class Collector
                     BddTimbres.Close()
                 Catch Ex As Exception
                     BddTimbres.Close()
+                    MsgBox(Ex.Message, MsgBoxStyle.Exclamation)
                 End Try
             End Using
             BddTimbres = New OleDb.OleDbConnection(a.f.꿢뀑())
