@@ -225,6 +225,7 @@ Partial Public Class Collector
 
                     'Si différent du contenu de la grille, on remet à jour l'information de position
                     If Textes(Ligne_Timbre + 1, 2) <> Textes_temp And Textes_temp <> a.f.꿤꿫() Then
+                        Dim Ancienne_Position As Object = Textes(Ligne_Timbre + 1, 2)
                         Textes(Ligne_Timbre + 1, 2) = Textes_temp
 
                         'Je récupère l'ID de l'entree ds TEXTES
@@ -246,6 +247,8 @@ Partial Public Class Collector
                                 BddTimbres.Close()
                             Catch ex As Exception
                                 BddTimbres.Close()
+                                Textes(Ligne_Timbre + 1, 2) = Ancienne_Position
+                                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                             End Try
                         End Using
                         BddTimbres = New OleDbConnection(a.f.꿢뀑())
@@ -269,6 +272,7 @@ Partial Public Class Collector
                     ' Clef_Timbre is indexed from row 1. Column 0 holds the key and column 1 holds
                     ' the position.
                     If CStr(Clef_Timbre(Ligne_Image + 1, 1)) <> Image_temp And Image_temp <> a.f.꿤꿫() Then
+                        Dim Ancienne_Position_Image As Object = Clef_Timbre(Ligne_Image + 1, 1)
                         Clef_Timbre(Ligne_Image + 1, 1) = Image_temp
                         If Ligne_Image = index_image_actuel_before Then
                             .TextBox_XYTexte.Text = Image_temp
@@ -294,6 +298,8 @@ Partial Public Class Collector
 
                             Catch ex As Exception
                                 BddTimbres.Close()
+                                Clef_Timbre(Ligne_Image + 1, 1) = Ancienne_Position_Image
+                                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                             End Try
                         End Using
                         BddTimbres = New OleDbConnection(a.f.꿢뀑())
