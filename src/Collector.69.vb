@@ -165,9 +165,9 @@ Partial Public Class Collector
                 Identificateur(PresentationCounter) = NewOeuvre(Chaine_Export_MV_124).InnerText.Replace(Chaine_Export_2_9, Chaine_Export_10)
                 If Identificateur(PresentationCounter).Length > 512 Then Identificateur(PresentationCounter) = Identificateur(PresentationCounter).Substring(0, 512)
                 MontantA(PresentationCounter) = NewOeuvre(Chaine_Export_MV_75).InnerText.Replace(Chaine_Export_2_9, Chaine_Export_10).Replace(Chaine_Magic_0, Chaine_Magic_1)
-                If CDec(MontantA(PresentationCounter)) = 0 Then MontantA(PresentationCounter) = Chaine_ExNihilo
+                If Not IsNumeric(MontantA(PresentationCounter)) OrElse CDec(MontantA(PresentationCounter)) = 0 Then MontantA(PresentationCounter) = Chaine_ExNihilo
                 MontantB(PresentationCounter) = NewOeuvre(Chaine_Export_MV_76).InnerText.Replace(Chaine_Export_2_9, Chaine_Export_10).Replace(Chaine_Magic_0, Chaine_Magic_1)
-                If CDec(MontantB(PresentationCounter)) = 0 Then MontantB(PresentationCounter) = Chaine_ExNihilo
+                If Not IsNumeric(MontantB(PresentationCounter)) OrElse CDec(MontantB(PresentationCounter)) = 0 Then MontantB(PresentationCounter) = Chaine_ExNihilo
                 DateCreation(PresentationCounter) = NewOeuvre(Chaine_Export_MV_73).InnerText.Replace(Chaine_Export_2_9, Chaine_Export_10)
                 If Not IsDate(DateCreation(PresentationCounter)) Then
                     If IsDate(Chaine_Export_Date + DateCreation(PresentationCounter)) Then
@@ -200,11 +200,11 @@ Partial Public Class Collector
                 Intitule_CopC(PresentationCounter) = NewOeuvre(Chaine_Export_MV_90).InnerText.Replace(Chaine_Export_2_9, Chaine_Export_10)
                 If Intitule_CopC(PresentationCounter).Length > 512 Then Intitule_CopC(PresentationCounter) = Intitule_CopC(PresentationCounter).Substring(0, 512)
                 VueProduitA(PresentationCounter) = NewOeuvre(Chaine_Export_MV_91).InnerText.Replace(Chaine_Export_2_9, Chaine_Export_10).Replace(Chaine_Magic_0, Chaine_Magic_1)
-                If CDec(VueProduitA(PresentationCounter)) = 0 Then VueProduitA(PresentationCounter) = Chaine_ExNihilo
+                If Not IsNumeric(VueProduitA(PresentationCounter)) OrElse CDec(VueProduitA(PresentationCounter)) = 0 Then VueProduitA(PresentationCounter) = Chaine_ExNihilo
                 VueProduitB(PresentationCounter) = NewOeuvre(Chaine_Export_MV_92).InnerText.Replace(Chaine_Export_2_9, Chaine_Export_10).Replace(Chaine_Magic_0, Chaine_Magic_1)
-                If CDec(VueProduitB(PresentationCounter)) = 0 Then VueProduitB(PresentationCounter) = Chaine_ExNihilo
+                If Not IsNumeric(VueProduitB(PresentationCounter)) OrElse CDec(VueProduitB(PresentationCounter)) = 0 Then VueProduitB(PresentationCounter) = Chaine_ExNihilo
                 VueProduitC(PresentationCounter) = NewOeuvre(Chaine_Export_MV_93).InnerText.Replace(Chaine_Export_2_9, Chaine_Export_10).Replace(Chaine_Magic_0, Chaine_Magic_1)
-                If CDec(VueProduitC(PresentationCounter)) = 0 Then VueProduitC(PresentationCounter) = Chaine_ExNihilo
+                If Not IsNumeric(VueProduitC(PresentationCounter)) OrElse CDec(VueProduitC(PresentationCounter)) = 0 Then VueProduitC(PresentationCounter) = Chaine_ExNihilo
 
                 PresentationCounter += 1
                 ReDim Preserve Reserve(PresentationCounter)
@@ -238,6 +238,7 @@ Partial Public Class Collector
                 ReDim Preserve VueProduitB(PresentationCounter)
                 ReDim Preserve VueProduitC(PresentationCounter)
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, My.Resources.Chaine_Collection)
             End Try
         Next PasNomCounter
         Chargement_Choix()
