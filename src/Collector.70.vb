@@ -41,7 +41,11 @@ Partial Public Class Collector
     End Sub
     Private Sub FtpClientUpload_UploadFileCompleted(ByVal e As Object, ByVal o As System.ComponentModel.AsyncCompletedEventArgs) Handles FtpClientUpload.UploadFileCompleted
         Try
-            MsgBox(My.Resources.Resource1.DebutMessageEnvoi + lblPathFTP.Text + My.Resources.Resource1.String785, Title:=My.Resources.Resource1.TitreEnvoiTermine, Buttons:=MsgBoxStyle.OkOnly Or MsgBoxStyle.Information)
+            If o.Error IsNot Nothing OrElse o.Cancelled Then
+                MsgBox(My.Resources.Resource1.String640, MsgBoxStyle.Exclamation, My.Resources.Resource1.TitreErreurEnvoi)
+            Else
+                MsgBox(My.Resources.Resource1.DebutMessageEnvoi + lblPathFTP.Text + My.Resources.Resource1.String785, Title:=My.Resources.Resource1.TitreEnvoiTermine, Buttons:=MsgBoxStyle.OkOnly Or MsgBoxStyle.Information)
+            End If
 
             lblnb1ma.Text = My.Resources.Resource1.String100
             ProgressBarFTP.Value = 0
@@ -64,10 +68,11 @@ Partial Public Class Collector
 
         뀭끀 = 0
         If File.Exists(NomFichier) Then
-            Dim myFileStreamCopie As New FileStream(NomFichier, FileMode.Open)
-            Dim ImageCopie As Object = Image.FromStream(myFileStreamCopie)
-            뀭끀 = ImageCopie.Width
-            myFileStreamCopie.Close()
+            Using myFileStreamCopie As New FileStream(NomFichier, FileMode.Open)
+                Using ImageCopie As Image = Image.FromStream(myFileStreamCopie)
+                    뀭끀 = ImageCopie.Width
+                End Using
+            End Using
         End If
 
         My.Computer.Clipboard.SetImage(pbxImageFTP.Image)
@@ -229,6 +234,7 @@ Partial Public Class Collector
         sTitre = Dossier_Appli + My.Resources.Resource1.String141
 
         Dim streamWriter As New StreamWriter(sTitre, False, Encoding.UTF8)
+        Try
 
         streamWriter.WriteLine(My.Resources.Resource1.String779)
         streamWriter.WriteLine(My.Resources.Resource1.String442)
@@ -333,18 +339,20 @@ Partial Public Class Collector
                             vid = vid + My.Resources.Resource1.String137
                         End If
 
-                        If IsDBNull(dgv.Item(y, x).Value) Then dgv.Item(y, x).Value = My.Resources.Resource1.String171
+                        Dim valeurCellule As Object = dgv.Item(y, x).Value
+                        Dim celluleVide As Boolean = IsDBNull(valeurCellule)
+                        If celluleVide Then valeurCellule = My.Resources.Resource1.String171
 
                         vid = vid + My.Resources.Resource1.String6
 
                         Dim cellColor As String
-                        cellColor = Microsoft.VisualBasic.Left(dgv.Item(y, x).Value, WidthBis1(y))
+                        cellColor = Microsoft.VisualBasic.Left(valeurCellule, WidthBis1(y))
 
-                        If y = 5 Or y = 6 Or y = 7 Then
-                            cellColor = FormatCurrency(CStr(dgv.Item(y, x).Value), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
+                        If (y = 5 Or y = 6 Or y = 7) And Not celluleVide Then
+                            cellColor = FormatCurrency(CStr(valeurCellule), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
                         End If
                         If y = 11 Then
-                            cellColor = Microsoft.VisualBasic.Left(dgv.Item(y, x).Value, WidthBis1(y))
+                            cellColor = Microsoft.VisualBasic.Left(valeurCellule, WidthBis1(y))
                         End If
                         streamWriter.WriteLine(vid + cellColor + My.Resources.Resource1.String493)
                     End If
@@ -355,7 +363,9 @@ Partial Public Class Collector
 
         streamWriter.WriteLine(My.Resources.Resource1.String398)
         streamWriter.Flush()
-        streamWriter.Close()
+        Finally
+            streamWriter.Close()
+        End Try
         Return sTitre
     End Function
 End Class

@@ -75,6 +75,22 @@ Public Class PartageTests
     End Sub
 
     <Fact>
+    Public Sub UnEnvoiQueLeServeurRefuseEstDitEnEchec()
+        Donnees.Executer("INSERT INTO Timbres (Pays, Année, Numero, NombreTotal) VALUES ('France', 1950, '12', 1)")
+        ' Un dossier du nom de la liste sur le serveur : le dépôt y est refusé.
+        Directory.CreateDirectory(Path.Combine(Serveur, "essai.xlm"))
+        Try
+            Using m As New Donnees.Messages(), f = Demarrer()
+                f.TextBox_Compte_Utilisateur.Text = "essai"
+                f.btnEnvoiFTP.PerformClick()
+                Assert.Equal(Global.Collector.My.Resources.Resource1.String640, m.Textes.Last())
+            End Using
+        Finally
+            Directory.Delete(Path.Combine(Serveur, "essai.xlm"))
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EnvoyerUnPaysJointSesPhotosReduites()
         Donnees.Executer("INSERT INTO Timbres (Pays, Année, Numero, NombreTotal) VALUES ('France', 1950, '12', 1)")
         Directory.CreateDirectory(Path.Combine(Donnees.Dossier, "Images", "France"))
