@@ -35,7 +35,7 @@ Namespace EZTwainLibrary
 	End Function
 
 	''' <summary>
-	''' The temp file is not deleted here. On success the caller receives its path and must remove
+	''' On failure the temp file is deleted here. On success the caller receives its path and must remove
 	''' it.
 	''' </summary>
 	Public Shared Function AcquireNative(ByVal PixelType As PixelTypes) As String
@@ -62,6 +62,7 @@ Namespace EZTwainLibrary
         If (result = 0) Then
             Return CStr(exportfile)
         Else
+            File.Delete(CStr(exportfile))
             ' On failure, a fixed path from StringData is returned instead of throwing.
             Return StringData.Table.NoImagePath()
         End If
