@@ -7,7 +7,7 @@ Partial Class MiseEnPage
     ''' </summary>
     Private Sub Liste_Textes_Enter(sender As Object, e As EventArgs) Handles Liste_Textes.Enter, Liste_Textes.MouseEnter
         ' This must run before the label is cleared, or the stored hint would be empty.
-        My.Settings.TexteAlbum_Temp = Label_ErreurTexte.Text
+        If Label_ErreurTexte.Text <> "" Then My.Settings.TexteAlbum_Temp = Label_ErreurTexte.Text
         Label_ErreurTexte.Text = ""
         ' Hides the centre and vertical alignment buttons while the list is in use. The leave
         ' handler does not show them again.
