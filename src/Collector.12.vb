@@ -296,6 +296,7 @@ Partial Public Class Collector
                 Me.BddTimbres.Close()
             Catch ex As System.Exception
                 Me.BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
         End Using
         ' A new connection is needed because the Using block disposed the previous one.

@@ -297,6 +297,7 @@ Partial Public Class Collector
                 BddTimbres.Close()
             Catch ex As Exception
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
             End Try
             BddTimbres = New OleDbConnection(STR_CX_MVTIMBRES)

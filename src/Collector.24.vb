@@ -95,6 +95,7 @@ Partial Public Class Collector
                         BddTimbres.Close()
                     Catch ex As Exception
                         BddTimbres.Close()
+                        MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                     End Try
                 End Using
                 BddTimbres = New OleDbConnection("")

@@ -74,6 +74,7 @@ Partial Public Class Collector
                 BddTimbres.Close()
             Catch ex As Exception
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             Finally
             End Try
         End Using

@@ -379,6 +379,7 @@ Partial Public Class Collector
                 BddTimbres.Close()
             Catch ex As Exception
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
         End Using
 

@@ -528,6 +528,7 @@ Partial Public Class Collector
             Catch ex As Exception
 
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
             End Try
 
@@ -594,6 +595,7 @@ Partial Public Class Collector
             Catch ex As Exception
 
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
             End Try
 
@@ -743,6 +745,7 @@ Partial Public Class Collector
                 Catch ex As Exception
 
                     BddTimbres.Close()
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
                 End Try
 
@@ -902,6 +905,7 @@ Partial Public Class Collector
                 Catch ex As Exception
 
                     BddTimbres.Close()
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
                 End Try
 

@@ -87,6 +87,7 @@ Partial Public Class Collector
                     BddTimbres.Close()
                 Catch ex As Exception
                     BddTimbres.Close()
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                 End Try
             End Using
             ' The Using block has disposed the connection, so a new one is opened here and stored

@@ -167,6 +167,7 @@ Partial Public Class Collector
                 BddTimbres.Close()
             Catch Ex1 As Exception
                 BddTimbres.Close()
+                MsgBox(Ex1.Message, MsgBoxStyle.Exclamation)
             End Try
         End Using
         BddTimbres = New OleDbConnection(Textes_Grille_Timbre.ChaineConnexion())

@@ -117,6 +117,7 @@ Partial Public Class Collector
 
             Catch ex As Exception
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
         End Using
 
@@ -181,6 +182,7 @@ Partial Public Class Collector
                 Catch ex As Exception   'En cas de défaut de connexion, au lieu de fermer le programme, 
                     ' il sera plutôt de rouvrir la bd
                     BddTimbres.Close()
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                 End Try
             End Using
 

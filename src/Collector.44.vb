@@ -116,6 +116,7 @@ Partial Public Class Collector
                 BddTimbres.Close()
             Catch ex As Exception
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
         End Using
         BddTimbres = New System.Data.OleDb.OleDbConnection(Outil.Textes.ConnexionBdd)
@@ -176,6 +177,7 @@ Partial Public Class Collector
                 BddTimbres.Close()
             Catch ex As Exception
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
         End Using
         BddTimbres = New System.Data.OleDb.OleDbConnection(Outil.Textes.ConnexionBdd)

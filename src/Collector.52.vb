@@ -289,6 +289,7 @@ Partial Public Class Collector
             Catch exc As Exception
 
                 BddTimbres.Close()
+                MsgBox(exc.Message, MsgBoxStyle.Exclamation)
 
             End Try
 

@@ -195,14 +195,15 @@ Partial Public Class Collector
 
             Catch ex As Exception
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
 
             End Try
 
         End Using
 
-        ' This reopen runs after success and after the Catch alike, because the Catch swallows the
-        ' error.
+        ' This reopen runs after success and after the Catch alike, because the Catch shows the
+        ' error and does not pass it on.
         BddTimbres = New OleDbConnection(Texts.Literals.DbConnectionString)
         BddTimbres.Open()
 
@@ -369,6 +370,7 @@ Partial Public Class Collector
 
             Catch ex As Exception
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
             End Try
 

@@ -142,6 +142,7 @@ Partial Public Class Collector
                 Catch ex As Exception
                     ' Closing without Commit rolls the album back, so no half-moved doubles are kept.
                     BddTimbres.Close()
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                 End Try
             End Using
 
@@ -281,6 +282,7 @@ Partial Public Class Collector
                 Catch ex As Exception
                     ' Closing without Commit rolls the album back, so no half-moved doubles are kept.
                     BddTimbres.Close()
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                 End Try
             End Using
 

@@ -403,6 +403,7 @@ Partial Public Class Collector
                 Catch ex As Exception
                     ' Closing without Commit rolls the pass back, so no half-moved doubles are kept.
                     BddTimbres.Close()
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                 End Try
             End Using
 

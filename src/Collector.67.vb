@@ -579,6 +579,7 @@ Partial Public Class Collector
 
             Catch ex As Exception
                 BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
             End Try
             ' Always reopened, because the Using block disposed the previous connection.
             BddTimbres = New OleDbConnection(Ressources.Chaines.Chaine_Connexion()) 'on ouvre une connexion SQL
