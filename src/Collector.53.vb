@@ -13,7 +13,7 @@ Partial Public Class Collector
 #Region "Définition des routines concernées par l'impression"
 
 #Region "Sélection d'une image"
-    Private Sub 뀀꿡(ByVal e As Object, ByVal o As System.EventArgs) Handles Label_Compte.Click
+    Private Sub Label_Compte_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Label_Compte.Click
         Dim Nom_temp As String = InputBox(a.f.꿛꿮(), a.f.꿛꿜(), Label_Compte.Text)
         '   On vérifie si le nom existe déjà
         If Nom_temp = a.f.뀫() Or Nom_temp = a.f.꿯뀱() Then
@@ -37,7 +37,7 @@ Partial Public Class Collector
     End Sub
 #End Region
 #Region "Information Image"
-    Private Sub 뀀뀗(ByVal e As Object, ByVal o As System.EventArgs) Handles PictureBox_Avatar.Click
+    Private Sub PictureBox_Avatar_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles PictureBox_Avatar.Click
         Dim X As String
         Dim Y As String
         Dim Z As String
@@ -153,7 +153,7 @@ Partial Public Class Collector
 #End Region
 
 #Region "Affichage Editeur sur clic checklist"
-    Private Sub 뀀꿞(ByVal e As Object, ByVal o As System.EventArgs) Handles ListBox_Catalogues.SelectedIndexChanged
+    Private Sub ListBox_Catalogues_SelectedIndexChanged(ByVal e As Object, ByVal o As System.EventArgs) Handles ListBox_Catalogues.SelectedIndexChanged
         If ListBox_Catalogues.SelectedIndex = -1 Then Exit Sub
         If ListBox_Articles_Obs32.Items.Count = 0 Then Exit Sub
         ListBox_Articles_Obs32.SelectedIndex = ListBox_Catalogues.SelectedIndex
@@ -189,7 +189,7 @@ Partial Public Class Collector
 
 #Region " Menu Fichier - Reconnaitre " '----- Reconnaitre
 
-    Private Sub 뀀꿠(ByVal e As Object, ByVal o As System.EventArgs) Handles ToolStripMenu_AnnéeNeuf.Click
+    Private Sub ToolStripMenu_AnnéeNeuf_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles ToolStripMenu_AnnéeNeuf.Click
         Label_ListeTimbresInfoOrigine.Text = a.f.꿎꿔()
         Cursor = Cursors.WaitCursor
 
@@ -287,14 +287,14 @@ Partial Public Class Collector
             Liste_Années.SelectedIndex = SelectedItems(Valeur)
         Next
         꿍뀞 = False
-        뀀뀯(Nothing, Nothing)
+        Bouton_M_Click(Nothing, Nothing)
         Cursor = Cursors.Default
     End Sub
 #End Region
 
 #Region " Menu Fichier - rejeter " '----- Rejeter
 
-    Private Sub 뀀꿫(ByVal e As Object, ByVal o As System.EventArgs) Handles ToolStripMenu_AnnéeOblitéré.Click
+    Private Sub ToolStripMenu_AnnéeOblitéré_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles ToolStripMenu_AnnéeOblitéré.Click
 
         Label_ListeTimbresInfoOrigine.Text = a.f.꿎꿔()
         Cursor = Cursors.WaitCursor
@@ -391,7 +391,7 @@ Partial Public Class Collector
             Liste_Années.SelectedIndex = SelectedItems(Valeur)
         Next
         꿍뀞 = False
-        뀀뀯(Nothing, Nothing)
+        Bouton_M_Click(Nothing, Nothing)
         Cursor = Cursors.Default
     End Sub
 
@@ -415,7 +415,7 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub 뀀꿔(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_C.Click
+    Private Sub Bouton_C_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_C.Click
         If InStr(Liste_Lots_Thèmes.SelectedItem, a.f.꿐뀇()) <> 0 Then Exit Sub
         뀭꿿 = a.f.꿒꿋()
         Changer_Type_Affichage(뀭꿿)
@@ -425,7 +425,7 @@ Partial Public Class Collector
 
 #Region " Menu Fichier - A vendre " '----- A vendre
 
-    Private Sub 뀀뀯(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_M.Click
+    Private Sub Bouton_M_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_M.Click
         If Liste_Lots_Thèmes.SelectedItem = a.f.꿐꿮() Then Exit Sub
         If Liste_Lots_Thèmes.SelectedItem <> a.f.뀫() And InStr(Liste_Lots_Thèmes.SelectedItem, a.f.꿐뀇()) = 0 Then Exit Sub
         뀭꿿 = a.f.꿒뀒()
@@ -436,7 +436,7 @@ Partial Public Class Collector
 
 #Region " Menu Fichier - A donner " '----- A donner
 
-    Private Sub 뀀꿱(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_D.Click
+    Private Sub Bouton_D_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_D.Click
         If Liste_Lots_Thèmes.SelectedItem = a.f.꿐꿝() Then Exit Sub
         If Liste_Lots_Thèmes.SelectedItem <> a.f.뀫() And InStr(Liste_Lots_Thèmes.SelectedItem, a.f.꿐뀇()) = 0 Then Exit Sub
         뀭꿿 = a.f.뀓()
@@ -446,7 +446,7 @@ Partial Public Class Collector
 #End Region
 
 #Region "Contrôle Editeur par défaut"
-    Private Sub 뀀꿓(ByVal e As Object, ByVal o As System.EventArgs) Handles TextBox_Pseudo.Leave
+    Private Sub TextBox_Pseudo_Leave(ByVal e As Object, ByVal o As System.EventArgs) Handles TextBox_Pseudo.Leave
         If Trim(TextBox_Pseudo.Text) = a.f.뀫() Then TextBox_Pseudo.Text = a.f.꿯뀱() Else Exit Sub
     End Sub
 #End Region
@@ -465,7 +465,7 @@ Partial Public Class Collector
 #Region "Routines de nombre de timbres (front et back)"
 
 #Region "Back"
-    Private Sub 뀀뀑(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_Précédent.Click
+    Private Sub Bouton_Précédent_Click(ByVal e As Object, ByVal o As System.EventArgs) Handles Bouton_Précédent.Click
         If Liste_Timbres.SelectedIndex <= 0 Then Exit Sub
         Dim Id_Edit As Integer = Liste_Timbres.SelectedIndex
         꿍뀇 = True
@@ -478,7 +478,7 @@ Partial Public Class Collector
         If o.KeyChar <> a.f.뀫() Then o.KeyChar = ""
     End Sub
 
-    Private Sub 뀀끄(ByVal e As Object, ByVal o As System.EventArgs) Handles TextBox_ValeurCouleur.Leave
+    Private Sub TextBox_ValeurCouleur_Leave(ByVal e As Object, ByVal o As System.EventArgs) Handles TextBox_ValeurCouleur.Leave
         TextBox_ValeurCouleur.Text = Reduit_Texte(TextBox_ValeurCouleur.Text, 128)
     End Sub
 #End Region
@@ -488,14 +488,14 @@ Partial Public Class Collector
 #Region "Taille taquets déroulants"
 
 #Region "FrontNC suivant"
-    Private Sub 뀀뀼(ByVal e As Object, ByVal o As System.EventArgs) Handles Commentaire2TB.Leave
+    Private Sub Commentaire2TB_Leave(ByVal e As Object, ByVal o As System.EventArgs) Handles Commentaire2TB.Leave
         Commentaire2TB.Height = 43
         CommentateurTB.Height = 45
     End Sub
 #End Region
 
 #Region "BackNC suivant"
-    Private Sub 뀀뀆(ByVal e As Object, ByVal o As System.EventArgs) Handles Commentaire3TB.Leave
+    Private Sub Commentaire3TB_Leave(ByVal e As Object, ByVal o As System.EventArgs) Handles Commentaire3TB.Leave
         Commentaire3TB.Height = 43
         GroupBox_Appréciateur.Height = 45
     End Sub

@@ -59,7 +59,7 @@ Partial Public Class Collector
                 SetSelectionCount = False
 
 
-                뀀꿔(Nothing, Nothing)
+                Bouton_C_Click(Nothing, Nothing)
                 Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
                 ' If the list is empty after the update, the path goes back to the default, totals
@@ -248,7 +248,7 @@ Partial Public Class Collector
                 SetSelectionCount = False
 
 
-                뀀꿔(Nothing, Nothing)
+                Bouton_C_Click(Nothing, Nothing)
                 Objets_pour_vignette_SelectedIndexChanged(Nothing, Nothing)
 
                 If Liste_Timbres2.Items.Count = 0 Then
@@ -389,7 +389,7 @@ Partial Public Class Collector
         Dim L As ListBox = Liste_Années
         SelectUnselect(L)
         UpdateSelectionCount(L)
-        뀀꿔(Nothing, Nothing)
+        Bouton_C_Click(Nothing, Nothing)
 
     End Sub
 

@@ -164,7 +164,7 @@ Partial Public Class Collector
             Liste_Années.SelectedIndex = TableauIndices(index)
         Next
         꿍뀞 = False
-        뀀꿱(Nothing, Nothing)
+        Bouton_D_Click(Nothing, Nothing)
 
         Cursor = Cursors.Default
     End Sub
@@ -302,7 +302,7 @@ Partial Public Class Collector
             Liste_Années.SelectedIndex = TableauIndices(index)
         Next
         꿍뀞 = False
-        뀀꿱(Nothing, Nothing)
+        Bouton_D_Click(Nothing, Nothing)
         Cursor = Cursors.Default
     End Sub
 

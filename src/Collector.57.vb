@@ -422,7 +422,7 @@ Partial Public Class Collector
             Liste_Années.SelectedIndex = indicenombrevuedejaclique(i)
         Next i
         꿍뀞 = False
-        뀀꿱(Nothing, Nothing)
+        Bouton_D_Click(Nothing, Nothing)
         Cursor = Cursors.Default
     End Sub
 

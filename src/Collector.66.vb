@@ -362,12 +362,12 @@ Partial Public Class Collector
         End Try
     End Function
 
-    Private Sub 뀩꿭(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox_ContextMenuStrip5.Click
+    Private Sub ComboBox_ContextMenuStrip5_Click(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox_ContextMenuStrip5.Click
         ' This acts on the control stored by 꿍, not on the current ActiveControl.
         CallByName(뀭꿵, a.f.꿵뀫(), CallType.Let, a.f.뀫())
     End Sub
 
-    Private Sub 뀩뀰(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox_ContextMenuStrip2.Click
+    Private Sub ComboBox_ContextMenuStrip2_Click(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox_ContextMenuStrip2.Click
         If Clipboard.ContainsText = True Then
             ' Only text is pasted; any other clipboard content gets a message.
             CallByName(뀭꿵, a.f.꿛뀪(), CallType.Let, Clipboard.GetText())
@@ -376,7 +376,7 @@ Partial Public Class Collector
         End If
     End Sub
 
-    Private Sub 뀩뀻(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox_ContextMenuStrip1.Click
+    Private Sub ComboBox_ContextMenuStrip1_Click(ByVal e As Object, ByVal o As EventArgs) Handles ComboBox_ContextMenuStrip1.Click
         If CallByName(뀭꿵, a.f.꿵뀫(), CallType.Get) = a.f.뀫() Then Exit Sub
         If CallByName(뀭꿵, a.f.꿐뀼(), CallType.Get) = a.f.꿍꿢() Then Exit Sub
         ' When the property named by 꿛뀪 equals 뀫(), the property named by 꿵뀫 is copied
