@@ -172,108 +172,124 @@ Partial Public Class Collector
         ' Overwrites any earlier preview, in UTF-8.
         Using sw = New StreamWriter(fichier, False, System.Text.Encoding.UTF8)
 
-        Dim sRepertoireImage = Dossier_Appli & a.f.뀃뀈()
-        Dim sHtml = a.f.뀫()
+            Dim sRepertoireImage = Dossier_Appli & a.f.뀃뀈()
+            Dim sHtml = a.f.뀫()
 
-        sw.WriteLine(a.f.뀃뀽())
-        sHtml += a.f.뀃꿸()
+            sw.WriteLine(a.f.뀃뀽())
+            sHtml += a.f.뀃꿸()
 
-        If ListBox_PaysAlbum.SelectedItem = a.f.꿐꿝() Or ListBox_PaysAlbum.SelectedItem = a.f.꿐꿮() Then
-            sPaysNumero = ListBox_PaysAlbum.SelectedItem
-        End If
+            If ListBox_PaysAlbum.SelectedItem = a.f.꿐꿝() Or ListBox_PaysAlbum.SelectedItem = a.f.꿐꿮() Then
+                sPaysNumero = ListBox_PaysAlbum.SelectedItem
+            End If
 
-        ' Titre à afficher
-        sPaysNumero = sPaysNumero.ToUpper() & a.f.꿅뀬() & sAnneeNumber.ToString
-        ' The title suffix differs for several, zero or one record.
-        If po > 1 Then
-            sPaysNumero = sPaysNumero & a.f.꿅뀬() & po.ToString & a.f.꿐뀞()
-        ElseIf po = 0 Then
-            sPaysNumero = sPaysNumero & a.f.뀃꿦()
-        Else
-            sPaysNumero = sPaysNumero & a.f.꿅뀬() & po.ToString & a.f.꿅뀐()
-        End If
-        If bEnCollection = True And ListBox_PaysAlbum.SelectedItem <> a.f.꿐꿝() And ListBox_PaysAlbum.SelectedItem <> a.f.꿐꿮() Then
-            sPaysNumero = sPaysNumero & a.f.꿐꿟()
-        End If
+            ' Titre à afficher
+            sPaysNumero = sPaysNumero.ToUpper() & a.f.꿅뀬() & sAnneeNumber.ToString
+            ' The title suffix differs for several, zero or one record.
+            If po > 1 Then
+                sPaysNumero = sPaysNumero & a.f.꿅뀬() & po.ToString & a.f.꿐뀞()
+            ElseIf po = 0 Then
+                sPaysNumero = sPaysNumero & a.f.뀃꿦()
+            Else
+                sPaysNumero = sPaysNumero & a.f.꿅뀬() & po.ToString & a.f.꿅뀐()
+            End If
+            If bEnCollection = True And ListBox_PaysAlbum.SelectedItem <> a.f.꿐꿝() And ListBox_PaysAlbum.SelectedItem <> a.f.꿐꿮() Then
+                sPaysNumero = sPaysNumero & a.f.꿐꿟()
+            End If
 
-        Dim Titre_MC As String
-        Titre_MC = a.f.뀃꿰()
+            Dim Titre_MC As String
+            Titre_MC = a.f.뀃꿰()
 
-        ' Pages of 40 pictures, rounded up: 41 records give 2 pages.
-        Dim sngHauteur = Math.Truncate(total_images_prix / 40)
-        If total_images_prix / 40 - Int(total_images_prix / 40) <> 0 Then
-            sngHauteur = sngHauteur + 1
-        End If
+            ' Pages of 40 pictures, rounded up: 41 records give 2 pages.
+            Dim sngHauteur = Math.Truncate(total_images_prix / 40)
+            If total_images_prix / 40 - Int(total_images_prix / 40) <> 0 Then
+                sngHauteur = sngHauteur + 1
+            End If
 
-        Dim Variable_N As Integer = 0  ' Variable de comptage echantillons images
-        Dim wsplidewidth = 50
-        Dim wsplideheight = 125
-        Dim Port_top = 160
-        Dim xnTotalCount = 0
-        Dim XN5 = 1
-        Dim XN4 = 0
-        Dim xzz = 0
-        ' Each page is shifted down by this many units.
-        Dim xZIndex = 1122
+            Dim Variable_N As Integer = 0  ' Variable de comptage echantillons images
+            Dim wsplidewidth = 50
+            Dim wsplideheight = 125
+            Dim Port_top = 160
+            Dim xnTotalCount = 0
+            Dim XN5 = 1
+            Dim XN4 = 0
+            Dim xzz = 0
+            ' Each page is shifted down by this many units.
+            Dim xZIndex = 1122
 
-        If sngHauteur > 0 Then
+            If sngHauteur > 0 Then
 
-            For xzz = 0 To sngHauteur - 1
-                ' En-tête de la page (1 feuille)
+                For xzz = 0 To sngHauteur - 1
+                    ' En-tête de la page (1 feuille)
+                    sHtml += a.f.뀃뀣() & 15 & a.f.뀃꿜() & (10 + (xzz * xZIndex)) & a.f.뀃뀢()
+                    sHtml += FontSelection & """"
+                    sHtml += a.f.뀃뀰() & Chr(34) & a.f.뀃뀻() & 20
+                    sHtml += a.f.뀃뀘() & Chr(34) & a.f.뀃뀖() & sPaysNumero & a.f.뀃꿫() & Chr(34)
+                    sHtml += FontSelection & Chr(34)
+                    sHtml += a.f.뀃뀰() & Chr(34) & a.f.뀃뀻() & 16
+                    sHtml += a.f.뀃뀘() & Chr(34) & a.f.뀃꿖() & xzz + 1 & a.f.꿢끃() & sngHauteur & a.f.뀃꿔()
+
+                    ' 8 rows of 5 pictures fill the 40 slots of a page.
+                    For XN5 = 1 To 8
+                        For XN4 = 0 To 4
+
+                            Dim Xbox As String = a.f.뀃끂()
+                            ' This read comes before the count check, so it relies on the spare
+                            ' trailing column to stay in range when Variable_N reaches the total.
+                            If CInt(Tableau_images(7, Variable_N)) = 0 And bCadre Then
+                                Xbox = a.f.뀃꿷()
+                            End If
+
+                            If Variable_N < total_images_prix Then
+
+                                ' The top is the row line minus the picture height, so pictures in a
+                                ' row share a bottom edge. Left is the sum of widths already placed in
+                                ' that row.
+                                sHtml += a.f.뀃뀣() & 8 + xnTotalCount & a.f.뀃꿜() & Port_top + wsplidewidth - 5 + (XN5 - 1) * wsplideheight - Tableau_images(5, Variable_N) + xzz * xZIndex & a.f.뀃꿾() & 1 + (XN5 - 1) * 10 & a.f.뀃뀬()
+                                sHtml += a.f.뀃꿨() & Tableau_images(6, Variable_N) & a.f.꿶뀳()
+                                sHtml += a.f.뀃꿼() & Tableau_images(4, Variable_N)
+                                sHtml += a.f.뀃뀮() & Tableau_images(5, Variable_N) & a.f.뀃뀐()
+                                sHtml += Xbox
+                                sHtml += a.f.뀃뀫()
+
+                                If bNumerotation = True Then
+                                    sHtml += a.f.뀃뀡()
+                                    sHtml += a.f.뀃꿧()
+                                    sHtml += a.f.뀃뀏() & xnTotalCount + 20 & a.f.뀃뀶()
+                                    sHtml += a.f.뀃꿳() & Port_top + wsplidewidth - 50 + (XN5 - 1) * wsplideheight + xzz * xZIndex & a.f.뀃꿽()
+                                    sHtml += a.f.뀃꿘() & FontSelection & Chr(34) & a.f.뀃꿕() & Chr(34) & a.f.뀃뀋()
+
+                                    sHtml += a.f.뀃뀻() & 11 & a.f.뀃뀉()
+                                    sHtml += Tableau_images(0, Variable_N) & a.f.뀃뀲() & Tableau_images(7, Variable_N)
+                                    sHtml += a.f.뀃뀦()
+                                End If
+
+                                xnTotalCount += Tableau_images(4, Variable_N)
+
+                                Variable_N = Variable_N + 1
+
+                            End If
+                        Next XN4
+                        ' Each row starts again at the left edge.
+                        xnTotalCount = 0
+                    Next XN5
+
+                    ' Draws the 8 row strips of this page.
+                    For XN5 = 1 To 8
+                        sHtml += a.f.뀃뀣() & 5 & a.f.뀃꿜() & Port_top + wsplideheight * (XN5 - 1) + xzz * xZIndex & a.f.뀃꿾() & XN5 * 10 & a.f.뀃뀬()
+                        sHtml += a.f.뀃꿨() & sRepertoireImage & Chr(34)
+                        sHtml += a.f.뀃꿼() & 785
+                        sHtml += a.f.뀃뀮() & wsplidewidth
+                        sHtml += Titre_MC & a.f.꿶꿣()
+                        sHtml += a.f.뀃꿙()
+                    Next
+                Next xzz
+            Else
+                ' With no records, only the title and empty row strips are written, at page 0.
                 sHtml += a.f.뀃뀣() & 15 & a.f.뀃꿜() & (10 + (xzz * xZIndex)) & a.f.뀃뀢()
                 sHtml += FontSelection & """"
                 sHtml += a.f.뀃뀰() & Chr(34) & a.f.뀃뀻() & 20
-                sHtml += a.f.뀃뀘() & Chr(34) & a.f.뀃뀖() & sPaysNumero & a.f.뀃꿫() & Chr(34)
-                sHtml += FontSelection & Chr(34)
-                sHtml += a.f.뀃뀰() & Chr(34) & a.f.뀃뀻() & 16
-                sHtml += a.f.뀃뀘() & Chr(34) & a.f.뀃꿖() & xzz + 1 & a.f.꿢끃() & sngHauteur & a.f.뀃꿔()
+                sHtml += a.f.뀃뀘() & Chr(34) & a.f.뀃뀖() & sPaysNumero & a.f.꿹꿬()
 
-                ' 8 rows of 5 pictures fill the 40 slots of a page.
-                For XN5 = 1 To 8
-                    For XN4 = 0 To 4
-
-                        Dim Xbox As String = a.f.뀃끂()
-                        ' This read comes before the count check, so it relies on the spare
-                        ' trailing column to stay in range when Variable_N reaches the total.
-                        If CInt(Tableau_images(7, Variable_N)) = 0 And bCadre Then
-                            Xbox = a.f.뀃꿷()
-                        End If
-
-                        If Variable_N < total_images_prix Then
-
-                            ' The top is the row line minus the picture height, so pictures in a
-                            ' row share a bottom edge. Left is the sum of widths already placed in
-                            ' that row.
-                            sHtml += a.f.뀃뀣() & 8 + xnTotalCount & a.f.뀃꿜() & Port_top + wsplidewidth - 5 + (XN5 - 1) * wsplideheight - Tableau_images(5, Variable_N) + xzz * xZIndex & a.f.뀃꿾() & 1 + (XN5 - 1) * 10 & a.f.뀃뀬()
-                            sHtml += a.f.뀃꿨() & Tableau_images(6, Variable_N) & a.f.꿶뀳()
-                            sHtml += a.f.뀃꿼() & Tableau_images(4, Variable_N)
-                            sHtml += a.f.뀃뀮() & Tableau_images(5, Variable_N) & a.f.뀃뀐()
-                            sHtml += Xbox
-                            sHtml += a.f.뀃뀫()
-
-                            If bNumerotation = True Then
-                                sHtml += a.f.뀃뀡()
-                                sHtml += a.f.뀃꿧()
-                                sHtml += a.f.뀃뀏() & xnTotalCount + 20 & a.f.뀃뀶()
-                                sHtml += a.f.뀃꿳() & Port_top + wsplidewidth - 50 + (XN5 - 1) * wsplideheight + xzz * xZIndex & a.f.뀃꿽()
-                                sHtml += a.f.뀃꿘() & FontSelection & Chr(34) & a.f.뀃꿕() & Chr(34) & a.f.뀃뀋()
-
-                                sHtml += a.f.뀃뀻() & 11 & a.f.뀃뀉()
-                                sHtml += Tableau_images(0, Variable_N) & a.f.뀃뀲() & Tableau_images(7, Variable_N)
-                                sHtml += a.f.뀃뀦()
-                            End If
-
-                            xnTotalCount += Tableau_images(4, Variable_N)
-
-                            Variable_N = Variable_N + 1
-
-                        End If
-                    Next XN4
-                    ' Each row starts again at the left edge.
-                    xnTotalCount = 0
-                Next XN5
-
-                ' Draws the 8 row strips of this page.
                 For XN5 = 1 To 8
                     sHtml += a.f.뀃뀣() & 5 & a.f.뀃꿜() & Port_top + wsplideheight * (XN5 - 1) + xzz * xZIndex & a.f.뀃꿾() & XN5 * 10 & a.f.뀃뀬()
                     sHtml += a.f.뀃꿨() & sRepertoireImage & Chr(34)
@@ -282,30 +298,14 @@ Partial Public Class Collector
                     sHtml += Titre_MC & a.f.꿶꿣()
                     sHtml += a.f.뀃꿙()
                 Next
-            Next xzz
-        Else
-            ' With no records, only the title and empty row strips are written, at page 0.
-            sHtml += a.f.뀃뀣() & 15 & a.f.뀃꿜() & (10 + (xzz * xZIndex)) & a.f.뀃뀢()
-            sHtml += FontSelection & """"
-            sHtml += a.f.뀃뀰() & Chr(34) & a.f.뀃뀻() & 20
-            sHtml += a.f.뀃뀘() & Chr(34) & a.f.뀃뀖() & sPaysNumero & a.f.꿹꿬()
 
-            For XN5 = 1 To 8
-                sHtml += a.f.뀃뀣() & 5 & a.f.뀃꿜() & Port_top + wsplideheight * (XN5 - 1) + xzz * xZIndex & a.f.뀃꿾() & XN5 * 10 & a.f.뀃뀬()
-                sHtml += a.f.뀃꿨() & sRepertoireImage & Chr(34)
-                sHtml += a.f.뀃꿼() & 785
-                sHtml += a.f.뀃뀮() & wsplidewidth
-                sHtml += Titre_MC & a.f.꿶꿣()
-                sHtml += a.f.뀃꿙()
-            Next
+            End If
 
-        End If
-
-        'Sauvegarde du fichier html
-        sw.WriteLine(sHtml)
-        sw.WriteLine(a.f.꿹뀀())
-        sw.Flush()
-        sw.Close()
+            'Sauvegarde du fichier html
+            sw.WriteLine(sHtml)
+            sw.WriteLine(a.f.꿹뀀())
+            sw.Flush()
+            sw.Close()
         End Using
 
         Return fichier

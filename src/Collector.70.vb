@@ -236,133 +236,133 @@ Partial Public Class Collector
         Dim streamWriter As New StreamWriter(sTitre, False, Encoding.UTF8)
         Try
 
-        streamWriter.WriteLine(My.Resources.Resource1.String779)
-        streamWriter.WriteLine(My.Resources.Resource1.String442)
+            streamWriter.WriteLine(My.Resources.Resource1.String779)
+            streamWriter.WriteLine(My.Resources.Resource1.String442)
 
-        Dim TexteSp1 As String() = Split(sTitre1.Replace(My.Resources.Resource1.String882, My.Resources.Resource1.String866), My.Resources.Resource1.String602)
+            Dim TexteSp1 As String() = Split(sTitre1.Replace(My.Resources.Resource1.String882, My.Resources.Resource1.String866), My.Resources.Resource1.String602)
 
-        Dim nAlign = TexteSp1.Length
-        Dim cAlign As Integer
+            Dim nAlign = TexteSp1.Length
+            Dim cAlign As Integer
 
-        For cAlign = 1 To nAlign - 1
-            TexteSp1(cAlign) = TexteSp1(cAlign) + My.Resources.Resource1.String617
-        Next
+            For cAlign = 1 To nAlign - 1
+                TexteSp1(cAlign) = TexteSp1(cAlign) + My.Resources.Resource1.String617
+            Next
 
-        TexteSp1(1) = My.Resources.Resource1.String635 + TexteSp1(1) + txtNbAffaire.Text + My.Resources.Resource1.String625
+            TexteSp1(1) = My.Resources.Resource1.String635 + TexteSp1(1) + txtNbAffaire.Text + My.Resources.Resource1.String625
 
-        Dim ifid As Integer
-        For ifid = 1 To nAlign - 1
-            streamWriter.WriteLine(TexteSp1(ifid))
-        Next
+            Dim ifid As Integer
+            For ifid = 1 To nAlign - 1
+                streamWriter.WriteLine(TexteSp1(ifid))
+            Next
 
-        streamWriter.WriteLine(My.Resources.Resource1.String484)
+            streamWriter.WriteLine(My.Resources.Resource1.String484)
 
-        'Génération du TABLEAU HTML
-        Dim BooleanColonne(20) As Boolean
-        Dim WidthColonne(20) As Integer
-        Dim WidthBis1(20) As Integer
-        Dim WidthTab1 As Integer
+            'Génération du TABLEAU HTML
+            Dim BooleanColonne(20) As Boolean
+            Dim WidthColonne(20) As Integer
+            Dim WidthBis1(20) As Integer
+            Dim WidthTab1 As Integer
 
-        Dim Lecteur As String
+            Dim Lecteur As String
 
-        Lecteur = Microsoft.VisualBasic.Left(ListBox_Recherches.SelectedItem, 5)
+            Lecteur = Microsoft.VisualBasic.Left(ListBox_Recherches.SelectedItem, 5)
 
-        BooleanColonne(1) = True
-        BooleanColonne(2) = True
-        BooleanColonne(3) = True
+            BooleanColonne(1) = True
+            BooleanColonne(2) = True
+            BooleanColonne(3) = True
 
-        BooleanColonne(4) = False
+            BooleanColonne(4) = False
 
-        BooleanColonne(5) = True
-        BooleanColonne(6) = True
-        BooleanColonne(7) = True
+            BooleanColonne(5) = True
+            BooleanColonne(6) = True
+            BooleanColonne(7) = True
 
-        BooleanColonne(11) = True
-        BooleanColonne(12) = True
+            BooleanColonne(11) = True
+            BooleanColonne(12) = True
 
-        WidthColonne(1) = 20
-        WidthColonne(2) = 10
-        WidthColonne(3) = 80
+            WidthColonne(1) = 20
+            WidthColonne(2) = 10
+            WidthColonne(3) = 80
 
-        WidthColonne(5) = 20
-        WidthColonne(6) = 20
-        WidthColonne(7) = 20
+            WidthColonne(5) = 20
+            WidthColonne(6) = 20
+            WidthColonne(7) = 20
 
-        WidthColonne(11) = 8
-        WidthColonne(12) = 8
+            WidthColonne(11) = 8
+            WidthColonne(12) = 8
 
-        WidthTab1 = 760
+            WidthTab1 = 760
 
-        WidthBis1(1) = 16
-        WidthBis1(2) = 4
-        WidthBis1(3) = 50
+            WidthBis1(1) = 16
+            WidthBis1(2) = 4
+            WidthBis1(3) = 50
 
-        WidthBis1(5) = 12
-        WidthBis1(6) = 8
-        WidthBis1(7) = 8
-        WidthBis1(11) = 5
-        WidthBis1(12) = 5
+            WidthBis1(5) = 12
+            WidthBis1(6) = 8
+            WidthBis1(7) = 8
+            WidthBis1(11) = 5
+            WidthBis1(12) = 5
 
-        streamWriter.WriteLine(My.Resources.Resource1.String438 & WidthTab1 & My.Resources.Resource1.String788)
-        streamWriter.WriteLine(My.Resources.Resource1.LigneTableauDebut)
+            streamWriter.WriteLine(My.Resources.Resource1.String438 & WidthTab1 & My.Resources.Resource1.String788)
+            streamWriter.WriteLine(My.Resources.Resource1.LigneTableauDebut)
 
-        Dim x, y As Integer
-        For y = 0 To dgv.ColumnCount - 1
-            If BooleanColonne(y) = True Then
-                Dim Widthy As Object
-                Widthy = CStr(WidthColonne(y) * 5) + My.Resources.Resource1.String43
-                Dim btsOs As String
-                btsOs = My.Resources.Resource1.EnteteColonneDebut + Widthy + My.Resources.Resource1.String501
-                If y >= 5 Then
-                    btsOs = btsOs + My.Resources.Resource1.String137
-                End If
-                btsOs = btsOs + My.Resources.Resource1.String530 + dgv.Columns(y).HeaderText.Replace(My.Resources.Resource1.String96, My.Resources.Resource1.String520).Replace(vbCrLf, My.Resources.Resource1.String397) + My.Resources.Resource1.String573
-                streamWriter.WriteLine(btsOs)
-            End If
-        Next
-        streamWriter.WriteLine(My.Resources.Resource1.String448)
-
-        Dim fid As Object, vid As String
-
-        fid = My.Resources.Resource1.String128
-
-        For x = 0 To dgv.RowCount - 1
-            If dgv.Rows(x).Visible = True Then
-                streamWriter.WriteLine(My.Resources.Resource1.LigneTableauDebut)
-                For y = 0 To dgv.ColumnCount - 1
-                    If BooleanColonne(y) = True Then
-                        Dim Widthy As Object
-                        Widthy = CStr(WidthColonne(y) * 5) + My.Resources.Resource1.String43
-                        vid = My.Resources.Resource1.String47 + Widthy + fid
-
-                        If y >= 5 Then
-                            vid = vid + My.Resources.Resource1.String137
-                        End If
-
-                        Dim valeurCellule As Object = dgv.Item(y, x).Value
-                        Dim celluleVide As Boolean = IsDBNull(valeurCellule)
-                        If celluleVide Then valeurCellule = My.Resources.Resource1.String171
-
-                        vid = vid + My.Resources.Resource1.String6
-
-                        Dim cellColor As String
-                        cellColor = Microsoft.VisualBasic.Left(valeurCellule, WidthBis1(y))
-
-                        If (y = 5 Or y = 6 Or y = 7) And Not celluleVide Then
-                            cellColor = FormatCurrency(CStr(valeurCellule), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
-                        End If
-                        If y = 11 Then
-                            cellColor = Microsoft.VisualBasic.Left(valeurCellule, WidthBis1(y))
-                        End If
-                        streamWriter.WriteLine(vid + cellColor + My.Resources.Resource1.String493)
+            Dim x, y As Integer
+            For y = 0 To dgv.ColumnCount - 1
+                If BooleanColonne(y) = True Then
+                    Dim Widthy As Object
+                    Widthy = CStr(WidthColonne(y) * 5) + My.Resources.Resource1.String43
+                    Dim btsOs As String
+                    btsOs = My.Resources.Resource1.EnteteColonneDebut + Widthy + My.Resources.Resource1.String501
+                    If y >= 5 Then
+                        btsOs = btsOs + My.Resources.Resource1.String137
                     End If
-                Next
-                streamWriter.WriteLine(My.Resources.Resource1.String448)
-            End If
-        Next
+                    btsOs = btsOs + My.Resources.Resource1.String530 + dgv.Columns(y).HeaderText.Replace(My.Resources.Resource1.String96, My.Resources.Resource1.String520).Replace(vbCrLf, My.Resources.Resource1.String397) + My.Resources.Resource1.String573
+                    streamWriter.WriteLine(btsOs)
+                End If
+            Next
+            streamWriter.WriteLine(My.Resources.Resource1.String448)
 
-        streamWriter.WriteLine(My.Resources.Resource1.String398)
-        streamWriter.Flush()
+            Dim fid As Object, vid As String
+
+            fid = My.Resources.Resource1.String128
+
+            For x = 0 To dgv.RowCount - 1
+                If dgv.Rows(x).Visible = True Then
+                    streamWriter.WriteLine(My.Resources.Resource1.LigneTableauDebut)
+                    For y = 0 To dgv.ColumnCount - 1
+                        If BooleanColonne(y) = True Then
+                            Dim Widthy As Object
+                            Widthy = CStr(WidthColonne(y) * 5) + My.Resources.Resource1.String43
+                            vid = My.Resources.Resource1.String47 + Widthy + fid
+
+                            If y >= 5 Then
+                                vid = vid + My.Resources.Resource1.String137
+                            End If
+
+                            Dim valeurCellule As Object = dgv.Item(y, x).Value
+                            Dim celluleVide As Boolean = IsDBNull(valeurCellule)
+                            If celluleVide Then valeurCellule = My.Resources.Resource1.String171
+
+                            vid = vid + My.Resources.Resource1.String6
+
+                            Dim cellColor As String
+                            cellColor = Microsoft.VisualBasic.Left(valeurCellule, WidthBis1(y))
+
+                            If (y = 5 Or y = 6 Or y = 7) And Not celluleVide Then
+                                cellColor = FormatCurrency(CStr(valeurCellule), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
+                            End If
+                            If y = 11 Then
+                                cellColor = Microsoft.VisualBasic.Left(valeurCellule, WidthBis1(y))
+                            End If
+                            streamWriter.WriteLine(vid + cellColor + My.Resources.Resource1.String493)
+                        End If
+                    Next
+                    streamWriter.WriteLine(My.Resources.Resource1.String448)
+                End If
+            Next
+
+            streamWriter.WriteLine(My.Resources.Resource1.String398)
+            streamWriter.Flush()
         Finally
             streamWriter.Close()
         End Try
