@@ -74,7 +74,7 @@ Partial Public Class Collector
                 BddTimbres.Close()
             Catch ex As Exception
                 BddTimbres.Close()
-                System.Windows.Forms.MessageBox.Show(ex.Message)
+                MessageBox.Show(ex.Message)
             End Try
         End Using
         ' End Using has disposed the connection, so a new one is opened from the same connection
@@ -148,7 +148,7 @@ Partial Public Class Collector
                 BddTimbres.Close()
             Catch ex As Exception
                 BddTimbres.Close()
-                System.Windows.Forms.MessageBox.Show(ex.Message)
+                MessageBox.Show(ex.Message)
             End Try
         End Using
         BddTimbres = New OleDb.OleDbConnection(a.f.꿢뀑())
