@@ -4162,7 +4162,7 @@ Partial Public Class Collector
         '
         Me.TexteTotaux.Multiline = True
         Me.TexteTotaux.ReadOnly = True
-        ' (issue 9) Its place and size come from the controls table, (8, 8) and 440 x 44, above the
+        ' Its place and size come from the controls table, (8, 8) and 440 x 44, above the
         ' grid: the five lines of totals scroll.
         Me.TexteTotaux.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         '
