@@ -330,7 +330,7 @@ Partial Public Class Collector
                     MaxImgHeight = 4 + Int(ResVertical * 25.4 / DefaultDPI)
                     ' The stream is opened only to read the file length. A missing file throws
                     ' into the Catch, leaving the labels unchanged.
-                    FS = New FileStream(PictureBox_Timbre.ImageLocation, FileMode.Open)
+                    FS = New FileStream(PictureBox_Timbre.ImageLocation, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                     Dim TailleMB = FS.Length
                     FS.Close()
                     If InStr(PictureBox_Timbre.ImageLocation.ToLower, "\images\") = 0 Then

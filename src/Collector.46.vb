@@ -317,7 +317,7 @@ Partial Public Class Collector
                 Var_Img.Top = e.Y + List_images.Top - 220
             End If
 
-            Dim Img_fs As New FileStream(Texte_Temp3, FileMode.Open)
+            Dim Img_fs As New FileStream(Texte_Temp3, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
 
             Try
                 Var_Img.Image = Image.FromStream(Img_fs)

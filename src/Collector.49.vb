@@ -453,7 +453,7 @@ Partial Public Class Collector
             ' "C:\Photos\a.jpg" gives "C:\Photos" ("/" under Mono: the dialog gives "/" paths).
             If lbFileName.Text.Length > 3 Then Dossier_Import_Retoucher = Mid(lbFileName.Text, 1, InStrRev(lbFileName.Text, IO.Path.DirectorySeparatorChar) - 1)
 
-            Dim fs As New FileStream(ImageImportFichierSource, FileMode.Open)  'ouvrir le fichier image
+            Dim fs As New FileStream(ImageImportFichierSource, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)  'ouvrir le fichier image
             Dim sizeFile As Long
 
             pbImage.Image = System.Drawing.Image.FromStream(fs)

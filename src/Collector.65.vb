@@ -660,7 +660,7 @@ Partial Public Class Collector
                     ' d_char2025.
                     extension_format = Mid(File_image01, InStrRev(File_image01, d_char2025) + 1, File_image01.Length - InStrRev(File_image01, d_char2025) + 1)
 
-                    Dim File_Image001 As New FileStream(File_image01, FileMode.Open)
+                    Dim File_Image001 As New FileStream(File_image01, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
 
                     TailleRedim = Image.FromStream(File_Image001)
 
@@ -712,7 +712,7 @@ Partial Public Class Collector
                     LengFile_image02 = File_infos001.Length
 
                     If LengFile_image02 > 1024 * 16 Then
-                        Dim File_Image002 As New FileStream(File_image02, FileMode.Open)
+                        Dim File_Image002 As New FileStream(File_image02, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                         Dim TailleRedim002 As Bitmap = Image.FromStream(File_Image002)
                         File_Image002.Close()
                         TailleRedim002 = RedimImage(TailleRedim002, 240, 240)

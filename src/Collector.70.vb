@@ -68,7 +68,7 @@ Partial Public Class Collector
 
         뀭끀 = 0
         If File.Exists(NomFichier) Then
-            Using myFileStreamCopie As New FileStream(NomFichier, FileMode.Open)
+            Using myFileStreamCopie As New FileStream(NomFichier, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                 Using ImageCopie As Image = Image.FromStream(myFileStreamCopie)
                     뀭끀 = ImageCopie.Width
                 End Using
