@@ -164,43 +164,43 @@ Partial Public Class Collector
                 ' The field order and the Base64.xr separators must match whatever reads this
                 ' value back.
                 Dim Chaîne_Critère2 As String = Me.Recup_Val_Moy_Annee.Text & Base64.xr & Me.Recup_Val_Moy.Text & Base64.xr & Chaîne_Critère & Base64.xr & Format(Me.Recup_Coin_Lig_Moy.Value, "00") & Base64.xr & Me.Recup_Série_Moy.Text.Replace(Base64.hyp5, Base64.lf)
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé0, CInt(Me.Check_SeNePas.CheckState))
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé1, CInt(Me.CheckBlocage.CheckState))
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé3, CInt(Me.CheckBox_Loupe.CheckState))
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé4, CInt(Me.Couleur_Moyen.CheckState))
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé5, Me.Recup_Onglet.Text)
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé0, CInt(Me.Check_SeNePas.CheckState))
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé1, CInt(Me.CheckBlocage.CheckState))
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé3, CInt(Me.CheckBox_Loupe.CheckState))
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé4, CInt(Me.Couleur_Moyen.CheckState))
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé5, Me.Recup_Onglet.Text)
                 ' Chaîne_Options holds one digit per check box (0 unchecked, 1 checked, 2
                 ' indeterminate) in fixed order, 14 characters, e.g. "10000000000000".
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé6, Chaîne_Options)
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé7, Chaîne_Critère2)
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé8, CInt(Me.Check_Date_Moy.CheckState))
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé9, CInt(Me.Check_Date_Autre.CheckState))
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé10, Chaîne_Onglet_Préféré)
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé12, CInt(Me.Check_Value_Moy.CheckState))
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé13, Me.뀭뀝)
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé14, CStr(Me.Check_Onglet.SelectedIndex).Replace(Base64.hyp4, Base64.ts))
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé15, CInt(Me.꿒뀴.CheckState))
-                My.Computer.Registry.SetValue(Me.꿍꿕, Base64.clé17, CInt(Me.CheckBox_Hors_Connexion.CheckState))
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé6, Chaîne_Options)
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé7, Chaîne_Critère2)
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé8, CInt(Me.Check_Date_Moy.CheckState))
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé9, CInt(Me.Check_Date_Autre.CheckState))
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé10, Chaîne_Onglet_Préféré)
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé12, CInt(Me.Check_Value_Moy.CheckState))
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé13, Me.뀭뀝)
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé14, CStr(Me.Check_Onglet.SelectedIndex).Replace(Base64.hyp4, Base64.ts))
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé15, CInt(Me.꿒뀴.CheckState))
+                My.Computer.Registry.SetValue(Cle_Application, Base64.clé17, CInt(Me.CheckBox_Hors_Connexion.CheckState))
                 '
                 '
                 If Not IsNothing(Me.뀭꿝) Then
                     ' The six values are written together, and only when 뀭꿝 has been set.
-                    My.Computer.Registry.SetValue(Me.꿍뀋, Base64.clé7phil, Me.뀭꿝)
-                    My.Computer.Registry.SetValue(Me.꿍뀋, Base64.clé8phil, Me.뀭꿮)
-                    My.Computer.Registry.SetValue(Me.꿍뀋, Base64.clé9phil, Me.뀭꿜)
-                    My.Computer.Registry.SetValue(Me.꿍뀋, Base64.clé10phil, Me.뀭꿭)
-                    My.Computer.Registry.SetValue(Me.꿍뀋, Base64.clé11phil, Me.뀭뀰)
-                    My.Computer.Registry.SetValue(Me.꿍뀋, Base64.clé12phil, Me.뀭뀻)
+                    My.Computer.Registry.SetValue(Cle_Application, Base64.clé7phil, Me.뀭꿝)
+                    My.Computer.Registry.SetValue(Cle_Application, Base64.clé8phil, Me.뀭꿮)
+                    My.Computer.Registry.SetValue(Cle_Application, Base64.clé9phil, Me.뀭꿜)
+                    My.Computer.Registry.SetValue(Cle_Application, Base64.clé10phil, Me.뀭꿭)
+                    My.Computer.Registry.SetValue(Cle_Application, Base64.clé11phil, Me.뀭뀰)
+                    My.Computer.Registry.SetValue(Cle_Application, Base64.clé12phil, Me.뀭뀻)
                 End If
                 'Sauvegarde de mon dernier critère de tri.
                 If (CallByName(Me.C_Enregistrement_Config, Base64.xm, CallType.Get, 0, 16) <> Me.뀭뀂) And (Me.꿒꿾.Text <> Base64.lf) Then
-                    My.Computer.Registry.SetValue(Me.꿍꿘, Base64.critère_tri, Me.꿒꿾.Text)
+                    My.Computer.Registry.SetValue(Cle_Application, Base64.critère_tri, Me.꿒꿾.Text)
                 End If
-                Dim critère_av_tri As Object = My.Computer.Registry.GetValue(Me.꿍꿘, Base64.critère_av_tri, Nothing)
+                Dim critère_av_tri As Object = My.Computer.Registry.GetValue(Cle_Application, Base64.critère_av_tri, Nothing)
                 ' When the current criterion equals Base64.lf, the previously stored one is put
                 ' back in both the registry and the text box.
                 If (critère_av_tri <> Base64.lf) And (Me.꿒꿾.Text = Base64.lf) Then
-                    My.Computer.Registry.SetValue(Me.꿍꿘, Base64.critère_tri, critère_av_tri)
+                    My.Computer.Registry.SetValue(Cle_Application, Base64.critère_tri, critère_av_tri)
                     Me.꿒꿾.Text = critère_av_tri
                 End If
                 '
@@ -340,7 +340,7 @@ Partial Public Class Collector
     ''' Garde dans le registre le dernier fichier de travail, quand il y en a un.
     ''' </summary>
     Private Sub Récup_Clause_Du_Registre(ByVal Fichier As String)
-        If Fichier <> Base64.lf Then My.Computer.Registry.SetValue(Me.꿍꿘, Base64.dernier_fichier, Fichier)
+        If Fichier <> Base64.lf Then My.Computer.Registry.SetValue(Cle_Application, Base64.dernier_fichier, Fichier)
     End Sub
 
     ''' <summary>
