@@ -19,7 +19,7 @@ Imports System.ComponentModel
 Partial Public Class Collector
     Inherits System.Windows.Forms.Form
 
-    Private 뀭끀 As Single 'Largeur fichier image
+    Private Largeur_Fichier_Image As Single 'Largeur fichier image
 
     Public Sub FtpClientUpload_UploadProgressChanged(sender As Object, e As System.Net.UploadProgressChangedEventArgs) Handles FtpClientUpload.UploadProgressChanged
         Try
@@ -66,11 +66,11 @@ Partial Public Class Collector
         If CptDos = 0 Then NomFichier = Chemin_Destination
         If CptDos = 1 Then NomFichier = Chemin_Vers_Dupliquer
 
-        뀭끀 = 0
+        Largeur_Fichier_Image = 0
         If File.Exists(NomFichier) Then
             Using myFileStreamCopie As New FileStream(NomFichier, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                 Using ImageCopie As Image = Image.FromStream(myFileStreamCopie)
-                    뀭끀 = ImageCopie.Width
+                    Largeur_Fichier_Image = ImageCopie.Width
                 End Using
             End Using
         End If
