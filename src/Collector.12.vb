@@ -285,8 +285,8 @@ Partial Public Class Collector
         꿍뀷 = True
         Using Me.BddTimbres
             Try
-                ' BeginTransaction needs BddTimbres open; otherwise the exception is caught and
-                ' only Close runs.
+                ' BeginTransaction needs BddTimbres open; otherwise the exception is caught, the
+                ' connection closed and the error shown.
                 Me.ConnectBddTimbres = Me.BddTimbres.BeginTransaction()
                 Me.RequeteBddTimbres.Connection = Me.BddTimbres
                 Me.RequeteBddTimbres.Transaction = Me.ConnectBddTimbres
