@@ -28,13 +28,20 @@ Partial Public Class Collector
                 For i = 0 To Liste_Timbres.Items.Count - 1
 
                     'Rercherche dans la base de donnée si l'UEN existe
-                    RequeteBddTimbres.CommandText = Requete_Simple1 & Reference & Requete_Simple2 & Critere & Requete_Simple3 & Value & Requete_Simple4 & CStr(OldValue(i)) & Requete_Simple5
+                    RequeteBddTimbres.Parameters.Clear()
+                    RequeteBddTimbres.CommandText = Requete_Simple1 & Requete_Simple2 & Requete_Simple3 & Requete_Simple4
+                    RequeteBddTimbres.Parameters.AddWithValue("?", Reference)
+                    RequeteBddTimbres.Parameters.AddWithValue("?", Critere)
+                    RequeteBddTimbres.Parameters.AddWithValue("?", Value)
+                    RequeteBddTimbres.Parameters.AddWithValue("?", CStr(OldValue(i)))
                     Dim reader As OleDbDataReader = RequeteBddTimbres.ExecuteReader()
                     reader.Read()
                     'Si l'UEN n'existe pas dans la base de donnée ajouter une ligne
                     If reader.HasRows = False Then
                         reader.Close()
-                        RequeteBddTimbres.CommandText = "INSERT INTO tblChoixBDD(" + GetStringSQL(Critere) + Requete_Insert2 + CStr(item(i))
+                        RequeteBddTimbres.Parameters.Clear()
+                        RequeteBddTimbres.CommandText = "INSERT INTO tblChoixBDD(" + GetStringSQL(Critere) + Requete_Insert2
+                        RequeteBddTimbres.Parameters.AddWithValue("?", CStr(item(i)))
                         RequeteBddTimbres.ExecuteNonQuery()
                     End If
                     reader.Close()
@@ -42,10 +49,12 @@ Partial Public Class Collector
                 Next
 
                 'Valider la transaction
+                RequeteBddTimbres.Parameters.Clear()
                 ConnectBddTimbres.Commit()
                 BddTimbres.Close()
 
             Catch ex As Exception
+                RequeteBddTimbres.Parameters.Clear()
                 BddTimbres.Close()
                 MessageBox.Show("La modification n'a pas été enregistrée : " & ex.Message)
             End Try
@@ -87,30 +96,41 @@ Partial Public Class Collector
                 For i = 0 To Liste_Timbres.SelectedItems.Count - 1
 
                     If Liste_Années.SelectedItems.Count = 1 Then
-                        RequeteBddTimbres.CommandText = Requete_Simple1 & Reference & Requete_Simple2 & Critere & Requete_Simple3 & Ancien_Item & Requete_Simple4 & CStr(item(i)) & Requete_Simple5
+                        RequeteBddTimbres.Parameters.Clear()
+                        RequeteBddTimbres.CommandText = Requete_Simple1 & Requete_Simple2 & Requete_Simple3 & Requete_Simple4
+                        RequeteBddTimbres.Parameters.AddWithValue("?", Reference)
+                        RequeteBddTimbres.Parameters.AddWithValue("?", Critere)
+                        RequeteBddTimbres.Parameters.AddWithValue("?", Ancien_Item)
+                        RequeteBddTimbres.Parameters.AddWithValue("?", CStr(item(i)))
                         Dim reader As OleDbDataReader = RequeteBddTimbres.ExecuteReader()
                         reader.Read()
                         If reader.HasRows = False Then
                             reader.Close()
                             'Mettre les valeurs d'origine de la liste de modification dans la base de données
-                            RequeteBddTimbres.CommandText = "INSERT INTO tblChoixBDD(" + GetStringSQL(Critere) + Requete_Insert2 + CStr(OldValue(i))
+                            RequeteBddTimbres.Parameters.Clear()
+                            RequeteBddTimbres.CommandText = "INSERT INTO tblChoixBDD(" + GetStringSQL(Critere) + Requete_Insert2
+                            RequeteBddTimbres.Parameters.AddWithValue("?", CStr(OldValue(i)))
                             RequeteBddTimbres.ExecuteNonQuery()
                         End If
                         reader.Close()
 
                     Else
                         'Mettre les valeurs d'origine de la liste de modification dans la base de données
-                        RequeteBddTimbres.CommandText = "INSERT INTO tblChoixBDD(" + GetStringSQL(Critere) + Requete_Insert2 + CStr(OldValue(i))
+                        RequeteBddTimbres.Parameters.Clear()
+                        RequeteBddTimbres.CommandText = "INSERT INTO tblChoixBDD(" + GetStringSQL(Critere) + Requete_Insert2
+                        RequeteBddTimbres.Parameters.AddWithValue("?", CStr(OldValue(i)))
                         RequeteBddTimbres.ExecuteNonQuery()
 
                     End If
                 Next
 
                 'Valider la transaction
+                RequeteBddTimbres.Parameters.Clear()
                 ConnectBddTimbres.Commit()
                 BddTimbres.Close()
 
             Catch ex As Exception
+                RequeteBddTimbres.Parameters.Clear()
                 BddTimbres.Close()
                 MessageBox.Show("La modification n'a pas été enregistrée : " & ex.Message)
             End Try
