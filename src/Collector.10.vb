@@ -680,14 +680,16 @@ label3:
 
                     Try
                         Recup_Ciel.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Zoom
-                        ' Both images are read from the same stream. It is closed once the images
-                        ' are assigned.
-                        Recup_Ciel.BackgroundImage = System.Drawing.Image.FromStream(Mon_Background)
+                        ' The picture is read once, into a bitmap of its own, so the stream can be
+                        ' closed. The preview shows the same bitmap.
+                        Using Image_Lue As Image = System.Drawing.Image.FromStream(Mon_Background)
+                            Recup_Ciel.BackgroundImage = New Bitmap(Image_Lue)
+                        End Using
                         Recup_Ciel.Image = My.Resources.byn
 
                         AperçuFondEcran.Image = My.Resources.fond_apercu
                         AperçuFondEcran.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
-                        AperçuFondEcran.BackgroundImage = System.Drawing.Image.FromStream(Mon_Background)
+                        AperçuFondEcran.BackgroundImage = Recup_Ciel.BackgroundImage
 
                     Catch ex As Exception
                         Mon_Background.Close()
