@@ -249,9 +249,9 @@ Partial Public Class Collector
                         nbTous = nbTous + 1
                         ReDim Preserve 뀭꿛(nbTous)
                     End If
-                    ' Val reads only a leading number: "3 x" gives 3, and non-numeric text gives
-                    ' 0, which leaves the row out.
-                    If InStr(typeValeur, a.f.꿐뀇()) = 0 And Val(drTimbres.GetValue(2)) > 0 Then
+                    ' Val reads only a leading number: "3 x" gives 3, and non-numeric text or a
+                    ' null quantity gives 0, which leaves the row out.
+                    If InStr(typeValeur, a.f.꿐뀇()) = 0 And Val(drTimbres.GetValue(2).ToString) > 0 Then
 
                         If Choix_Lot = a.f.뀫() And typeValeur = a.f.뀫() Then
                             Liste_Timbres2.Items.Add(drTimbres.GetString(0))
