@@ -428,6 +428,11 @@ Partial Public Class Collector
             Catch ex As Exception
                 '
                 MsgBox(a.f.뀸뀝, MsgBoxStyle.Exclamation, a.f.뀸뀇)
+                ' The Using block above may have disposed the shared connection: a new one is
+                ' opened, as after a successful import.
+                BddTimbres.Close()
+                BddTimbres = New OleDbConnection(a.f.꿢뀑)
+                BddTimbres.Open()
                 GoTo Verif_Chemin
             End Try
             GoTo Fin_Import
