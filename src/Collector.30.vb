@@ -66,6 +66,11 @@ Partial Public Class Collector
             Exit Sub
         End If
 
+        ' Choix_Pays and Choix_Lot are read from the lists before the command texts are built
+        ' from them, so the queries and the labels below both follow the current selection.
+        Choix_Pays = Me.Liste_Pays.SelectedItem
+        Choix_Lot = Me.Liste_Lots_Thèmes.SelectedItem
+
         Quantité_de_pays = BddTimbres.CreateCommand
         Reconstituer_Objets_Sélectionnés = BddTimbres.CreateCommand
         Quantité_de_pays_déclaré = BddTimbres.CreateCommand
@@ -250,12 +255,6 @@ Partial Public Class Collector
         End If
 
         Label_Nb_Images.Text = Répertoire
-
-        ' Choix_Pays and Choix_Lot are re-read from the lists only here, after the command texts
-        ' above were built from them. So the queries use the values held on entry, while the
-        ' labels below use the current selection.
-        Choix_Pays = Me.Liste_Pays.SelectedItem
-        Choix_Lot = Me.Liste_Lots_Thèmes.SelectedItem
 
         ' With neither a country nor a lot chosen, only placeholder texts are set and none of the
         ' scalar queries below runs.
