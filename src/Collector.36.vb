@@ -340,8 +340,9 @@ Partial Public Class Collector
                 cpt = Tableau(j, 3)
                 cpt2 = Tableau(j, 4)
 
-                ' Only stamps with positive values in columns 3 and 5 produce HTML.
-                If CDbl(cpt) > 0 And CDbl(v) > 0 Then
+                ' Only stamps with positive values in columns 3 and 5 produce HTML. A column 5
+                ' that is no number, such as "BF", produces none.
+                If CDbl(cpt) > 0 AndAlso IsNumeric(v) AndAlso CDbl(v) > 0 Then
                     Dim Timbre As Object
                     Timbre = GenerateHtmlTimbreAnnee(CInt(Tableau(j, 7)), CInt(Tableau(j, 18)), Tableau(j, 8), Tableau(j, 9), dCoeff1, Tableau(j, 0), Tableau(j, 1), Tableau(j, 2), CInt(cpt), CInt(cpt2), bNumerotation, bEncadrement, bFondNoir, bPhotos, bClassés, True, bZoom, Tableau(j, 11), Tableau(j, 12), Tableau(j, 13), Tableau(j, 14), Tableau(j, 15), Tableau(j, 16), Tableau(j, 17), Tableau(j, 19), Tableau(j, 20))
 

@@ -118,16 +118,20 @@ Public Class AlbumsTests
     Public Sub LeListingDUneAnneeSEcritDansLeSiteWeb()
         Donnees.Executer("INSERT INTO LotsTimbres VALUES ('1960', 'France', 'Europa', 'Année 1960')")
         Donnees.Executer("INSERT INTO CatalogueEmissionTimbres (NUMERO, ANNEE, PAYS_LANGUE_FR, VALEUR, NOMBRE, DESCRIPTION, COULEUR, CLE, COTE_NEUF, COTE_OBLITERE, NOMBRE_OBLITERE, PRIX, Q) VALUES ('0001', 1960, 'France', '1 - 2', 2, 'Marianne', 'rouge', 1, 2, 1, 1, 1.5, 'O')")
+        ' Une valeur sans séparateur : le timbre est compté dans le titre, sans vignette.
+        Donnees.Executer("INSERT INTO CatalogueEmissionTimbres (NUMERO, ANNEE, PAYS_LANGUE_FR, VALEUR, NOMBRE, DESCRIPTION, COULEUR, CLE, COTE_NEUF, COTE_OBLITERE, NOMBRE_OBLITERE, PRIX, Q) VALUES ('0002', 1960, 'France', '5', 1, 'Semeuse', 'vert', 2, 1, 1, 0, 1, 'O')")
         Using m As New Donnees.Messages(), f = Demarrer()
             Assert.Equal({"1960"}, f.ListBox_AnnéesAlbum.Items.Cast(Of Object).ToArray())
             f.ListBox_AnnéesAlbum.SelectedIndex = 0
             f.cbPhotos.Checked = True
             f.TabControl_Albums.SelectedIndex = 1
             Dim Html = File.ReadAllText(Listing)
-            Assert.Contains("FRANCE - 1960 - 1 timbre", Html)
+            Assert.Contains("FRANCE - 1960 - 2 timbres", Html)
             Assert.Contains("Pays : France - Année : 1960 - N° 0001<br />Marianne<br />rouge", Html)
             ' La photo du timbre manque : celle d'un timbre sans image la remplace.
             Assert.Contains("<img src=""../Images/Pas_Image.jpg""", Html)
+            Assert.DoesNotContain("N° 0002", Html)
+            Assert.EndsWith("</table>", Html.TrimEnd())
             Assert.Empty(m.Textes)
         End Using
     End Sub
