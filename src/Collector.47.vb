@@ -82,11 +82,12 @@ Partial Public Class Collector
                 Next
                 If DataGridView_BddImages.RowCount Then
                     PROC_Trie_Par_date()
-                    Dim date_debut = CDate(DataGridView_BddImages(6, 0).Value)
-                    Dim date_finale = CDate(DataGridView_BddImages(6, DataGridView_BddImages.RowCount - 1).Value)
-                    ' PROC_Trie_Par_date alternates its direction. If the first call left the
-                    ' newest row on top, a second call flips the grid so the dates run oldest to
-                    ' newest.
+                    Dim date_debut = CDate(If(DataGridView_BddImages(6, 0).Value = "", Date.MinValue, DataGridView_BddImages(6, 0).Value))
+                    Dim date_finale = CDate(If(DataGridView_BddImages(6, DataGridView_BddImages.RowCount - 1).Value = "", Date.MinValue, DataGridView_BddImages(6, DataGridView_BddImages.RowCount - 1).Value))
+                    ' PROC_Trie_Par_date alternates its direction, and puts the rows without a
+                    ' date after the dated ones, which counts them as the oldest. If the first
+                    ' call left the newest row on top, a second call flips the grid so the dates
+                    ' run oldest to newest.
                     If date_debut > date_finale Then
                         PROC_Trie_Par_date()
                     End If
@@ -400,6 +401,11 @@ finsimple:
                     End If
                 Next
             End If
+        Next
+        ' The rows without a date take the slots after the dated ones, in their own order.
+        l = nbr
+        For i = (nbr - 1) To 0 Step -1
+            If DataGridView_BddImages(6, i).Value = "" Then l -= 1 : tblIndex(l, 1) = i
         Next
         ' The flag flips on every call, so the direction alternates. An odd call writes the rows
         ' newest first. An even call walks tblIndex backwards and writes them oldest first.

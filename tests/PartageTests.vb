@@ -131,6 +131,29 @@ Public Class PartageTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Un clic sur l'en-tête des dates range les mises à jour de la plus récente à la plus ancienne ;
+    ''' une ligne sans date reste dans la grille, après elles.
+    ''' </summary>
+    <Fact>
+    Public Sub LeClicSurLaDateRangeLesMisesAJourEtGardeCellesSansDate()
+        Dim Liste = Path.Combine(Serveur, "documents.txt")
+        Dim Avant = File.ReadAllText(Liste)
+        Try
+            File.WriteAllText(Liste, Avant.Replace("2024-05-03 11:00", ""))
+            Using m As New Donnees.Messages(), f = Demarrer()
+                f.Bouton_Actualiser2.PerformClick()
+                Dim Colonne = f.DataGridView_BddImages.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.DisplayIndex = 4).Index
+                Dim Clic As New DataGridViewCellMouseEventArgs(Colonne, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                GetType(DataGridView).GetMethod("OnColumnHeaderMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DataGridView_BddImages, {Clic})
+                Assert.Equal({"Lots/Europa.lot", "Images/France.zip", "Pays/Belgique.lot", "Pays/France.lot", "Base/Timbres.bdd", "Documents/Notice.htm"},
+                             f.DataGridView_BddImages.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToArray())
+            End Using
+        Finally
+            File.WriteAllText(Liste, Avant)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub InstallerLesMisesAJourDuServeur()
         Using m As New Donnees.Messages(), f = Demarrer()
