@@ -80,7 +80,7 @@ Partial Public Class Collector
                             Else
                                 Dim Picture_Temp As New FileStream(URL_TEMP, FileMode.Open) 'création d'un nouveau flux contenant le timbre d'origine
                                 pbImage.Image = Image.FromStream(Picture_Temp) 'ajout du flux créé juste avant dans la photo
-                                PictureBox_Timbre.Image = Image.FromStream(Picture_Temp) 'creation bis du flux pour ajout sur le catalogue
+                                PictureBox_Timbre.Image = pbImage.Image 'la même image pour le catalogue : le flux est déjà lu jusqu'au bout
                                 Picture_Temp.Close()
                                 ' pbImage keeps its location, URL_TEMP: loading it again would put the
                                 ' original back into the retouched picture (Collector.58, LoadCompleted).
