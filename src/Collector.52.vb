@@ -78,8 +78,8 @@ Partial Public Class Collector
                 Try
 
                     ' One transaction per specimen: if any lot fails, the connection is closed
-                    ' without Commit, so that specimen's changes are not committed while earlier
-                    ' specimens stay saved.
+                    ' without Commit and the error shown, so that specimen's changes are not
+                    ' committed while earlier specimens stay saved.
                     ConnectBddTimbres = BddTimbres.BeginTransaction()
 
                     RequeteBddTimbres.Connection = BddTimbres
@@ -197,6 +197,7 @@ Partial Public Class Collector
 
                     RequeteBddTimbres.Parameters.Clear()
                     BddTimbres.Close()
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
                 End Try
 
