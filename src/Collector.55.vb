@@ -137,7 +137,7 @@ Partial Public Class Collector
                             Dim Lecture As System.Data.OleDb.OleDbDataReader = RequeteBddTimbres.ExecuteReader
                             Lecture.Read()
                             Dim nbveux As String = Lecture.GetValue(0).ToString
-                            Dim Nb_Clichés_Pays As Integer = Lecture.GetValue(1)
+                            Dim Nb_Clichés_Pays As Integer = Lecture.GetValue(3)
                             Dim Nom_Fich1 As String = "\" & Lecture.GetValue(2).ToString & ".DB1"
                             Dim Nom_Fich2 As String = "\" & Lecture.GetValue(2).ToString & ".DB2"
                             Lecture.Close()
