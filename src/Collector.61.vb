@@ -399,6 +399,8 @@ Partial Public Class Collector
                     Exit Sub
 
 ErrorHandler:
+                    ' Excel, started but not shown yet, is closed.
+                    If objApp IsNot Nothing Then objApp.Quit()
                     MsgBox(StringTable.ErrorMessage(), MsgBoxStyle.Exclamation, StringTable.ExportTitle())
                     Label_ExportXLS2.Visible = False
                     ListBox_Pays_Lots.Enabled = True

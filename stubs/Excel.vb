@@ -25,6 +25,10 @@ Namespace Global.Microsoft.Office.Interop.Excel
                 Next
             End Set
         End Property
+        ' Excel closes, and its workbooks with it, unsaved and unshown.
+        Public Sub Quit()
+            Workbooks.Liste.Clear()
+        End Sub
     End Class
 
     Public Class Workbooks
