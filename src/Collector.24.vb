@@ -96,10 +96,13 @@ Partial Public Class Collector
                     Catch ex As Exception
                         BddTimbres.Close()
                         MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                        Erreur = 1
                     End Try
                 End Using
                 BddTimbres = New OleDbConnection("")
                 BddTimbres.Open()
+                ' A country the base did not rename keeps its folder and stays the current one.
+                If Erreur = 1 Then Exit Sub
                 Liste_A_Jour = False
                 Try
                     If Directory.Exists(Dossier_Appli & "" & CStr(Ancien_Pays)) Then
