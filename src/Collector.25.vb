@@ -75,13 +75,15 @@ Partial Public Class Collector
             Catch ex As Exception
                 BddTimbres.Close()
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                Erreur = 1
             Finally
             End Try
         End Using
 
         BddTimbres = New OleDbConnection(a.f.꿢뀑())
         BddTimbres.Open()
-        Actualise_Grille(e, RequeteBddTimbres.CommandText, a.f.뀫(), 0, 0)
+        ' The grid takes the edited values only once they are saved.
+        If Erreur <> 1 Then Actualise_Grille(e, RequeteBddTimbres.CommandText, a.f.뀫(), 0, 0)
         CocheBox_Changement = False
     End Sub
 
