@@ -74,6 +74,8 @@ Partial Public Class Collector
             End If
             Erreur = 0
             If Identifiant = 0 Then
+                ' With a lot chosen and no stamp, there is no country to rename.
+                If Liste_Pays.SelectedItem Is Nothing Then Exit Sub
                 If Liste_Pays.Items.IndexOf(Nouveau_Pays) <> -1 Then
                     Message_Affiche = True
                     Label_ListeTimbresInfoOrigine.ForeColor = Color.DarkRed

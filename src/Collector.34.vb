@@ -260,14 +260,15 @@ Partial Public Class Collector
     End Sub
 
     Private Sub PrixBox1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbPrixBox1.LostFocus
-        ' 2147483647 is Int32.MaxValue; larger prices are replaced by the message text.
+        ' 2147483647 is Int32.MaxValue; larger prices are replaced by the message text, which is
+        ' then left as it is.
         If GetDoubleSQL(tbPrixBox1.Text) > 2147483647 Then
             tbPrixBox1.Text = Msg139
         End If
         If Val(tbPrixBox1.Text) < 0 Then
             tbPrixBox1.Text = ChaineVide
         End If
-        If tbPrixBox1.Text <> ChaineVide Then
+        If tbPrixBox1.Text <> ChaineVide And tbPrixBox1.Text <> Msg139 Then
             tbPrixBox1.Text = Trim(Format(Val(tbPrixBox1.Text), ChaineDouble))
         End If
         NewWindow = False

@@ -40,12 +40,26 @@ Public Class CatalogueTests
 
     <Fact>
     Public Sub UnLotChoisiEffaceLePaysEtMontreSesAnnees()
-        Using f = Ouvrir()
+        Using m As New Donnees.Messages(), f = Ouvrir()
             f.Liste_Pays.SelectedItem = "France"
             f.Liste_Lots_Thèmes.SelectedItem = "Europa"
             Assert.Equal(-1, f.Liste_Pays.SelectedIndex)
             Assert.Equal({"1962", "1963"}, Textes(f.Liste_Années.Items))
             Assert.Equal("Europa", f.ComboBox_Lots.Text)
+            ' Modifier, sans timbre ni pays choisi : il n'y a pas de pays à renommer.
+            f.Bouton_Modifier.PerformClick()
+            Assert.Equal(-1, f.Liste_Pays.SelectedIndex)
+            Assert.Equal("Europa", f.Liste_Lots_Thèmes.SelectedItem)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub UnPrixTropEleveGardeSonAvertissement()
+        Using f = Ouvrir()
+            f.tbPrixBox1.Text = "3000000000"
+            GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.tbPrixBox1, {EventArgs.Empty})
+            Assert.Equal(Global.Collector.TextesFiche.Msg139, f.tbPrixBox1.Text)
         End Using
     End Sub
 
