@@ -344,7 +344,7 @@ Partial Public Class Collector
                 ' that is no number, such as "BF", produces none.
                 If CDbl(cpt) > 0 AndAlso IsNumeric(v) AndAlso CDbl(v) > 0 Then
                     Dim Timbre As Object
-                    Timbre = GenerateHtmlTimbreAnnee(CInt(Tableau(j, 7)), CInt(Tableau(j, 18)), Tableau(j, 8), Tableau(j, 9), dCoeff1, Tableau(j, 0), Tableau(j, 1), Tableau(j, 2), CInt(cpt), CInt(cpt2), bNumerotation, bEncadrement, bFondNoir, bPhotos, bClassés, True, bZoom, Tableau(j, 11), Tableau(j, 12), Tableau(j, 13), Tableau(j, 14), Tableau(j, 15), Tableau(j, 16), Tableau(j, 17), Tableau(j, 19), Tableau(j, 20))
+                    Timbre = GenerateHtmlTimbreAnnee(CInt(Val(Tableau(j, 7))), CInt(Val(Tableau(j, 18))), Tableau(j, 8), Tableau(j, 9), dCoeff1, Tableau(j, 0), Tableau(j, 1), Tableau(j, 2), CInt(cpt), CInt(cpt2), bNumerotation, bEncadrement, bFondNoir, bPhotos, bClassés, True, bZoom, Tableau(j, 11), Tableau(j, 12), Tableau(j, 13), Tableau(j, 14), Tableau(j, 15), Tableau(j, 16), Tableau(j, 17), Tableau(j, 19), Tableau(j, 20))
 
                     MonFichier.WriteLine(Timbre)
                 End If

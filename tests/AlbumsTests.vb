@@ -117,7 +117,8 @@ Public Class AlbumsTests
     <Fact>
     Public Sub LeListingDUneAnneeSEcritDansLeSiteWeb()
         Donnees.Executer("INSERT INTO LotsTimbres VALUES ('1960', 'France', 'Europa', 'Année 1960')")
-        Donnees.Executer("INSERT INTO CatalogueEmissionTimbres (NUMERO, ANNEE, PAYS_LANGUE_FR, VALEUR, NOMBRE, DESCRIPTION, COULEUR, CLE, COTE_NEUF, COTE_OBLITERE, NOMBRE_OBLITERE, PRIX, Q) VALUES ('0001', 1960, 'France', '1 - 2', 2, 'Marianne', 'rouge', 1, 2, 1, 1, 1.5, 'O')")
+        ' Le nombre d'oblitérés du 0001 manque : il compte pour aucun.
+        Donnees.Executer("INSERT INTO CatalogueEmissionTimbres (NUMERO, ANNEE, PAYS_LANGUE_FR, VALEUR, NOMBRE, DESCRIPTION, COULEUR, CLE, COTE_NEUF, COTE_OBLITERE, NOMBRE_OBLITERE, PRIX, Q) VALUES ('0001', 1960, 'France', '1 - 2', 2, 'Marianne', 'rouge', 1, 2, 1, NULL, 1.5, 'O')")
         ' Une valeur sans séparateur : le timbre est compté dans le titre, sans vignette.
         Donnees.Executer("INSERT INTO CatalogueEmissionTimbres (NUMERO, ANNEE, PAYS_LANGUE_FR, VALEUR, NOMBRE, DESCRIPTION, COULEUR, CLE, COTE_NEUF, COTE_OBLITERE, NOMBRE_OBLITERE, PRIX, Q) VALUES ('0002', 1960, 'France', '5', 1, 'Semeuse', 'vert', 2, 1, 1, 0, 1, 'O')")
         Using m As New Donnees.Messages(), f = Demarrer()
