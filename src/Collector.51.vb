@@ -29,7 +29,7 @@ Partial Public Class Collector
         End If
         Dim Taille_Photo As Long
         If Not IsNothing(pbNewImage.Image) Then  'detecte si la photo concernée est déja en memoire
-            If Not IsNothing(Nouveau_Timbre) Then   ' si la photo modifiée en memoire existe
+            If Not IsNothing(Nouveau_Timbre) AndAlso pbImage.Image IsNot Nouveau_Timbre AndAlso PictureBox_Timbre.Image IsNot Nouveau_Timbre AndAlso Palette_Créateur.Image IsNot Nouveau_Timbre Then   ' si la photo modifiée en memoire existe et n'est plus affichée
                 Nouveau_Timbre.Dispose()
             End If
             If Not IsNothing(Timbre_Temp) Then  'si il y a une photo temporaire :1ere phase d'activation de la comande

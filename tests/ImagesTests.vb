@@ -177,6 +177,25 @@ Public Class ImagesTests
         End Using
     End Sub
 
+    ' Enregistrer deux fois sur le fichier ouvert : l'image montrée entre les deux reste valable.
+    <Fact>
+    Public Sub EnregistrerDeuxFoisSurLeFichierOuvert()
+        Using m As New Donnees.Messages(), f = Demarrer()
+            Dim Chemin = Image_Test("meme.jpg", 200, 150, 20, ImageFormat.Jpeg)
+            ' L'en-tête JFIF (octet 6) reçoit les 300 dpi que l'enregistrement reprend.
+            Dim Octets = File.ReadAllBytes(Chemin)
+            Array.Copy(New Byte() {1, 1, 44, 1, 44}, 0, Octets, 13, 5)
+            File.WriteAllBytes(Chemin, Octets)
+            Ouvrir(f, Chemin)
+            For Each Fois In {1, 2}
+                Using d As New Dialogue(f.SaveFileDialog1, Chemin)
+                    f.bSave.PerformClick()
+                End Using
+                Assert.Equal(200, f.PictureBox_Timbre.Image.Width)
+            Next
+        End Using
+    End Sub
+
     ''' <summary>
     ''' Le scanner donne une page : la ligne de taille est celle de la page reçue, et le quart de
     ''' tour puis l'enregistrement écrivent la page tournée.
