@@ -658,7 +658,7 @@ Partial Public Class Collector
                     End If
 
                     ' Fallback when nothing could be reselected: the last item of the active
-                    ' list, and then the first row.
+                    ' list, and then the first row, when the reloaded list has one.
                     If Liste_Timbres.SelectedItems.Count = 0 Then
                         If Couleur_Actif = CouleurAlerte And ListBox_Dispoliste.Items.Count <> 0 Then
                             Liste_Timbres.SelectedItem = ListBox_Dispoliste.Items(ListBox_Dispoliste.Items.Count - 1)
@@ -669,7 +669,7 @@ Partial Public Class Collector
                         If Couleur_Actif = CouleurBordSelection And Liste_Timbres2.Items.Count <> 0 Then
                             Liste_Timbres.SelectedItem = Liste_Timbres2.Items(Liste_Timbres2.Items.Count - 1)
                         End If
-                        If Liste_Timbres.SelectedItems.Count = 0 Then
+                        If Liste_Timbres.SelectedItems.Count = 0 And Liste_Timbres.Items.Count <> 0 Then
                             Liste_Timbres.SelectedIndex = 0
                         End If
                     End If
