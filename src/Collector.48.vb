@@ -208,6 +208,8 @@ Partial Public Class Collector
                 TitreClient.Text = CLASS_INDEX_BDD & Trim(Str(Index_Classeur_Courant)) & BDD_EXT
                 Choix_Thematique_Lot.Rows.Clear()
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                If BddTimbres.State = ConnectionState.Closed Then BddTimbres.Open()
                 CheckedList_Collections.Enabled = True
             End Try
             Label_Patienter2.Visible = False
