@@ -155,7 +155,8 @@ Partial Public Class Collector
                 DataGrid_Listes.Item(11, Indice_Ligne).Value = CDec(myOleDbDataReader.GetValue(7)) - CDec(myOleDbDataReader.GetValue(8))
                 DataGrid_Listes.Item(12, Indice_Ligne).Value = CDec(myOleDbDataReader.GetValue(8))
                 ' A count of 0 is shown in red, any other count in green; the two counters keep
-                ' the rows that hold mint (column 11) and used (field 8, column 12) copies.
+                ' the rows that hold mint copies (column 11) and those missing used ones (field 8,
+                ' column 12).
                 If DataGrid_Listes.Item(11, Indice_Ligne).Value = 0 Then
                     DataGrid_Listes.Item(11, Indice_Ligne).Style.ForeColor = Color.Red
                 Else
@@ -163,9 +164,9 @@ Partial Public Class Collector
                     DataGrid_Listes.Item(11, Indice_Ligne).Style.ForeColor = Color.Green
                 End If
                 If myOleDbDataReader.GetValue(8) = 0 Then
+                    compteur_manquant = compteur_manquant + 1
                     DataGrid_Listes.Item(12, Indice_Ligne).Style.ForeColor = Color.Red
                 Else
-                    compteur_manquant = compteur_manquant + 1
                     DataGrid_Listes.Item(12, Indice_Ligne).Style.ForeColor = Color.Green
                 End If
 

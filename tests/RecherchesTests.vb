@@ -149,6 +149,8 @@ Public Class RecherchesTests
     Public Sub UneCaseModifieeEstEnregistree()
         Using m As New Donnees.Messages(), f = Ouvrir()
             Chercher(f, 17, "12")
+            ' Le 12 a un oblitéré : il ne manque pas.
+            Assert.Contains("Stocks: 1 possédés et  0 ", f.TextBox_Résultat.Text)
             Saisir(f, 3, 0, "1F vermillon")
             Assert.Equal("1F vermillon", Lire("SELECT ValeurCouleur FROM Timbres WHERE Clef = 1"))
             ' Les neufs (colonne 11) : le total devient neufs + oblitérés, la valeur est recalculée.
