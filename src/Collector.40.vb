@@ -594,10 +594,10 @@ Partial Public Class Collector
 
             DeplacerWeb = False
             ' Expects "width x height". For "800 x 600", SplitX is 4, LCadre gets "800" and HCadre
-            ' the three characters after the separator, "600". Without " x ", Mid gets a length of
-            ' -1 and throws; non-numeric parts throw on the Integer conversion.
+            ' the rest after the separator, "600". Without " x ", Mid gets a length of -1 and
+            ' throws; non-numeric parts throw on the Integer conversion.
             LCadre = Mid(ComboBox_Cadre.Text, 1, SplitX - 1)
-            HCadre = Mid(ComboBox_Cadre.Text, SplitX + 3, 3)
+            HCadre = Mid(ComboBox_Cadre.Text, SplitX + 3)
 
             ' Values are saved only after both parsed, so a bad entry leaves the stored frame size
             ' unchanged. They go under the names Collector.10 reads back at start.
