@@ -266,13 +266,14 @@ Partial Public Class Collector
             Dim NewL As Double = ImageSource.Height 'hauteur d'image ancienne
             Dim NewW As Double = ImageSource.Width 'largeur d'image ancienne
             Dim NewA As Double = NewW / NewL 'aspect ratio de l'image
-            ' A landscape or square image takes the full Largeur and derives its height from
-            ' Hauteur. Example: 4000x3000 into 800x800 gives 800x600; 3000x4000 gives 600x800.
+            ' A landscape or square image takes the full Largeur and derives its height from it,
+            ' a portrait one the full Hauteur and its width from it. Example: 4000x3000 into
+            ' 800x600 gives 800x600; 3000x4000 gives 450x600.
             If NewA >= 1 Then 'résultat>=1 = appliquer la largeur max
                 NewW = Largeur 'appliquer la nouvelle largeur si l'image est plus large que haute
-                NewL = CInt(Hauteur / NewA) 'on applique le même rapport à la hauteur
+                NewL = CInt(Largeur / NewA) 'on applique le même rapport à la hauteur
             Else 'si la hauteur est plus grande que la largeur
-                NewW = CInt(Largeur * NewA) 'on applique le même rapport à la largeur
+                NewW = CInt(Hauteur * NewA) 'on applique le même rapport à la largeur
                 NewL = Hauteur 'on applique la nouvelle hauteur
             End If
             Dim ImageResultat2 = ImageSource.GetThumbnailImage(NewW, NewL, Nothing, Nothing) 'on dimensionne avec ces nouvelles dimensions
