@@ -26,7 +26,7 @@ Partial Public Class Collector
         ' Every command key overwrites CancelPressed, so a later non-Escape key clears a pending
         ' cancel before a slow loop polls it. The key then goes on to the base processing (menu
         ' shortcuts) and, when nothing handles it, to the focused control.
-        Me.Composant_Actif = Me.ActiveControl.Name
+        If Me.ActiveControl IsNot Nothing Then Me.Composant_Actif = Me.ActiveControl.Name
         Return MyBase.ProcessCmdKey(msg, keyData)
 
     End Function
