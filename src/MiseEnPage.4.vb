@@ -207,7 +207,7 @@ Partial Public Class MiseEnPage
             Format((CInt(Microsoft.VisualBasic.Right(CStr(Liste_Textes.Items(Liste_Textes.Items.Count - 1)), 2)) + 1), AsscDfformat())
         End If
 
-        If IsError(CInt(Microsoft.VisualBasic.Right(TextBox_Prochain.Text, 2))) Or CInt(Microsoft.VisualBasic.Right(TextBox_Prochain.Text, 2)) < 0 Then
+        If Not IsNumeric(Microsoft.VisualBasic.Right(TextBox_Prochain.Text, 2)) OrElse CInt(Microsoft.VisualBasic.Right(TextBox_Prochain.Text, 2)) < 0 Then
             TextBox_Prochain.Text = AsscDfCATXX() &
             Format((CInt(Microsoft.VisualBasic.Right(CStr(Liste_Textes.Items(Liste_Textes.Items.Count - 1)), 2)) + 1), AsscDfformat())
         End If

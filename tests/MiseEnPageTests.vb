@@ -99,6 +99,10 @@ Public Class MiseEnPageTests
         Assert.Equal("12", p.ComboBox_Taille.SelectedItem)
         Assert.Equal("Vert", p.ListBox_Couleur.SelectedItem)
         Assert.Equal("Texte 01", p.TextBox_Prochain.Text)
+        ' Un nom qui ne finit pas par un nombre reprend le nom proposé.
+        p.TextBox_Prochain.Text = "Texte ab"
+        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(p.TextBox_Prochain, {EventArgs.Empty})
+        Assert.Equal("Texte 01", p.TextBox_Prochain.Text)
         ' Une pochette choisie montre sa position et sa taille.
         p.Liste_Timbres_Page.SelectedIndex = 1
         Assert.Equal("80-50", p.TextBox_XYTexte.Text)
