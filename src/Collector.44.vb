@@ -166,6 +166,7 @@ Partial Public Class Collector
         Champ(11) = GetStringSQL(Trim(Remarque))
         Champ(17) = GetStringSQL(Trim(Info2.Replace(Outil.Textes.Marqueur, Outil.Textes.Vide)))
         Champ(18) = GetStringSQL(Trim(Info3.Replace(Outil.Textes.Marqueur, Outil.Textes.Vide)))
+        Erreur = 0
         Using BddTimbres
             Try
                 ConnectBddTimbres = BddTimbres.BeginTransaction()
@@ -178,6 +179,7 @@ Partial Public Class Collector
             Catch ex As Exception
                 BddTimbres.Close()
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+                Erreur = 1
             End Try
         End Using
         BddTimbres = New System.Data.OleDb.OleDbConnection(Outil.Textes.ConnexionBdd)
@@ -225,8 +227,8 @@ Partial Public Class Collector
         Next
         ' RequeteBddTimbres still holds the update statement here, because the value list was
         ' reloaded through a separate command. The history therefore records the statement that
-        ' was run.
-        Me.Actualise_Grille(Id_Timbre, RequeteBddTimbres.CommandText, CStr(CallByName(sender, Outil.Textes.NomPropriete, CallType.Get)), 0, 0)
+        ' was run, and only once the base has taken it.
+        If Erreur <> 1 Then Me.Actualise_Grille(Id_Timbre, RequeteBddTimbres.CommandText, CStr(CallByName(sender, Outil.Textes.NomPropriete, CallType.Get)), 0, 0)
         joe = False
         MajEtatBoutons()
     End Sub
