@@ -80,7 +80,8 @@ Partial Public Class Collector
                     Nb_ImagesTotal += 1
                 End If
 
-                ' A failing GetNextEntry is treated as the end of the archive, in both passes.
+                ' A failing GetNextEntry ends the count; the extraction below stops on it and keeps
+                ' the archive.
                 Try
                     entry = str.GetNextEntry()
                 Catch ex As Exception
@@ -166,7 +167,8 @@ Partial Public Class Collector
                 Try
                     entry2 = str2.GetNextEntry()
                 Catch ex As Exception
-                    entry2 = Nothing
+                    str2.Close()
+                    Throw
                 End Try
 
             End While
@@ -189,6 +191,7 @@ Partial Public Class Collector
         Catch ex As Exception
 
             Cursor = Cursors.Default
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
 
             Me.ProgressBar_Partage.Value = 0
             Me.TextBox_InfoPartage.Text = ""

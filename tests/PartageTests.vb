@@ -180,6 +180,31 @@ Public Class PartageTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Une archive d'images coupée après sa première image : l'erreur est dite et l'archive reste
+    ''' dans les téléchargements.
+    ''' </summary>
+    <Fact>
+    Public Sub UneArchiveDImagesCoupeeResteDansLesTelechargements()
+        Dim Archive = Path.Combine(Serveur, "Images", "France.zip")
+        Dim Avant = File.ReadAllBytes(Archive)
+        Try
+            ' Après l'entrée 12.jpg, l'en-tête d'une seconde entrée s'arrête net.
+            Dim Fin = Enumerable.Range(0, Avant.Length - 3).First(Function(i) Avant(i) = &H50 AndAlso Avant(i + 1) = &H4B AndAlso Avant(i + 2) = 1 AndAlso Avant(i + 3) = 2)
+            File.WriteAllBytes(Archive, Avant.Take(Fin).Concat(New Byte() {&H50, &H4B, 3, 4, 20, 0}).ToArray())
+            Using m As New Donnees.Messages(), f = Demarrer()
+                f.Bouton_Actualiser2.PerformClick()
+                ChoisirLaMiseAJour(f, "France.zip")
+                f.Bouton_Install_Pays.PerformClick()
+                Assert.True(File.Exists(Path.Combine(Donnees.Dossier, "Images", "France", "12.jpg")))
+                Assert.True(File.Exists(Path.Combine(Donnees.Dossier, "Telechargements", "France.zip")))
+                Assert.Single(m.Textes)
+            End Using
+        Finally
+            File.WriteAllBytes(Archive, Avant)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub RecevoirUneCollectionLaFusionneAvecLaTable()
         Donnees.Executer("INSERT INTO Timbres (Pays, Année, Numero, NombreTotal, NombreOblitere, Prix) VALUES ('France', 1950, '12', 2, 1, 3.5)")
