@@ -166,8 +166,9 @@ Partial Public Class Collector
                     BddTimbres.Close()
                 Catch ErrTrans As Exception
                     ' Any error, including no row for a number (GetValue then throws), leaves this
-                    ' lot's updates uncommitted. The loop then goes on to the next lot.
+                    ' lot's updates uncommitted and is shown. The loop then goes on to the next lot.
                     BddTimbres.Close()
+                    MsgBox(ErrTrans.Message, MsgBoxStyle.Exclamation)
                 End Try
             End Using
             BddTimbres = New System.Data.OleDb.OleDbConnection(Trad.StockCar(37))
