@@ -287,7 +287,7 @@ Partial Public Class Collector
                 End If
 
                 Cde_Timbres.ExecuteNonQuery()
-                If InStr(CStr(ListBox_Recherches.SelectedItem), BUP_WRI_RBRLIB, CompareMethod.Binary) And CptChamp <> 7 Then
+                If InStr(CStr(ListBox_Recherches.SelectedItem), BUP_WRI_RBRLIB, CompareMethod.Binary) And (CptChamp = 11 Or CptChamp = 12) Then
                     Cde_Timbres.CommandText = BUP_MVTIMBRESTBP + GetDoubleSQL(Cout_Total) + BUP_MVTIMBRESPART_FIN + Str(Clef_Lue)
                     Cde_Timbres.ExecuteNonQuery()
                     DataGrid_Listes.Item(7, DataGrid_Listes.CurrentCell.RowIndex).Value = CDec(Cout_Total)

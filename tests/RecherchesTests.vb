@@ -166,6 +166,22 @@ Public Class RecherchesTests
         End Using
     End Sub
 
+    ' La recherche 10 : le prix suit les nombres saisis, et eux seuls.
+    <Fact>
+    Public Sub AvecLaRecherche10LePrixSuitLesNombresSaisis()
+        Donnees.Executer("UPDATE Timbres SET Prix = 7 WHERE Clef = 2")
+        Using m As New Donnees.Messages(), f = Ouvrir()
+            Chercher(f, 10, "mar*")
+            Saisir(f, 3, 0, "2F azur")
+            Assert.Equal("2F azur", Lire("SELECT ValeurCouleur FROM Timbres WHERE Clef = 2"))
+            Assert.Equal(7.0, Lire("SELECT Prix FROM Timbres WHERE Clef = 2"))
+            Saisir(f, 11, 0, "2")
+            Assert.Equal(8.0, Lire("SELECT Prix FROM Timbres WHERE Clef = 2"))
+            Assert.Equal(8D, f.DataGrid_Listes.Item(7, 0).Value)
+            Assert.Empty(m.Textes)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub UnNeufOuUnOblitereDePlusSurLaLigne()
         Using m As New Donnees.Messages(), f = Ouvrir()
