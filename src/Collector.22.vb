@@ -541,9 +541,9 @@ Partial Public Class Collector
         End If
 
         Numéro_Saisi = CStr(WTxt3)
-        ' The number field must be numeric, or CDbl throws here. IndexOf compares a Double, so it
-        ' only matches list items stored as Double.
-        Me.Liste_Années.SelectedIndex = Me.Liste_Années.Items.IndexOf(CDbl(Numéro_Saisi))
+        ' A number field that is not numeric leaves the years as they are. IndexOf compares a
+        ' Double, so it only matches list items stored as Double.
+        If IsNumeric(Numéro_Saisi) Then Me.Liste_Années.SelectedIndex = Me.Liste_Années.Items.IndexOf(CDbl(Numéro_Saisi))
 
         cptimages = 0
         Nom_Image_Affichee = ""

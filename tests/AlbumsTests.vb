@@ -286,6 +286,11 @@ Public Class AlbumsTests
             Assert.Equal("France", f.Liste_Pays.SelectedItem)
             Assert.Equal(0, f.ListBox_PagesAlbum.SelectedIndex)
             Assert.Equal(0, f.List_Timbres.SelectedIndex)
+            ' Sans numéro, le texte s'enregistre aussi.
+            f.TextBox_TexteDescrMini_1.Text = "Gaule"
+            f.TextBox_TexteDescrMini_3.Text = ""
+            f.ButtonEnregistrer__TextDescriMini.PerformClick()
+            Assert.Equal("Gaule", Lire("SELECT txt_1 FROM Timbres WHERE Numero = '0001'"))
             Assert.Empty(m.Textes)
         End Using
     End Sub
