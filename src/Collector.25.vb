@@ -119,8 +119,8 @@ Partial Public Class Collector
                             If InStr(textchamp, a.f.꿎뀒()) <> 0 Then DataGrid_Listes.Rows(RepairLine).Cells(17).Value = Trim(ComboBox_Pays.Text)
                             If InStr(textchamp, a.f.꿎꿥()) <> 0 Then DataGrid_Listes.Rows(RepairLine).Cells(3).Value = TextBox_ValeurCouleur.Text
                             If InStr(textchamp, a.f.꿎뀅()) <> 0 Then DataGrid_Listes.Rows(RepairLine).Cells(4).Value = TextBox_Description.Text
-                            If InStr(textchamp, a.f.꿎뀠()) <> 0 Then DataGrid_Listes.Rows(RepairLine).Cells(5).Value = CDec(TextBox_CoteNeuf.Text.ToString)
-                            If InStr(textchamp, a.f.꿎끁()) <> 0 Then DataGrid_Listes.Rows(RepairLine).Cells(6).Value = CDec(TextBox_CoteOblitere.Text.ToString)
+                            If InStr(textchamp, a.f.꿎뀠()) <> 0 Then DataGrid_Listes.Rows(RepairLine).Cells(5).Value = CDec(Val(GetDoubleSQL(TextBox_CoteNeuf.Text)))
+                            If InStr(textchamp, a.f.꿎끁()) <> 0 Then DataGrid_Listes.Rows(RepairLine).Cells(6).Value = CDec(Val(GetDoubleSQL(TextBox_CoteOblitere.Text)))
                             If (TextBox_Valeur.Focused = True Or usercaract = a.f.꿏뀎()) And InStr(textchamp, a.f.꿎꿊()) <> 0 Then
                                 If (IsNumeric(TextBox_Valeur.Text)) = False Then TextBox_Valeur.Text = a.f.꿎꿲()
                                 DataGrid_Listes.Rows(RepairLine).Cells(7).Value = CDec(TextBox_Valeur.Text.ToString)
