@@ -109,22 +109,12 @@ Public Class CatalogueTests
             f.ActiveControl = f.TextBox_Numero_Timbre
             Assert.Equal("12:Dulac,13:Dulac,14:-", Lire("SELECT group_concat(Numero || ':' || IFNULL(Dessinateur, '-')) FROM Timbres WHERE Pays = 'France'"))
             Assert.Contains("Dulac", Textes(f.ComboBox_Dessinateur.Items))
-            Assert.Empty(m.Textes)
-        End Using
-    End Sub
-
-    ' Les listes rechargées après l'enregistrement : celle des timbres reste vide, sans choix.
-    <Fact>
-    Public Sub RechargerLesListesApresUnEnregistrementNeChoisitRienDansUneListeVide()
-        Using m As New Donnees.Messages(), f = Ouvrir()
+            ' Les listes rechargées après l'enregistrement : celle des timbres reste vide, sans choix.
             f.CB_Mode_Tri.SelectedIndex = 1
-            f.Liste_Pays.SelectedItem = "France"
-            Assert.ThrowsAny(Of Exception)(Sub() f.Liste_Années.SelectedIndex = 0)
-            f.TextBox_Année.Text = "1960"
             f.ActiveControl = f.ComboBox_Dessinateur
-            f.ComboBox_Dessinateur.Text = "Dulac"
+            f.ComboBox_Dessinateur.Text = "Durand"
             f.ActiveControl = f.TextBox_Numero_Timbre
-            Assert.Equal("12:Dulac,13:Dulac,14:-", Lire("SELECT group_concat(Numero || ':' || IFNULL(Dessinateur, '-')) FROM Timbres WHERE Pays = 'France'"))
+            Assert.Equal("12:Durand,13:Durand,14:-", Lire("SELECT group_concat(Numero || ':' || IFNULL(Dessinateur, '-')) FROM Timbres WHERE Pays = 'France'"))
             Assert.Equal(-1, f.Liste_Timbres.SelectedIndex)
             Assert.Empty(m.Textes)
         End Using
