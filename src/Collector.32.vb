@@ -75,7 +75,6 @@ Partial Public Class Collector
                     ' column 6. It is written to the database and column 7 only under criterion
                     ' 10.
                     SrtValue = Champ(2) * x + z * y
-                    DataGrid_Listes.Item(11, DataGrid_Listes.CurrentCell.RowIndex).Value = CDec(Champ(2))
                     MySelectCommand.CommandText = Textes_Grille_Timbre.RequeteMajQuantite() & MyTempValue & Textes_Grille_Timbre.RequeteConditionClef() + Str(Clef_Lue)
                     MySelectCommand.ExecuteNonQuery()
                     If ListBox_Recherches.SelectedIndex = 10 Then
@@ -84,6 +83,7 @@ Partial Public Class Collector
                         DataGrid_Listes.Item(7, DataGrid_Listes.CurrentCell.RowIndex).Value = CDec(SrtValue)
                     End If
                     ConnectBddTimbres.Commit()
+                    DataGrid_Listes.Item(11, DataGrid_Listes.CurrentCell.RowIndex).Value = CDec(Champ(2))
                     BddTimbres.Close()
                 Catch ex As Exception
                     BddTimbres.Close()
@@ -94,8 +94,8 @@ Partial Public Class Collector
             ' back in the field; every later command depends on BddTimbres being open.
             BddTimbres = New OleDbConnection(Textes_Grille_Timbre.ChaineConnexion())
             BddTimbres.Open()
-            ' Column 13 is rebuilt from the grid so that it follows the new quantity even when the
-            ' database write failed.
+            ' Column 13 is rebuilt from the grid, whose quantity is the new one only once the
+            ' database has taken it.
             DataGrid_Listes.Item(13, DataGrid_Listes.CurrentCell.RowIndex).Value = CDec(DataGrid_Listes.Item(11, DataGrid_Listes.CurrentCell.RowIndex).Value * DataGrid_Listes.Item(5, DataGrid_Listes.CurrentCell.RowIndex).Value + DataGrid_Listes.Item(12, DataGrid_Listes.CurrentCell.RowIndex).Value * DataGrid_Listes.Item(6, DataGrid_Listes.CurrentCell.RowIndex).Value)
             Dim ValTotal As Double = 0
             Dim ValEffectif As Double = 0

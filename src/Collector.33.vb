@@ -146,7 +146,6 @@ Partial Public Class Collector
                 ' Example: IDTimbre 10, Qte 2, new count 3 and PortUn 0.5 give 10 × 2 + 3 × 0.5 =
                 ' 21.5.
                 MontantTotal = IDTimbre * Qte + Champ(2) * PortUn
-                DataGrid_Listes.Item(12, DataGrid_Listes.CurrentCell.RowIndex).Value = CDec(Champ(2))
                 CommandAdd.CommandText = "UPDATE Timbres SET NombreTotal = ?, NombreOblitere = ? WHERE Clef = ?"
                 CommandAdd.Parameters.Clear()
                 CommandAdd.Parameters.AddWithValue("?", CDec(IDTimbre + Champ(2)))
@@ -164,6 +163,7 @@ Partial Public Class Collector
                     DataGrid_Listes.Item(7, DataGrid_Listes.CurrentCell.RowIndex).Value = CDec(MontantTotal)
                 End If
                 ConnectBddTimbres.Commit()
+                DataGrid_Listes.Item(12, DataGrid_Listes.CurrentCell.RowIndex).Value = CDec(Champ(2))
                 BddTimbres.Close()
             Catch Ex1 As Exception
                 BddTimbres.Close()

@@ -194,6 +194,14 @@ Public Class RecherchesTests
             Assert.Equal(3L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 1"))
             Assert.Equal(1D, f.DataGrid_Listes.Item(11, 1).Value)
             Assert.Equal(1D, f.DataGrid_Listes.Item(12, 1).Value)
+            ' La base refuse la mise à jour : l'erreur est montrée et la ligne garde ses nombres.
+            Donnees.Executer("CREATE TRIGGER Refus BEFORE UPDATE ON Timbres BEGIN SELECT RAISE(ABORT, 'Mise à jour refusée'); END")
+            f.ToolStripGrille_AjoutNeuf.PerformClick()
+            f.ToolStripGrille_AjoutOblit.PerformClick()
+            Assert.Equal(1D, f.DataGrid_Listes.Item(11, 1).Value)
+            Assert.Equal(1D, f.DataGrid_Listes.Item(12, 1).Value)
+            Assert.Equal(2L, Lire("SELECT NombreTotal FROM Timbres WHERE Clef = 2"))
+            Assert.Equal(2, m.Textes.Count)
         End Using
     End Sub
 
