@@ -286,7 +286,8 @@ Partial Public Class Collector
                 End If
             Next
             Sortie_Fich.WriteLine("")
-            Dim Text_format As String = "<h3>"
+            ' The header lists columns 17 and 20 first, as each data row does.
+            Dim Text_format As String = "<h3>" + DataGrid_Listes.Columns(17).HeaderText + "</td>" + DataGrid_Listes.Columns(20).HeaderText + "</td>"
             ' The grid needs at least 21 columns, because columns 17, 18 and 20 are read directly.
             For i = 1 To DataGrid_Listes.ColumnCount - 8
                 Text_format = Text_format + CStr(DataGrid_Listes.Columns(i).HeaderText) + "</td>"
@@ -299,7 +300,7 @@ Partial Public Class Collector
                 If DataGrid_Listes.Rows(L).Visible = True Then
                     ' Fields are joined with "</td>", so that marker and tabs inside a cell become
                     ' ";". In VB "\n" is a backslash and an n, not a line break. Data rows start
-                    ' with columns 17 and 20, which the header line does not list.
+                    ' with columns 17 and 20.
                     Text_format = DataGrid_Listes.Item(17, L).Value.ToString + "</td>" + DataGrid_Listes.Item(20, L).Value.ToString + "</td>"
 
                     For i = 1 To DataGrid_Listes.ColumnCount - 8

@@ -381,6 +381,16 @@ Public Class RecherchesTests
             Assert.Equal(0.0, CDbl(Lire("SELECT Prix FROM Timbres WHERE Clef = 2")))
             Assert.Equal(2.5D, CDec(f.DataGrid_Listes.Item(7, 0).Value))
             Assert.Empty(m.Textes)
+            ' La base refuse la mise à jour : l'erreur est montrée, la grille relue garde les prix.
+            Donnees.Executer("CREATE TRIGGER Refus BEFORE UPDATE ON Timbres BEGIN SELECT RAISE(ABORT, 'Mise à jour refusée'); END")
+            f.ToolStripComboBox2.SelectedIndex = 1
+            f.ToolStripMenuItem36.PerformClick()
+            Assert.Equal(1, m.Textes.Count)
+            Assert.Equal(2.5D, CDec(f.DataGrid_Listes.Item(7, 0).Value))
+            Assert.Equal(Cursors.Default, f.Cursor)
+            ' La connexion rouverte sert encore.
+            Chercher(f, 17, "12")
+            Assert.Equal({"12"}, Numeros(f))
         End Using
     End Sub
 
