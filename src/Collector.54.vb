@@ -486,6 +486,7 @@ Partial Public Class Collector
                 Next
         End Select
         Using BddTimbres
+            Try
 
             ConnectBddTimbres = BddTimbres.beginTransaction
 
@@ -613,6 +614,10 @@ Partial Public Class Collector
             ConnectBddTimbres.Commit()
             BddTimbres.Close()
 
+            Catch ex As Exception
+                BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            End Try
         End Using
 
 
@@ -662,6 +667,7 @@ Partial Public Class Collector
         End Select
 
         Using BddTimbres
+            Try
 
             ConnectBddTimbres = BddTimbres.beginTransaction
 
@@ -750,6 +756,10 @@ Partial Public Class Collector
             ConnectBddTimbres.Commit()
             BddTimbres.Close()
 
+            Catch ex As Exception
+                BddTimbres.Close()
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            End Try
         End Using
 
         ' This reopen is needed because the Using block above disposed the shared connection.

@@ -279,6 +279,8 @@ Public Class RecherchesTests
             End Using
             Dim Lignes = File.ReadAllLines(Fichier)
             Assert.StartsWith("2 - Cotations en ", Lignes(0))
+            ' L'en-tête nomme les colonnes des lignes, le pays et le lot les premiers.
+            Assert.Contains(Lignes, Function(l) l.StartsWith("<h3>Pays</td>Lot</td>Numéro</td>Année</td>"))
             Assert.Contains(Lignes, Function(l) l.StartsWith("France</td>Europa</td>12</td>1990</td>1F rouge</td>Marianne</td>"))
             Assert.Contains(Lignes, Function(l) l.StartsWith("France</td>Europa</td>13</td>"))
             Assert.Empty(m.Textes)
