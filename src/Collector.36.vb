@@ -55,9 +55,8 @@ Partial Public Class Collector
                     If bEnCollection = False Then
                         cMaCommandeTimbre = New OleDb.OleDbCommand("SELECT * FROM CatalogueEmissionTimbres WHERE ANNEE = " & sAnneeNumber & " AND PAYS_LANGUE_FR = " + GetStringSQL(sPays) + " ORDER BY CD1_PAYS_CODE, CD5_TIMBRE_NO", BddTimbres)
                     Else
-                        ' In the French branch, "in collection" accepts Q = 'O' or 'N'. The
-                        ' English branch below accepts only 'O'.
-                        cMaCommandeTimbre = New OleDb.OleDbCommand("SELECT * FROM CatalogueEmissionTimbres WHERE ANNEE = " & sAnneeNumber & " AND PAYS_LANGUE_FR = " + GetStringSQL(sPays) + " AND (Q = 'O' OR Q = 'N') ORDER BY CD1_PAYS_CODE, CD5_TIMBRE_NO", BddTimbres)
+                        ' "In collection" accepts only Q = 'O', as in the English branch below.
+                        cMaCommandeTimbre = New OleDb.OleDbCommand("SELECT * FROM CatalogueEmissionTimbres WHERE ANNEE = " & sAnneeNumber & " AND PAYS_LANGUE_FR = " + GetStringSQL(sPays) + " AND Q = 'O' ORDER BY CD1_PAYS_CODE, CD5_TIMBRE_NO", BddTimbres)
                     End If
                 Else
                     If bEnCollection = False Then
@@ -358,10 +357,12 @@ Partial Public Class Collector
             Me.Label_ExportMC.Visible = False
 
         Catch ex As Exception
+            ' A listing that could not be written is shown as an error, and no path is returned,
+            ' so the caller does not show the page.
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            PathFile = ""
         End Try   'Gestion de l'erreur
 
-        ' The path is returned whether or not the writing succeeded, since every error in the
-        ' block above is caught without action.
         Return PathFile
 
     End Function

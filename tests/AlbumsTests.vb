@@ -121,9 +121,12 @@ Public Class AlbumsTests
         Donnees.Executer("INSERT INTO CatalogueEmissionTimbres (NUMERO, ANNEE, PAYS_LANGUE_FR, VALEUR, NOMBRE, DESCRIPTION, COULEUR, CLE, COTE_NEUF, COTE_OBLITERE, NOMBRE_OBLITERE, PRIX, Q) VALUES ('0001', 1960, 'France', '1 - 2', 2, 'Marianne', 'rouge', 1, 2, 1, NULL, 1.5, 'O')")
         ' Une valeur sans séparateur : le timbre est compté dans le titre, sans vignette.
         Donnees.Executer("INSERT INTO CatalogueEmissionTimbres (NUMERO, ANNEE, PAYS_LANGUE_FR, VALEUR, NOMBRE, DESCRIPTION, COULEUR, CLE, COTE_NEUF, COTE_OBLITERE, NOMBRE_OBLITERE, PRIX, Q) VALUES ('0002', 1960, 'France', '5', 1, 'Semeuse', 'vert', 2, 1, 1, 0, 1, 'O')")
+        ' Un timbre hors de la collection : le listing de la seule collection le laisse.
+        Donnees.Executer("INSERT INTO CatalogueEmissionTimbres (NUMERO, ANNEE, PAYS_LANGUE_FR, VALEUR, NOMBRE, DESCRIPTION, COULEUR, CLE, COTE_NEUF, COTE_OBLITERE, NOMBRE_OBLITERE, PRIX, Q) VALUES ('0003', 1960, 'France', '3 - 4', 1, 'Cérès', 'bleu', 3, 1, 1, 0, 1, 'N')")
         Using m As New Donnees.Messages(), f = Demarrer()
             Assert.Equal({"1960"}, f.ListBox_AnnéesAlbum.Items.Cast(Of Object).ToArray())
             f.ListBox_AnnéesAlbum.SelectedIndex = 0
+            f.cbEnCollection.Checked = True
             f.cbPhotos.Checked = True
             f.TabControl_Albums.SelectedIndex = 1
             Dim Html = File.ReadAllText(Listing)
@@ -132,8 +135,18 @@ Public Class AlbumsTests
             ' La photo du timbre manque : celle d'un timbre sans image la remplace.
             Assert.Contains("<img src=""../Images/Pas_Image.jpg""", Html)
             Assert.DoesNotContain("N° 0002", Html)
+            Assert.DoesNotContain("N° 0003", Html)
             Assert.EndsWith("</table>", Html.TrimEnd())
             Assert.Empty(m.Textes)
+            ' Sans le dossier du site, le listing ne s'écrit pas : l'erreur est montrée.
+            Dim Site = Path.GetDirectoryName(Listing)
+            Directory.Move(Site, Site & ".bak")
+            Try
+                f.cbZoom.Checked = True
+                Assert.Equal(1, m.Textes.Count)
+            Finally
+                Directory.Move(Site & ".bak", Site)
+            End Try
         End Using
     End Sub
 
