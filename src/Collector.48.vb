@@ -56,6 +56,7 @@ Partial Public Class Collector
     End Sub
     Private Sub Classeur_Choix_Pays_Ind(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckedList_Collections.Click
         Dim fpays As Integer = CheckedList_Collections.SelectedIndex
+        If fpays = -1 Then Exit Sub
         CheckedList_Collections.SetItemChecked(fpays, True)
     End Sub
     ''' <summary>
@@ -450,7 +451,12 @@ Partial Public Class Collector
             If IsNothing(Fichier_Image_1_fich) Then Exit Sub
             Dim stream_img As System.IO.FileStream = New System.IO.FileStream(Fichier_Image_1_fich, IO.FileMode.Open)
             Try
-                global_ressource_img_source = System.Drawing.Bitmap.FromStream(stream_img)
+                ' The bitmap reads from a copy in memory, which stays open as long as the bitmap
+                ' lives, while the file itself is closed at once.
+                Dim Copie_img As New System.IO.MemoryStream
+                stream_img.CopyTo(Copie_img)
+                Copie_img.Position = 0
+                global_ressource_img_source = System.Drawing.Bitmap.FromStream(Copie_img)
                 fich_size = stream_img.Length
                 stream_img.Close()
             Catch ex As Exception
