@@ -201,7 +201,7 @@ Partial Public Class Collector
                     ' when no presentation file exists.
                     Dim Nom_Image_Complet As String = Dossier_Appli & Dossier_Images_Presentation & Sous_Dossier & dfzr_slash & Code_Timbre & dfzr_suffixeImageCodifiee
                     If File.Exists(Nom_Image_Complet) Then
-                        Dim fsImage As New System.IO.FileStream(Nom_Image_Complet, System.IO.FileMode.Open)
+                        Dim fsImage As New System.IO.FileStream(Nom_Image_Complet, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                         ImageTimbre = Bitmap.FromStream(fsImage)
                         fsImage.Close()
                         ' Thumbnails fit a 100 × 64 box, matching the column 19 width of 100 and
@@ -219,7 +219,7 @@ Partial Public Class Collector
                         End If
                     Else
                         If File.Exists(Nom_Image) Then
-                            Dim fsImage As New System.IO.FileStream(Nom_Image, System.IO.FileMode.Open)
+                            Dim fsImage As New System.IO.FileStream(Nom_Image, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                             ' A file that fails to decode falls back to the placeholder, and the
                             ' default 64 × 64 size is used.
                             Try
