@@ -126,7 +126,7 @@ Partial Public Class MiseEnPage
             Choix_Ref = InStr(1, TextBox_XYTexte.Text, fSeparateurTxt(), CompareMethod.Binary)
 
             ' on magouille le texte si nécéssaire
-            If CInt(Mid(TextBox_XYTexte.Text, Choix_Ref + 1, 20)) > 150 Then
+            If IsNumeric(Mid(TextBox_XYTexte.Text, Choix_Ref + 1, 20)) AndAlso CInt(Mid(TextBox_XYTexte.Text, Choix_Ref + 1, 20)) > 150 Then
                 My.Forms.Collector.DeplacerWeb = True
             Else
                 My.Forms.Collector.DeplacerWeb = False
@@ -180,7 +180,7 @@ Partial Public Class MiseEnPage
             Choix_Ref = InStr(1, TextBox_XYTexte.Text, fSeparateurTxt(), CompareMethod.Binary)
 
             ' on magouille le texte si nécéssaire
-            If CInt(Mid(TextBox_XYTexte.Text, Choix_Ref + 1, 20)) > 150 Then
+            If IsNumeric(Mid(TextBox_XYTexte.Text, Choix_Ref + 1, 20)) AndAlso CInt(Mid(TextBox_XYTexte.Text, Choix_Ref + 1, 20)) > 150 Then
                 My.Forms.Collector.DeplacerWeb = True
             Else
                 My.Forms.Collector.DeplacerWeb = False
