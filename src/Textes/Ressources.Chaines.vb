@@ -198,8 +198,9 @@ Namespace Ressources
             Return ""
         End Function
 
+        ' Le tirage affiché, sans séparateur des milliers : Val le relit au prochain enregistrement.
         Public Shared Function Format_Pages() As String
-            Return "#,##0"
+            Return "0"
         End Function
 
         ' Noms des contrôles de l'année et du lot (comparés à Composant_Actif).
