@@ -48,7 +48,7 @@ Partial Class Collector
         Dim FekImage As System.IO.FileStream
         ' The stream is opened outside the Try, so a missing or locked file raises to the caller
         ' instead of reaching the fallback below.
-        FekImage = New System.IO.FileStream(sAdrMiniWEB, System.IO.FileMode.Open)
+        FekImage = New System.IO.FileStream(sAdrMiniWEB, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Dim LargPhoto As Integer
         Dim HautPhoto As Integer
         Dim bOKImage As Boolean

@@ -449,7 +449,7 @@ Partial Public Class Collector
             End If
             If Fichier_Image_1_fich = FIELD_EMPTY Then Exit Sub
             If IsNothing(Fichier_Image_1_fich) Then Exit Sub
-            Dim stream_img As System.IO.FileStream = New System.IO.FileStream(Fichier_Image_1_fich, IO.FileMode.Open)
+            Dim stream_img As System.IO.FileStream = New System.IO.FileStream(Fichier_Image_1_fich, IO.FileMode.Open, IO.FileAccess.Read)
             Try
                 ' The bitmap reads from a copy in memory, which stays open as long as the bitmap
                 ' lives, while the file itself is closed at once.

@@ -49,7 +49,7 @@ Partial Public Class Collector
 
             Me.lbFileName.Text = Im
             Dim taille_tamp As Long
-            Dim stream As New System.IO.FileStream(Im, System.IO.FileMode.Open)
+            Dim stream As New System.IO.FileStream(Im, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             Me.pbNewImage.Image = Drawing.Image.FromStream(stream)
             taille_tamp = stream.Length()
             stream.Close()
@@ -123,7 +123,7 @@ Partial Public Class Collector
             Me.lbFileName.Text = mm
             Dim taille_tamp As Long
             Dim Resol As Single
-            Dim stream As New System.IO.FileStream(mm, System.IO.FileMode.Open)
+            Dim stream As New System.IO.FileStream(mm, System.IO.FileMode.Open, System.IO.FileAccess.Read)
             Me.pbNewImage.Image = Drawing.Image.FromStream(stream)
             taille_tamp = stream.Length
             Resol = Me.pbNewImage.Image.HorizontalResolution

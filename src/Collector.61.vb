@@ -220,7 +220,7 @@ Partial Public Class Collector
                             If image_option = True Then
                                 If IO.File.Exists(cheminImage) Then
 
-                                    Dim SourceImageStream As New IO.FileStream(cheminImage, IO.FileMode.Open)
+                                    Dim SourceImageStream As New IO.FileStream(cheminImage, IO.FileMode.Open, IO.FileAccess.Read)
                                     Dim SourceImage As Bitmap = System.Drawing.Image.FromStream(SourceImageStream)
                                     Dim Img_x As Int32 = SourceImage.Width
                                     Dim Img_y As Int32 = SourceImage.Height
