@@ -15,8 +15,8 @@ Partial Public Class Collector
 #Region "Génération site Web"
 
     ''' <summary>
-    ''' Returns the path of listing.txt, or "" when zd is 0. Each row of Tableau holds one stamp and
-    ''' each column holds one field.
+    ''' Returns the path of listing.txt, or "" when zd is 0 or the file cannot be written. Each row
+    ''' of Tableau holds one stamp and each column holds one field.
     ''' </summary>
     Function GenerateHtmlPhotos(ByVal sAnneeNumber As Integer, ByVal sPays As String, ByVal bNumerotation As Boolean, ByVal bEncadrement As Boolean, ByVal bFondNoir As Boolean, ByVal bPhotos As Boolean, ByVal dCoeff1 As Double, ByVal bClassés As Boolean, ByVal bZoom As Boolean, ByVal bEnCollection As Boolean)
 
